@@ -1,0 +1,15 @@
+Option Strict On
+Option Explicit On
+
+
+Partial Public Class HandleMainTMS
+
+    '''<summary>
+    '''Form2 control.
+    '''</summary>
+    '''<remarks>
+    '''Auto-generated field.
+    '''To modify move field declaration from designer file to code-behind file.
+    '''</remarks>
+    Protected WithEvents Form2 As Global.System.Web.UI.HtmlControls.HtmlForm
+End Class

@@ -1,0 +1,111 @@
+Imports Newtonsoft
+Imports Newtonsoft.Json
+
+Partial Public Class BMSsalesMarginPlan
+    Inherits AWWebSvrCtl.SysPageBase
+    Public ltype As Integer
+
+    ''' <summary>
+    ''' Attaches Page_Load to Load. A Handles Me.Load clause on Page_Load as well would run it
+    ''' twice.
+    ''' </summary>
+    Public Sub New()
+        AddHandler Me.Load, AddressOf Page_Load
+    End Sub
+
+    ''' <summary>
+    ''' Strips comparison operators from a GET_QryEle value. Unlike the other report pages it does
+    ''' not remove "like", so a like condition keeps its keyword. Empty or Nothing returns "".
+    ''' </summary>
+    Private Function Replace_Operator(ByVal strValue As String) As String
+        If strValue = "" Then
+            Return ("")
+        End If
+        ' Two-character forms first. Removing "=", ">" or "<" earlier would strand the "!" of
+        ' "!=", "!>" or "!<".
+        strValue = strValue.Replace("<>", "")
+        strValue = strValue.Replace("!=", "")
+        strValue = strValue.Replace("!>", "")
+        strValue = strValue.Replace("!<", "")
+        strValue = strValue.Replace(">=", "")
+        strValue = strValue.Replace("<=", "")
+        strValue = strValue.Replace(">", "")
+        strValue = strValue.Replace("<", "")
+        strValue = strValue.Replace("=", "")
+        Return (G_objService.SB_MyTrim(strValue))
+
+    End Function
+    ''' <summary>
+    ''' Maps each field to its operator and value, all lowercase, so "Qty &gt; 5" gives "qty" with
+    ''' "&gt; 5". Segments without an operator are dropped. A field named twice makes Dictionary.Add
+    ''' throw.
+    ''' </summary>
+    Private Function GET_QryEle(ByVal strAttSQL As String) As Dictionary(Of String, String)
+        Dim dictryEle As New Dictionary(Of String, String)
+        Dim intIndex As Integer
+        Dim strGetSQL As String
+        If strAttSQL = "" Then
+            Return (dictryEle)
+        End If
+        Dim aryQryEle() As String
+        strAttSQL = LCase(strAttSQL)
+        ' The separator is "and" with no surrounding spaces, matched after lowercasing.
+        aryQryEle = strAttSQL.Split(New String() {"and"}, StringSplitOptions.RemoveEmptyEntries)
+
+        For Each strGetSQL In aryQryEle
+            ' LastIndexOf with two-character operators ahead of one-character ones keeps "<>" from
+            ' being split at ">". "like" is checked only when no comparison character remains.
+            intIndex = strGetSQL.LastIndexOf("<>")
+            If intIndex >= 0 Then
+                dictryEle.Add(G_objService.SB_MyTrim(strGetSQL.Substring(0, intIndex)), G_objService.SB_MyTrim(strGetSQL.Substring(intIndex)))
+            Else
+                intIndex = strGetSQL.LastIndexOf("!=")
+                If intIndex >= 0 Then
+                    dictryEle.Add(G_objService.SB_MyTrim(strGetSQL.Substring(0, intIndex)), G_objService.SB_MyTrim(strGetSQL.Substring(intIndex)))
+                Else
+                    intIndex = strGetSQL.LastIndexOf("!>")
+                    If intIndex >= 0 Then
+                        dictryEle.Add(G_objService.SB_MyTrim(strGetSQL.Substring(0, intIndex)), G_objService.SB_MyTrim(strGetSQL.Substring(intIndex)))
+                    Else
+                        intIndex = strGetSQL.LastIndexOf("!<")
+                        If intIndex >= 0 Then
+                            dictryEle.Add(G_objService.SB_MyTrim(strGetSQL.Substring(0, intIndex)), G_objService.SB_MyTrim(strGetSQL.Substring(intIndex)))
+                        Else
+                            intIndex = strGetSQL.LastIndexOf(">=")
+                            If intIndex >= 0 Then
+                                dictryEle.Add(G_objService.SB_MyTrim(strGetSQL.Substring(0, intIndex)), G_objService.SB_MyTrim(strGetSQL.Substring(intIndex)))
+                            Else
+                                intIndex = strGetSQL.LastIndexOf("<=")
+                                If intIndex >= 0 Then
+                                    dictryEle.Add(G_objService.SB_MyTrim(strGetSQL.Substring(0, intIndex)), G_objService.SB_MyTrim(strGetSQL.Substring(intIndex)))
+                                Else
+                                    intIndex = strGetSQL.LastIndexOf(">")
+                                    If intIndex >= 0 Then
+                                        dictryEle.Add(G_objService.SB_MyTrim(strGetSQL.Substring(0, intIndex)), G_objService.SB_MyTrim(strGetSQL.Substring(intIndex)))
+                                    Else
+                                        intIndex = strGetSQL.LastIndexOf("<")
+                                        If intIndex >= 0 Then
+                                            dictryEle.Add(G_objService.SB_MyTrim(strGetSQL.Substring(0, intIndex)), G_objService.SB_MyTrim(strGetSQL.Substring(intIndex)))
+                                        Else
+                                            intIndex = strGetSQL.LastIndexOf("=")
+                                            If intIndex >= 0 Then
+                                                dictryEle.Add(G_objService.SB_MyTrim(strGetSQL.Substring(0, intIndex)), G_objService.SB_MyTrim(strGetSQL.Substring(intIndex)))
+                                            Else
+                                                intIndex = strGetSQL.LastIndexOf("like")
+                                                If intIndex >= 0 Then
+                                                    dictryEle.Add(G_objService.SB_MyTrim(strGetSQL.Substring(0, intIndex)), G_objService.SB_MyTrim(strGetSQL.Substring(intIndex)))
+                                                End If
+                                            End If
+                                        End If
+                                    End If
+                                End If
+                            End If
+                        End If
+                    End If
+                End If
+            End If
+        Next
+        Return (dictryEle)
+
+    End Function
+End Class

@@ -1,0 +1,128 @@
+Option Strict On
+Imports System.Data.SqlClient
+Imports Fennoza.AWFinMain
+Imports Fennoza.AWSysPrevlige
+Imports System.CodeDom
+Imports System.Drawing
+Imports System.Web.UI.WebControls.Table
+
+Partial Class FMSSXFeeRec
+    Inherits AWWebSvrCtl.SysPageBase
+    ''' <summary>
+    ''' Page that copies charge fields into a FinFee and checks whether handling fees were already
+    ''' generated for a bill.
+    ''' </summary>
+    Public oFinFee As New FinFee
+    Public oHBill As New AWFMSMain.SvcCBPartBill
+    Public omte As New MTEmployee
+    Public lHBillID As Integer
+    Public strFeeIDs As String
+    Public cAmount As Decimal = 0
+    Public lOK As Integer = -1
+
+    Public Sub New()
+        AddHandler Me.Load, AddressOf Page_Load
+    End Sub
+
+#Region "Web 窗体设计器生成的代码"
+    '该调用是 Web 窗体设计器所必需的。
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+
+    End Sub
+
+    '注意: 以下占位符声明是 Web 窗体设计器所必需的。
+    '不要删除或移动它。
+    Private designerPlaceholderDeclaration As System.Object
+
+    Private Sub Page_Init(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Init
+        InitializeComponent()
+    End Sub
+#End Region
+
+
+    Private Sub BtnSave_ServerClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnSave.ServerClick
+        DoSave()
+
+    End Sub
+    Private Sub ShowFrObj()
+
+
+    End Sub
+    ''' <summary>
+    ''' Copies each form control onto oFinFee.Obj_Acc. Only the fields listed here reach the object.
+    ''' </summary>
+    Private Sub SaveToObj()
+        oFinFee.Obj_Acc.FeeObjectNo = mtFeeObjectNo.Value
+        oFinFee.Obj_Acc.MakingDate = dtFeeMakingDate.Value
+        oFinFee.Obj_Acc.FeeTypeNo = mtFeeTypeNo.Value
+
+        oFinFee.Obj_Acc.AccountType = ctAccountType.Value
+        oFinFee.Obj_Acc.MakingPersonNo = mtFeeMakingPersonNo.Value
+        oFinFee.Obj_Acc.CreditDebitType = ctCreditDebitType.Value
+
+        oFinFee.Obj_Acc.UnitPrice = nmUnitPrice.Value
+        oFinFee.Obj_Acc.Unit = nmUnit.Value
+        oFinFee.Obj_Acc.TotalFeeAmount = nmTotalFeeAmount.Value
+        oFinFee.Obj_Acc.CurrencyType = ctCurrencyType.Value
+        oFinFee.Obj_Acc.ExchangeRate = nmExchangeRate.Value
+        oFinFee.Obj_Acc.InnerFeeType = ctInnerFeeType.Value
+
+        oFinFee.Obj_Acc.AccountNote = txtOrderFeeNote.Value
+        oFinFee.Obj_Acc.DepartmentNo = mtDepartmentNo.Value
+        oFinFee.Obj_Acc.Costcenter = mtCostcenter.Value
+
+        oFinFee.Obj_Acc.ExternalAuthority = ctExternalAuthority.Value
+        oFinFee.Obj_Acc.TranseferType = ctTranseferType.Value
+
+    End Sub
+    Private Function CheckSXFee(strFeeIDs As String, ByVal lHBillID As Integer, ByRef strErrMsg As String) As Boolean
+        Dim strsql As String = ""
+        strsql = "select HBillID from SvcHBill where  MBLCloseFlag=1 and HBillID =" & lHBillID
+        ' This query replaces the one above, so the check that runs is on SvcAccount rows of this
+        ' bill with SXFeeFlag=1.
+        strsql = "Select SvcAccount.HBillID from SvcAccount inner join SvcHBill on SvcHBill.HBillID =SvcAccount.HBillID And SvcAccount.SXFeeFlag=1 and SvcAccount.HBillID =" & lHBillID
+
+        Dim dt As DataTable = G_objService.DB_ExecSelectSQLTable(strsql, False)
+        ' The check is per bill: one flagged account row on lHBillID blocks the whole selection.
+        ' strErrMsg is set only on this path.
+        If dt.Rows.Count > 0 Then
+            strErrMsg = "选取的记录中存在已生成手续费的记录，不可以再次生成"
+            Return False
+        End If
+    End Function
+    ''' <summary>
+    ''' Sums TotalFeeAmount per customer, transfer type and cost center over the accounts behind the
+    ''' given order fee IDs.
+    ''' </summary>
+    Private Function GetDatable(strFeeIDs As String) As DataTable
+        Dim lstFeeIDs As New List(Of String)
+        ' Appending "" turns Nothing into an empty string before Split. Entries that do not parse
+        ' as Long are dropped, so "12, x,7" gives "12,7".
+        For Each strFeeID As String In (strFeeIDs & "").Split(","c)
+            Dim lFeeID As Long
+            If Long.TryParse(strFeeID.Trim(), lFeeID) Then
+                ' Only re-printed numbers enter the IN list below. At least one must parse,
+                ' because the list is inserted into IN(...) as is.
+                lstFeeIDs.Add(lFeeID.ToString())
+            End If
+        Next
+        Dim strsql As String = ""
+        strsql = "select sum(SvcAccount.TotalFeeAmount) as TotalAmount,SvcOrderCustomer.CustomerNo"
+        ' Grouping uses the raw TranseferType, so rows with null and rows with 0 come back as
+        ' separate rows that both show 0.
+        strsql = strsql & "  ,isnull(SvcAccount.TranseferType,0) as TranseferType,SvcAccount.Costcenter "
+        strsql = strsql & "  from SvcOrderFee "
+        strsql = strsql & " inner join SvcAccount on SvcAccount.AccountID=SvcOrderFee.AccountID "
+        strsql = strsql & " and SvcOrderFee.OrderFeeID in(" & String.Join(",", lstFeeIDs) & ")"
+        strsql = strsql & " inner join SvcHBill on SvcHBill.HBillID =SvcAccount.HBillID "
+        strsql = strsql & " inner join SvcOrderCustomer on SvcOrderCustomer.OrderCustomerID=SvcHBill.OrderCustomerID"
+        strsql = strsql & " group by SvcOrderCustomer.CustomerNo,SvcAccount.TranseferType,SvcAccount.Costcenter"
+        Dim dt As DataTable = G_objService.DB_ExecSelectSQLTable(strsql, False)
+        Return dt
+    End Function
+
+    Private Sub PrvCheck()
+
+    End Sub
+End Class

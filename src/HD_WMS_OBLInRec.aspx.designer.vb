@@ -1,0 +1,96 @@
+Option Strict On
+Option Explicit On
+
+
+Partial Public Class HD_WMS_OBLInRec
+
+    '''<summary>
+    '''Head1 控件。
+    '''</summary>
+    '''<remarks>
+    '''自动生成的字段。
+    '''若要进行修改，请将字段声明从设计器文件移到代码隐藏文件。
+    '''</remarks>
+    Protected WithEvents Head1 As Global.System.Web.UI.HtmlControls.HtmlHead
+
+    '''<summary>
+    '''form1 控件。
+    '''</summary>
+    '''<remarks>
+    '''自动生成的字段。
+    '''若要进行修改，请将字段声明从设计器文件移到代码隐藏文件。
+    '''</remarks>
+    Protected WithEvents form1 As Global.System.Web.UI.HtmlControls.HtmlForm
+
+    '''<summary>
+    '''txtOrderBillCode 控件。
+    '''</summary>
+    '''<remarks>
+    '''自动生成的字段。
+    '''若要进行修改，请将字段声明从设计器文件移到代码隐藏文件。
+    '''</remarks>
+    Protected WithEvents txtOrderBillCode As Global.AWWebSvrCtlNew.CustomControls.CtlText
+
+    '''<summary>
+    '''btnPhoto 控件。
+    '''</summary>
+    '''<remarks>
+    '''自动生成的字段。
+    '''若要进行修改，请将字段声明从设计器文件移到代码隐藏文件。
+    '''</remarks>
+    Protected WithEvents btnPhoto As Global.AWWebSvrCtlNew.CustomControls.CtlButton
+
+    '''<summary>
+    '''mtWareHouseNo 控件。
+    '''</summary>
+    '''<remarks>
+    '''自动生成的字段。
+    '''若要进行修改，请将字段声明从设计器文件移到代码隐藏文件。
+    '''</remarks>
+    Protected WithEvents mtWareHouseNo As Global.AWWebSvrCtlNew.CustomControls.CtlMT
+
+    '''<summary>
+    '''txtMBarCode 控件。
+    '''</summary>
+    '''<remarks>
+    '''自动生成的字段。
+    '''若要进行修改，请将字段声明从设计器文件移到代码隐藏文件。
+    '''</remarks>
+    Protected WithEvents txtMBarCode As Global.AWWebSvrCtlNew.CustomControls.CtlText
+
+    '''<summary>
+    '''CtlButton1 控件。
+    '''</summary>
+    '''<remarks>
+    '''自动生成的字段。
+    '''若要进行修改，请将字段声明从设计器文件移到代码隐藏文件。
+    '''</remarks>
+    Protected WithEvents CtlButton1 As Global.AWWebSvrCtlNew.CustomControls.CtlButton
+
+    '''<summary>
+    '''mtCustomerNo 控件。
+    '''</summary>
+    '''<remarks>
+    '''自动生成的字段。
+    '''若要进行修改，请将字段声明从设计器文件移到代码隐藏文件。
+    '''</remarks>
+    Protected WithEvents mtCustomerNo As Global.AWWebSvrCtlNew.CustomControls.CtlMT
+
+    '''<summary>
+    '''txtSubOrderBillCode 控件。
+    '''</summary>
+    '''<remarks>
+    '''自动生成的字段。
+    '''若要进行修改，请将字段声明从设计器文件移到代码隐藏文件。
+    '''</remarks>
+    Protected WithEvents txtSubOrderBillCode As Global.AWWebSvrCtlNew.CustomControls.CtlText
+
+    '''<summary>
+    '''CtlTabExt1 控件。
+    '''</summary>
+    '''<remarks>
+    '''自动生成的字段。
+    '''若要进行修改，请将字段声明从设计器文件移到代码隐藏文件。
+    '''</remarks>
+    Protected WithEvents CtlTabExt1 As Global.AWWebSvrCtlNew.CustomControls.CtlTabExt
+End Class

@@ -1,0 +1,2 @@
+Partial Public Class PG_FMS_ALL
+End Class

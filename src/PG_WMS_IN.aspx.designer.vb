@@ -1,0 +1,2 @@
+Partial Public Class PG_WMS_IN
+End Class

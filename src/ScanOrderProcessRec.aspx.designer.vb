@@ -1,0 +1,146 @@
+Partial Public Class ScanOrderProcessRec
+
+    '''<summary>
+    '''Head1 控件。
+    '''</summary>
+    '''<remarks>
+    '''自动生成的字段。
+    '''若要进行修改，请将字段声明从设计器文件移到代码隐藏文件。
+    '''</remarks>
+    Protected WithEvents Head1 As Global.System.Web.UI.HtmlControls.HtmlHead
+
+    '''<summary>
+    '''Form1 控件。
+    '''</summary>
+    '''<remarks>
+    '''自动生成的字段。
+    '''若要进行修改，请将字段声明从设计器文件移到代码隐藏文件。
+    '''</remarks>
+    Protected WithEvents Form1 As Global.System.Web.UI.HtmlControls.HtmlForm
+
+    '''<summary>
+    '''txtOrderBillCode 控件。
+    '''</summary>
+    '''<remarks>
+    '''自动生成的字段。
+    '''若要进行修改，请将字段声明从设计器文件移到代码隐藏文件。
+    '''</remarks>
+    Protected WithEvents txtOrderBillCode As Global.AWWebSvrCtl.CustomControls.CtlText
+
+    '''<summary>
+    '''ctBillStatus 控件。
+    '''</summary>
+    '''<remarks>
+    '''自动生成的字段。
+    '''若要进行修改，请将字段声明从设计器文件移到代码隐藏文件。
+    '''</remarks>
+    Protected WithEvents ctBillStatus As Global.AWWebSvrCtl.CustomControls.CtlConst
+
+    '''<summary>
+    '''dtBeginDate 控件。
+    '''</summary>
+    '''<remarks>
+    '''自动生成的字段。
+    '''若要进行修改，请将字段声明从设计器文件移到代码隐藏文件。
+    '''</remarks>
+    Protected WithEvents dtBeginDate As Global.AWWebSvrCtl.CustomControls.CtlDate
+
+    '''<summary>
+    '''txtWorkCode 控件。
+    '''</summary>
+    '''<remarks>
+    '''自动生成的字段。
+    '''若要进行修改，请将字段声明从设计器文件移到代码隐藏文件。
+    '''</remarks>
+    Protected WithEvents txtWorkCode As Global.AWWebSvrCtl.CustomControls.CtlText
+
+    '''<summary>
+    '''txtPrcContact 控件。
+    '''</summary>
+    '''<remarks>
+    '''自动生成的字段。
+    '''若要进行修改，请将字段声明从设计器文件移到代码隐藏文件。
+    '''</remarks>
+    Protected WithEvents txtPrcContact As Global.AWWebSvrCtl.CustomControls.CtlText
+
+    '''<summary>
+    '''txtPrcTel 控件。
+    '''</summary>
+    '''<remarks>
+    '''自动生成的字段。
+    '''若要进行修改，请将字段声明从设计器文件移到代码隐藏文件。
+    '''</remarks>
+    Protected WithEvents txtPrcTel As Global.AWWebSvrCtl.CustomControls.CtlText
+
+    '''<summary>
+    '''txtPrcAddr 控件。
+    '''</summary>
+    '''<remarks>
+    '''自动生成的字段。
+    '''若要进行修改，请将字段声明从设计器文件移到代码隐藏文件。
+    '''</remarks>
+    Protected WithEvents txtPrcAddr As Global.AWWebSvrCtl.CustomControls.CtlText
+
+    '''<summary>
+    '''txtProcessNote 控件。
+    '''</summary>
+    '''<remarks>
+    '''自动生成的字段。
+    '''若要进行修改，请将字段声明从设计器文件移到代码隐藏文件。
+    '''</remarks>
+    Protected WithEvents txtProcessNote As Global.AWWebSvrCtl.CustomControls.CtlText
+
+    '''<summary>
+    '''dtOverDate 控件。
+    '''</summary>
+    '''<remarks>
+    '''自动生成的字段。
+    '''若要进行修改，请将字段声明从设计器文件移到代码隐藏文件。
+    '''</remarks>
+    Protected WithEvents dtOverDate As Global.AWWebSvrCtl.CustomControls.CtlDate
+
+    '''<summary>
+    '''BtnSave 控件。
+    '''</summary>
+    '''<remarks>
+    '''自动生成的字段。
+    '''若要进行修改，请将字段声明从设计器文件移到代码隐藏文件。
+    '''</remarks>
+    Protected WithEvents BtnSave As Global.System.Web.UI.HtmlControls.HtmlInputButton
+
+    '''<summary>
+    '''txtSubWorkCode 控件。
+    '''</summary>
+    '''<remarks>
+    '''自动生成的字段。
+    '''若要进行修改，请将字段声明从设计器文件移到代码隐藏文件。
+    '''</remarks>
+    Protected WithEvents txtSubWorkCode As Global.AWWebSvrCtl.CustomControls.CtlText
+
+    '''<summary>
+    '''txtPrcNote 控件。
+    '''</summary>
+    '''<remarks>
+    '''自动生成的字段。
+    '''若要进行修改，请将字段声明从设计器文件移到代码隐藏文件。
+    '''</remarks>
+    Protected WithEvents txtPrcNote As Global.AWWebSvrCtl.CustomControls.CtlText
+
+    '''<summary>
+    '''HyperLink2 控件。
+    '''</summary>
+    '''<remarks>
+    '''自动生成的字段。
+    '''若要进行修改，请将字段声明从设计器文件移到代码隐藏文件。
+    '''</remarks>
+    Protected WithEvents HyperLink2 As Global.System.Web.UI.WebControls.HyperLink
+
+    '''<summary>
+    '''HyperLink1 控件。
+    '''</summary>
+    '''<remarks>
+    '''自动生成的字段。
+    '''若要进行修改，请将字段声明从设计器文件移到代码隐藏文件。
+    '''</remarks>
+    Protected WithEvents HyperLink1 As Global.System.Web.UI.WebControls.HyperLink
+End Class

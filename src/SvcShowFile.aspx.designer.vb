@@ -1,0 +1,23 @@
+Option Strict On
+Option Explicit On
+
+Partial Public Class SvcShowFile
+    
+    '''<summary>
+    '''Head1 控件。
+    '''</summary>
+    '''<remarks>
+    '''自动生成的字段。
+    '''若要进行修改，请将字段声明从设计器文件移到代码隐藏文件。
+    '''</remarks>
+    Protected WithEvents Head1 As Global.System.Web.UI.HtmlControls.HtmlHead
+    
+    '''<summary>
+    '''form2 控件。
+    '''</summary>
+    '''<remarks>
+    '''自动生成的字段。
+    '''若要进行修改，请将字段声明从设计器文件移到代码隐藏文件。
+    '''</remarks>
+    Protected WithEvents form2 As Global.System.Web.UI.HtmlControls.HtmlForm
+End Class

@@ -1,0 +1,150 @@
+Option Strict On
+Option Explicit On
+
+
+Partial Public Class SvcJobInvoRec
+
+    '''<summary>
+    '''Form1 控件。
+    '''</summary>
+    '''<remarks>
+    '''自动生成的字段。
+    '''若要进行修改，请将字段声明从设计器文件移到代码隐藏文件。
+    '''</remarks>
+    Protected WithEvents Form1 As Global.System.Web.UI.HtmlControls.HtmlForm
+
+    '''<summary>
+    '''mtoverobject 控件。
+    '''</summary>
+    '''<remarks>
+    '''自动生成的字段。
+    '''若要进行修改，请将字段声明从设计器文件移到代码隐藏文件。
+    '''</remarks>
+    Protected WithEvents mtoverobject As Global.AWWebSvrCtl.CustomControls.CtlMT
+
+    '''<summary>
+    '''nmSmallNum 控件。
+    '''</summary>
+    '''<remarks>
+    '''自动生成的字段。
+    '''若要进行修改，请将字段声明从设计器文件移到代码隐藏文件。
+    '''</remarks>
+    Protected WithEvents nmSmallNum As Global.AWWebSvrCtl.CustomControls.CtlNumber
+
+    '''<summary>
+    '''txtobjectname 控件。
+    '''</summary>
+    '''<remarks>
+    '''自动生成的字段。
+    '''若要进行修改，请将字段声明从设计器文件移到代码隐藏文件。
+    '''</remarks>
+    Protected WithEvents txtobjectname As Global.AWWebSvrCtl.CustomControls.CtlText
+
+    '''<summary>
+    '''ctFeeName 控件。
+    '''</summary>
+    '''<remarks>
+    '''自动生成的字段。
+    '''若要进行修改，请将字段声明从设计器文件移到代码隐藏文件。
+    '''</remarks>
+    Protected WithEvents ctFeeName As Global.AWWebSvrCtl.CustomControls.CtlConst
+
+    '''<summary>
+    '''ctFeeName1 控件。
+    '''</summary>
+    '''<remarks>
+    '''自动生成的字段。
+    '''若要进行修改，请将字段声明从设计器文件移到代码隐藏文件。
+    '''</remarks>
+    Protected WithEvents ctFeeName1 As Global.AWWebSvrCtl.CustomControls.CtlConst
+
+    '''<summary>
+    '''ctFeeName2 控件。
+    '''</summary>
+    '''<remarks>
+    '''自动生成的字段。
+    '''若要进行修改，请将字段声明从设计器文件移到代码隐藏文件。
+    '''</remarks>
+    Protected WithEvents ctFeeName2 As Global.AWWebSvrCtl.CustomControls.CtlConst
+
+    '''<summary>
+    '''ctFeeName3 控件。
+    '''</summary>
+    '''<remarks>
+    '''自动生成的字段。
+    '''若要进行修改，请将字段声明从设计器文件移到代码隐藏文件。
+    '''</remarks>
+    Protected WithEvents ctFeeName3 As Global.AWWebSvrCtl.CustomControls.CtlConst
+
+    '''<summary>
+    '''mtKPDepartmentNo 控件。
+    '''</summary>
+    '''<remarks>
+    '''自动生成的字段。
+    '''若要进行修改，请将字段声明从设计器文件移到代码隐藏文件。
+    '''</remarks>
+    Protected WithEvents mtKPDepartmentNo As Global.AWWebSvrCtl.CustomControls.CtlMT
+
+    '''<summary>
+    '''ctTaxRate 控件。
+    '''</summary>
+    '''<remarks>
+    '''自动生成的字段。
+    '''若要进行修改，请将字段声明从设计器文件移到代码隐藏文件。
+    '''</remarks>
+    Protected WithEvents ctTaxRate As Global.AWWebSvrCtl.CustomControls.CtlConst
+
+    '''<summary>
+    '''ctInvoModeFlag 控件。
+    '''</summary>
+    '''<remarks>
+    '''自动生成的字段。
+    '''若要进行修改，请将字段声明从设计器文件移到代码隐藏文件。
+    '''</remarks>
+    Protected WithEvents ctInvoModeFlag As Global.AWWebSvrCtl.CustomControls.CtlConst
+
+    '''<summary>
+    '''ctInvoiceType 控件。
+    '''</summary>
+    '''<remarks>
+    '''自动生成的字段。
+    '''若要进行修改，请将字段声明从设计器文件移到代码隐藏文件。
+    '''</remarks>
+    Protected WithEvents ctInvoiceType As Global.AWWebSvrCtl.CustomControls.CtlConst
+
+    '''<summary>
+    '''CtlGridEdit1 控件。
+    '''</summary>
+    '''<remarks>
+    '''自动生成的字段。
+    '''若要进行修改，请将字段声明从设计器文件移到代码隐藏文件。
+    '''</remarks>
+    Protected WithEvents CtlGridEdit1 As Global.AWWebSvrCtl.CustomControls.CtlGridEdit
+
+    '''<summary>
+    '''BtnSave1 控件。
+    '''</summary>
+    '''<remarks>
+    '''自动生成的字段。
+    '''若要进行修改，请将字段声明从设计器文件移到代码隐藏文件。
+    '''</remarks>
+    Protected WithEvents BtnSave1 As Global.AWWebSvrCtl.CustomControls.CtlButton
+
+    '''<summary>
+    '''BtnBack 控件。
+    '''</summary>
+    '''<remarks>
+    '''自动生成的字段。
+    '''若要进行修改，请将字段声明从设计器文件移到代码隐藏文件。
+    '''</remarks>
+    Protected WithEvents BtnBack As Global.AWWebSvrCtl.CustomControls.CtlButton
+
+    '''<summary>
+    '''BtnSave 控件。
+    '''</summary>
+    '''<remarks>
+    '''自动生成的字段。
+    '''若要进行修改，请将字段声明从设计器文件移到代码隐藏文件。
+    '''</remarks>
+    Protected WithEvents BtnSave As Global.System.Web.UI.HtmlControls.HtmlInputButton
+End Class

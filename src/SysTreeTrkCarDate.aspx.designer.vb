@@ -1,0 +1,50 @@
+Option Strict On
+Option Explicit On
+
+Partial Public Class SysTreeTrkCarDate
+
+    '''<summary>
+    '''Form1 控件。
+    '''</summary>
+    '''<remarks>
+    '''自动生成。
+    '''修改它之前请将其声明从设计器文件移到代码隐藏文件。
+    '''</remarks>
+    Protected WithEvents Form1 As Global.System.Web.UI.HtmlControls.HtmlForm
+
+    '''<summary>
+    '''dtCarActDepartDate 控件。
+    '''</summary>
+    '''<remarks>
+    '''自动生成。
+    '''修改它之前请将其声明从设计器文件移到代码隐藏文件。
+    '''</remarks>
+    Protected WithEvents dtCarActDepartDate As Global.AWWebSvrCtl.CustomControls.CtlDate
+
+    '''<summary>
+    '''BtnSave1 控件。
+    '''</summary>
+    '''<remarks>
+    '''自动生成。
+    '''修改它之前请将其声明从设计器文件移到代码隐藏文件。
+    '''</remarks>
+    Protected WithEvents BtnSave1 As Global.AWWebSvrCtl.CustomControls.CtlButton
+
+    '''<summary>
+    '''BtnBack 控件。
+    '''</summary>
+    '''<remarks>
+    '''自动生成。
+    '''修改它之前请将其声明从设计器文件移到代码隐藏文件。
+    '''</remarks>
+    Protected WithEvents BtnBack As Global.AWWebSvrCtl.CustomControls.CtlButton
+
+    '''<summary>
+    '''BtnSave 控件。
+    '''</summary>
+    '''<remarks>
+    '''自动生成。
+    '''修改它之前请将其声明从设计器文件移到代码隐藏文件。
+    '''</remarks>
+    Protected WithEvents BtnSave As Global.System.Web.UI.HtmlControls.HtmlInputButton
+End Class

@@ -1,0 +1,29 @@
+Partial Public Class TMSFeeFinanceProfit
+
+    '''<summary>
+    '''Form1 控件。
+    '''</summary>
+    '''<remarks>
+    '''自动生成。
+    '''修改前请将字段声明从设计器文件移到代码隐藏文件。
+    '''</remarks>
+    Protected WithEvents Form1 As Global.System.Web.UI.HtmlControls.HtmlForm
+
+    '''<summary>
+    '''CtlQuery1 控件。
+    '''</summary>
+    '''<remarks>
+    '''自动生成。
+    '''修改前请将字段声明从设计器文件移到代码隐藏文件。
+    '''</remarks>
+    Protected WithEvents CtlQuery1 As Global.AWWebSvrCtl.CustomControls.CtlQuery
+
+    '''<summary>
+    '''CtlListViewMy1 控件。
+    '''</summary>
+    '''<remarks>
+    '''自动生成。
+    '''修改前请将字段声明从设计器文件移到代码隐藏文件。
+    '''</remarks>
+    Protected WithEvents CtlListViewMy1 As Global.AWWebSvrCtl.CustomControls.CtlListViewMy
+End Class

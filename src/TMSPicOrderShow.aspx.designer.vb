@@ -1,0 +1,33 @@
+Option Strict On
+Option Explicit On
+
+
+Partial Public Class TMSPicOrderShow
+
+    '''<summary>
+    '''Form1 控件。
+    '''</summary>
+    '''<remarks>
+    '''自动生成的字段。
+    '''若要进行修改，请将字段声明从设计器文件移到代码隐藏文件。
+    '''</remarks>
+    Protected WithEvents Form1 As Global.System.Web.UI.HtmlControls.HtmlForm
+
+    '''<summary>
+    '''DataList1 控件。
+    '''</summary>
+    '''<remarks>
+    '''自动生成的字段。
+    '''若要进行修改，请将字段声明从设计器文件移到代码隐藏文件。
+    '''</remarks>
+    Protected WithEvents DataList1 As Global.System.Web.UI.WebControls.DataList
+
+    '''<summary>
+    '''BtnBack 控件。
+    '''</summary>
+    '''<remarks>
+    '''自动生成的字段。
+    '''若要进行修改，请将字段声明从设计器文件移到代码隐藏文件。
+    '''</remarks>
+    Protected WithEvents BtnBack As Global.AWWebSvrCtl.CustomControls.CtlButton
+End Class

@@ -1,0 +1,13 @@
+Imports AWConYard.SvcConStowInfo
+
+''' <summary>
+''' Empty page. Page_Load does nothing, so only the markup renders.
+''' </summary>
+Public Class TMSStowageCountryOrder
+    Inherits AWWebSvrCtl.SysPageBase
+
+    Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+
+    End Sub
+
+End Class

@@ -1,0 +1,87 @@
+Option Strict On
+Option Explicit On
+
+
+Partial Public Class TMSSwitchSite
+
+    '''<summary>
+    '''Form1 控件。
+    '''</summary>
+    '''<remarks>
+    '''自动生成的字段。
+    ''' 若要进行修改，请将字段声明从设计器文件移到代码隐藏文件。
+    '''</remarks>
+    Protected WithEvents Form1 As Global.System.Web.UI.HtmlControls.HtmlForm
+
+    '''<summary>
+    '''mtTMSSiteNo 控件。
+    '''</summary>
+    '''<remarks>
+    '''自动生成的字段。
+    ''' 若要进行修改，请将字段声明从设计器文件移到代码隐藏文件。
+    '''</remarks>
+    Protected WithEvents mtTMSSiteNo As Global.AWWebSvrCtl.CustomControls.CtlMT
+
+    '''<summary>
+    '''mtDepartmentFromNo 控件。
+    '''</summary>
+    '''<remarks>
+    '''自动生成的字段。
+    ''' 若要进行修改，请将字段声明从设计器文件移到代码隐藏文件。
+    '''</remarks>
+    Protected WithEvents mtDepartmentFromNo As Global.AWWebSvrCtl.CustomControls.CtlMT
+
+    '''<summary>
+    '''mtDepartmentToNo 控件。
+    '''</summary>
+    '''<remarks>
+    '''自动生成的字段。
+    ''' 若要进行修改，请将字段声明从设计器文件移到代码隐藏文件。
+    '''</remarks>
+    Protected WithEvents mtDepartmentToNo As Global.AWWebSvrCtl.CustomControls.CtlMT
+
+    '''<summary>
+    '''BtnSave1 控件。
+    '''</summary>
+    '''<remarks>
+    '''自动生成的字段。
+    ''' 若要进行修改，请将字段声明从设计器文件移到代码隐藏文件。
+    '''</remarks>
+    Protected WithEvents BtnSave1 As Global.AWWebSvrCtl.CustomControls.CtlButton
+
+    '''<summary>
+    '''BtnNew1 控件。
+    '''</summary>
+    '''<remarks>
+    '''自动生成的字段。
+    ''' 若要进行修改，请将字段声明从设计器文件移到代码隐藏文件。
+    '''</remarks>
+    Protected WithEvents BtnNew1 As Global.AWWebSvrCtl.CustomControls.CtlButton
+
+    '''<summary>
+    '''BtnBack 控件。
+    '''</summary>
+    '''<remarks>
+    '''自动生成的字段。
+    ''' 若要进行修改，请将字段声明从设计器文件移到代码隐藏文件。
+    '''</remarks>
+    Protected WithEvents BtnBack As Global.AWWebSvrCtl.CustomControls.CtlButton
+
+    '''<summary>
+    '''BtnSave 控件。
+    '''</summary>
+    '''<remarks>
+    '''自动生成的字段。
+    ''' 若要进行修改，请将字段声明从设计器文件移到代码隐藏文件。
+    '''</remarks>
+    Protected WithEvents BtnSave As Global.System.Web.UI.HtmlControls.HtmlInputButton
+
+    '''<summary>
+    '''BtnNew 控件。
+    '''</summary>
+    '''<remarks>
+    '''自动生成的字段。
+    ''' 若要进行修改，请将字段声明从设计器文件移到代码隐藏文件。
+    '''</remarks>
+    Protected WithEvents BtnNew As Global.System.Web.UI.HtmlControls.HtmlInputButton
+End Class

@@ -1,0 +1,9 @@
+Imports AWWebSvrCtlNew
+
+Class Test_M
+    Inherits SysPageBase
+
+    Private Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+    End Sub
+
+End Class
