@@ -29,7 +29,7 @@ Partial Public Class HandleMainWMSInventory
     '''自动生成的字段。
     '''若要进行修改，请将字段声明从设计器文件移到代码隐藏文件。
     '''</remarks>
-    Protected WithEvents txtInventoryBarCode As Global.AWWebSvrCtlNew.CustomControls.CtlText
+    Protected WithEvents txtInventoryBarCode As Global.AWWebSvrCtl.CustomControls.CtlText
 
     '''<summary>
     '''CtlButton1 控件。
@@ -38,7 +38,7 @@ Partial Public Class HandleMainWMSInventory
     '''自动生成的字段。
     '''若要进行修改，请将字段声明从设计器文件移到代码隐藏文件。
     '''</remarks>
-    Protected WithEvents CtlButton1 As Global.AWWebSvrCtlNew.CustomControls.CtlButton
+    Protected WithEvents CtlButton1 As Global.AWWebSvrCtl.CustomControls.CtlButton
 
     '''<summary>
     '''mtWareHouseNo 控件。
@@ -47,7 +47,7 @@ Partial Public Class HandleMainWMSInventory
     '''自动生成的字段。
     '''若要进行修改，请将字段声明从设计器文件移到代码隐藏文件。
     '''</remarks>
-    Protected WithEvents mtWareHouseNo As Global.AWWebSvrCtlNew.CustomControls.CtlMT
+    Protected WithEvents mtWareHouseNo As Global.AWWebSvrCtl.CustomControls.CtlMT
 
     '''<summary>
     '''mtCustomerNo 控件。
@@ -56,7 +56,7 @@ Partial Public Class HandleMainWMSInventory
     '''自动生成的字段。
     '''若要进行修改，请将字段声明从设计器文件移到代码隐藏文件。
     '''</remarks>
-    Protected WithEvents mtCustomerNo As Global.AWWebSvrCtlNew.CustomControls.CtlMT
+    Protected WithEvents mtCustomerNo As Global.AWWebSvrCtl.CustomControls.CtlMT
 
     '''<summary>
     '''txtNote 控件。
@@ -65,7 +65,7 @@ Partial Public Class HandleMainWMSInventory
     '''自动生成的字段。
     '''若要进行修改，请将字段声明从设计器文件移到代码隐藏文件。
     '''</remarks>
-    Protected WithEvents txtNote As Global.AWWebSvrCtlNew.CustomControls.CtlText
+    Protected WithEvents txtNote As Global.AWWebSvrCtl.CustomControls.CtlText
 
     '''<summary>
     '''CtlTabExt1 控件。
@@ -74,5 +74,5 @@ Partial Public Class HandleMainWMSInventory
     '''自动生成的字段。
     '''若要进行修改，请将字段声明从设计器文件移到代码隐藏文件。
     '''</remarks>
-    Protected WithEvents CtlTabExt1 As Global.AWWebSvrCtlNew.CustomControls.CtlTabExt
+    Protected WithEvents CtlTabExt1 As Global.AWWebSvrCtl.CustomControls.CtlTabExt
 End Class

@@ -1,8 +1,8 @@
 Imports Tatium.AWWMSMain
-Imports AWWebSvrCtlNew.CustomControls
+Imports AWWebSvrCtl.CustomControls
 
 Public Class HandleMainWMSInventory
-    Inherits AWWebSvrCtlNew.SysPageBase
+    Inherits AWWebSvrCtl.SysPageBase
 
     Public strUID As String = ""
     Public lLoginType As Int32 = 0

@@ -1,7 +1,7 @@
 Imports System.Web.UI
 Imports System.Web.UI.WebControls
 Imports System.Web.UI.HtmlControls
-Imports AWWebSvrCtlNew
+Imports AWWebSvrCtl
 Public Class HD_WMS_OBLInRec
     Inherits SysPageBase
     Public strUID As String = ""

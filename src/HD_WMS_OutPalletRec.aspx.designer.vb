@@ -29,7 +29,7 @@ Partial Public Class HD_WMS_OutPalletRec
     '''自动生成的字段。
     '''若要进行修改，请将字段声明从设计器文件移到代码隐藏文件。
     '''</remarks>
-    Protected WithEvents txtOutPalletFlowCode As Global.AWWebSvrCtlNew.CustomControls.CtlText
+    Protected WithEvents txtOutPalletFlowCode As Global.AWWebSvrCtl.CustomControls.CtlText
 
     '''<summary>
     '''btnPhoto 控件。
@@ -38,7 +38,7 @@ Partial Public Class HD_WMS_OutPalletRec
     '''自动生成的字段。
     '''若要进行修改，请将字段声明从设计器文件移到代码隐藏文件。
     '''</remarks>
-    Protected WithEvents btnPhoto As Global.AWWebSvrCtlNew.CustomControls.CtlButton
+    Protected WithEvents btnPhoto As Global.AWWebSvrCtl.CustomControls.CtlButton
 
     '''<summary>
     '''txtLocationNo 控件。
@@ -47,7 +47,7 @@ Partial Public Class HD_WMS_OutPalletRec
     '''自动生成的字段。
     '''若要进行修改，请将字段声明从设计器文件移到代码隐藏文件。
     '''</remarks>
-    Protected WithEvents txtLocationNo As Global.AWWebSvrCtlNew.CustomControls.CtlText
+    Protected WithEvents txtLocationNo As Global.AWWebSvrCtl.CustomControls.CtlText
 
     '''<summary>
     '''txtOutPalletBoxBarCode 控件。
@@ -56,7 +56,7 @@ Partial Public Class HD_WMS_OutPalletRec
     '''自动生成的字段。
     '''若要进行修改，请将字段声明从设计器文件移到代码隐藏文件。
     '''</remarks>
-    Protected WithEvents txtOutPalletBoxBarCode As Global.AWWebSvrCtlNew.CustomControls.CtlText
+    Protected WithEvents txtOutPalletBoxBarCode As Global.AWWebSvrCtl.CustomControls.CtlText
 
     '''<summary>
     '''nmOutPalletPcsQty 控件。
@@ -65,7 +65,7 @@ Partial Public Class HD_WMS_OutPalletRec
     '''自动生成的字段。
     '''若要进行修改，请将字段声明从设计器文件移到代码隐藏文件。
     '''</remarks>
-    Protected WithEvents nmOutPalletPcsQty As Global.AWWebSvrCtlNew.CustomControls.CtlNumber
+    Protected WithEvents nmOutPalletPcsQty As Global.AWWebSvrCtl.CustomControls.CtlNumber
 
     '''<summary>
     '''CtlTabExt1 控件。
@@ -74,5 +74,5 @@ Partial Public Class HD_WMS_OutPalletRec
     '''自动生成的字段。
     '''若要进行修改，请将字段声明从设计器文件移到代码隐藏文件。
     '''</remarks>
-    Protected WithEvents CtlTabExt1 As Global.AWWebSvrCtlNew.CustomControls.CtlTabExt
+    Protected WithEvents CtlTabExt1 As Global.AWWebSvrCtl.CustomControls.CtlTabExt
 End Class

@@ -1,7 +1,7 @@
 Imports System.Web.UI
 Imports System.Web.UI.WebControls
 Imports System.Web.UI.HtmlControls
-Imports AWWebSvrCtlNew
+Imports AWWebSvrCtl
 Imports Fennoza.AWWMSMain
 Public Class HD_WMS_OutPreMainPallet
     Inherits SysPageBase

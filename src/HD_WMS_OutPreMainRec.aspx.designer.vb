@@ -29,7 +29,7 @@ Partial Public Class HD_WMS_OutPreMainRec
     '''自动生成的字段。
     '''若要进行修改，请将字段声明从设计器文件移到代码隐藏文件。
     '''</remarks>
-    Protected WithEvents txtOutPreMainFlowNo As Global.AWWebSvrCtlNew.CustomControls.CtlText
+    Protected WithEvents txtOutPreMainFlowNo As Global.AWWebSvrCtl.CustomControls.CtlText
 
     '''<summary>
     '''btnPhoto 控件。
@@ -38,7 +38,7 @@ Partial Public Class HD_WMS_OutPreMainRec
     '''自动生成的字段。
     '''若要进行修改，请将字段声明从设计器文件移到代码隐藏文件。
     '''</remarks>
-    Protected WithEvents btnPhoto As Global.AWWebSvrCtlNew.CustomControls.CtlButton
+    Protected WithEvents btnPhoto As Global.AWWebSvrCtl.CustomControls.CtlButton
 
     '''<summary>
     '''txtCustomerCode 控件。
@@ -47,7 +47,7 @@ Partial Public Class HD_WMS_OutPreMainRec
     '''自动生成的字段。
     '''若要进行修改，请将字段声明从设计器文件移到代码隐藏文件。
     '''</remarks>
-    Protected WithEvents txtCustomerCode As Global.AWWebSvrCtlNew.CustomControls.CtlText
+    Protected WithEvents txtCustomerCode As Global.AWWebSvrCtl.CustomControls.CtlText
 
     '''<summary>
     '''BtnChklt 控件。
@@ -56,7 +56,7 @@ Partial Public Class HD_WMS_OutPreMainRec
     '''自动生成的字段。
     '''若要进行修改，请将字段声明从设计器文件移到代码隐藏文件。
     '''</remarks>
-    Protected WithEvents BtnChklt As Global.AWWebSvrCtlNew.CustomControls.CtlButton
+    Protected WithEvents BtnChklt As Global.AWWebSvrCtl.CustomControls.CtlButton
 
     '''<summary>
     '''txtOutPreBarCode 控件。
@@ -65,7 +65,7 @@ Partial Public Class HD_WMS_OutPreMainRec
     '''自动生成的字段。
     '''若要进行修改，请将字段声明从设计器文件移到代码隐藏文件。
     '''</remarks>
-    Protected WithEvents txtOutPreBarCode As Global.AWWebSvrCtlNew.CustomControls.CtlText
+    Protected WithEvents txtOutPreBarCode As Global.AWWebSvrCtl.CustomControls.CtlText
 
     '''<summary>
     '''CtlButton2 控件。
@@ -74,7 +74,7 @@ Partial Public Class HD_WMS_OutPreMainRec
     '''自动生成的字段。
     '''若要进行修改，请将字段声明从设计器文件移到代码隐藏文件。
     '''</remarks>
-    Protected WithEvents CtlButton2 As Global.AWWebSvrCtlNew.CustomControls.CtlButton
+    Protected WithEvents CtlButton2 As Global.AWWebSvrCtl.CustomControls.CtlButton
 
     '''<summary>
     '''mtPreOutCustomerNo 控件。
@@ -83,7 +83,7 @@ Partial Public Class HD_WMS_OutPreMainRec
     '''自动生成的字段。
     '''若要进行修改，请将字段声明从设计器文件移到代码隐藏文件。
     '''</remarks>
-    Protected WithEvents mtPreOutCustomerNo As Global.AWWebSvrCtlNew.CustomControls.CtlMT
+    Protected WithEvents mtPreOutCustomerNo As Global.AWWebSvrCtl.CustomControls.CtlMT
 
     '''<summary>
     '''CtlTabExt1 控件。
@@ -92,5 +92,5 @@ Partial Public Class HD_WMS_OutPreMainRec
     '''自动生成的字段。
     '''若要进行修改，请将字段声明从设计器文件移到代码隐藏文件。
     '''</remarks>
-    Protected WithEvents CtlTabExt1 As Global.AWWebSvrCtlNew.CustomControls.CtlTabExt
+    Protected WithEvents CtlTabExt1 As Global.AWWebSvrCtl.CustomControls.CtlTabExt
 End Class

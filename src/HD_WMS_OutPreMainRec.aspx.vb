@@ -2,10 +2,10 @@ Option Strict Off
 Option Explicit On
 
 Imports System.Data.Odbc
-Imports AWWebSvrCtlNew
+Imports AWWebSvrCtl
 Imports Tatium.AWWMSMain
 Public Class HD_WMS_OutPreMainRec
-    Inherits AWWebSvrCtlNew.SysPageBase
+    Inherits AWWebSvrCtl.SysPageBase
     Public strUID As String = ""
     Public lLoginType As Integer = 0
     Public oOutPreMain As WMSOutPreMain = New WMSOutPreMain()

@@ -2,9 +2,9 @@ Option Strict Off
 Option Explicit On
 
 Imports System.Data.Odbc
-Imports AWWebSvrCtlNew
+Imports AWWebSvrCtl
 Public Class HD_WMS_PalletList
-    Inherits AWWebSvrCtlNew.SysPageBase
+    Inherits AWWebSvrCtl.SysPageBase
     Public strUID As String = ""
     Public lLoginType As Integer = 0
 

@@ -2,11 +2,11 @@ Option Strict Off
 Option Explicit On
 
 Imports System.Data.Odbc
-Imports AWWebSvrCtlNew
+Imports AWWebSvrCtl
 Imports Tatium.AWWMSMain
 
 Public Class HD_WMS_PalletRecCombine
-    Inherits AWWebSvrCtlNew.SysPageBase
+    Inherits AWWebSvrCtl.SysPageBase
     Public strUID As String = ""
     Public lLoginType As Integer = 0
     Public oPallet As WMSPallet = New WMSPallet()

@@ -2,9 +2,9 @@ Option Strict Off
 Option Explicit On
 
 Imports System.Data.Odbc
-Imports AWWebSvrCtlNew
+Imports AWWebSvrCtl
 Public Class HD_WMS_SelectPallet
-    Inherits AWWebSvrCtlNew.SysPageBase
+    Inherits AWWebSvrCtl.SysPageBase
 
 
     Private Sub Page_Init(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Init

@@ -1,4 +1,4 @@
-Imports AWWebSvrCtlNew
+Imports AWWebSvrCtl
 
 Public Class HD_WMS_SysList
     Inherits SysPageBase

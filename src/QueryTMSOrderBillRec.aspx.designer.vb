@@ -25,7 +25,7 @@ Partial Public Class QueryTMSOrderBillRec
     '''自动生成的字段。
     '''若要进行修改，请将字段声明从设计器文件移到代码隐藏文件。
     '''</remarks>
-    Protected WithEvents txtInMainFlowNo As Global.AWWebSvrCtlNew.CustomControls.CtlText
+    Protected WithEvents txtInMainFlowNo As Global.AWWebSvrCtl.CustomControls.CtlText
 
     '''<summary>
     '''btnPhoto 控件。
@@ -34,7 +34,7 @@ Partial Public Class QueryTMSOrderBillRec
     '''自动生成的字段。
     '''若要进行修改，请将字段声明从设计器文件移到代码隐藏文件。
     '''</remarks>
-    Protected WithEvents btnPhoto As Global.AWWebSvrCtlNew.CustomControls.CtlButton
+    Protected WithEvents btnPhoto As Global.AWWebSvrCtl.CustomControls.CtlButton
 
     '''<summary>
     '''txtInMainOrder 控件。
@@ -43,7 +43,7 @@ Partial Public Class QueryTMSOrderBillRec
     '''自动生成的字段。
     '''若要进行修改，请将字段声明从设计器文件移到代码隐藏文件。
     '''</remarks>
-    Protected WithEvents txtInMainOrder As Global.AWWebSvrCtlNew.CustomControls.CtlText
+    Protected WithEvents txtInMainOrder As Global.AWWebSvrCtl.CustomControls.CtlText
 
     '''<summary>
     '''txtInBarCode 控件。
@@ -52,7 +52,7 @@ Partial Public Class QueryTMSOrderBillRec
     '''自动生成的字段。
     '''若要进行修改，请将字段声明从设计器文件移到代码隐藏文件。
     '''</remarks>
-    Protected WithEvents txtInBarCode As Global.AWWebSvrCtlNew.CustomControls.CtlText
+    Protected WithEvents txtInBarCode As Global.AWWebSvrCtl.CustomControls.CtlText
 
     '''<summary>
     '''mtInCustomerNo 控件。
@@ -61,7 +61,7 @@ Partial Public Class QueryTMSOrderBillRec
     '''自动生成的字段。
     '''若要进行修改，请将字段声明从设计器文件移到代码隐藏文件。
     '''</remarks>
-    Protected WithEvents mtInCustomerNo As Global.AWWebSvrCtlNew.CustomControls.CtlMT
+    Protected WithEvents mtInCustomerNo As Global.AWWebSvrCtl.CustomControls.CtlMT
 
     '''<summary>
     '''CtlTabExt1 控件。
@@ -70,5 +70,5 @@ Partial Public Class QueryTMSOrderBillRec
     '''自动生成的字段。
     '''若要进行修改，请将字段声明从设计器文件移到代码隐藏文件。
     '''</remarks>
-    Protected WithEvents CtlTabExt1 As Global.AWWebSvrCtlNew.CustomControls.CtlTabExt
+    Protected WithEvents CtlTabExt1 As Global.AWWebSvrCtl.CustomControls.CtlTabExt
 End Class

@@ -1,6 +1,6 @@
 Imports System.Web.UI
-Imports AWWebSvrCtlNew
-Imports AWWebSvrCtlNew.CustomControls
+Imports AWWebSvrCtl
+Imports AWWebSvrCtl.CustomControls
 Imports Tatium.AWWMSMain
 Imports Tatium.SysInterface
 

@@ -1,5 +1,5 @@
 Imports AWCRMBase
-Imports AWWebSvrCtlNew
+Imports AWWebSvrCtl
 Imports System.Data.DataTable
 Imports System.Math
 Imports System.Web
@@ -7,7 +7,7 @@ Imports System.Web.HttpServerUtility
 Imports System.Web.UI.Page
 
 Public Class QueryTMSOrderBillResult
-    Inherits AWWebSvrCtlNew.SysPageBase
+    Inherits AWWebSvrCtl.SysPageBase
     Protected strOpenID As String
     Dim strCarrierNo As String
     Dim strMainNo As String

@@ -29,7 +29,7 @@ Partial Public Class QueryTMSOrderBillUI
     '''自动生成的字段。
     '''若要进行修改，请将字段声明从设计器文件移到代码隐藏文件。
     '''</remarks>
-    Protected WithEvents mtCarrierNo As Global.AWWebSvrCtlNew.CustomControls.CtlMT
+    Protected WithEvents mtCarrierNo As Global.AWWebSvrCtl.CustomControls.CtlMT
 
     '''<summary>
     '''txtMainNo 控件。
@@ -38,7 +38,7 @@ Partial Public Class QueryTMSOrderBillUI
     '''自动生成的字段。
     '''若要进行修改，请将字段声明从设计器文件移到代码隐藏文件。
     '''</remarks>
-    Protected WithEvents txtMainNo As Global.AWWebSvrCtlNew.CustomControls.CtlText
+    Protected WithEvents txtMainNo As Global.AWWebSvrCtl.CustomControls.CtlText
 
     '''<summary>
     '''mtNo 控件。
@@ -47,7 +47,7 @@ Partial Public Class QueryTMSOrderBillUI
     '''自动生成的字段。
     '''若要进行修改，请将字段声明从设计器文件移到代码隐藏文件。
     '''</remarks>
-    Protected WithEvents mtNo As Global.AWWebSvrCtlNew.CustomControls.CtlMT
+    Protected WithEvents mtNo As Global.AWWebSvrCtl.CustomControls.CtlMT
 
     '''<summary>
     '''txtJCNo 控件。
@@ -56,7 +56,7 @@ Partial Public Class QueryTMSOrderBillUI
     '''自动生成的字段。
     '''若要进行修改，请将字段声明从设计器文件移到代码隐藏文件。
     '''</remarks>
-    Protected WithEvents txtJCNo As Global.AWWebSvrCtlNew.CustomControls.CtlText
+    Protected WithEvents txtJCNo As Global.AWWebSvrCtl.CustomControls.CtlText
 
     '''<summary>
     '''txtDeliveryPortName 控件。
@@ -65,7 +65,7 @@ Partial Public Class QueryTMSOrderBillUI
     '''自动生成的字段。
     '''若要进行修改，请将字段声明从设计器文件移到代码隐藏文件。
     '''</remarks>
-    Protected WithEvents txtDeliveryPortName As Global.AWWebSvrCtlNew.CustomControls.CtlText
+    Protected WithEvents txtDeliveryPortName As Global.AWWebSvrCtl.CustomControls.CtlText
 
     '''<summary>
     '''dtFromDate 控件。
@@ -74,7 +74,7 @@ Partial Public Class QueryTMSOrderBillUI
     '''自动生成的字段。
     '''若要进行修改，请将字段声明从设计器文件移到代码隐藏文件。
     '''</remarks>
-    Protected WithEvents dtFromDate As Global.AWWebSvrCtlNew.CustomControls.CtlDate
+    Protected WithEvents dtFromDate As Global.AWWebSvrCtl.CustomControls.CtlDate
 
     '''<summary>
     '''dtToDate 控件。
@@ -83,7 +83,7 @@ Partial Public Class QueryTMSOrderBillUI
     '''自动生成的字段。
     '''若要进行修改，请将字段声明从设计器文件移到代码隐藏文件。
     '''</remarks>
-    Protected WithEvents dtToDate As Global.AWWebSvrCtlNew.CustomControls.CtlDate
+    Protected WithEvents dtToDate As Global.AWWebSvrCtl.CustomControls.CtlDate
 
     '''<summary>
     '''btnQuery 控件。
@@ -92,5 +92,5 @@ Partial Public Class QueryTMSOrderBillUI
     '''自动生成的字段。
     '''若要进行修改，请将字段声明从设计器文件移到代码隐藏文件。
     '''</remarks>
-    Protected WithEvents btnQuery As Global.AWWebSvrCtlNew.CustomControls.CtlButton
+    Protected WithEvents btnQuery As Global.AWWebSvrCtl.CustomControls.CtlButton
 End Class

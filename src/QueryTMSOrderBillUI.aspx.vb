@@ -4,7 +4,7 @@ Imports System.Web.HttpServerUtility
 Imports System.Web.UI.Page
 
 Public Class QueryTMSOrderBillUI
-    Inherits AWWebSvrCtlNew.SysPageBase
+    Inherits AWWebSvrCtl.SysPageBase
     Protected strOpenID As String
 
     Private Sub Page_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load

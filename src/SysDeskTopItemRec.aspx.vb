@@ -74,7 +74,7 @@ Public Class SysDeskTopItemRec
 
                 If oSysDeskTopItem.SaveToDB() Then
                     '存储成功
-                    Me.ViewState("VS_ObjStatus") = SysConst.SysObjStatusConstants.sysObjStatusView
+                    Me.ViewState("VS_ObjStatus") = AWSysBase.SysConst.SysObjStatusConstants.sysObjStatusView
                 Else
                     '错误信息
                     m_strErrorMsg = "objStatus=" & Convert.ToString(oSysDeskTopItem.ObjStatus) + "Save Data Error!" + oSysDeskTopItem.ErrorMessage

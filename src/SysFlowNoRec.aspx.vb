@@ -2,12 +2,12 @@ Imports System.Web.UI
 Imports Fennoza.Sys
 Imports Fennoza.SysInterface
 Imports AWWebSvrCtl
-Imports Fennoza.AWSysPrevlige
+Imports Tatium.AWSysPrevlige
 Imports AWWebSvrCtl.CustomControls
 
 Partial Public Class SysFlowNoRec
     Inherits AWWebSvrCtl.SysPageBase
-    Public oSysFlowNo As New Fennoza.AWSysPrevlige.SysFlowNo
+    Public oSysFlowNo As New Tatium.AWSysPrevlige.SysFlowNo
 
     '控件事件定义
     Protected WithEvents Ctllistview1 As CtlListView

@@ -63,7 +63,7 @@ Public Class SysPrvQryDtlRec
             If oPrvDetail.LoadFromDB(m_lKeyID) Then
                 SaveToObj()
                 If oPrvDetail.SaveToDB() Then
-                    ViewState("VS_ObjStatus") = SysConst.SysObjStatusConstants.sbEdit
+                    ViewState("VS_ObjStatus") = AWSysBase.SysConst.SysObjStatusConstants.sbEdit
                 Else
                     m_strErrorMsg = "objStatus=" & Convert.ToString(oPrvDetail.ObjStatus) & "Save Data Error!" & oPrvDetail.ErrorMessage
                 End If

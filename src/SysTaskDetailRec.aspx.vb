@@ -75,7 +75,7 @@ Public Class SysTaskDetailRec
 
                 If Me.ctDailyType.Value = 0 Then
                     Try
-                        oSysTaskDetail.DailyTime = Format(CDate(txtTime.Value), "HH:mm:ss")
+                        oSysTaskDetail.DailyTime = Strings.Format(CDate(txtTime.Value), "HH:mm:ss")
                     Catch
 
                         m_strErrorMsg = G_objService.DB_GetFieldCaption(50261902)
@@ -108,7 +108,7 @@ Public Class SysTaskDetailRec
             SaveToObj()
             If Me.ctDailyType.Value = 0 Then
                 Try
-                    oSysTaskDetail.DailyTime = Format(CDate(txtTime.Value), "HH:mm:ss")
+                    oSysTaskDetail.DailyTime = Strings.Format(CDate(txtTime.Value), "HH:mm:ss")
                 Catch
 
                     m_strErrorMsg = G_objService.DB_GetFieldCaption(50261902)

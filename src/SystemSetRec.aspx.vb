@@ -2,7 +2,7 @@ Imports System.Text
 Imports AWSysBase
 Public Class SystemSetRec
     Inherits AWWebSvrCtl.SysPageBase
-    Public oSystemSet As New Fennoza.AWSysPrevlige.SystemSet
+    Public oSystemSet As New Tatium.AWSysPrevlige.SystemSet
 
     Private Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' The service must be set before LoadFromDB or SaveToDB is called.

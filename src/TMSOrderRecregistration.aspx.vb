@@ -93,7 +93,7 @@ End Class
 
 
 Class SysBase_SysData_GetDataFormIndex
-    Inherits AWWebSvrCtlNew.SysPageBase
+    Inherits AWWebSvrCtl.SysPageBase
 
     Private objData As DataTable = New DataTable
 

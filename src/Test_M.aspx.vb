@@ -1,4 +1,4 @@
-Imports AWWebSvrCtlNew
+Imports AWWebSvrCtl
 
 Class Test_M
     Inherits SysPageBase

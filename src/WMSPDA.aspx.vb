@@ -1,8 +1,8 @@
-Imports AWWebSvrCtlNew
+Imports AWWebSvrCtl
 Imports Tatium.AWWMSMain
 
 Partial Public Class HD_WMS_CombinePalletList
-    Inherits AWWebSvrCtlNew.SysPageBase
+    Inherits AWWebSvrCtl.SysPageBase
     Public strUID As String = ""
     Public lLoginType As Integer = 0
     Public oPallet As New Tatium.AWWMSMain.WMSPallet

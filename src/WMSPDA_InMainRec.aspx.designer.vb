@@ -29,7 +29,7 @@ Partial Public Class HD_WMS_InMainRec
     '''自动生成的字段。
     '''若要修改，请将字段声明从设计器文件移到代码隐藏文件。
     '''</remarks>
-    Protected WithEvents txtInMainFlowNo As Global.AWWebSvrCtlNew.CustomControls.CtlText
+    Protected WithEvents txtInMainFlowNo As Global.AWWebSvrCtl.CustomControls.CtlText
 
     '''<summary>
     '''btnPhoto 控件。
@@ -38,7 +38,7 @@ Partial Public Class HD_WMS_InMainRec
     '''自动生成的字段。
     '''若要修改，请将字段声明从设计器文件移到代码隐藏文件。
     '''</remarks>
-    Protected WithEvents btnPhoto As Global.AWWebSvrCtlNew.CustomControls.CtlButton
+    Protected WithEvents btnPhoto As Global.AWWebSvrCtl.CustomControls.CtlButton
 
     '''<summary>
     '''txtInMainOrder 控件。
@@ -47,7 +47,7 @@ Partial Public Class HD_WMS_InMainRec
     '''自动生成的字段。
     '''若要修改，请将字段声明从设计器文件移到代码隐藏文件。
     '''</remarks>
-    Protected WithEvents txtInMainOrder As Global.AWWebSvrCtlNew.CustomControls.CtlText
+    Protected WithEvents txtInMainOrder As Global.AWWebSvrCtl.CustomControls.CtlText
 
     '''<summary>
     '''btnShelve 控件。
@@ -56,7 +56,7 @@ Partial Public Class HD_WMS_InMainRec
     '''自动生成的字段。
     '''若要修改，请将字段声明从设计器文件移到代码隐藏文件。
     '''</remarks>
-    Protected WithEvents btnShelve As Global.AWWebSvrCtlNew.CustomControls.CtlButton
+    Protected WithEvents btnShelve As Global.AWWebSvrCtl.CustomControls.CtlButton
 
     '''<summary>
     '''txtInBarCode 控件。
@@ -65,7 +65,7 @@ Partial Public Class HD_WMS_InMainRec
     '''自动生成的字段。
     '''若要修改，请将字段声明从设计器文件移到代码隐藏文件。
     '''</remarks>
-    Protected WithEvents txtInBarCode As Global.AWWebSvrCtlNew.CustomControls.CtlText
+    Protected WithEvents txtInBarCode As Global.AWWebSvrCtl.CustomControls.CtlText
 
     '''<summary>
     '''BtnScan 控件。
@@ -74,7 +74,7 @@ Partial Public Class HD_WMS_InMainRec
     '''自动生成的字段。
     '''若要修改，请将字段声明从设计器文件移到代码隐藏文件。
     '''</remarks>
-    Protected WithEvents BtnScan As Global.AWWebSvrCtlNew.CustomControls.CtlButton
+    Protected WithEvents BtnScan As Global.AWWebSvrCtl.CustomControls.CtlButton
 
     '''<summary>
     '''mtInCustomerNo 控件。
@@ -83,7 +83,7 @@ Partial Public Class HD_WMS_InMainRec
     '''自动生成的字段。
     '''若要修改，请将字段声明从设计器文件移到代码隐藏文件。
     '''</remarks>
-    Protected WithEvents mtInCustomerNo As Global.AWWebSvrCtlNew.CustomControls.CtlMT
+    Protected WithEvents mtInCustomerNo As Global.AWWebSvrCtl.CustomControls.CtlMT
 
     '''<summary>
     '''CtlTabExt1 控件。
@@ -92,5 +92,5 @@ Partial Public Class HD_WMS_InMainRec
     '''自动生成的字段。
     '''若要修改，请将字段声明从设计器文件移到代码隐藏文件。
     '''</remarks>
-    Protected WithEvents CtlTabExt1 As Global.AWWebSvrCtlNew.CustomControls.CtlTabExt
+    Protected WithEvents CtlTabExt1 As Global.AWWebSvrCtl.CustomControls.CtlTabExt
 End Class

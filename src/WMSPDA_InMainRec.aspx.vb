@@ -1,7 +1,7 @@
 Imports Tatium.AWWMSMain
-Imports AWWebSvrCtlNew
+Imports AWWebSvrCtl
 Partial Public Class HD_WMS_InMainRec
-    Inherits AWWebSvrCtlNew.SysPageBase
+    Inherits AWWebSvrCtl.SysPageBase
     Public strUID As String = ""
     Public lLoginType As Integer = 0
     Public oInMain As New Tatium.AWWMSMain.WMSInMain

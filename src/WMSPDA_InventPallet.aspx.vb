@@ -1,7 +1,7 @@
-Imports AWWebSvrCtlNew
+Imports AWWebSvrCtl
 Imports Tatium.AWWMSMain
 Partial Public Class HD_WMS_InventPallet
-    Inherits AWWebSvrCtlNew.SysPageBase
+    Inherits AWWebSvrCtl.SysPageBase
     Public strUID As String = ""
     Public lLoginType As Integer = 0
     Protected lInventoryPalletID As Integer = -1

@@ -1,7 +1,7 @@
 Imports Tatium.AWWMSMain
-Imports AWWebSvrCtlNew
+Imports AWWebSvrCtl
 Partial Public Class HD_WMS_MovePalletList
-    Inherits AWWebSvrCtlNew.SysPageBase
+    Inherits AWWebSvrCtl.SysPageBase
     Public strUID As String = ""
     Public lLoginType As Integer = 0
     Public oPallet As New Tatium.AWWMSMain.WMSPallet

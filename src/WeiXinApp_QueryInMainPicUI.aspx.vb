@@ -1,5 +1,5 @@
 Imports System.Web
-Imports AWWebSvrCtlNew
+Imports AWWebSvrCtl
 Public Class WeiXinApp_QueryInMainPicUI
     Inherits SysPageBase
 

@@ -16,7 +16,7 @@ Imports System.Web.Security
 
 Imports System.Web.Services.Protocols
 
-Imports AWWebSvrCtlNew.LoginUtility
+Imports AWWebSvrCtl.LoginUtility
 
 Imports System.Data.SqlTypes
 

@@ -1,0 +1,38 @@
+Namespace Global.Tatium.AWSysPrevlige
+    ''' <summary>
+    ''' A flow-number rule (table SysFlowNo): heads, date part and counter that make a document
+    ''' number, numbered by FlowNoIndex.
+    ''' </summary>
+    Public Class SysFlowNo
+        Inherits AWSysBase.SysBusinessObject
+
+        Public Sub New()
+            MyBase.New("SysFlowNo", "FlowNoIndex")
+        End Sub
+
+        Public Property FlowNoIndex As Integer
+        Public Property Description As String
+        Public Property ConstHead1 As String
+        Public Property ConstHead2 As String
+        Public Property ConstHead3 As String
+        Public Property FlowNoLength As String
+        Public Property IntervalType As Integer
+        Public Property SetDate As Date
+        Public Property DateFormatType As Integer
+        Public Property LatestDate As Date
+        Public Property CurrentCount As Integer
+        Public Property StepCount As Integer
+        Public Property BackFlag As Integer
+        Public Property ValidFlag As Integer
+        Public Property FlowIndex1 As Integer
+        Public Property FlowIndex2 As Integer
+        Public Property FlowIndex3 As Integer
+        Public Property FlowIndex4 As Integer
+        Public Property FlowIndex5 As Integer
+        Public Property FlowIndex6 As Integer
+        Public Property FlowIndex7 As Integer
+        Public Property FlowIndex8 As Integer
+        Public Property FlowIndex9 As Integer
+        Public Property FlowIndex10 As Integer
+    End Class
+End Namespace

@@ -1,0 +1,24 @@
+''' <summary>Helpers the pages call as modGlobal.X.</summary>
+Public Module modGlobal
+    ''' <summary>A form's ViewState("VS_ObjStatus"): new (0) when unset.</summary>
+    Public Function G_GetFormObjStatus(ByVal oStatus As Object) As AWSysBase.SysConst.SysObjStatusConstants
+        Return CType(CInt(Val(oStatus & "")), AWSysBase.SysConst.SysObjStatusConstants)
+    End Function
+
+    ''' <summary>A form's ViewState("VS_IDKey") as text.</summary>
+    Public Function G_GetFormIDKeyStr(ByVal oKey As Object) As String
+        Return Trim(oKey & "")
+    End Function
+
+    ''' <summary>The handheld login type an employee last signed in with (MTEmployee.LoginType).</summary>
+    Public Function GetLoginType(ByVal oService As AWSysBase.SysServer, ByVal strUID As String) As Integer
+        Dim oTable As DataTable = oService.DB_CmdTable("Select LoginType From MTEmployee Where EmployeeNo=?", strUID & "")
+        If oTable.Rows.Count = 0 Then Return 0
+        Return CInt(oService.SB_MyVal(oTable.Rows(0)(0)))
+    End Function
+
+    ''' <summary>scheme://host[:port] and the application path of a request, without a trailing slash.</summary>
+    Public Function HandleGetURLBase(ByVal oService As AWSysBase.SysServer, ByVal strAbsoluteUri As String) As String
+        Return New Uri(strAbsoluteUri).GetLeftPart(UriPartial.Authority) & HttpContext.Current.Request.ApplicationPath.TrimEnd("/"c)
+    End Function
+End Module

@@ -1,0 +1,126 @@
+' The system setup pages of group A, driven through the running site.
+Public Class SetupPagesATests
+    Private Shared ReadOnly Rnd As New Random()
+
+    Private Shared Function F(ParamArray kv() As String) As Dictionary(Of String, String)
+        Dim d As New Dictionary(Of String, String)
+        For i = 0 To kv.Length - 1 Step 2 : d(kv(i)) = kv(i + 1) : Next
+        Return d
+    End Function
+
+    <Fact>
+    Public Sub SysCaptionRecUpdatesTheCaption()
+        Dim d = PageDriver.Login()
+        Dim t As String = "cap" & Rnd.Next(100000, 999999)
+        d.Open("SysCaptionRec.aspx?MainKey=7004001")
+        Assert.Equal("新增一条记录", d.Value("txtCaption0"))
+        d.Post("BtnSave", F("txtCaption2", t))
+        Assert.Contains("修改成功！", d.Html)
+        Assert.Equal(t, CStr(PageDriver.Scalar("select Caption2 from SysCaption where CaptionIndex=7004001")))
+    End Sub
+
+    <Fact>
+    Public Sub SystemSetRecSavesANewValueAndShowsIt()
+        Dim d = PageDriver.Login()
+        Dim k As String = Rnd.Next(990000, 999999).ToString()
+        d.Open("SystemSetRec.aspx")
+        d.Post("BtnSave", F("nmSetIndex", k, "txtSetDescription", "测试参数", "txtSetValue", "v" & k))
+        Assert.Equal("v" & k, CStr(PageDriver.Scalar("select SetValue from SystemSet where SetIndex=@p0", CInt(k))))
+        d.Open("SystemSetRec.aspx?MainKey=" & k)
+        Assert.Equal("v" & k, d.Value("txtSetValue"))
+        Assert.Matches("name=""nmSetIndex""[^>]*readonly", d.Html)
+    End Sub
+
+    <Fact>
+    Public Sub SysConstRecAddsAConstantToItsType()
+        Dim d = PageDriver.Login()
+        Dim v As String = Rnd.Next(1000, 999999).ToString()
+        d.Open("SysConstRec.aspx?FatherKey=9000105")
+        d.Post("BtnSave", F("txtConstValue", v, "txtLanguage0", "值" & v, "ctValidFlag", "1"))
+        Dim idx = PageDriver.Scalar("select ConstIdx from SysConst where ConstTypeID=9000105 and ConstValue=@p0", CInt(v))
+        Assert.NotNull(idx)
+        Assert.Equal("值" & v, d.Value("txtLanguage0"))
+        d.Open("SysConstRec.aspx?MainKey=" & idx.ToString())
+        Assert.Equal(v, d.Value("txtConstValue"))
+    End Sub
+
+    <Fact>
+    Public Sub SysConstTypeRecSavesANewType()
+        Dim d = PageDriver.Login()
+        Dim n As String = "类型" & Rnd.Next(100000, 999999)
+        d.Open("SysConstTypeRec.aspx")
+        d.Post("BtnSave", F("txtConstTypeName", n, "txtTableName", "TestTable"))
+        Dim id = PageDriver.Scalar("select ConstTypeID from SysConstType where ConstTypeName=@p0", n)
+        Assert.NotNull(id)
+        d.Open("SysConstTypeRec.aspx?MainKey=" & id.ToString())
+        Assert.Equal("TestTable", d.Value("txtTableName"))
+    End Sub
+
+    <Fact>
+    Public Sub SysFlowNoRecEndsThePartsAtTheFirstNoneAndRefusesAUsedIndex()
+        Dim d = PageDriver.Login()
+        Dim k As String = Rnd.Next(800000, 899999).ToString()
+        d.Open("SysFlowNoRec.aspx")
+        Dim form = F("nmFlowNoIndex", k, "txtDescription", "规则" & k, "txtFlowNoLength", "4", "ctValidFlag", "1",
+                     "ctFlowIndex1", "0", "ctFlowIndex2", "4", "ctFlowIndex3", "-1", "ctFlowIndex4", "3")
+        d.Post("BtnSave", form)
+        Assert.Equal(4, CInt(PageDriver.Scalar("select FlowIndex2 from SysFlowNo where FlowNoIndex=@p0", CInt(k))))
+        Assert.Equal(-1, CInt(PageDriver.Scalar("select FlowIndex4 from SysFlowNo where FlowNoIndex=@p0", CInt(k))))
+        Assert.Contains("规则" & k, d.Html) ' the list of rules below the form
+        d.Open("SysFlowNoRec.aspx")
+        d.Post("BtnSave", form)
+        Assert.Contains("该索引号已存在", d.Html)
+    End Sub
+
+    <Fact>
+    Public Sub SysFormListBtnRecSavesAButton()
+        Dim d = PageDriver.Login()
+        Dim n As String = "btn" & Rnd.Next(100000, 999999)
+        d.Open("SysFormListBtnRec.aspx")
+        d.Post("BtnSave", F("nmFormListIndex", "9001", "txtBtnName", n, "txtBtnCaption", "测试", "ctValidFlag", "0"))
+        Dim id = PageDriver.Scalar("select FormListBtnID from SysFormListBtn where BtnName=@p0", n)
+        Assert.NotNull(id)
+        d.Open("SysFormListBtnRec.aspx?MainKey=" & id.ToString())
+        Assert.Equal("测试", d.Value("txtBtnCaption"))
+    End Sub
+
+    <Fact>
+    Public Sub SysFormSetListShowsTheListColumnsButTheKey()
+        Dim d = PageDriver.Login()
+        d.Open("SysFormSetList.aspx?MainKey=9001")
+        Assert.Contains("<td class='Columnname'>说明</td>", d.Html)
+        Assert.DoesNotContain("<td class='Columnname'>索引号</td>", d.Html)
+    End Sub
+
+    <Fact>
+    Public Sub SysDeskTopItemRecSavesAnItemAndChecksItsName()
+        Dim d = PageDriver.Login()
+        Dim n As String = "item" & Rnd.Next(100000, 999999)
+        d.Open("SysDeskTopItemRec.aspx")
+        Assert.Contains("项目名称不能为空", d.Html) ' the input check the page names
+        d.Post("BtnSave", F("txtItemName", n, "txtItemUrl", "Board.aspx"))
+        Dim id = PageDriver.Scalar("select DeskTopItemID from SysDeskTopItem where ItemName=@p0", n)
+        Assert.NotNull(id)
+        d.Open("SysDeskTopItemRec.aspx?MainKey=" & id.ToString())
+        Assert.Equal("Board.aspx", d.Value("txtItemUrl"))
+    End Sub
+
+    <Fact>
+    Public Sub SysDeskTopUserSetShowsTheEmployee()
+        Dim d = PageDriver.Login()
+        d.Open("SysDeskTopUserSet.aspx?MainKey=admin")
+        Assert.Equal("系统管理员", d.Value("txtEmployeeNameC"))
+    End Sub
+
+    <Fact>
+    Public Sub SysTaskDetailRecNeedsATimeForAOnceADayRun()
+        Dim d = PageDriver.Login()
+        Dim p As String = "plug" & Rnd.Next(100000, 999999)
+        d.Open("SysTaskDetailRec.aspx?MyID=7")
+        d.Post("BtnSave", F("ctDailyType", "0", "txtTime", "", "txtPlugInName", p))
+        Assert.Contains("时间格式不正确", d.Html)
+        Assert.Null(PageDriver.Scalar("select TaskDetailID from SysTaskDetail where PlugInName=@p0", p))
+        d.Post("BtnSave", F("ctDailyType", "0", "txtTime", "8:30", "txtPlugInName", p))
+        Assert.Equal("08:30:00", CStr(PageDriver.Scalar("select DailyTime from SysTaskDetail where PlugInName=@p0 and TaskID=7", p)))
+    End Sub
+End Class
