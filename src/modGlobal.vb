@@ -12,7 +12,8 @@ Public Module modGlobal
 
     ''' <summary>The handheld login type an employee last signed in with (MTEmployee.LoginType).</summary>
     Public Function GetLoginType(ByVal oService As AWSysBase.SysServer, ByVal strUID As String) As Integer
-        Dim oTable As DataTable = oService.DB_CmdTable("Select LoginType From MTEmployee Where EmployeeNo=?", strUID & "")
+        If String.IsNullOrEmpty(strUID) Then Return 0
+        Dim oTable As DataTable = oService.DB_CmdTable("Select LoginType From MTEmployee Where EmployeeNo=?", strUID)
         If oTable.Rows.Count = 0 Then Return 0
         Return CInt(oService.SB_MyVal(oTable.Rows(0)(0)))
     End Function

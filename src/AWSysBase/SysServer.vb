@@ -549,28 +549,22 @@ Namespace Global.AWSysBase
             AdoType = lAdoType
         End Sub
 
+        ' The ADO type a value of each .NET type goes as; any other type goes as text.
+        Private Shared ReadOnly s_oAdoTypes As New Dictionary(Of Type, Integer) From {
+            {GetType(Integer), SysServer.adInteger}, {GetType(Short), SysServer.adSmallInt}, {GetType(Byte), SysServer.adSmallInt},
+            {GetType(Long), SysServer.adBigInt}, {GetType(Double), SysServer.adDouble}, {GetType(Single), SysServer.adSingle},
+            {GetType(Decimal), SysServer.adDecimal}, {GetType(Boolean), SysServer.adBoolean}, {GetType(Date), SysServer.adDBTimeStamp}}
+
         Public Sub New(ByVal oValue As Object)
             Value = oValue
-            If TypeOf oValue Is Integer OrElse TypeOf oValue Is [Enum] Then
-                AdoType = SysServer.adInteger
-                If TypeOf oValue Is [Enum] Then Value = Convert.ToInt32(oValue)
-            ElseIf TypeOf oValue Is Short OrElse TypeOf oValue Is Byte Then
-                AdoType = SysServer.adSmallInt
-            ElseIf TypeOf oValue Is Long Then
-                AdoType = SysServer.adBigInt
-            ElseIf TypeOf oValue Is Double Then
-                AdoType = SysServer.adDouble
-            ElseIf TypeOf oValue Is Single Then
-                AdoType = SysServer.adSingle
-            ElseIf TypeOf oValue Is Decimal Then
-                AdoType = SysServer.adDecimal
-            ElseIf TypeOf oValue Is Boolean Then
-                AdoType = SysServer.adBoolean
-            ElseIf TypeOf oValue Is Date Then
-                AdoType = SysServer.adDBTimeStamp
-            Else
-                AdoType = SysServer.adVarWChar
+            Dim lType As Integer = SysServer.adVarWChar
+            If TypeOf oValue Is [Enum] Then
+                Value = Convert.ToInt32(oValue)
+                lType = SysServer.adInteger
+            ElseIf oValue IsNot Nothing AndAlso s_oAdoTypes.ContainsKey(oValue.GetType()) Then
+                lType = s_oAdoTypes(oValue.GetType())
             End If
+            AdoType = lType
         End Sub
     End Class
 End Namespace

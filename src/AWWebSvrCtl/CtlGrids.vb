@@ -11,8 +11,8 @@ Namespace Global.AWWebSvrCtl.CustomControls
     ''' &lt;rows&gt;&lt;row&gt;&lt;c_0&gt;key&lt;/c_0&gt;...&lt;/row&gt;&lt;/rows&gt;.
     ''' </summary>
     Public MustInherit Class CtlGridBase
-        Inherits WebControl
-        Implements IPostBackDataHandler, ICtlLock
+        Inherits CtlLockBase
+        Implements IPostBackDataHandler
 
         Public Property FormIndex As Integer
             Get
@@ -20,15 +20,6 @@ Namespace Global.AWWebSvrCtl.CustomControls
             End Get
             Set(ByVal value As Integer)
                 ViewState("FormIndex") = value
-            End Set
-        End Property
-
-        Public Property Locked As Boolean Implements ICtlLock.Locked
-            Get
-                Return CBool(If(ViewState("Locked"), False))
-            End Get
-            Set(ByVal value As Boolean)
-                ViewState("Locked") = value
             End Set
         End Property
 
@@ -72,9 +63,15 @@ Namespace Global.AWWebSvrCtl.CustomControls
             End Get
         End Property
 
-        Private Function ColSetting(ByVal strKind As String, ByVal lCol As Integer) As String
-            Return CStr(If(ViewState(strKind & lCol), ""))
-        End Function
+        ''' <summary>A per-column setting kept in ViewState (strKind &amp; column), "" when unset.</summary>
+        Private Property ColSetting(ByVal strKind As String, ByVal lCol As Integer) As String
+            Get
+                Return CStr(If(ViewState(strKind & lCol), ""))
+            End Get
+            Set(ByVal value As String)
+                ViewState(strKind & lCol) = value
+            End Set
+        End Property
 
         ''' <summary>Client events of column lCol's inputs ("event|handler(%ROW%)").</summary>
         Public Property ColAttScript(ByVal lCol As Integer) As String
@@ -82,7 +79,7 @@ Namespace Global.AWWebSvrCtl.CustomControls
                 Return ColSetting("Script", lCol)
             End Get
             Set(ByVal value As String)
-                ViewState("Script" & lCol) = value
+                ColSetting("Script", lCol) = value
             End Set
         End Property
 
@@ -92,7 +89,7 @@ Namespace Global.AWWebSvrCtl.CustomControls
                 Return ColSetting("SQL", lCol)
             End Get
             Set(ByVal value As String)
-                ViewState("SQL" & lCol) = value
+                ColSetting("SQL", lCol) = value
             End Set
         End Property
 
@@ -102,7 +99,7 @@ Namespace Global.AWWebSvrCtl.CustomControls
                 Return ColSetting("Def", lCol)
             End Get
             Set(ByVal value As String)
-                ViewState("Def" & lCol) = value
+                ColSetting("Def", lCol) = value
             End Set
         End Property
 

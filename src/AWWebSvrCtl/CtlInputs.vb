@@ -16,13 +16,10 @@ Namespace Global.AWWebSvrCtl.CustomControls
         Property Locked As Boolean
     End Interface
 
-    ''' <summary>
-    ''' Base of the one-value input controls. The value input is named with the control's UniqueID;
-    ''' the value is kept in ViewState; a locked control renders read-only and ignores what is posted.
-    ''' </summary>
-    Public MustInherit Class CtlInputBase
+    ''' <summary>Base of the controls PageLockForm locks: Locked is kept in ViewState.</summary>
+    Public MustInherit Class CtlLockBase
         Inherits WebControl
-        Implements IPostBackDataHandler, ICtlLock
+        Implements ICtlLock
 
         Public Property Locked As Boolean Implements ICtlLock.Locked
             Get
@@ -32,6 +29,15 @@ Namespace Global.AWWebSvrCtl.CustomControls
                 ViewState("Locked") = value
             End Set
         End Property
+    End Class
+
+    ''' <summary>
+    ''' Base of the one-value input controls. The value input is named with the control's UniqueID;
+    ''' the value is kept in ViewState; a locked control renders read-only and ignores what is posted.
+    ''' </summary>
+    Public MustInherit Class CtlInputBase
+        Inherits CtlLockBase
+        Implements IPostBackDataHandler
 
         ''' <summary>Client events as "event|handler()", e.g. "onkeyup|calculate()".</summary>
         Public Property AttEvents As String
@@ -424,8 +430,7 @@ Namespace Global.AWWebSvrCtl.CustomControls
 
     ''' <summary>A plain button that calls ClickFunction in the browser (Text or CaptionIndex labels it).</summary>
     Public Class CtlButton
-        Inherits WebControl
-        Implements ICtlLock
+        Inherits CtlLockBase
 
         Public Property Text As String = ""
         Public Property CaptionIndex As Integer
@@ -435,15 +440,6 @@ Namespace Global.AWWebSvrCtl.CustomControls
             End Get
             Set(ByVal value As String)
                 ViewState("ClickFunction") = value
-            End Set
-        End Property
-
-        Public Property Locked As Boolean Implements ICtlLock.Locked
-            Get
-                Return CBool(If(ViewState("Locked"), False))
-            End Get
-            Set(ByVal value As Boolean)
-                ViewState("Locked") = value
             End Set
         End Property
 

@@ -144,8 +144,7 @@ Namespace Global.AWWebSvrCtl.CustomControls
     ''' AddTabDIV adds a tab that shows a part of this page.
     ''' </summary>
     Public Class CtlTabExt
-        Inherits WebControl
-        Implements ICtlLock
+        Inherits CtlLockBase
 
         Public Property FormPageIndex As Integer
             Get
@@ -166,15 +165,6 @@ Namespace Global.AWWebSvrCtl.CustomControls
         ''' <summary>FormPageItemIDs of the tabs not shown, "476,497".</summary>
         Public Property TabInvisible As String = ""
         Private Const FrameHeight As Integer = 400
-
-        Public Property Locked As Boolean Implements ICtlLock.Locked
-            Get
-                Return CBool(If(ViewState("Locked"), False))
-            End Get
-            Set(ByVal value As Boolean)
-                ViewState("Locked") = value
-            End Set
-        End Property
 
         Private ReadOnly m_oDivTabs As New List(Of String())
 

@@ -184,7 +184,7 @@ Namespace Global.AWWebSvrCtl
 
         ''' <summary>The value of a form's ViewState("VS_ObjStatus"), 0 when unset.</summary>
         Public Function G_GetFormObjStatus(ByVal oStatus As Object) As Integer
-            Return CInt(Val(oStatus & ""))
+            Return Global.ObneNia.modGlobal.G_GetFormObjStatus(oStatus)
         End Function
 
         Public Function G_GetFormIDKeyInt(ByVal oKey As Object) As Integer
@@ -192,7 +192,7 @@ Namespace Global.AWWebSvrCtl
         End Function
 
         Public Function G_GetFormIDKeyStr(ByVal oKey As Object) As String
-            Return Trim(oKey & "")
+            Return Global.ObneNia.modGlobal.G_GetFormIDKeyStr(oKey)
         End Function
 
         ''' <summary>The flags of lButtons without those of lExcept.</summary>
@@ -207,16 +207,12 @@ Namespace Global.AWWebSvrCtl
 
         ''' <summary>scheme://host[:port] and the application path, without a trailing slash.</summary>
         Public Function HandleGetURLBase(ByVal oService As AWSysBase.SysServer, ByVal strAbsoluteUri As String) As String
-            Dim oUri As New Uri(strAbsoluteUri)
-            Return oUri.GetLeftPart(UriPartial.Authority) & Request.ApplicationPath.TrimEnd("/"c)
+            Return Global.ObneNia.modGlobal.HandleGetURLBase(oService, strAbsoluteUri)
         End Function
 
         ''' <summary>The handheld login type an employee last signed in with (MTEmployee.LoginType).</summary>
         Public Function GetLoginType(ByVal oService As AWSysBase.SysServer, ByVal strUID As String) As Integer
-            If String.IsNullOrEmpty(strUID) Then Return 0
-            Dim oTable As DataTable = CtlDB.Table("Select LoginType From MTEmployee Where EmployeeNo=?", strUID)
-            If oTable.Rows.Count = 0 Then Return 0
-            Return CInt(CtlDB.Num(oTable.Rows(0)(0)))
+            Return Global.ObneNia.modGlobal.GetLoginType(oService, strUID)
         End Function
     End Class
 End Namespace
