@@ -1,7 +1,7 @@
 Namespace Global.Tatium.AWSysPrevlige
     ''' <summary>
     ''' A flow-number rule (table SysFlowNo): heads, date part and counter that make a document
-    ''' number, numbered by FlowNoIndex.
+    ''' number, numbered by FlowNoIndex. A new rule's parts are all unused (-1), as the table's defaults.
     ''' </summary>
     Public Class SysFlowNo
         Inherits AWSysBase.SysBusinessObject
@@ -24,15 +24,15 @@ Namespace Global.Tatium.AWSysPrevlige
         Public Property StepCount As Integer
         Public Property BackFlag As Integer
         Public Property ValidFlag As Integer
-        Public Property FlowIndex1 As Integer
-        Public Property FlowIndex2 As Integer
-        Public Property FlowIndex3 As Integer
-        Public Property FlowIndex4 As Integer
-        Public Property FlowIndex5 As Integer
-        Public Property FlowIndex6 As Integer
-        Public Property FlowIndex7 As Integer
-        Public Property FlowIndex8 As Integer
-        Public Property FlowIndex9 As Integer
-        Public Property FlowIndex10 As Integer
+        Public Property FlowIndex1 As Integer = -1
+        Public Property FlowIndex2 As Integer = -1
+        Public Property FlowIndex3 As Integer = -1
+        Public Property FlowIndex4 As Integer = -1
+        Public Property FlowIndex5 As Integer = -1
+        Public Property FlowIndex6 As Integer = -1
+        Public Property FlowIndex7 As Integer = -1
+        Public Property FlowIndex8 As Integer = -1
+        Public Property FlowIndex9 As Integer = -1
+        Public Property FlowIndex10 As Integer = -1
     End Class
 End Namespace
