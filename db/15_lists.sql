@@ -1,4 +1,4 @@
--- List, query and tab definitions read by the AWWebSvrCtl controls (controls helper).
+-- List, query and tab definitions read by the AWWebSvrCtl controls.
 --   SysFormList    one list definition per FormListIndex (a CtlListView's FormIndex, a CtlQuery's
 --                  QryIdx, a grid's FormIndex): its SQL (ending in a Where clause that AttSQL
 --                  extends), the key column, the record page a row links to (RecURL?MainKey=key)
@@ -12,8 +12,7 @@
 --   SysListUser    an employee's own choice of a definition's fields (SysFormSetList).
 --   SysFormListBtn the buttons of a list.
 --   SysFormPage    the tabs of a CtlTabExt (FormPageIndex): caption and URL, {0}..{9} = TabPara.
--- Seeded: FormIndex 9001 (SysFlowNoRec: the flow-number rules), FormIndex 9002 and QryIdx 9102
--- (SysTreeTruckBillList: truck bills and their query fields).
+-- Seeded: FormIndex 9001 (SysFlowNoRec: the flow-number rules).
 
 CREATE TABLE IF NOT EXISTS SysFormList (
     FormListIndex integer PRIMARY KEY,
@@ -102,14 +101,6 @@ INSERT INTO SysFormList (FormListIndex, FormListName, ListSQL, KeyField, RecURL,
      'FlowNoIndex', 'SysFlowNoRec.aspx', 'FlowNoIndex')
 ON CONFLICT DO NOTHING;
 
--- 9002: truck bills, 9102: their query fields (SysTreeTruckBillList)
-INSERT INTO SysFormList (FormListIndex, FormListName, ListSQL, KeyField, RecURL, OrderSQL) VALUES
-    (9002, '派车单',
-     'Select TruckBillID, TruckBillCode, TruckCode, TruckCompanyNo, ArrangeDate, TruckNote From SvcTruckBill Where 1=1',
-     'TruckBillID', 'SvcTruckBillRec.aspx', 'TruckBillID Desc'),
-    (9102, '派车单查询', '', '', '', '')
-ON CONFLICT DO NOTHING;
-
 INSERT INTO SysDBField (DBFieldIndex, TableName, FieldName, DataType, ConstTypeID) VALUES
     (900101, 'SysFlowNo', 'FlowNoIndex', 5, 0),
     (900102, 'SysFlowNo', 'Description', 2, 0),
@@ -117,12 +108,7 @@ INSERT INTO SysDBField (DBFieldIndex, TableName, FieldName, DataType, ConstTypeI
     (900104, 'SysFlowNo', 'FlowNoLength', 3, 0),
     (900105, 'SysFlowNo', 'CurrentCount', 3, 0),
     (900106, 'SysFlowNo', 'LatestDate', 4, 0),
-    (900107, 'SysFlowNo', 'ValidFlag', 0, 9000101),
-    (900201, 'SvcTruckBill', 'SvcTruckBill.TruckBillCode', 2, 0),
-    (900202, 'SvcTruckBill', 'SvcTruckBill.TruckCode', 2, 0),
-    (900203, 'SvcTruckBill', 'SvcTruckBill.TruckCompanyNo', 2, 0),
-    (900204, 'SvcTruckBill', 'SvcTruckBill.ArrangeDate', 4, 0),
-    (900205, 'SvcTruckBill', 'SvcTruckBill.TruckNote', 2, 0)
+    (900107, 'SysFlowNo', 'ValidFlag', 0, 9000101)
 ON CONFLICT DO NOTHING;
 
 INSERT INTO SysListDetail (FormListIndex, DBFieldIndex, OrderIndex, Width, SQLOperator, DefaultSet) VALUES
@@ -132,15 +118,7 @@ INSERT INTO SysListDetail (FormListIndex, DBFieldIndex, OrderIndex, Width, SQLOp
     (9001, 900104, 4, 1200, 0, ''),
     (9001, 900105, 5, 1200, 0, ''),
     (9001, 900106, 6, 1800, 0, ''),
-    (9001, 900107, 7, 900, 0, ''),
-    (9002, 900201, 1, 1800, 0, ''),
-    (9002, 900202, 2, 1500, 0, ''),
-    (9002, 900203, 3, 1500, 0, ''),
-    (9002, 900204, 4, 1800, 0, ''),
-    (9002, 900205, 5, 3000, 0, ''),
-    (9102, 900201, 1, 1500, 1, ''),
-    (9102, 900202, 2, 1500, 1, ''),
-    (9102, 900204, 3, 1500, 3, '')
+    (9001, 900107, 7, 900, 0, '')
 ON CONFLICT DO NOTHING;
 
 -- Column captions: the DBFieldIndex is the caption id.
@@ -151,10 +129,5 @@ INSERT INTO SysCaption (CaptionIndex, Caption0, Caption1) VALUES
     (900104, '流水长度', 'Length'),
     (900105, '当前计数', 'Current count'),
     (900106, '最后日期', 'Latest date'),
-    (900107, '有效', 'Valid'),
-    (900201, '派车单号', 'Truck bill no.'),
-    (900202, '车牌号', 'Truck'),
-    (900203, '车队', 'Carrier'),
-    (900204, '派车日期', 'Arranged'),
-    (900205, '备注', 'Note')
+    (900107, '有效', 'Valid')
 ON CONFLICT DO NOTHING;

@@ -1,4 +1,4 @@
--- Tables and seed rows for the system setup pages of group A (SysCaptionRec, SystemSetRec,
+-- Tables and seed rows for the system setup pages (SysCaptionRec, SystemSetRec,
 -- SysConstRec, SysConstTypeRec, SysFlowNoRec, SysFormListBtnRec, SysFormSetList,
 -- SysDeskTopItemRec, SysDeskTopUserSet, SysTaskDetailRec).
 

@@ -1,4 +1,4 @@
--- Tables and seed rows for the system setup pages of group B (SysPrvSystem, SysPrvQryItemRec,
+-- Tables and seed rows for the system setup pages (SysPrvSystem, SysPrvQryItemRec,
 -- SysPrvQryDtlRec, SysCodeMake, SysQRCodeRec, SysEDITypeRec, SysEDIObjectRec, SysEDIObjFieldRec,
 -- SysEDIExec) and for the tables the dashboard (Board) reads, with the columns Board uses.
 

@@ -1,6 +1,3 @@
-Imports System.Web.UI
-Imports System.Web.UI.WebControls
-
 Namespace Global.AWWebSvrCtl.CustomControls
 
     ''' <summary>Holds the lock values pages give to Locked (Imports ...CtlPageControl).</summary>

@@ -1,6 +1,3 @@
-Imports System.Web.UI
-Imports System.Web.UI.WebControls
-
 Namespace Global.AWWebSvrCtl.CustomControls
 
     ''' <summary>One column of a list or query definition (SysListDetail + SysDBField).</summary>

@@ -1,5 +1,3 @@
-Imports System.Web.UI
-Imports System.Web.UI.HtmlControls
 Imports AWWebSvrCtl.CustomControls
 
 Namespace Global.AWWebSvrCtl

@@ -1,8 +1,5 @@
 ' Stands in for ADODB.Command, Parameters and Parameter (Microsoft ActiveX Data Objects, COM):
 ' T-SQL with `?` placeholders run over Npgsql, the parameters bound in order as @p1, @p2 ...
-Imports System.Runtime.InteropServices
-Imports Npgsql
-Imports NpgsqlTypes
 
 Namespace ADODB
 

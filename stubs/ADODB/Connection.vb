@@ -1,7 +1,5 @@
 ' Stands in for ADODB.Connection (Microsoft ActiveX Data Objects, COM) talking to SQL Server:
 ' here an Npgsql connection to PostgreSQL; every statement goes through SqlTranslator first.
-Imports System.Runtime.InteropServices
-Imports Npgsql
 
 Namespace ADODB
 

@@ -1,7 +1,5 @@
 ' Stands in for ADODB.Recordset, Fields and Field (Microsoft ActiveX Data Objects, COM): a static,
 ' read-only cursor whose rows are read into memory when it opens, from PostgreSQL through Npgsql.
-Imports System.Runtime.InteropServices
-Imports Npgsql
 
 Namespace ADODB
 

@@ -1,8 +1,6 @@
 ' Stands in for SQL Server's T-SQL dialect: turns the T-SQL that the pages send through ADODB into
 ' SQL that PostgreSQL 15 parses. One token pass over each statement; the built-ins it calls
 ' (getdate, isnull, datediff, tsql_str, ...) are defined in db/00_tsql.sql.
-Imports System.Text
-Imports System.Text.RegularExpressions
 
 Namespace ADODB
 

@@ -1,8 +1,3 @@
-Imports System.Net
-Imports System.Net.Http
-Imports System.Text.RegularExpressions
-Imports Npgsql
-
 ' The tests share one running site and database: run them one at a time.
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 

@@ -1,4 +1,4 @@
-' The system setup pages of group A, driven through the running site.
+' The system setup pages (captions, system values, constants, flow numbers, lists, desk top, tasks), driven through the running site.
 Public Class SetupPagesATests
     Private Shared ReadOnly Rnd As New Random()
 

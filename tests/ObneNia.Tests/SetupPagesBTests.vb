@@ -1,6 +1,4 @@
-Imports System.Text.RegularExpressions
-
-' The system setup pages of group B and the dashboard, driven through the running site.
+' The system setup pages (privileges, codes, EDI) and the dashboard, driven through the running site.
 Public Class SetupPagesBTests
     Private Shared ReadOnly Rnd As New Random()
 
