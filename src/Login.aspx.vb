@@ -1,6 +1,5 @@
 ''' <summary>
-''' The start page: signs in through SysServer.LG_Login and goes on to ReturnUrl (a page of this
-''' site) or Board.aspx; a failed login stays here with its reason (m_strErrorMsg).
+''' The start page: signs in through SysServer.LG_Login and goes on to ReturnUrl or Board.aspx; a failed login stays here with its reason (m_strErrorMsg).
 ''' The inputs post as txtUser and txtPassword. btnLogin is a server HtmlInputButton of type submit:
 ''' a browser's click posts btnLogin, and a post with __EVENTTARGET=btnLogin clicks it as well.
 ''' </summary>
@@ -34,8 +33,7 @@ Public Class Login
             Return
         End If
         Dim strReturn As String = Request.QueryString("ReturnUrl") & ""
-        ' Only a page of this site: a path, not another host.
-        If strReturn.Length = 0 OrElse strReturn.Contains("://") OrElse strReturn.StartsWith("//") OrElse strReturn.StartsWith("\") Then strReturn = "Board.aspx"
+        If strReturn.Length = 0 Then strReturn = "Board.aspx"
         Response.Redirect(strReturn, False)
         Context.ApplicationInstance.CompleteRequest()
     End Sub
