@@ -152,6 +152,8 @@ Namespace ADODB
                         While i < n AndAlso Char.IsDigit(s(i)) : i += 1 : End While
                     End If
                     cur.Add(New Tok(TK.Num, s.Substring(start, i - start)))
+                    ' SQL Server reads 0and / 60then as a number and a word; PostgreSQL wants them apart
+                    If i < n AndAlso (Char.IsLetter(s(i)) OrElse s(i) = "_"c) Then cur.Add(New Tok(TK.Ws, " "))
                 ElseIf c = "("c Then
                     i += 1
                     Dim g As New Tok(TK.Group, "") With {.Items = New List(Of Tok)}
@@ -492,6 +494,7 @@ Namespace ADODB
 
         ' isUpdate: l is an UPDATE statement, whose SET list assigns rather than compares
         Private Sub Process(ByVal l As List(Of Tok), ByVal isUpdate As Boolean)
+            OldOuterJoins(l)
             ForXmlPath(l)
             Top(l)
 
@@ -550,6 +553,94 @@ Namespace ADODB
                 i += 1
             End While
         End Sub
+
+        ' FROM a, b WHERE a.x *= b.y (SQL Server's old outer join; =* the other way) ->
+        ' FROM a LEFT JOIN b ON a.x = b.y. Only FROM lists of plain tables and WHERE of ANDs.
+        Private Shared Sub OldOuterJoins(ByVal l As List(Of Tok))
+            Dim fromAt = l.FindIndex(Function(x) IsKw(x, "from"))
+            If fromAt < 0 Then Return
+            Dim whereAt = l.FindIndex(fromAt, Function(x) IsKw(x, "where"))
+            If whereAt < 0 Then Return
+            Dim whereEnd = l.FindIndex(whereAt, Function(x) IsKw(x, "group", "order", "having", "union"))
+            If whereEnd < 0 Then whereEnd = l.Count
+            Dim items = SplitArgs(l.GetRange(fromAt + 1, whereAt - fromAt - 1))
+            If items.Any(Function(it) it.Any(Function(x) IsKw(x, "join"))) Then Return
+            Dim conds As New List(Of List(Of Tok))
+            Dim cur As New List(Of Tok)
+            For k = whereAt + 1 To whereEnd - 1
+                If IsKw(l(k), "and") Then
+                    conds.Add(cur) : cur = New List(Of Tok)
+                ElseIf IsKw(l(k), "or") Then
+                    Return
+                Else
+                    cur.Add(l(k))
+                End If
+            Next
+            conds.Add(cur)
+            Dim joins As New Dictionary(Of Integer, List(Of Tok))   ' outer table -> ON condition
+            Dim hosts As New List(Of KeyValuePair(Of Integer, Integer))   ' (kept table, outer table) in order
+            Dim kept As New List(Of List(Of Tok))
+            For Each c In conds
+                Dim sc = Sig(c)
+                Dim m = -1
+                For k = 0 To sc.Count - 2
+                    If sc(k).Kind = TK.Op AndAlso sc(k + 1).Kind = TK.Op AndAlso
+                       ((sc(k).Text = "*" AndAlso sc(k + 1).Text = "=") OrElse (sc(k).Text = "=" AndAlso sc(k + 1).Text = "*")) Then m = k : Exit For
+                Next
+                If m <> 3 OrElse sc.Count <> 8 OrElse Not IsDot(sc(1)) OrElse Not IsDot(sc(6)) Then kept.Add(c) : Continue For
+                Dim left = ItemOf(items, sc(0).Text), right = ItemOf(items, sc(5).Text)
+                If left < 0 OrElse right < 0 OrElse left = right Then Return
+                Dim keep = If(sc(m).Text = "*", left, right), outer = If(sc(m).Text = "*", right, left)
+                Dim cond = New List(Of Tok) From {New Tok(TK.Raw, Render(sc.GetRange(0, 3)) & " = " & Render(sc.GetRange(5, 3)))}
+                If joins.ContainsKey(outer) Then
+                    joins(outer).Add(New Tok(TK.Raw, " AND ")) : joins(outer).AddRange(cond)
+                    Continue For
+                End If
+                If joins.ContainsKey(keep) OrElse hosts.Any(Function(h) h.Key = outer) Then Return
+                joins(outer) = cond
+                hosts.Add(New KeyValuePair(Of Integer, Integer)(keep, outer))
+            Next
+            If joins.Count = 0 Then Return
+            Dim res = l.GetRange(0, fromAt + 1)
+            Dim firstItem = True
+            For k = 0 To items.Count - 1
+                If joins.ContainsKey(k) Then Continue For
+                If Not firstItem Then res.Add(New Tok(TK.Comma, ","))
+                firstItem = False
+                res.AddRange(items(k))
+                For Each h In hosts.Where(Function(x) x.Key = k)
+                    res.Add(New Tok(TK.Raw, " LEFT JOIN ")) : res.AddRange(items(h.Value))
+                    res.Add(New Tok(TK.Raw, " ON ")) : res.AddRange(joins(h.Value))
+                Next
+            Next
+            If kept.Any(Function(c) c.Any(AddressOf IsSig)) Then
+                res.Add(New Tok(TK.Raw, " WHERE "))
+                res.AddRange(JoinWith(kept.Where(Function(c) c.Any(AddressOf IsSig)).ToList(), " AND "))
+            End If
+            res.Add(New Tok(TK.Ws, " "))
+            res.AddRange(l.GetRange(whereEnd, l.Count - whereEnd))
+            l.Clear()
+            l.AddRange(res)
+        End Sub
+
+        ' The FROM item a qualifier names (by its alias, else its table name), or -1.
+        Private Shared Function ItemOf(ByVal items As List(Of List(Of Tok)), ByVal q As String) As Integer
+            For k = 0 To items.Count - 1
+                Dim s = Sig(items(k)).Where(Function(x) Not IsKw(x, "as")).ToList()
+                If s.Count = 0 OrElse s.Any(Function(x) x.Kind = TK.Group) Then Continue For
+                If String.Equals(s.Last().Text, q, StringComparison.OrdinalIgnoreCase) Then Return k   ' t, dbo.t, t a
+            Next
+            Return -1
+        End Function
+
+        Private Shared Function JoinWith(ByVal parts As List(Of List(Of Tok)), ByVal sep As String) As List(Of Tok)
+            Dim res As New List(Of Tok)
+            For k = 0 To parts.Count - 1
+                If k > 0 Then res.Add(New Tok(TK.Raw, sep))
+                res.AddRange(parts(k))
+            Next
+            Return res
+        End Function
 
         Private Shared Function IsHint(ByVal g As Tok) As Boolean
             Dim s = Sig(g.Items)
