@@ -12,7 +12,7 @@ Public Class BRIVEVIOPage
         strFN = G_objService.SB_MyTrim(Request("FileName"))
         If strFN.Length > 0 Then
             G_objService.Sys_WriteDebug("strFileName", SelectFile.PostedFile.FileName)
-            Dim strSourcePath As String = "E:\UpLoadFiels\RALSAREL\SD\"
+            Dim strSourcePath As String = Server.MapPath("~/UpLoadFiels/RALSAREL/SD/")
             '上传的二进制流判断:Request.InputStream
             Dim strBasePath As String = System.IO.Path.GetFullPath(strSourcePath)
             Dim strTargetPath As String = System.IO.Path.GetFullPath(System.IO.Path.Combine(strBasePath, strFN))

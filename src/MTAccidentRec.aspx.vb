@@ -30,7 +30,7 @@ Public Class MTAccidentRec
                 ' These defaults apply only on the first request for a new record, so postbacks
                 ' keep the user's edits.
                 dtMakingdate.Value = Now()
-                mtMakingPersonNo.Value = G_objService.LG_GetParaStr(awbase.Constants.SysParaConstants.LoginUserNo)
+                mtMakingPersonNo.Value = G_objService.LG_GetParaStr(AWSysBase.SysConst.SysParaConstants.LoginUserNo)
                 ctValidFlag.Value = 1
                 ctSubLevel.Value = 4
             End If

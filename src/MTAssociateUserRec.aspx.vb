@@ -1,7 +1,7 @@
 Imports AWWebSvrCtl
 Imports System.Web.UI
 Imports System.Web.UI.WebControls
-Imports Fennoza.AWWMSMain
+Imports Tatium.AWWMSMain
 Imports System.Web.UI.HtmlControls
 Imports System.Data.OleDb
 

@@ -38,6 +38,14 @@ Partial Public Class MTDSVEmployeeRec
 
     End Sub
 
+    Private Sub Page_Load(ByVal sender As Object, ByVal e As EventArgs)
+        oMT.SetService(G_objService)
+        strKey = G_objService.SB_MyVal(Request("MainKey"))
+        If Not IsPostBack AndAlso strKey > 0 Then
+            If oMT.LoadFromDB(strKey) Then ShowFrObj() Else m_strErrorMsg = "Load Data Error!" & oMT.ErrorMessage
+        End If
+    End Sub
+
     Protected Overrides Sub OnInit(ByVal e As EventArgs)
 
     End Sub

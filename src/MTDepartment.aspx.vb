@@ -1,7 +1,6 @@
 Imports System
 Imports AWSysBase
 Imports AWWebSvrCtl
-Imports Tatium.AWSysPrevlige
 Imports System.Web
 
 ''' <summary>

@@ -30,7 +30,7 @@ Partial Public Class MTInvoNoterul
             fi.SetService(G_objService)
             ' A key above zero opens an existing rule; otherwise a new rule starts with the
             ' creator and making date filled in by default.
-            If strbillingNo > 0 Then
+            If Val(strbillingNo) > 0 Then
                 If fi.LoadFromDB(CInt(strbillingNo)) Then
                     ShowFrObj()
                 Else
@@ -98,7 +98,7 @@ Partial Public Class MTInvoNoterul
         fi.MakingPersonNo = mtMakingPersonNo.Value
     End Sub
     Private Sub PrvCheck()
-        PageChkPrvObject(AWSysPrevlige.SysPrevligeConst.PrvOptConst.Modify, fi)
-        PageChkPrvForm(AWSysPrevlige.SysPrevligeConst.PrvOptConst.ReadOnly)
+        PageChkPrvObject(Tatium.AWSysPrevlige.SysPrevligeConst.PrvOptConst.Modify, fi)
+        PageChkPrvForm(Tatium.AWSysPrevlige.SysPrevligeConst.PrvOptConst.ReadOnly)
     End Sub
 End Class

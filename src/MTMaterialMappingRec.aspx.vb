@@ -1,5 +1,5 @@
 Imports AWSysBase.SysConst
-Imports AWSysPrevlige.SysPrevligeClass
+Imports Tatium.AWSysPrevlige.SysPrevligeClass
 Imports AWSvcMain
 
 Partial Public Class MTMaterialMappingRec
@@ -34,7 +34,7 @@ Partial Public Class MTMaterialMappingRec
         If Not IsPostBack Then '用于第一次加载页面记录
             ViewState("VS_MyKey") = strMappingID
             oMTMaterialMapping.SetService(G_objService) '设置服务实例
-            If CDbl(strMappingID) > 0 Then
+            If Val(strMappingID) > 0 Then
                 '给页面赋值
                 If oMTMaterialMapping.LoadFromDB(CInt(strMappingID)) Then
                     ShowFrObj()

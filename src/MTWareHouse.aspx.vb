@@ -5,9 +5,9 @@ Imports AWSysBase
 
 Partial Public Class MTWareHouse
     Inherits SysPageBase
-    Public oMT As New Fennoza.AWWMSMain.MTWareHouse
+    Public oMT As New Tatium.AWWMSMain.MTWareHouse
     Public lMaintainType As SysConst.MaintainTypeConstants
-    Public OMM As New Fennoza.AWWMSMain.MTLocation
+    Public OMM As New Tatium.AWWMSMain.MTLocation
     Private Sub Page_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim lObjStatus As SysConst.SysObjStatusConstants
 

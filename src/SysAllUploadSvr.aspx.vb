@@ -106,7 +106,7 @@ Public Class SysAllUploadSvr
             If G_objService.SB_MyVal(Request("OutID5")) > 0 Then
                 objOrderPic.OutID5 = CInt(G_objService.SB_MyVal(Request("OutID5")))
             End If
-            If objOrderPic.SaveToDB() = False Then
+            If objOrderPic.SaveToDB() = True Then
                 objAjax.IsOK = True
                 objAjax.ErrorMessage = ""
             Else

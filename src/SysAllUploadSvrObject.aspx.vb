@@ -84,7 +84,7 @@ Public Class SysAllUploadSvrObject
                     theOrderPic.ObjectType = G_objService.SB_MyVal(Request("ObjectType"))
                 End If
             End If
-            If Not theOrderPic.SaveToDB Then
+            If theOrderPic.SaveToDB Then
                 oResult.IsOK = True
                 oResult.ErrorMessage = ""
             Else

@@ -56,7 +56,7 @@ Public Class SysTreeTrkCarDate
 
     Private Function DoSave() As Boolean
         Dim i As Integer
-        Dim objBill As New AWFMSMain.TrkCarBill
+        Dim objBill As New Tatium.AWTruckMain.TrkCarBill
         objBill.SetService(G_objService)
 
         Dim objSvcTruckBill As New AWFMSMain.SvcTruckBill

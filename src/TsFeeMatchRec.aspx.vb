@@ -32,7 +32,7 @@ Public Class TsFeeMatchRec
             oFeeMatch.SetService(G_objService)
             ' Only a positive key loads a stored rule; otherwise the form stays blank for a new
             ' entry.
-            If lFeeMatchID > 0 Then
+            If G_objService.SB_MyVal(lFeeMatchID) > 0 Then
                 If oFeeMatch.LoadFromDB(CInt(lFeeMatchID)) Then
                     ShowFrObj()
                 Else

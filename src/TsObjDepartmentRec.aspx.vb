@@ -45,6 +45,7 @@ Public Class TsObjDepartmentRec
             End If
         Else
             SaveToObj()
+            oTsDep.ObjectNo = G_objService.SB_MyTrim(Request("ObjNo")) ' a new row belongs to the object the page was opened for
             If oTsDep.SaveToDB Then
                 Response.Write("<script>window.close();</script>")
             Else

@@ -17,7 +17,7 @@ Partial Public Class TsUseWorkerRec
 
 #End Region
     ''负责界面处理
-    Public oTsUseWorker As New Fennoza.AWWMSMain.TsUseWorker
+    Public oTsUseWorker As New Tatium.AWWMSMain.TsUseWorker
     Public strWorkerGroupNo As String
     Public lOK As Integer
     ''' <summary>

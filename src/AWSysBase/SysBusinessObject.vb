@@ -10,8 +10,8 @@ Namespace Global.AWSysBase
     ''' </summary>
     Public MustInherit Class SysBusinessObject
         Protected m_objService As SysServer
-        Private ReadOnly m_strTable As String
-        Private ReadOnly m_strKeyField As String
+        Private m_strTable As String
+        Private m_strKeyField As String
         Private m_oLoadedKey As Object
 
         ' column name (lower case) -> PostgreSQL data type, per table
@@ -21,6 +21,12 @@ Namespace Global.AWSysBase
             m_strTable = strTable
             m_strKeyField = strKeyField
             ObjStatus = SysConst.SysObjStatusConstants.sysStCreateNew
+        End Sub
+
+        ''' <summary>For a class whose table follows its data (a maintain type's table): the table and key field from now on.</summary>
+        Protected Sub SetTable(ByVal strTable As String, ByVal strKeyField As String)
+            m_strTable = strTable
+            m_strKeyField = strKeyField
         End Sub
 
         Public Property ErrorMessage As String = ""

@@ -25,6 +25,34 @@ Namespace Global.AWSysBase
             ewObjStatusUpdate = 1
             ewAfterSaveAdd = 0
             ewAfterSaveUpdate = 1
+            E_OS_NEW = 0
+            E_OS_NEWBYLOAD = 1
+            soChanged = 1
+            S_OS_Z = 0
+            S_OS_Read = 1
+            NotLoad = 0
+            NormalLoad = 1
+            E_OBJSTATUS_OLD = 1
+            Modify = 1
+            Writedata = 1
+            EditFromDB = 1
+            STATUS_OLD = 1
+            scsNew = 0
+            SysObjStatusEdit = 1
+            sysObjEmpty = 0
+            sysObjAvail = 1
+            wsConstsUpdated = 1
+            SYS_OBJ_STAT_NORMAL = 1
+            OSC_Loaded = 1
+            Saved = 1
+            C2_建立 = 0
+            N7S_OBJ_READY = 1
+            objOKNoEdit = 1
+            Status_View = 0
+            Status_Save = 1
+            G_ObjDraft = 0
+            G_ObjEdit = 1
+            IsLoaded = 1
         End Enum
 
         ''' <summary>
@@ -40,9 +68,56 @@ Namespace Global.AWSysBase
             LG_EmNo = 101
         End Enum
 
+        ''' <summary>Numbers of the login parameters, as the fee group pages name them: 100 the department, 101 the employee.</summary>
+        Public Enum LoginParaConstants
+            LOGIN_DEPARTMENT_NO = 100
+            LOGIN_OWNER_NO = 101
+        End Enum
+
         ''' <summary>Maintain types (SysMaintainType.MaintainType).</summary>
         Public Enum MaintainTypeConstants
             MT_Object = 7
+            mtObject = 7
+            MTSectionNo = 401
+            MTProfitCenter = 402
+            sysSysUser = 600
+            sysSysGroup = 601
+            sysSysModule = 602
+            sysSysDepart = 603
+            sysCustGroup = 604
+            sysService = 605
+            sysCustSaler = 606
+            sysIncome = 607
+            sysReportItem = 608
+            sysIncomeCount = 609
+            sysTranNature = 610
+            sysTaskType = 611
+            sysFeeCalc = 612
+            sysChargeItem = 613
+            sysFeeItem = 614
+            sysRptGrpFee = 615
+            sysImpVessel = 616
+            sysEdiCarrier = 617
+            sysEdiPort = 618
+            sysEdiMessage = 619
+            sysEdiAttchCode = 620
+            sysEdiTransMode = 621
+            sysEdiChgPayMode = 622
+            sysEdiGoodsType = 623
+            sysLicContainerType = 624
+            sysLicFeeType = 625
+            sysLicVehicleType = 626
+            sysLicOperateType = 627
+            sysNewWeb = 628
+            sysWeightUnit = 629
+            sysRoadVehicle = 630
+            sysAIYFlowType = 631
+            sysAIYAuditCompany = 632
+            sysAIYUserway = 633
+            sysCntrVolume = 634
+            MT_REPAIRITEM = 500
+            MTFeeGroup_TYPE = 700
+            MTClass_FeeGroup = 700
         End Enum
 
         ''' <summary>Constant lists read by CO_ConvertToString (SysConst.ConstTypeID).</summary>
@@ -50,5 +125,43 @@ Namespace Global.AWSysBase
             ConstSQLOperator = 7
         End Enum
 
+        ''' <summary>ValidFlag of a record: 1 valid.</summary>
+        Public Enum SysValidFlagConstants
+            N7S_VALID = 1
+        End Enum
+
+        ''' <summary>DeleteFlag of a record: 1 not deleted (a new record starts so).</summary>
+        Public Enum SysDeleteFlagConstants
+            N7S_NOT_DELETE = 1
+        End Enum
+
+        ''' <summary>Numbers of the login parameters (SysServer.LG_GetParaStr): 101 the employee, 111 the section.</summary>
+        Public Enum SysParaConstants
+            LoginUserNo = 101
+            LG_CURRENT_PERSONNO = 101
+            LG_CURRENT_SECTIONNO = 111
+        End Enum
+
     End Class
+
+    ''' <summary>Tab sets of the pages (CtlTabExt.FormPageIndex, SysFormPage.FormPageIndex).</summary>
+    Public Enum SysFormIndexConstants
+        MT_WORKER_GROUP = 95001
+    End Enum
+
+    ''' <summary>Captions of the pages' buttons (SysCaption.CaptionIndex).</summary>
+    Public Enum SysFieldName
+        SB_SAVE = 7004008
+        SF_BTN_SAVE_TITLE = 7004009
+    End Enum
+
+    ''' <summary>Input checks of the pages (SysInputChk.InputChkIdx).</summary>
+    Public Enum SysChkPointConst
+        LG_MT_WORKERGROUP_INSERT = 9510
+    End Enum
+
+    ''' <summary>Object types and forms of the privilege checks; OPR_NONE (0) checks none.</summary>
+    Public Enum SysOprConstants
+        OPR_NONE = 0
+    End Enum
 End Namespace

@@ -264,7 +264,12 @@ Namespace Global.AWSysBase
         Public Function DB_GetSystemValue(ByVal lIdx As Integer) As String
             Dim oTable As DataTable = DB_CmdTable("Select SetValue From SystemSet Where SetIndex=?", lIdx)
             If oTable.Rows.Count = 0 Then Return ""
-            Return SB_MyTrim(oTable.Rows(0)(0))
+            Dim strValue As String = SB_MyTrim(oTable.Rows(0)(0))
+            ' A folder of the site ("~/...", e.g. where uploaded files go) as its path on this machine.
+            If strValue.StartsWith("~/") AndAlso System.Web.Hosting.HostingEnvironment.IsHosted Then
+                strValue = System.Web.Hosting.HostingEnvironment.MapPath(strValue).TrimEnd("/"c) & If(strValue.EndsWith("/"), "/", "")
+            End If
+            Return strValue
         End Function
 
         ''' <summary>A value as a date; 1900-01-01 when it holds none.</summary>

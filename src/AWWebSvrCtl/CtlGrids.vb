@@ -39,14 +39,17 @@ Namespace Global.AWWebSvrCtl.CustomControls
             End Set
         End Property
 
-        ''' <summary>Loading AttSQL ("And ...") fills the grid with the definition's rows.</summary>
+        ''' <summary>
+        ''' Setting AttSQL ("And ...") fills the grid with the definition's rows on the page's first
+        ''' request; on a postback the grid keeps the rows as posted.
+        ''' </summary>
         Public Property AttSQL As String
             Get
                 Return CStr(If(ViewState("AttSQL"), ""))
             End Get
             Set(ByVal value As String)
                 ViewState("AttSQL") = value
-                MakingData(value)
+                If Page Is Nothing OrElse Not Page.IsPostBack Then MakingData(value)
             End Set
         End Property
 

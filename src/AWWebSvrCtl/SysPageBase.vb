@@ -41,8 +41,8 @@ Namespace Global.AWWebSvrCtl
         ' Set up in PreInit: a few pages override OnInit without calling the base.
         Protected Overrides Sub OnPreInit(ByVal e As EventArgs)
             G_objService = SessionService(Context)
-            m_lKeyID = CInt(Val(Request("MainKey") & ""))
-            m_lFatherID = CInt(Val(Request("FatherKey") & ""))
+            m_lKeyID = KeyInt(Request("MainKey"))
+            m_lFatherID = KeyInt(Request("FatherKey"))
             m_strKeyNo = Trim(Request("KeyNo") & "")
             MyBase.OnPreInit(e)
         End Sub
@@ -54,8 +54,15 @@ Namespace Global.AWWebSvrCtl
             End If
             MyBase.OnPreLoad(e)
             ' A record saved as new on an earlier postback keeps its key here.
-            If m_lKeyID <= 0 AndAlso ViewState("VS_IDKey") IsNot Nothing Then m_lKeyID = CInt(Val(ViewState("VS_IDKey")))
+            If m_lKeyID <= 0 AndAlso ViewState("VS_IDKey") IsNot Nothing Then m_lKeyID = KeyInt(ViewState("VS_IDKey"))
         End Sub
+
+        ''' <summary>A key as a number: 0 for a text key ("D01", "E12345" would read as an exponent).</summary>
+        Private Shared Function KeyInt(ByVal oKey As Object) As Integer
+            Dim dKey As Double = Val(oKey & "")
+            If Not (Math.Abs(dKey) <= Integer.MaxValue) Then Return 0
+            Return CInt(dKey)
+        End Function
 
         Private Function LoginUrl() As String
             Return ResolveUrl("~/Login.aspx")
@@ -89,23 +96,26 @@ Namespace Global.AWWebSvrCtl
 
         ''' <summary>
         ''' After a new record is saved: the page keeps its key (m_lKeyID, ViewState, the form's
-        ''' MainKey) so it shows and saves that record from now on. strPara adds to the URL ("&amp;X=1").
+        ''' MainKey, a text key as it is) so it shows and saves that record from now on. strPara
+        ''' holds the address parameters the record page needs as well ("&amp;MTType=5", "MainNo=1").
         ''' </summary>
-        Public Sub PageAfterSaveInit(ByVal lKey As Object, Optional ByVal strKeyNo As String = "", Optional ByVal strPara As Object = Nothing)
-            m_lKeyID = CInt(Val(lKey & ""))
-            m_strKeyNo = strKeyNo & ""
-            ViewState("VS_IDKey") = m_lKeyID
+        Public Sub PageAfterSaveInit(ByVal lKey As Object, Optional ByVal strPara As String = "", Optional ByVal lStatus As Object = Nothing)
+            m_lKeyID = KeyInt(lKey)
+            ' A text key ("0001", "MT01") stays text for the pages that read VS_IDKey back as text.
+            Dim strKey As String = Trim(lKey & "")
+            ViewState("VS_IDKey") = If(strKey.Length > 0 AndAlso strKey <> CStr(m_lKeyID), CObj(strKey), CObj(m_lKeyID))
             ViewState("VS_ObjStatus") = AWSysBase.SysConst.SysObjStatusConstants.SysObjStatus_Load
             If Form IsNot Nothing Then
-                Dim strExtra As String = ""
-                If TypeOf strPara Is String AndAlso CStr(strPara).StartsWith("&") Then strExtra = CStr(strPara)
+                Dim oPara As NameValueCollection = HttpUtility.ParseQueryString(strPara & "")
                 Dim strQuery As String = ""
                 For Each strName As String In Request.QueryString.AllKeys
-                    If strName Is Nothing OrElse String.Compare(strName, "MainKey", True) = 0 OrElse String.Compare(strName, "KeyNo", True) = 0 Then Continue For
+                    If strName Is Nothing OrElse String.Compare(strName, "MainKey", True) = 0 OrElse oPara(strName) IsNot Nothing Then Continue For
                     strQuery &= "&" & Server.UrlEncode(strName) & "=" & Server.UrlEncode(Request.QueryString(strName))
                 Next
-                If m_strKeyNo.Length > 0 Then strQuery &= "&KeyNo=" & Server.UrlEncode(m_strKeyNo)
-                Form.Action = System.IO.Path.GetFileName(Request.Path) & "?MainKey=" & m_lKeyID & strQuery & strExtra
+                For Each strName As String In oPara.AllKeys
+                    If strName IsNot Nothing Then strQuery &= "&" & Server.UrlEncode(strName) & "=" & Server.UrlEncode(oPara(strName))
+                Next
+                Form.Action = System.IO.Path.GetFileName(Request.Path) & "?MainKey=" & Server.UrlEncode(strKey) & strQuery
             End If
         End Sub
 

@@ -11,6 +11,20 @@ Namespace Global.Tatium.AWSysPrevlige
         Public Property EmployeeNameC As String
         Public Property PreviligeID As Integer
         Public Property ValidFlag As Integer
+        Public Property EmployeeNameE As String
+        Public Property RemberCode As String
+        Public Property StandarCode As String
+        Public Property DepartmentNo As String
+        Public Property ClassNo As String
+        Public Property MTCustomerNo As String
+        Public Property Mobile As String
+        Public Property Tel As String
+        Public Property EMail As String
+        Public Property IDCode As String
+        Public Property EmployeeType As Integer
+        Public Property UserType As Integer
+        Public Property MakingPersonNo As String
+        Public Property MakingDate As Date
 
         ''' <summary>Reads the employee whose number is strEmployeeNo.</summary>
         Public Overloads Function LoadFromDB(ByVal strEmployeeNo As String) As Boolean

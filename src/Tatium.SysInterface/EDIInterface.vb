@@ -26,16 +26,75 @@ Namespace Global.Tatium.SysInterface
             Dim oType As New SysEDIOpMTType
             oType.SetService(m_objService)
             If Not oType.LoadFromDB(CLng(oTypes.Rows(0)(0))) Then ErrorMessage = oType.ErrorMessage : Return False
-            If oType.MTSendURL.Trim().Length = 0 Then ErrorMessage = "EDI操作类型" & oHis.EDIOpTypeIdx & "没有发送地址" : Return False
 
+            Dim strResult As String = ""
+            If Not PostData(oType, strHisData, strResult) Then Return False
+            oHis.HisData = strHisData & ""
+            oHis.ResultData = strResult
+            oHis.ExecDate = Now
+            If Not oHis.SaveToDB() Then ErrorMessage = oHis.ErrorMessage : Return False
+            Return True
+        End Function
+
+        ''' <summary>
+        ''' Runs the EDI method oIn.Method as its valid operation type (SysEDIOpMTType.EDIOpMethod)
+        ''' says: data received (MTInOutType 1) is kept; data to send (0) is posted to the type's
+        ''' address and the partner's answer comes back in oResult.Data. A call of a known type is
+        ''' kept in the history (SysEDIOpHis); every call is logged (SysEDIOpMain).
+        ''' </summary>
+        Public Function EDIExecMethod(ByVal oIn As EDIReceive, ByVal oResult As EDIResult) As Boolean
+            ErrorMessage = ""
+            oResult.OK = False
+            Dim oType As New SysEDIOpMTType
+            oType.SetService(m_objService)
+            Dim oTypes As DataTable = m_objService.DB_CmdTable("Select EDIOpMTTypeID From SysEDIOpMTType Where Lower(EDIOpMethod)=Lower(?) And ValidFlag=1 Order By EDIOpMTTypeID", oIn.Method & "")
+            Dim bFound As Boolean = oTypes.Rows.Count > 0 AndAlso oType.LoadFromDB(CLng(oTypes.Rows(0)(0)))
+            If Not bFound Then
+                oResult.ErrorCode = "002"
+                oResult.ErrorMessage = "EDI方法" & oIn.Method & "不存在或无效"
+            ElseIf oType.MTInOutType = 0 Then
+                Dim strAnswer As String = ""
+                If PostData(oType, oIn.DataContent, strAnswer) Then
+                    oResult.OK = True
+                    oResult.Data = strAnswer
+                Else
+                    oResult.ErrorCode = "003"
+                    oResult.ErrorMessage = ErrorMessage
+                End If
+            Else
+                oResult.OK = True
+            End If
+            ErrorMessage = If(oResult.OK, "", oResult.ErrorMessage)
+
+            If bFound Then
+                Dim oHis As New SysEDIOpHis
+                oHis.SetService(m_objService)
+                oHis.EDIOpTypeIdx = oType.EDIOpTypeIdx
+                oHis.HisData = oIn.DataContent & ""
+                oHis.ResultData = If(oResult.OK, oResult.Data, oResult.ErrorMessage)
+                oHis.ExecDate = Now
+                oHis.SaveToDB()
+            End If
+            Dim oLog As New SysEDIOpMain
+            oLog.SetService(m_objService)
+            oLog.MakeEDIResult(If(bFound, oType.EDIOpTypeIdx, 0), bFound AndAlso oType.MTInOutType <> 0, If(oResult.OK, 1, 0),
+                               If(oResult.OK, "", oResult.ErrorMessage), -1, -1, oIn.MainKey, oIn.DataContent, oResult.Data, oIn.Note, 1)
+            Return oResult.OK
+        End Function
+
+        ''' <summary>
+        ''' Posts strData to the address of operation type oType (the data as parameter
+        ''' MTSendParaData, else as the body, after MTSendParaOther; MTEDIUid/MTEDIPwd as the login).
+        ''' </summary>
+        Private Function PostData(ByVal oType As SysEDIOpMTType, ByVal strData As String, ByRef strResult As String) As Boolean
+            If oType.MTSendURL.Trim().Length = 0 Then ErrorMessage = "EDI操作类型" & oType.EDIOpTypeIdx & "没有发送地址" : Return False
             Dim strBody As String = oType.MTSendParaOther.Trim()
             If oType.MTSendParaData.Trim().Length > 0 Then
                 If strBody.Length > 0 Then strBody &= "&"
-                strBody &= Uri.EscapeDataString(oType.MTSendParaData.Trim()) & "=" & Uri.EscapeDataString(strHisData & "")
+                strBody &= Uri.EscapeDataString(oType.MTSendParaData.Trim()) & "=" & Uri.EscapeDataString(strData & "")
             Else
-                strBody &= strHisData
+                strBody &= strData
             End If
-            Dim strResult As String
             Try
                 Using oClient As New System.Net.WebClient
                     oClient.Encoding = System.Text.Encoding.UTF8
@@ -47,10 +106,6 @@ Namespace Global.Tatium.SysInterface
                 ErrorMessage = ex.Message
                 Return False
             End Try
-            oHis.HisData = strHisData & ""
-            oHis.ResultData = strResult
-            oHis.ExecDate = Now
-            If Not oHis.SaveToDB() Then ErrorMessage = oHis.ErrorMessage : Return False
             Return True
         End Function
     End Class

@@ -23,6 +23,14 @@ Public Class PageDriver
         Return Send(New HttpRequestMessage(HttpMethod.Get, New Uri(New Uri(BaseUrl), path.TrimStart("/"c))))
     End Function
 
+    ''' <summary>GET a file (relative to site root): its bytes, as sent.</summary>
+    Public Function Download(ByVal path As String) As Byte()
+        Using resp = client.Send(New HttpRequestMessage(HttpMethod.Get, New Uri(New Uri(BaseUrl), path.TrimStart("/"c))))
+            resp.EnsureSuccessStatusCode()
+            Return resp.Content.ReadAsByteArrayAsync().Result
+        End Using
+    End Function
+
     ''' <summary>Posts the current form as a browser would; `fields` override what the form holds.</summary>
     Public Function Post(Optional ByVal eventTarget As String = "", Optional ByVal fields As IDictionary(Of String, String) = Nothing) As String
         Dim form = Regex.Match(_html, "<form\b([^>]*)>(.*?)</form>", RegexOptions.Singleline Or RegexOptions.IgnoreCase)
