@@ -3,12 +3,6 @@
 Public Class MasterDataBTests
     Private Shared ReadOnly Rnd As New Random()
 
-    Private Shared Function F(ParamArray kv() As String) As Dictionary(Of String, String)
-        Dim d As New Dictionary(Of String, String)
-        For i = 0 To kv.Length - 1 Step 2 : d(kv(i)) = kv(i + 1) : Next
-        Return d
-    End Function
-
     Private Shared Function Code(ByVal strPrefix As String) As String
         Return strPrefix & Rnd.Next(100000, 999999).ToString()
     End Function
@@ -19,8 +13,8 @@ Public Class MasterDataBTests
         Dim n As String = Code("车")
         d.Open("MTVehicle.aspx")
         Dim k As String = d.Value("txtVehicleNo")
-        d.Post("BtnSave", F("txtVehicleNameC", n, "txtRemberCode", "R", "txtLicenseCode", n, "nmMaxLoadWt", "12.5"))
-        d.Post("BtnSave", F("txtNote", "改过"))
+        d.Post("BtnSave", PageDriver.Fields("txtVehicleNameC", n, "txtRemberCode", "R", "txtLicenseCode", n, "nmMaxLoadWt", "12.5"))
+        d.Post("BtnSave", PageDriver.Fields("txtNote", "改过"))
         Assert.Equal(n, CStr(PageDriver.Scalar("select VehicleNameC from MTVehicle where VehicleNo=@p0 and Note='改过'", k)))
         d.Open("MTVehicle.aspx?MainKey=" & k)
         Assert.Equal("12.5", d.Value("nmMaxLoadWt"))
@@ -39,7 +33,7 @@ Public Class MasterDataBTests
         Dim d = PageDriver.Login()
         Dim n As String = Code("司机")
         d.Open("MTDriveRec.aspx")
-        d.Post("BtnSave", F("txtDriverNameC", n, "txtMobile", "139"))
+        d.Post("BtnSave", PageDriver.Fields("txtDriverNameC", n, "txtMobile", "139"))
         Dim k = CStr(PageDriver.Scalar("select DriverNo from MTDriver where DriverNameC=@p0 and MakingPersonNo='admin'", n))
         d.Open("MTDriveRec.aspx?MainKey=" & k)
         Assert.Equal("139", d.Value("txtMobile"))
@@ -51,10 +45,10 @@ Public Class MasterDataBTests
         Dim r As String = ChrW(AscW("A"c) + Rnd.Next(26)) & ChrW(AscW("A"c) + Rnd.Next(26))
         PageDriver.Scalar("delete from MTAccident where AccidentNo like @p0", r & "%")
         d.Open("MTAccidentRec.aspx")
-        d.Post("BtnSave", F("txtAccidentNo", r, "txtAcdNameC", "根"))
+        d.Post("BtnSave", PageDriver.Fields("txtAccidentNo", r, "txtAcdNameC", "根"))
         For Each strUrl In {"SubMainKey=" & r, "SubMainKey=" & r, "SubMainKey=" & r & "01&Type=1", "SubMainKey=" & r & "01"}
             d.Open("MTAccident.aspx?" & strUrl)
-            d.Post("BtnSave", F("txtAcdNameC", strUrl))
+            d.Post("BtnSave", PageDriver.Fields("txtAcdNameC", strUrl))
         Next
         Assert.Equal(r & "02", CStr(PageDriver.Scalar("select AccidentNo from MTAccident where AcdNameC=@p0 and FatherNo=@p1 order by 1 desc limit 1", "SubMainKey=" & r, r)))
         Assert.Equal(r & "03", CStr(PageDriver.Scalar("select AccidentNo from MTAccident where AcdNameC=@p0", "SubMainKey=" & r & "01&Type=1")))
@@ -69,7 +63,7 @@ Public Class MasterDataBTests
         Dim k As String = Code("R")
         d.Open("MTRepairItemRec.aspx")
         Assert.Contains("维修项目名称不能为空", d.Html)
-        d.Post("BtnSave", F("txtRepairItemNo", k, "txtRepairItemNameC", "换机油", "nmUnitPrice", "200"))
+        d.Post("BtnSave", PageDriver.Fields("txtRepairItemNo", k, "txtRepairItemNameC", "换机油", "nmUnitPrice", "200"))
         d.Open("MTRepairItemRec.aspx?MainKey=" & k)
         Assert.Equal("200", d.Value("nmUnitPrice"))
         Assert.Matches("name=""txtRepairItemNo""[^>]*readonly", d.Html)
@@ -80,8 +74,8 @@ Public Class MasterDataBTests
         Dim d = PageDriver.Login()
         Dim k As String = Code("PLT")
         d.Open("MTPalletRec.aspx")
-        d.Post("BtnSave", F("txtPalletNo", k, "txtPalletNameC", "木托", "ctPltType", "1", "nmPltLength", "1.2"))
-        d.Post("BtnSave", F("txtRF1Code", "RF1"))
+        d.Post("BtnSave", PageDriver.Fields("txtPalletNo", k, "txtPalletNameC", "木托", "ctPltType", "1", "nmPltLength", "1.2"))
+        d.Post("BtnSave", PageDriver.Fields("txtRF1Code", "RF1"))
         Assert.Equal("RF1", CStr(PageDriver.Scalar("select RF1Code from MTPallet where PalletNo=@p0 and PltType=1", k)))
     End Sub
 
@@ -90,7 +84,7 @@ Public Class MasterDataBTests
         Dim d = PageDriver.Login()
         Dim n As String = Code("仓")
         d.Open("MTWareHouse.aspx")
-        d.Post("BtnSave", F("txtWareHouseNameC", n, "ctWareHouseType", "1"))
+        d.Post("BtnSave", PageDriver.Fields("txtWareHouseNameC", n, "ctWareHouseType", "1"))
         Dim k = CStr(PageDriver.Scalar("select WareHouseNo from MTWareHouse where WareHouseNameC=@p0", n))
         PageDriver.Scalar("insert into MTLocation (LocationNo, LocationNameC, FatherNo) values (@p0, @p1, @p2), (@p3, @p4, 'other')", n & "-1", n & "库位", k, n & "-2", n & "别处")
         d.Open("MTWareHouse.aspx?MainKey=" & k)
@@ -104,7 +98,7 @@ Public Class MasterDataBTests
         Dim d = PageDriver.Login()
         Dim k As String = Code("G")
         d.Open("MTWorkerGroupRec.aspx")
-        d.Post("BtnSave", F("txtWorkerGroupNo", k, "txtWorkerGroupNameC", "装卸组"))
+        d.Post("BtnSave", PageDriver.Fields("txtWorkerGroupNo", k, "txtWorkerGroupNameC", "装卸组"))
         Assert.Equal(1, CInt(PageDriver.Scalar("select DeleteFlag from MTWorkerGroup where WorkerGroupNo=@p0 and ValidFlag=1", k)))
         d.Open("MTWorkerGroupRec.aspx?MainKey=" & k & "&KeyNo=" & k)
         Assert.Contains("TsUseWorkerRec.aspx?WorkerGroupNo=" & k, d.Html)
@@ -115,7 +109,7 @@ Public Class MasterDataBTests
         Dim d = PageDriver.Login()
         Dim k As String = Code("G")
         d.Open("TsUseWorkerRec.aspx?WorkerGroupNo=" & k)
-        d.Post("BtnSave", F("mtWorkPersonNo", "admin", "nmUnitPrice", "12.5", "ctTsWorkType", "1"))
+        d.Post("BtnSave", PageDriver.Fields("mtWorkPersonNo", "admin", "nmUnitPrice", "12.5", "ctTsWorkType", "1"))
         Dim id = PageDriver.Scalar("select UseWorkerID from TsUseWorker where WorkerGroupNo=@p0 and UnitPrice=12.5", k)
         d.Open("TsUseWorkerRec.aspx?MainKey=" & id.ToString())
         Assert.Equal("admin", d.Value("mtWorkPersonNo"))
@@ -127,8 +121,8 @@ Public Class MasterDataBTests
         Dim d = PageDriver.Login()
         Dim n As String = Code("V")
         d.Open("MTVslvoyageRec.aspx")
-        d.Post("BtnSave", F("txtVessleNameE", n, "txtVoyage", "001E", "dtETDDate", "2026-12-20 08:00:00"))
-        d.Post("BtnSave", F("txtVoyage", "002E"))
+        d.Post("BtnSave", PageDriver.Fields("txtVessleNameE", n, "txtVoyage", "001E", "dtETDDate", "2026-12-20 08:00:00"))
+        d.Post("BtnSave", PageDriver.Fields("txtVoyage", "002E"))
         Assert.Equal("002E", CStr(PageDriver.Scalar("select Voyage from VslvoyagePort where VessleNameE=@p0", n)))
         Assert.Equal(1L, CLng(PageDriver.Scalar("select count(*) from VslvoyagePort where VessleNameE=@p0", n)))
     End Sub
@@ -138,7 +132,7 @@ Public Class MasterDataBTests
         Dim d = PageDriver.Login()
         Dim k As String = Code("P")
         d.Open("MTPortRec.aspx")
-        d.Post("BtnSave", F("txtPortNo", k, "txtPortNameC", "上海", "chkPortType", "0,2"))
+        d.Post("BtnSave", PageDriver.Fields("txtPortNo", k, "txtPortNameC", "上海", "chkPortType", "0,2"))
         Assert.Equal(5, CInt(PageDriver.Scalar("select PortType from MTPort where PortNo=@p0", k)))
         d.Open("MTPortRec.aspx?MainKey=" & k)
         Assert.Equal("上海", d.Value("txtPortNameC"))

@@ -4,12 +4,6 @@ Imports NPOI.HSSF.UserModel
 Public Class MasterDataDTests
     Private Shared ReadOnly Rnd As New Random()
 
-    Private Shared Function F(ParamArray kv() As String) As Dictionary(Of String, String)
-        Dim d As New Dictionary(Of String, String)
-        For i = 0 To kv.Length - 1 Step 2 : d(kv(i)) = kv(i + 1) : Next
-        Return d
-    End Function
-
     Private Shared Function NewObject(ByVal objTypeIdx As Integer) As String
         Dim o As String = "O" & Rnd.Next(1000000, 9999999)
         PageDriver.Scalar("insert into MTObject (ObjectNo, ObjectNameC, ObjTypeIdx) values (@p0, @p0, @p1)", o, objTypeIdx)
@@ -32,9 +26,9 @@ Public Class MasterDataDTests
         Assert.Equal("0", d.Value("ctCreditDebitType")) ' an agent (ObjTypeIdx 16): payable
         Assert.Equal("4", d.Value("ctFeeGroupObjType"))
         Assert.Contains("费用组名称不能为空", d.Html)     ' the input check 45830
-        d.Post("BtnSave", F("txtMainName", n))
+        d.Post("BtnSave", PageDriver.Fields("txtMainName", n))
         Dim no = CStr(PageDriver.Scalar("select FeeGroupNo from MTFeeGroup where FeeGroupNameC=@p0 and CustomerNo=@p1 and CreditDebitType=0", n, o))
-        d.Post("BtnSave", F("txtNote", "改"))                ' the saved group is updated, not added again
+        d.Post("BtnSave", PageDriver.Fields("txtNote", "改"))                ' the saved group is updated, not added again
         Assert.Equal("改", CStr(PageDriver.Scalar("select Note from MTFeeGroup where FeeGroupNo=@p0", no)))
         d.Open("MTFeeGroupTMS.aspx?MainKey=" & no)
         Assert.Equal(n, d.Value("txtMainName"))
@@ -47,7 +41,7 @@ Public Class MasterDataDTests
         d.Open("MTFeeGroupWMS.aspx?CustomerNo=" & o)
         Assert.Equal("1", d.Value("ctCreditDebitType"))
         Assert.Equal("0", d.Value("ctFeeGroupObjType"))
-        d.Post("BtnSave", F("txtMainName", n))
+        d.Post("BtnSave", PageDriver.Fields("txtMainName", n))
         Dim no = CStr(PageDriver.Scalar("select FeeGroupNo from MTFeeGroup where FeeGroupNameC=@p0 and CustomerNo=@p1 and CreditDebitType=1", n, o))
         d.Open("MTFeeGroupWMS.aspx?MainKey=" & no)
         Assert.Equal(n, d.Value("txtMainName"))
@@ -60,9 +54,9 @@ Public Class MasterDataDTests
         d.Open("MTTsInputFee.aspx?MainNo=" & g & "&CreditDebitType=1")
         Assert.Equal("2", d.Value("ctAccountType"))
         Assert.Equal("12", d.Value("ctUnitType"))
-        d.Post("BtnSave", F("mtFeeTypeNo", "F1", "nmUnitPrice", "12.5", "nmStkFromDayCount", "2.34567"))
+        d.Post("BtnSave", PageDriver.Fields("mtFeeTypeNo", "F1", "nmUnitPrice", "12.5", "nmStkFromDayCount", "2.34567"))
         Assert.Equal(2.346D, CDec(PageDriver.Scalar("select StkFromDayCount from TsInputFee where FeeGroupNo=@p0 and FeeTypeNo='F1' and CreditDebitType=1", g)))
-        d.Post("BtnSave", F("nmUnitPrice", "13"))
+        d.Post("BtnSave", PageDriver.Fields("nmUnitPrice", "13"))
         Assert.Equal(1L, CLng(PageDriver.Scalar("select count(*) from TsInputFee where FeeGroupNo=@p0", g)))
         Dim id = PageDriver.Scalar("select InputFeeID from TsInputFee where FeeGroupNo=@p0 and UnitPrice=13", g)
         d.Open("MTTsInputFee.aspx?MainKey=" & id.ToString())
@@ -75,7 +69,7 @@ Public Class MasterDataDTests
         Dim o = NewObject(1), g = NewGroup(o)
         d.Open("MTTsInputFeeWMS.aspx?MainNo=" & g & "&CreditDebitType=1")
         Assert.Equal(o, d.Value("mtDefObjectNo"))
-        d.Post("BtnSave", F("mtFeeTypeNo", "F2", "mtProfitCenterNo", "PC1"))
+        d.Post("BtnSave", PageDriver.Fields("mtFeeTypeNo", "F2", "mtProfitCenterNo", "PC1"))
         Dim id = PageDriver.Scalar("select InputFeeID from TsInputFee where FeeGroupNo=@p0 and DefObjectNo=@p1 and ProfitCenterNo='PC1'", g, o)
         d.Open("MTTsInputFeeWMS.aspx?MainKey=" & id.ToString())
         Assert.Equal("F2", d.Value("mtFeeTypeNo"))
@@ -86,7 +80,7 @@ Public Class MasterDataDTests
         Dim d = PageDriver.Login()
         Dim n As String = "匹配" & Rnd.Next(100000, 999999)
         d.Open("TsFeeMatchRec.aspx")
-        d.Post("BtnSave", F("txtFeeMatchNameC", n, "ctFeeMatchType", "2"))
+        d.Post("BtnSave", PageDriver.Fields("txtFeeMatchNameC", n, "ctFeeMatchType", "2"))
         Dim id = PageDriver.Scalar("select FeeMatchID from TsFeeMatch where FeeMatchNameC=@p0 and FeeMatchType=2", n)
         d.Open("TsFeeMatchRec.aspx?MainKey=" & id.ToString())
         Assert.Equal(n, d.Value("txtFeeMatchNameC"))
@@ -100,7 +94,7 @@ Public Class MasterDataDTests
         d.Open("TsFeeQuick.aspx?OBLID=" & g)
         Assert.Equal("F1", d.Value("CtlGridEdit1$0_1"))
         Assert.Equal("1", d.Value("CtlGridEdit1$1_6"))              ' a blank row is receivable by default
-        d.Post("BtnSave", F("CtlGridEdit1$0_8", "5", "CtlGridEdit1$1_1", "F3", "CtlGridEdit1$1_15", "1.23456"))
+        d.Post("BtnSave", PageDriver.Fields("CtlGridEdit1$0_8", "5", "CtlGridEdit1$1_1", "F3", "CtlGridEdit1$1_15", "1.23456"))
         Assert.Contains("window.close()", d.Html)
         Assert.Equal(5D, CDec(PageDriver.Scalar("select UnitPrice from TsInputFee where FeeGroupNo=@p0 and FeeTypeNo='F1'", g)))
         Assert.Equal(1.235D, CDec(PageDriver.Scalar("select StkFromDayCount from TsInputFee where FeeGroupNo=@p0 and FeeTypeNo='F3' and CreditDebitType=1", g)))

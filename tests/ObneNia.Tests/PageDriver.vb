@@ -66,6 +66,13 @@ Public Class PageDriver
         Return v
     End Function
 
+    ''' <summary>Form fields from name, value pairs: Fields("txtA", "1", "txtB", "2").</summary>
+    Public Shared Function Fields(ParamArray kv() As String) As Dictionary(Of String, String)
+        Dim d As New Dictionary(Of String, String)
+        For i = 0 To kv.Length - 1 Step 2 : d(kv(i)) = kv(i + 1) : Next
+        Return d
+    End Function
+
     ''' <summary>Reads one value from the database; parameters are @p0, @p1 ...</summary>
     Public Shared Function Scalar(ByVal sql As String, ParamArray args() As Object) As Object
         Using cn As New NpgsqlConnection(ConnString)

@@ -2,19 +2,13 @@
 Public Class SetupPagesATests
     Private Shared ReadOnly Rnd As New Random()
 
-    Private Shared Function F(ParamArray kv() As String) As Dictionary(Of String, String)
-        Dim d As New Dictionary(Of String, String)
-        For i = 0 To kv.Length - 1 Step 2 : d(kv(i)) = kv(i + 1) : Next
-        Return d
-    End Function
-
     <Fact>
     Public Sub SysCaptionRecUpdatesTheCaption()
         Dim d = PageDriver.Login()
         Dim t As String = "cap" & Rnd.Next(100000, 999999)
         d.Open("SysCaptionRec.aspx?MainKey=7004001")
         Assert.Equal("新增一条记录", d.Value("txtCaption0"))
-        d.Post("BtnSave", F("txtCaption2", t))
+        d.Post("BtnSave", PageDriver.Fields("txtCaption2", t))
         Assert.Contains("修改成功！", d.Html)
         Assert.Equal(t, CStr(PageDriver.Scalar("select Caption2 from SysCaption where CaptionIndex=7004001")))
     End Sub
@@ -24,7 +18,7 @@ Public Class SetupPagesATests
         Dim d = PageDriver.Login()
         Dim k As String = Rnd.Next(990000, 999999).ToString()
         d.Open("SystemSetRec.aspx")
-        d.Post("BtnSave", F("nmSetIndex", k, "txtSetDescription", "测试参数", "txtSetValue", "v" & k))
+        d.Post("BtnSave", PageDriver.Fields("nmSetIndex", k, "txtSetDescription", "测试参数", "txtSetValue", "v" & k))
         Assert.Equal("v" & k, CStr(PageDriver.Scalar("select SetValue from SystemSet where SetIndex=@p0", CInt(k))))
         d.Open("SystemSetRec.aspx?MainKey=" & k)
         Assert.Equal("v" & k, d.Value("txtSetValue"))
@@ -36,7 +30,7 @@ Public Class SetupPagesATests
         Dim d = PageDriver.Login()
         Dim v As String = Rnd.Next(1000, 999999).ToString()
         d.Open("SysConstRec.aspx?FatherKey=9000105")
-        d.Post("BtnSave", F("txtConstValue", v, "txtLanguage0", "值" & v, "ctValidFlag", "1"))
+        d.Post("BtnSave", PageDriver.Fields("txtConstValue", v, "txtLanguage0", "值" & v, "ctValidFlag", "1"))
         Dim idx = PageDriver.Scalar("select ConstIdx from SysConst where ConstTypeID=9000105 and ConstValue=@p0", CInt(v))
         Assert.NotNull(idx)
         Assert.Equal("值" & v, d.Value("txtLanguage0"))
@@ -49,7 +43,7 @@ Public Class SetupPagesATests
         Dim d = PageDriver.Login()
         Dim n As String = "类型" & Rnd.Next(100000, 999999)
         d.Open("SysConstTypeRec.aspx")
-        d.Post("BtnSave", F("txtConstTypeName", n, "txtTableName", "TestTable"))
+        d.Post("BtnSave", PageDriver.Fields("txtConstTypeName", n, "txtTableName", "TestTable"))
         Dim id = PageDriver.Scalar("select ConstTypeID from SysConstType where ConstTypeName=@p0", n)
         Assert.NotNull(id)
         d.Open("SysConstTypeRec.aspx?MainKey=" & id.ToString())
@@ -61,7 +55,7 @@ Public Class SetupPagesATests
         Dim d = PageDriver.Login()
         Dim k As String = Rnd.Next(800000, 899999).ToString()
         d.Open("SysFlowNoRec.aspx")
-        Dim form = F("nmFlowNoIndex", k, "txtDescription", "规则" & k, "txtFlowNoLength", "4", "ctValidFlag", "1",
+        Dim form = PageDriver.Fields("nmFlowNoIndex", k, "txtDescription", "规则" & k, "txtFlowNoLength", "4", "ctValidFlag", "1",
                      "ctFlowIndex1", "0", "ctFlowIndex2", "4", "ctFlowIndex3", "-1", "ctFlowIndex4", "3")
         d.Post("BtnSave", form)
         Assert.Equal(4, CInt(PageDriver.Scalar("select FlowIndex2 from SysFlowNo where FlowNoIndex=@p0", CInt(k))))
@@ -77,7 +71,7 @@ Public Class SetupPagesATests
         Dim d = PageDriver.Login()
         Dim n As String = "btn" & Rnd.Next(100000, 999999)
         d.Open("SysFormListBtnRec.aspx")
-        d.Post("BtnSave", F("nmFormListIndex", "9001", "txtBtnName", n, "txtBtnCaption", "测试", "ctValidFlag", "0"))
+        d.Post("BtnSave", PageDriver.Fields("nmFormListIndex", "9001", "txtBtnName", n, "txtBtnCaption", "测试", "ctValidFlag", "0"))
         Dim id = PageDriver.Scalar("select FormListBtnID from SysFormListBtn where BtnName=@p0", n)
         Assert.NotNull(id)
         d.Open("SysFormListBtnRec.aspx?MainKey=" & id.ToString())
@@ -98,7 +92,7 @@ Public Class SetupPagesATests
         Dim n As String = "item" & Rnd.Next(100000, 999999)
         d.Open("SysDeskTopItemRec.aspx")
         Assert.Contains("项目名称不能为空", d.Html) ' the input check the page names
-        d.Post("BtnSave", F("txtItemName", n, "txtItemUrl", "Board.aspx"))
+        d.Post("BtnSave", PageDriver.Fields("txtItemName", n, "txtItemUrl", "Board.aspx"))
         Dim id = PageDriver.Scalar("select DeskTopItemID from SysDeskTopItem where ItemName=@p0", n)
         Assert.NotNull(id)
         d.Open("SysDeskTopItemRec.aspx?MainKey=" & id.ToString())
@@ -117,10 +111,10 @@ Public Class SetupPagesATests
         Dim d = PageDriver.Login()
         Dim p As String = "plug" & Rnd.Next(100000, 999999)
         d.Open("SysTaskDetailRec.aspx?MyID=7")
-        d.Post("BtnSave", F("ctDailyType", "0", "txtTime", "", "txtPlugInName", p))
+        d.Post("BtnSave", PageDriver.Fields("ctDailyType", "0", "txtTime", "", "txtPlugInName", p))
         Assert.Contains("时间格式不正确", d.Html)
         Assert.Null(PageDriver.Scalar("select TaskDetailID from SysTaskDetail where PlugInName=@p0", p))
-        d.Post("BtnSave", F("ctDailyType", "0", "txtTime", "8:30", "txtPlugInName", p))
+        d.Post("BtnSave", PageDriver.Fields("ctDailyType", "0", "txtTime", "8:30", "txtPlugInName", p))
         Assert.Equal("08:30:00", CStr(PageDriver.Scalar("select DailyTime from SysTaskDetail where PlugInName=@p0 and TaskID=7", p)))
     End Sub
 End Class

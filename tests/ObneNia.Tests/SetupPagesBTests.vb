@@ -2,12 +2,6 @@
 Public Class SetupPagesBTests
     Private Shared ReadOnly Rnd As New Random()
 
-    Private Shared Function F(ParamArray kv() As String) As Dictionary(Of String, String)
-        Dim d As New Dictionary(Of String, String)
-        For i = 0 To kv.Length - 1 Step 2 : d(kv(i)) = kv(i + 1) : Next
-        Return d
-    End Function
-
     Private Shared Function Cell(ByVal d As PageDriver, ByVal id As String) As Integer
         Return CInt(Regex.Match(d.Html, "id=""" & id & """>(-?\d+)<").Groups(1).Value)
     End Function
@@ -33,10 +27,10 @@ Public Class SetupPagesBTests
         Dim d = PageDriver.Login(), n = "类型" & Rnd.Next(100000, 999999)
         d.Open("SysEDITypeRec.aspx")
         Assert.Equal("admin", d.Value("mtMakingPersonNo"))
-        d.Post("BtnSave", F("nmEDIOpTypeIdx", "77", "txtEDIOpTypeName", n, "ctValidFlag", "1"))
+        d.Post("BtnSave", PageDriver.Fields("nmEDIOpTypeIdx", "77", "txtEDIOpTypeName", n, "ctValidFlag", "1"))
         Dim id = PageDriver.Scalar("select EDIOpMTTypeID from SysEDIOpMTType where EDIOpTypeName=@p0", n)
         Assert.Contains("MainKey=" & id.ToString(), d.Html)
-        d.Post("BtnSave", F("txtEDIOpMethod", "TMS.Test"))
+        d.Post("BtnSave", PageDriver.Fields("txtEDIOpMethod", "TMS.Test"))
         Assert.Equal(1L, PageDriver.Scalar("select count(*) from SysEDIOpMTType where EDIOpTypeName=@p0", n))
         d.Open("SysEDITypeRec.aspx?MainKey=" & id.ToString())
         Assert.Equal("TMS.Test", d.Value("txtEDIOpMethod"))
@@ -46,11 +40,11 @@ Public Class SetupPagesBTests
     Public Sub SysEDIObjectRecSavesWithAnEmptyStartRow()
         Dim d = PageDriver.Login(), n = "对象" & Rnd.Next(100000, 999999)
         d.Open("SysEDIObjectRec.aspx")
-        d.Post("BtnSave", F("txtEDIDesc", n, "txtRowStart", "", "ctEDIType", "1"))
+        d.Post("BtnSave", PageDriver.Fields("txtEDIDesc", n, "txtRowStart", "", "ctEDIType", "1"))
         Dim id = PageDriver.Scalar("select EDIObjectID from SysEDIObject where EDIDesc=@p0", n)
         d.Open("SysEDIObjectRec.aspx?MainKey=" & id.ToString())
         Assert.Equal("1", d.Value("ctEDIType"))
-        d.Post("BtnSave", F("txtRowStart", "3"))
+        d.Post("BtnSave", PageDriver.Fields("txtRowStart", "3"))
         Assert.Equal(3, PageDriver.Scalar("select RowStart from SysEDIObject where EDIObjectID=@p0", id))
     End Sub
 
@@ -58,7 +52,7 @@ Public Class SetupPagesBTests
     Public Sub SysEDIObjFieldRecSavesAField()
         Dim d = PageDriver.Login(), n = "F" & Rnd.Next(100000, 999999)
         d.Open("SysEDIObjFieldRec.aspx")
-        d.Post("BtnSave", F("nmEDIObjectID", "5", "txtFieldName", n, "nmMatchColIdx", "4"))
+        d.Post("BtnSave", PageDriver.Fields("nmEDIObjectID", "5", "txtFieldName", n, "nmMatchColIdx", "4"))
         Dim id = PageDriver.Scalar("select EDIObjFieldID from SysEDIObjField where FieldName=@p0", n)
         d.Open("SysEDIObjFieldRec.aspx?MainKey=" & id.ToString())
         Assert.Equal("4", d.Value("nmMatchColIdx"))
@@ -68,12 +62,12 @@ Public Class SetupPagesBTests
     Public Sub SysPrvQryItemAndDetailRecSaveAConditionOnAnItem()
         Dim d = PageDriver.Login(), k = Rnd.Next(500000, 999999).ToString()
         d.Open("SysPrvQryItemRec.aspx")
-        d.Post("BtnSave", F("nmPrvItemIndex", k, "txtDescription", "部门" & k, "txtPrvFieldName", "DepartmentNo", "ctValidFlag", "1"))
+        d.Post("BtnSave", PageDriver.Fields("nmPrvItemIndex", k, "txtDescription", "部门" & k, "txtPrvFieldName", "DepartmentNo", "ctValidFlag", "1"))
         Assert.Contains("MainKey=" & k, d.Html)
         d.Open("SysPrvQryItemRec.aspx?MainKey=" & k)
         Assert.Equal("DepartmentNo", d.Value("txtPrvFieldName"))
         d.Open("SysPrvQryDtlRec.aspx")
-        d.Post("BtnSave", F("nmPrvItemIndex", k, "ctOperatorType", "6", "txtMyValue", "@CurrDep@", "ctBracketLeft", "1"))
+        d.Post("BtnSave", PageDriver.Fields("nmPrvItemIndex", k, "ctOperatorType", "6", "txtMyValue", "@CurrDep@", "ctBracketLeft", "1"))
         Dim id = PageDriver.Scalar("select PrvDetailID from SysPreviligeDetail where PrvItemIndex=@p0", CInt(k))
         d.Open("SysPrvQryDtlRec.aspx?MainKey=" & id.ToString())
         Assert.Equal("部门" & k, d.Value("txtDescription"))
@@ -87,7 +81,7 @@ Public Class SetupPagesBTests
         d.Open("SysPrvSystem.aspx?MainKey=" & id.ToString())
         Assert.Equal("1", d.Value("chkObjTypeIdx"))
         Assert.Contains("SysPrvQryItemRec.aspx?PreviligeID=" & id.ToString(), d.Html)
-        d.Post("BtnSave", F("chkObjTypeIdx", "0,2"))
+        d.Post("BtnSave", PageDriver.Fields("chkObjTypeIdx", "0,2"))
         Assert.Equal(5, PageDriver.Scalar("select ObjTypePrv from SysPrevilige where PreviligeID=@p0", id))
     End Sub
 
@@ -97,10 +91,10 @@ Public Class SetupPagesBTests
         d.Open("SysQRCodeRec.aspx")
         Assert.Contains("alert(""二维码不能为空"")", d.Html)
         Assert.Contains("if(!SysChkFormInput())return false", d.Html)
-        d.Post("BtnSave", F("txtQRCode", c, "txtSubCode", "S1"))
+        d.Post("BtnSave", PageDriver.Fields("txtQRCode", c, "txtSubCode", "S1"))
         Dim id = PageDriver.Scalar("select QRCodeID from QRCodeTB where QRCode=@p0", c)
         Assert.Equal("admin", PageDriver.Scalar("select MakingPersonNo from QRCodeTB where QRCodeID=@p0", id))
-        d.Post("BtnSave", F("txtUseNote", "用了"))
+        d.Post("BtnSave", PageDriver.Fields("txtUseNote", "用了"))
         d.Open("SysQRCodeRec.aspx?MainKey=" & id.ToString())
         Assert.Equal("用了", d.Value("txtUseNote"))
         d.Post("BtnNew")
@@ -111,12 +105,12 @@ Public Class SetupPagesBTests
     Public Sub SysCodeMakeAddsAirWaybillsWithTheirCheckDigit()
         Dim d = PageDriver.Login(), p = Rnd.Next(100, 999) & "-"
         d.Open("SysCodeMake.aspx")
-        d.Post("BtnSave", F("ctCodeType", "1", "txtMstCodeFrom", p & "12345675", "txtMstCodeTo", p & "12345701"))
+        d.Post("BtnSave", PageDriver.Fields("ctCodeType", "1", "txtMstCodeFrom", p & "12345675", "txtMstCodeTo", p & "12345701"))
         Assert.Contains("生成成功", d.Html)
         Assert.Equal(4L, PageDriver.Scalar("select count(*) from TsMBLCode where CodeType=1 and MBLCode like @p0", p & "%"))
         Assert.Equal(1L, PageDriver.Scalar("select count(*) from TsMBLCode where MBLCode=@p0", p & "12345690"))
         d.Open("SysCodeMake.aspx")
-        d.Post("BtnSave", F("txtMstCodeFrom", "", "txtMstCodeTo", "A1"))
+        d.Post("BtnSave", PageDriver.Fields("txtMstCodeFrom", "", "txtMstCodeTo", "A1"))
         Assert.Contains("错误：起始号和结束号不能为空", d.Html)
     End Sub
 
@@ -129,7 +123,7 @@ Public Class SetupPagesBTests
         Dim d = PageDriver.Login()
         d.Open("SysEDIExec.aspx?MainKey=" & id.ToString())
         Assert.Equal("old", d.Value("txtHisData"))
-        d.Post("BtnSave", F("txtHisData", "new"))
+        d.Post("BtnSave", PageDriver.Fields("txtHisData", "new"))
         Assert.Contains("window.close()", d.Html)
         Assert.Equal("new", PageDriver.Scalar("select HisData from SysEDIOpHis where EDIOpHisID=@p0", id))
         Assert.Contains("txtPassword", CStr(PageDriver.Scalar("select ResultData from SysEDIOpHis where EDIOpHisID=@p0", id)))

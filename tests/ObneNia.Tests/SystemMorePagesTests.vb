@@ -4,12 +4,6 @@ Public Class SystemMorePagesTests
     Private Shared ReadOnly Rnd As New Random()
     Private Shared ReadOnly Site As String = If(Environment.GetEnvironmentVariable("OBNENIA_URL"), "http://127.0.0.1:8080/")
 
-    Private Shared Function F(ParamArray kv() As String) As Dictionary(Of String, String)
-        Dim d As New Dictionary(Of String, String)
-        For i = 0 To kv.Length - 1 Step 2 : d(kv(i)) = kv(i + 1) : Next
-        Return d
-    End Function
-
     ''' <summary>Posts a body (text, or files as multipart) to a handler without a login.</summary>
     Private Shared Function Send(ByVal path As String, ByVal body As HttpContent) As String
         Using c As New HttpClient()
@@ -28,12 +22,12 @@ Public Class SystemMorePagesTests
         Dim d = PageDriver.Login()
         d.Open("SysQRCodeMake.aspx")
         Dim m = Regex.Match(d.Value("txtQRCodeFrom"), "^(.*?)(\d+)$")
-        d.Post("BtnSave", F("nmPrintQty", "2"))
+        d.Post("BtnSave", PageDriver.Fields("nmPrintQty", "2"))
         Assert.Contains("生成成功", d.Html)
         Dim second = m.Groups(1).Value & (CLng(m.Groups(2).Value) + 1).ToString().PadLeft(m.Groups(2).Length, "0"c)
         Assert.Equal(2L, CLng(PageDriver.Scalar("select count(*) from QRCodeTB where QRCode in (@p0, @p1) and UseFlag=0", m.Value, second)))
         d.Open("SysQRCodeMake.aspx")
-        d.Post("BtnSave", F("nmPrintQty", "0", "txtQRCodeTo", "X"))
+        d.Post("BtnSave", PageDriver.Fields("nmPrintQty", "0", "txtQRCodeTo", "X"))
         Assert.Contains("错误：起始号和结束号的格式不一致", d.Html)
     End Sub
 
@@ -57,7 +51,7 @@ Public Class SystemMorePagesTests
         Dim d = PageDriver.Login()
         d.Open("TMSSetCompNum.aspx?MainKeys=" & id.ToString())
         Assert.Equal("2", d.Value("nmCompensateCount"))
-        d.Post("BtnSave", F("nmCompensateCount", "7.5"))
+        d.Post("BtnSave", PageDriver.Fields("nmCompensateCount", "7.5"))
         Assert.Contains("id=""lOK"" value=""1""", d.Html)
         Assert.Equal(7.5D, CDec(PageDriver.Scalar("select CompensateCount from WMSRailway where RailwayID=@p0", id)))
         Assert.Equal("admin", CStr(PageDriver.Scalar("select CompensatePersonNo from WMSRailway where RailwayID=@p0", id)))
@@ -70,7 +64,7 @@ Public Class SystemMorePagesTests
         PageDriver.Scalar("insert into SvcTruckBill (CarBillID) values (@p0), (@p0), (@p1)", a, b)
         Dim d = PageDriver.Login()
         d.Open($"SysTreeTrkCarDate.aspx?TrkCarBillID={a},{b}")
-        d.Post("BtnSave", F("dtCarActDepartDate", "2026-03-04 05:06"))
+        d.Post("BtnSave", PageDriver.Fields("dtCarActDepartDate", "2026-03-04 05:06"))
         Assert.Contains("Save Successfully!", d.Html)
         Assert.Equal(2L, CLng(PageDriver.Scalar("select count(*) from TrkCarBill where TrkCarBillID in (@p0, @p1) and CarBillStatus=1 and CarActDepartDate='2026-03-04 05:06'", a, b)))
         Assert.Equal(3L, CLng(PageDriver.Scalar("select count(*) from SvcTruckBill where CarBillID in (@p0, @p1) and StatusTruckFlag=2 and ActDepDate='2026-03-04 05:06'", a, b)))
@@ -82,7 +76,7 @@ Public Class SystemMorePagesTests
         PageDriver.Scalar("insert into SvcTruckBill (TruckBillCode) values (@p0), ('other')", code)
         Dim d = PageDriver.Login()
         d.Open("SysTreeTruckBillList.aspx")
-        d.Post("", F("CtlQuery1$f930001", code.Substring(0, 6), "CtlQuery1$go", "查询"))
+        d.Post("", PageDriver.Fields("CtlQuery1$f930001", code.Substring(0, 6), "CtlQuery1$go", "查询"))
         Assert.Contains("<td>" & code & "</td>", d.Html)
         Assert.DoesNotContain("<td>other</td>", d.Html)
     End Sub
