@@ -100,6 +100,7 @@ Public Class CRMProObjectRec
     End Sub
 
     Private Sub BtnProCon_ServerClick(sender As Object, e As EventArgs) Handles BtnProCon.ServerClick
+        oCRMProObject.LoadFromDB(strCRMProObjectNo)
         ' The confirm stamp is written before the mail lookups, so it is kept even when no mail is
         ' sent.
         G_objService.DB_ExecUpdateSQL("Update CRMProObject Set ConfirmFlag=1,ConfirmDate=GETDATE(),ConfirmPersonNo='" & Replace(G_objService.LG_GetParaStr(101), "'", "''") & "' where CRMProObject.CRMProObjectNo='" & Replace(oCRMProObject.CRMProObjectNo, "'", "''") & "'", False)

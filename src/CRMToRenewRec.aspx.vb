@@ -109,7 +109,7 @@ Public Class CRMToRenewRec
     End Sub
 
     Public Shared Sub CRMAgreement(ByVal G_objService As AWSysBase.SysServer, ByVal strCRMAgreementNo As String, ByVal strMyLogMsg As String)
-        Dim oSysAccLog As New AWFMSMainBase.SysAccLog
+        Dim oSysAccLog As New Tatium.AWSysPrevlige.SysAccLog
 
         oSysAccLog.SetService(G_objService)
         oSysAccLog.ClearData(False)

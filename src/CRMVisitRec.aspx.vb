@@ -3,6 +3,7 @@ Imports System.Web.UI.WebControls
 Imports AWWebSvrCtl.CustomControls
 
 Imports AWCRMBase
+Imports AWSysBase.SysReg
 
 Partial Class CRMVisitRec
     Inherits AWWebSvrCtl.SysPageBase

@@ -1,7 +1,7 @@
 Imports System.Data
 Imports System.Web
 Imports AWSystenTableDLL
-Imports System.Data.OleDb
+Imports System.Data.Odbc
 Imports AWSysBase
 Imports AWWebSvrCtl
 Imports System.Array
@@ -60,7 +60,7 @@ Public Class FormLCStatus
         strTitle = G_objService.SB_MyTrim(Request.Item("Title"))
         Dim sConnString As String = oSvc.Sys_ConnString(0)
 
-        Dim conn As New OleDbConnection(sConnString)
+        Dim conn As New OdbcConnection(sConnString)
 
         conn.Open()
 
@@ -91,7 +91,7 @@ Public Class FormLCStatus
         Return temp_SerColl
     End Function
 
-    Function PrcLCStatusPre(ByVal oConn_pre As OleDbConnection, ByVal addsql_pre As String, ByVal lType As Integer) As DataTable
+    Function PrcLCStatusPre(ByVal oConn_pre As OdbcConnection, ByVal addsql_pre As String, ByVal lType As Integer) As DataTable
         Dim temp_DataTable As New DataTable()
 
         ' Five Double columns, one per status slot, in the order SetColor names them for indexes 0
@@ -103,11 +103,11 @@ Public Class FormLCStatus
         temp_DataTable.Columns.Add("M_5", Type.GetType("System.Double"))
 
         Dim str_sql As String = "Select LCStatus from MTLocation Where WareHouseNo=?" & addsql_pre
-        Dim ds_cmd As New OleDbCommand(str_sql, oConn_pre)
-        ' OleDb binds parameters by position, not name, so this value fills the single ? above;
+        Dim ds_cmd As New OdbcCommand(str_sql, oConn_pre)
+        ' ODBC binds parameters by position, not name, so this value fills the single ? above;
         ' any ? inside addsql_pre would need its parameter added after this one.
         ds_cmd.Parameters.AddWithValue("@WareHouseNo", G_objService.LG_GetParaStr(110))
-        Dim get_DataReader As OleDbDataReader
+        Dim get_DataReader As OdbcDataReader
 
         get_DataReader = ds_cmd.ExecuteReader()
 

@@ -1,7 +1,7 @@
 Imports System.Data
 Imports System.Web
 Imports AWSystenTableDLL
-Imports System.Data.OleDb
+Imports System.Data.Odbc
 Imports AWSysBase
 Imports AWWebSvrCtl
 
@@ -64,7 +64,7 @@ Public Class LCPressurePic
         strTitle = G_objService.SB_MyTrim(Request.Item("Title"))
         Dim sConnString As String = oSvc.Sys_ConnString(0)
 
-        Dim conn As New OleDbConnection(sConnString)
+        Dim conn As New OdbcConnection(sConnString)
 
         conn.Open()
 
@@ -123,7 +123,7 @@ Public Class LCPressurePic
     ''' The lType parameter shadows the page field of the same name, so only this argument picks the
     ''' hour filter.
     ''' </summary>
-    Function PrcBloodPressurePre(ByVal oConn_pre As OleDbConnection, ByVal addsql_pre As String, ByVal lType As Integer) As DataTable
+    Function PrcBloodPressurePre(ByVal oConn_pre As OdbcConnection, ByVal addsql_pre As String, ByVal lType As Integer) As DataTable
         Dim temp_DataTable As New DataTable()
 
         temp_DataTable.Columns.Add("M_1", Type.GetType("System.Double"))
@@ -146,8 +146,8 @@ Public Class LCPressurePic
         ' Warehouse '00028' is part of the SQL text, not a parameter; addsql_pre then strWhere
         ' follow it, so each must start with " And".
         Dim str_sql As String = "Select LCStatus from MTLocation Where WareHouseNo='00028'" & addsql_pre & strWhere
-        Dim ds_cmd As New OleDbCommand(str_sql, oConn_pre)
-        Dim get_DataReader As OleDbDataReader
+        Dim ds_cmd As New OdbcCommand(str_sql, oConn_pre)
+        Dim get_DataReader As OdbcDataReader
 
         get_DataReader = ds_cmd.ExecuteReader()
 

@@ -1,6 +1,6 @@
 Imports AWWebSvrCtl
 
-Class Test_M
+Public Class Test_M
     Inherits SysPageBase
 
     Private Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load

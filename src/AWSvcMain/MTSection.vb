@@ -14,6 +14,7 @@ Namespace Global.AWSvcMain
         Public Property StandarCode As String
         Public Property FatherNo As String
         Public Property DepartmentNo As String
+        Public Property ClassNo As String
         Public Property Note As String
         Public Property ValidFlag As Integer
         Public Property MakingPersonNo As String

@@ -14,6 +14,7 @@ Namespace Global.AWSysBase
         Public Enum SysObjStatusConstants
             sysStCreateNew = 0
             sysStSearchLoad = 1
+            SS_OPENED = 1
             SysObjStatus_Load = 1
             SysObjStatusView = 1
             SysObjStatus_SavedToDB = 1
@@ -53,6 +54,20 @@ Namespace Global.AWSysBase
             G_ObjDraft = 0
             G_ObjEdit = 1
             IsLoaded = 1
+            SysObj_StatusUpdate = 1
+            SaveOK = 1
+            OBJ_SAVED = 1
+            stsDBChanged = 1
+            CST_Sys_ObjStatus_View = 1
+            SysObjStatus_Norm = 1
+            LB_STA_VIEW = 1
+            gc_iOld = 1
+            Normal = 1
+            SysObjStatus_Loaded = 1
+            DB_OBJSTATUS_NORMAL = 1
+            EditMode = 1
+            SB_OBJ_MODIFIED = 1
+            CST_Sys_ObjStatus_New = 0
         End Enum
 
         ''' <summary>
@@ -77,6 +92,7 @@ Namespace Global.AWSysBase
         ''' <summary>Maintain types (SysMaintainType.MaintainType).</summary>
         Public Enum MaintainTypeConstants
             MT_Object = 7
+            MT_Person = 1
             mtObject = 7
             MTSectionNo = 401
             MTProfitCenter = 402
@@ -135,11 +151,23 @@ Namespace Global.AWSysBase
             N7S_NOT_DELETE = 1
         End Enum
 
+        ''' <summary>Login parameters (SysServer.LG_GetParaStr) by name: 101 the employee.</summary>
+        Public Enum SysParaVC
+            LoginInPersonNo = 101
+        End Enum
+
+        ''' <summary>Which part of a record's rights PageChkPrvObject checks: 0 the data.</summary>
+        Public Enum SecrityPartConstants
+            SB_SCT_DATAOK = 0
+        End Enum
+
         ''' <summary>Numbers of the login parameters (SysServer.LG_GetParaStr): 101 the employee, 111 the section.</summary>
         Public Enum SysParaConstants
             LoginUserNo = 101
             LG_CURRENT_PERSONNO = 101
             LG_CURRENT_SECTIONNO = 111
+            UserName = 101
+            StompMask = 116
         End Enum
 
     End Class

@@ -6,17 +6,18 @@ Namespace Global.AWWebSvrCtl.CustomControls
     ''' UniqueID$&lt;row&gt;_&lt;col&gt;. NewRowCount blank rows are offered (while IsRunning) and a
     ''' posted blank row with any value becomes a row. FormXML gives the rows as
     ''' &lt;rows&gt;&lt;row&gt;&lt;c_0&gt;key&lt;/c_0&gt;...&lt;/row&gt;&lt;/rows&gt;.
+    ''' A list of its definition (CtlListHTML) in the grid's own rendering, so a page may set AttSQL through the list type.
     ''' </summary>
     Public MustInherit Class CtlGridBase
-        Inherits CtlLockBase
-        Implements IPostBackDataHandler
+        Inherits CtlListHTML
+        Implements IPostBackDataHandler, ICtlLock
 
-        Public Property FormIndex As Integer
+        Public Property Locked As Boolean Implements ICtlLock.Locked
             Get
-                Return CInt(If(ViewState("FormIndex"), 0))
+                Return CBool(If(ViewState("Locked"), False))
             End Get
-            Set(ByVal value As Integer)
-                ViewState("FormIndex") = value
+            Set(ByVal value As Boolean)
+                ViewState("Locked") = value
             End Set
         End Property
 
@@ -43,7 +44,7 @@ Namespace Global.AWWebSvrCtl.CustomControls
         ''' Setting AttSQL ("And ...") fills the grid with the definition's rows on the page's first
         ''' request; on a postback the grid keeps the rows as posted.
         ''' </summary>
-        Public Property AttSQL As String
+        Public Overrides Property AttSQL As String
             Get
                 Return CStr(If(ViewState("AttSQL"), ""))
             End Get
@@ -162,7 +163,7 @@ Namespace Global.AWWebSvrCtl.CustomControls
             FormData.Rows.Add(aVal)
         End Sub
 
-        Public Sub ClearGridCtl()
+        Public Sub ClearGridCtl(Optional ByVal lFlag As Integer = 0)
             FormData.Rows.Clear()
         End Sub
 

@@ -155,7 +155,7 @@ Namespace Global.AWWebSvrCtl.CustomControls
         End Sub
     End Class
 
-    ''' <summary>A date box (yyyy-MM-dd, with the time when it has one); empty is Date.MinValue.</summary>
+    ''' <summary>A date box (yyyy-MM-dd, with the time when it has one); empty is 1900-01-01.</summary>
     Public Class CtlDate
         Inherits CtlInputBase
 
@@ -163,7 +163,7 @@ Namespace Global.AWWebSvrCtl.CustomControls
             Get
                 Dim d As Date
                 If Date.TryParse(Text, Globalization.CultureInfo.InvariantCulture, Globalization.DateTimeStyles.None, d) Then Return d
-                Return Date.MinValue
+                Return New Date(1900, 1, 1) ' no date, as the pages test it
             End Get
             Set(ByVal value As Date)
                 If value.Year <= 1900 Then

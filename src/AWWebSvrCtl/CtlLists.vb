@@ -86,7 +86,7 @@ Namespace Global.AWWebSvrCtl.CustomControls
         End Property
 
         ''' <summary>Condition added to the list's SQL ("And ...").</summary>
-        Public Property AttSQL As String
+        Public Overridable Property AttSQL As String
             Get
                 Return CStr(If(ViewState("AttSQL"), ""))
             End Get

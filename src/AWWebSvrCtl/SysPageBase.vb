@@ -53,8 +53,6 @@ Namespace Global.AWWebSvrCtl
                 Response.Redirect(LoginUrl() & "?ReturnUrl=" & Server.UrlEncode(Request.RawUrl), True)
             End If
             MyBase.OnPreLoad(e)
-            ' A record saved as new on an earlier postback keeps its key here.
-            If m_lKeyID <= 0 AndAlso ViewState("VS_IDKey") IsNot Nothing Then m_lKeyID = KeyInt(ViewState("VS_IDKey"))
         End Sub
 
         ''' <summary>A key as a number: 0 for a text key ("D01", "E12345" would read as an exponent).</summary>
@@ -95,28 +93,23 @@ Namespace Global.AWWebSvrCtl
         End Sub
 
         ''' <summary>
-        ''' After a new record is saved: the page keeps its key (m_lKeyID, ViewState, the form's
-        ''' MainKey, a text key as it is) so it shows and saves that record from now on. strPara
-        ''' holds the address parameters the record page needs as well ("&amp;MTType=5", "MainNo=1").
+        ''' After a new record is saved: the page opens again on that record (MainKey, a text key as
+        ''' it is), so it shows the record as stored and saves it from now on. strPara holds the
+        ''' address parameters the record page needs as well ("&amp;MTType=5", "MainNo=1").
         ''' </summary>
         Public Sub PageAfterSaveInit(ByVal lKey As Object, Optional ByVal strPara As String = "", Optional ByVal lStatus As Object = Nothing)
             m_lKeyID = KeyInt(lKey)
-            ' A text key ("0001", "MT01") stays text for the pages that read VS_IDKey back as text.
             Dim strKey As String = Trim(lKey & "")
-            ViewState("VS_IDKey") = If(strKey.Length > 0 AndAlso strKey <> CStr(m_lKeyID), CObj(strKey), CObj(m_lKeyID))
-            ViewState("VS_ObjStatus") = AWSysBase.SysConst.SysObjStatusConstants.SysObjStatus_Load
-            If Form IsNot Nothing Then
-                Dim oPara As NameValueCollection = HttpUtility.ParseQueryString(strPara & "")
-                Dim strQuery As String = ""
-                For Each strName As String In Request.QueryString.AllKeys
-                    If strName Is Nothing OrElse String.Compare(strName, "MainKey", True) = 0 OrElse oPara(strName) IsNot Nothing Then Continue For
-                    strQuery &= "&" & Server.UrlEncode(strName) & "=" & Server.UrlEncode(Request.QueryString(strName))
-                Next
-                For Each strName As String In oPara.AllKeys
-                    If strName IsNot Nothing Then strQuery &= "&" & Server.UrlEncode(strName) & "=" & Server.UrlEncode(oPara(strName))
-                Next
-                Form.Action = System.IO.Path.GetFileName(Request.Path) & "?MainKey=" & Server.UrlEncode(strKey) & strQuery
-            End If
+            Dim oPara As NameValueCollection = HttpUtility.ParseQueryString(strPara & "")
+            Dim strQuery As String = ""
+            For Each strName As String In Request.QueryString.AllKeys
+                If strName Is Nothing OrElse String.Compare(strName, "MainKey", True) = 0 OrElse oPara(strName) IsNot Nothing Then Continue For
+                strQuery &= "&" & Server.UrlEncode(strName) & "=" & Server.UrlEncode(Request.QueryString(strName))
+            Next
+            For Each strName As String In oPara.AllKeys
+                If strName IsNot Nothing Then strQuery &= "&" & Server.UrlEncode(strName) & "=" & Server.UrlEncode(oPara(strName))
+            Next
+            Response.Redirect(System.IO.Path.GetFileName(Request.Path) & "?MainKey=" & Server.UrlEncode(strKey) & strQuery, False)
         End Sub
 
         ''' <summary>Locks every custom control and disables the buttons of the page.</summary>

@@ -1,0 +1,34 @@
+<%@ Page Language="C#" AutoEventWireup="false" Inherits="ObneNia.MessageSendRec" %>
+<%@ Register TagPrefix="cc1" Namespace="AWWebSvrCtl.CustomControls" Assembly="ObneNia" %>
+<!DOCTYPE html>
+<html>
+<head>
+    <meta charset="utf-8" />
+    <title>消息发送</title>
+</head>
+<body>
+    <form id="Form1" runat="server">
+        <table>
+            <tr><td>发送人</td><td><cc1:CtlMT ID="mtMakingPersonNo" runat="server" MTType="1" /></td>
+                <td>发送日期</td><td><cc1:CtlDate ID="dtMakingDate" runat="server" /></td></tr>
+            <tr><td>主题</td><td colspan="3"><cc1:CtlText ID="txtSubstract" runat="server" /></td></tr>
+            <tr><td>内容</td><td colspan="3"><cc1:CtlText ID="txtContent" runat="server" /></td></tr>
+            <tr><td>级别</td><td><cc1:CtlNumber ID="nmLevelCount" runat="server" /></td>
+                <td>消息类型</td><td><cc1:CtlConst ID="ctMessageType" runat="server" ConstType="9000291" /></td></tr>
+            <tr><td>有效期自</td><td><cc1:CtlDate ID="dtValidFromDate" runat="server" /></td>
+                <td>至</td><td><cc1:CtlDate ID="dtValidToDate" runat="server" /></td></tr>
+            <tr><td>备注</td><td><cc1:CtlText ID="txtMsgNote" runat="server" /></td>
+                <td>链接</td><td><cc1:CtlText ID="txtHTMLLink" runat="server" /></td></tr>
+            <tr><td>有效标识</td><td><cc1:CtlConst ID="ctValidFlag" runat="server" ConstType="9000101" /></td>
+                <td>自动删除</td><td><cc1:CtlConst ID="ctAutoDelFlag" runat="server" ConstType="9000105" /></td></tr>
+            <tr><td>状态</td><td><cc1:CtlConst ID="ctMSGStatus" runat="server" ConstType="9000292" /></td>
+                <td></td><td><input type="button" id="BtnSave" runat="server" value="保存" />
+                <input type="button" id="BtnSend" runat="server" value="发送" /></td></tr>
+        </table>
+        <h4>接收人</h4>
+        <cc1:CtlListView ID="CtlListView1" runat="server" FormIndex="9201" />
+        <h4>员工</h4>
+        <cc1:CtlListView ID="CtlListView2" runat="server" FormIndex="9202" />
+    </form>
+</body>
+</html>
