@@ -33,16 +33,6 @@ Namespace Global.AWCRMBase
             Return LoadFromDBKey(strCRMContactNo)
         End Function
 
-        ''' <summary>Empties the object for a new contact; bKeepKey keeps CRMContactNo.</summary>
-        Public Sub ClearData(ByVal bKeepKey As Boolean)
-            If Not bKeepKey Then CRMContactNo = ""
-            ContactsNameC = "" : ContactsNameE = "" : Tel = "" : Mobile = "" : Email = "" : DepartmentNo = ""
-            Position = "" : Sex = 0 : Brithday = Date.MinValue : BusinessType = "" : PostalCode = 0
-            FamilyAddress = "" : SalesContactsNote = "" : CRMBaseNo = "" : CRMProObjectNo = "" : ValidFlag = 0
-            ErrorMessage = ""
-            ObjStatus = AWSysBase.SysConst.SysObjStatusConstants.sysStCreateNew
-        End Sub
-
         ''' <summary>The number of a new contact: the next number of flow rule 1402.</summary>
         Public Function makeCRMContactNo() As String
             Return m_objService.FL_GenerateFlowNo(FlowNoCRMContact, "")

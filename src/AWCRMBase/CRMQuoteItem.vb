@@ -18,16 +18,5 @@ Namespace Global.AWCRMBase
         Public Property TaxRate As Decimal
         Public Property CRMQuoteItemNote As String
 
-        ''' <summary>Empties the item for a new one (bKeepQuote: it stays on its quotation).</summary>
-        Public Sub ClearData(ByVal bKeepQuote As Boolean)
-            Dim lQuotedPriceID As Integer = QuotedPriceID
-            For Each oProp As Reflection.PropertyInfo In Me.GetType().GetProperties()
-                If oProp.DeclaringType Is GetType(CRMQuoteItem) AndAlso oProp.CanWrite Then
-                    oProp.SetValue(Me, If(oProp.PropertyType Is GetType(String), CObj(""), Activator.CreateInstance(oProp.PropertyType)), Nothing)
-                End If
-            Next
-            If bKeepQuote Then QuotedPriceID = lQuotedPriceID
-            ObjStatus = AWSysBase.SysConst.SysObjStatusConstants.sysStCreateNew
-        End Sub
     End Class
 End Namespace

@@ -19,13 +19,6 @@ Namespace Global.AWSvcMain
         Public Property UseNote As String = ""
         Public Property WareHouseNo As String = ""
 
-        Public Sub ClearData()
-            QRCodeID = 0 : QRCode = "" : SubCode = "" : UseFlag = 0 : MakingDate = Date.MinValue : MakingPersonNo = ""
-            UseDate = Date.MinValue : UsePersonNo = "" : DepartmentNo = "" : UseNote = "" : WareHouseNo = ""
-            ObjStatus = AWSysBase.SysConst.SysObjStatusConstants.sysStCreateNew
-            ErrorMessage = ""
-        End Sub
-
         ''' <summary>
         ''' Makes the codes from strFrom to strTo (same prefix, same count of digits after it) for the
         ''' object's department and warehouse, unused; a code already made is not made again.

@@ -42,20 +42,5 @@ Namespace Global.AWSvcMain
         Public Property MakingDate As Date
         Public Property MakingPersonNo As String = ""
 
-        ''' <summary>Empties the object for the next new file; bKeepKey keeps the row it stands for.</summary>
-        Public Sub ClearData(ByVal bKeepKey As Boolean)
-            Dim lKey As Integer = OrderPicID
-            Dim lStatus As Integer = ObjStatus
-            For Each oProp As System.Reflection.PropertyInfo In Me.GetType().GetProperties()
-                If oProp.DeclaringType IsNot GetType(SvcOrderPic) Then Continue For
-                If oProp.PropertyType Is GetType(String) Then oProp.SetValue(Me, "", Nothing) Else oProp.SetValue(Me, Activator.CreateInstance(oProp.PropertyType), Nothing)
-            Next
-            ErrorMessage = ""
-            If bKeepKey Then
-                OrderPicID = lKey : ObjStatus = lStatus
-            Else
-                ObjStatus = AWSysBase.SysConst.SysObjStatusConstants.sysStCreateNew
-            End If
-        End Sub
     End Class
 End Namespace

@@ -35,15 +35,5 @@ Namespace Global.AWSvcMain
         Public Property DepartmentNo As String = ""
         Public Property Note As String = ""
 
-        ''' <summary>Empties the rule so that the next SaveToDB adds a new one; bKeepKey keeps InputFeeID.</summary>
-        Public Sub ClearData(Optional ByVal bKeepKey As Boolean = False)
-            If Not bKeepKey Then InputFeeID = 0
-            FeeGroupNo = "" : FeeTypeNo = "" : InputFeeType = 0 : FeeObjectType = 0 : DefObjectNo = ""
-            CreditDebitType = 0 : AccountType = 0 : FeePayType = 0 : CurrencyType = 0
-            UnitPrice = 0 : UnitPriceCC = 0 : UnitType = 0 : UnitType1 = 0 : MinFee = 0 : Discount = 0 : TaxAmount = 0
-            CarType = 0 : StkFromDayCount = 0 : StkToDayCount = 0 : FeeRule = "" : ProfitCenterNo = "" : DepartmentNo = "" : Note = ""
-            If Not bKeepKey Then ObjStatus = AWSysBase.SysConst.SysObjStatusConstants.sysStCreateNew
-            ErrorMessage = ""
-        End Sub
     End Class
 End Namespace

@@ -23,13 +23,6 @@ Namespace Global.AWSvcMain
         Public Property MakingDate As Date
         Public Property MakingPersonNo As String = ""
 
-        Public Sub ClearData()
-            MBLCodeID = 0 : MBLCode = "" : CodeType = 0 : DepartmentNo = "" : CarrierNo = "" : WareHouseNo = ""
-            UseFlag = 0 : MakingDate = Date.MinValue : MakingPersonNo = ""
-            ObjStatus = AWSysBase.SysConst.SysObjStatusConstants.sysStCreateNew
-            ErrorMessage = ""
-        End Sub
-
         ''' <summary>
         ''' Adds the numbers from strFrom to strTo (same prefix, same count of digits after it) that the
         ''' stock of this code type does not hold yet. For air waybills the serial is all digits but the

@@ -110,6 +110,25 @@ Namespace Global.AWSysBase
             End Try
         End Function
 
+        ''' <summary>
+        ''' Back to a new object's values (those a new object of the class starts with); bKeepKey
+        ''' keeps the key and the status, so the object still saves over its row.
+        ''' </summary>
+        Public Overridable Sub ClearData(Optional ByVal bKeepKey As Boolean = False)
+            Dim oNew As Object = Activator.CreateInstance(Me.GetType())
+            For Each oProp As PropertyInfo In Me.GetType().GetProperties(BindingFlags.Public Or BindingFlags.Instance)
+                If oProp.DeclaringType Is GetType(SysBusinessObject) OrElse Not oProp.CanWrite OrElse oProp.GetIndexParameters().Length > 0 Then Continue For
+                If Not IsSimpleType(oProp.PropertyType) Then Continue For
+                If bKeepKey AndAlso String.Compare(oProp.Name, m_strKeyField, True) = 0 Then Continue For
+                oProp.SetValue(Me, oProp.GetValue(oNew, Nothing), Nothing)
+            Next
+            ErrorMessage = ""
+            If Not bKeepKey Then
+                m_oLoadedKey = Nothing
+                ObjStatus = SysConst.SysObjStatusConstants.sysStCreateNew
+            End If
+        End Sub
+
         ''' <summary>Deletes the object's row.</summary>
         Public Overridable Function DeleteFromDB() As Boolean
             Return DeleteFromDBKey(If(m_oLoadedKey, KeyValue()))

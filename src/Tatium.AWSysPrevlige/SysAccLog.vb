@@ -13,12 +13,5 @@ Namespace Global.Tatium.AWSysPrevlige
         Public Property OperateNote As String
         Public Property CRMAgreementNo As String
 
-        ''' <summary>Empties the object for a new line; bKeepKey keeps AccLogID.</summary>
-        Public Sub ClearData(ByVal bKeepKey As Boolean)
-            If Not bKeepKey Then AccLogID = 0
-            OperateDate = Date.MinValue : OperatePersonNo = "" : OperateNote = "" : CRMAgreementNo = ""
-            ErrorMessage = ""
-            ObjStatus = AWSysBase.SysConst.SysObjStatusConstants.sysStCreateNew
-        End Sub
     End Class
 End Namespace

@@ -17,12 +17,5 @@ Namespace Global.Tatium.AWWMSMain
         Public Property LastPersonNo As String
         Public Property LastDate As Date
 
-        ''' <summary>Empties the object for a new record; bKeepKey keeps AssociateUserID.</summary>
-        Public Sub ClearData(ByVal bKeepKey As Boolean)
-            If Not bKeepKey Then AssociateUserID = 0
-            ObectNo = "" : EmployeeNo = "" : WXPublicOpenID = "" : WXProgramOpenID = ""
-            MakingPersonNo = "" : MakingDate = Date.MinValue : LastPersonNo = "" : LastDate = Date.MinValue
-            ObjStatus = AWSysBase.SysConst.SysObjStatusConstants.sysStCreateNew
-        End Sub
     End Class
 End Namespace
