@@ -1,6 +1,7 @@
 #!/bin/bash
 # Builds and serves ObneNia on http://127.0.0.1:$PORT/ (default 8080):
-# PostgreSQL 15 (a cluster of its own, 127.0.0.1:5432), redis-server (127.0.0.1:6379),
+# PostgreSQL 15 (a cluster of its own, 127.0.0.1:5432), redis-server (127.0.0.1:6379), the mail
+# stand-in stubs/SmtpSink (127.0.0.1:2525, mails kept in .run/mail/),
 # nginx in front of fastcgi-mono-server4 serving src/.
 #   ./start.sh            build, start what is not running, restart the site, wait until it answers
 #   ./start.sh stop       stop what it started (by the pid files)
@@ -77,6 +78,13 @@ redis_start() { # the real redis-server, with the password that src/Redis.vb nam
         --pidfile "$RUN/redis.pid" --dir "$RUN" --save '' --logfile "$RUN/redis.log"
 }
 
+mail_start() { # stubs/SmtpSink: the local mail server the pages send through (web.config SmtpServer/SmtpPort)
+    if alive "$RUN/smtp.pid"; then return; fi
+    (cd "$ROOT" && flock /tmp/obnenia.build.lock dotnet build stubs/SmtpSink/SmtpSink.vbproj -nologo -v q -o "$RUN/smtpsink" >/dev/null)
+    nohup dotnet "$RUN/smtpsink/SmtpSink.dll" 2525 "$RUN/mail" </dev/null >"$RUN/smtp.log" 2>&1 &
+    echo $! > "$RUN/smtp.pid"
+}
+
 site_start() {
     stop_pid "$RUN/fastcgi.pid"
     rm -f "$RUN/fastcgi.sock"
@@ -99,6 +107,7 @@ stop_all() {
     stop_pid "$RUN/fastcgi.pid"; rm -f "$RUN/fastcgi.sock"
     stop_pid "$RUN/nginx.pid" QUIT
     stop_pid "$RUN/redis.pid"
+    stop_pid "$RUN/smtp.pid"
     if as_pg "$PGBIN/pg_ctl" -D "$PGDATA" status >/dev/null 2>&1; then
         as_pg "$PGBIN/pg_ctl" -D "$PGDATA" -m fast -w stop >/dev/null
     fi
@@ -112,6 +121,6 @@ case ${1:-start} in
         psql_admin -c "DROP DATABASE IF EXISTS obnenia WITH (FORCE)"
         db_load
         if alive "$RUN/fastcgi.pid"; then site_start; fi ;;
-    start) build; pg_start; db_load; redis_start; site_start ;;
+    start) build; pg_start; db_load; redis_start; mail_start; site_start ;;
     *) echo "usage: $0 [start|stop|reset-db]"; exit 2 ;;
 esac

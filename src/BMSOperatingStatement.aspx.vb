@@ -24,7 +24,6 @@ Partial Public Class BMSOperatingStatement
     Public comp1 As String = ""
 
     Public Sub New()
-        AddHandler Me.Load, AddressOf Page_Load
     End Sub
 
 

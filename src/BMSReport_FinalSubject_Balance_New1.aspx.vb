@@ -4,12 +4,7 @@ Imports Newtonsoft.Json
 Partial Public Class BMSReport_FinalSubject_Balance_New1
     Inherits AWWebSvrCtl.SysPageBase
 
-    ''' <summary>
-    ''' Page_Load is attached here rather than by a Handles clause. Adding Handles Me.Load as well
-    ''' would run it twice per load.
-    ''' </summary>
     Public Sub New()
-        AddHandler Me.Load, AddressOf Page_Load
     End Sub
 
     ''' <summary>

@@ -4,12 +4,7 @@ Imports Newtonsoft.Json
 Partial Public Class BMSReport_FinalSubject_Detail
     Inherits AWWebSvrCtl.SysPageBase
 
-    ''' <summary>
-    ''' Page_Load is wired here, not through Handles. A Handles Me.Load clause on it as well would
-    ''' make it run twice.
-    ''' </summary>
     Public Sub New()
-        AddHandler Me.Load, AddressOf Page_Load
     End Sub
 
     ''' <summary>

@@ -5,12 +5,7 @@ Partial Public Class BMSsalesMarginPlan
     Inherits AWWebSvrCtl.SysPageBase
     Public ltype As Integer
 
-    ''' <summary>
-    ''' Attaches Page_Load to Load. A Handles Me.Load clause on Page_Load as well would run it
-    ''' twice.
-    ''' </summary>
     Public Sub New()
-        AddHandler Me.Load, AddressOf Page_Load
     End Sub
 
     ''' <summary>

@@ -19,9 +19,9 @@ Public Class HandleRecvGPS
         Dim iGPSType As Integer = G_objService.SB_MyVal(Request("GPSType"))
         If Math.Abs(Val(strLongitude)) > 0 And Math.Abs(Val(strLatitude)) > 0 Then
             Dim strSQL As String = "Insert Into SysGPS(Driver,Direction,Longitude,Latitude,GPSTime,GPSType) Values('" + Replace(CvtToUserName(strEmployeeNo), "'", "''") + "',"
-            strSQL = strSQL + "0," + Val(strLongitude).ToString(Globalization.CultureInfo.InvariantCulture) + "," + Val(strLatitude).ToString(Globalization.CultureInfo.InvariantCulture) + ",'" + Format(Now, "yyyy-MM-dd HH:mm:ss") + " ',2)" 'GPSType=2是WebGPS
+            strSQL = strSQL + "0," + Val(strLongitude).ToString(System.Globalization.CultureInfo.InvariantCulture) + "," + Val(strLatitude).ToString(System.Globalization.CultureInfo.InvariantCulture) + ",'" + Format(Now, "yyyy-MM-dd HH:mm:ss") + " ',2)" 'GPSType=2是WebGPS
             If G_objService.DB_ExecUpdateSQL(strSQL, False) Then
-                Dim newUri As New Uri("http://203.0.113.10/AWWeiXin/SysForm/SysGPSRecv.aspx?CompanyNo=" + strCompanyNo + "&UserNo=" + strEmployeeNo + "&Longitude=" + strLongitude + "&Latitude=" + strLatitude + "&GPSType=" + CStr(iGPSType))
+                Dim newUri As New Uri(ConfigurationManager.AppSettings("GPSRecvUrl") + "?CompanyNo=" + strCompanyNo + "&UserNo=" + strEmployeeNo + "&Longitude=" + strLongitude + "&Latitude=" + strLatitude + "&GPSType=" + CStr(iGPSType))
                 Dim request As Net.HttpWebRequest = DirectCast(Net.WebRequest.Create(newUri), Net.HttpWebRequest)
                 request.Timeout = 10000
                 request.Method = "GET"

@@ -107,7 +107,7 @@ Public Class HandleUploadRecv
             Response.Write(xmlDoc.OuterXml)
             System.Threading.Thread.Sleep(400) '要不要等一下
             Response.End()
-        Catch exErr As Exception
+        Catch exErr As Exception When Not TypeOf exErr Is System.Threading.ThreadAbortException
             G_objService.Sys_WriteDebug("Upload", exErr.Message)
             GetXmlRetBase(xmlDoc, XmlElementXML, False, exErr.Message)
             xmlDoc.AppendChild(XmlElementXML)

@@ -6,4 +6,7 @@ Public Class SvcInvoiceMany
         AddHandler Me.Load, AddressOf Page_Load
     End Sub
 
+    Private Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+    End Sub
+
 End Class

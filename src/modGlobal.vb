@@ -1,5 +1,18 @@
 ''' <summary>Helpers the pages call as modGlobal.X.</summary>
 Public Module modGlobal
+    ''' <summary>System values (SystemSet.SetIndex) by name: the company's number, the folder of uploaded files.</summary>
+    Public Enum SysKey
+        Sys_CompanyNo = 10000001
+        PATH_OrderPic = 10210
+    End Enum
+
+    ''' <summary>Login parameters (SysServer.LG_GetParaStr) by name: 101 the employee.</summary>
+    Public Enum LG_ParaKey
+        para_Sys_UserNo = 101
+    End Enum
+
+    ''' <summary>The DoNewUpdate flags report lists take by default (none: a report adds and changes nothing).</summary>
+    Public G_DoNewUpdate As Integer = 0
     ''' <summary>A form's ViewState("VS_ObjStatus"): new (0) when unset.</summary>
     Public Function G_GetFormObjStatus(ByVal oStatus As Object) As AWSysBase.SysConst.SysObjStatusConstants
         Return CType(CInt(Val(oStatus & "")), AWSysBase.SysConst.SysObjStatusConstants)

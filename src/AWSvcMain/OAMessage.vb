@@ -22,5 +22,7 @@ Namespace Global.AWSvcMain
         Public Property MSGStatus As Integer
         Public Property ValidFromDate As Date
         Public Property ValidToDate As Date
+        ''' <summary>The bill the notice is about (the freight order a handheld reply answers).</summary>
+        Public Property MainID As Integer
     End Class
 End Namespace

@@ -14,6 +14,7 @@ Namespace Global.AWSysBase
         Public Enum SysObjStatusConstants
             sysStCreateNew = 0
             sysStSearchLoad = 1
+            enuEdit = 1
             SS_OPENED = 1
             SysObjStatus_Load = 1
             SysObjStatusView = 1
@@ -132,6 +133,7 @@ Namespace Global.AWSysBase
             sysAIYUserway = 633
             sysCntrVolume = 634
             MT_REPAIRITEM = 500
+            AWCM_MT_WAREHOUSE = 503
             MTFeeGroup_TYPE = 700
             MTClass_FeeGroup = 700
         End Enum

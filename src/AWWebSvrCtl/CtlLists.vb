@@ -291,6 +291,9 @@ Namespace Global.AWWebSvrCtl.CustomControls
             For Each a As String() In Images
                 If CInt(a(0)) = lCol Then
                     Dim strHref As String = (a(2) & a(4)).Replace("%KEY%", System.Web.HttpUtility.UrlEncode(strKey))
+                    For c As Integer = oRow.Table.Columns.Count - 1 To 0 Step -1   ' @COL(n)@: the row's n-th column
+                        strHref = strHref.Replace("@COL(" & c & ")@", System.Web.HttpUtility.UrlEncode(CtlDB.Str(oRow(c))))
+                    Next
                     strHtml &= " <a href=""" & CtlDB.Attr(strHref) & """ target=""" & CtlDB.Attr(a(5)) & """ title=""" & CtlDB.Attr(a(3)) & """><img src=""" & CtlDB.Attr(a(1)) & """ alt=""" & CtlDB.Attr(a(3)) & """ /></a>"
                 End If
             Next
@@ -336,14 +339,13 @@ Namespace Global.AWWebSvrCtl.CustomControls
             m_oBtns.Add(New String() {strName, strCaption, strFunction})
         End Sub
 
-        ''' <summary>The rows to show; bFirstColKey: the first column is the row key, not shown.</summary>
+        ''' <summary>The rows to show, every column under its caption (bFirstColKey: the first column is the row key).</summary>
         Public Sub SetData(ByVal oData As Object, Optional ByVal bFirstColKey As Boolean = True)
             If TypeOf oData Is DataView Then
                 m_oData = CType(oData, DataView).ToTable()
             Else
                 m_oData = TryCast(oData, DataTable)
             End If
-            ViewState("FirstKey") = bFirstColKey
         End Sub
 
         ''' <summary>Colours column lCol's cells by lColorType (a class name ColorN).</summary>
@@ -361,10 +363,10 @@ Namespace Global.AWWebSvrCtl.CustomControls
             Return a
         End Function
 
-        Protected Overridable Function HeaderHtml(ByVal aCap() As String, ByVal lFirst As Integer) As String
+        Protected Overridable Function HeaderHtml(ByVal aCap() As String) As String
             Dim sb As New System.Text.StringBuilder("<tr>")
-            For i As Integer = lFirst To m_oData.Columns.Count - 1
-                Dim strCap As String = If(i - lFirst < aCap.Length AndAlso aCap(i - lFirst).Length > 0, aCap(i - lFirst), m_oData.Columns(i).ColumnName)
+            For i As Integer = 0 To m_oData.Columns.Count - 1
+                Dim strCap As String = If(i < aCap.Length AndAlso aCap(i).Length > 0, aCap(i), m_oData.Columns(i).ColumnName)
                 sb.Append("<th>" & CtlDB.Html(strCap) & "</th>")
             Next
             Return sb.Append("</tr>").ToString()
@@ -377,15 +379,14 @@ Namespace Global.AWWebSvrCtl.CustomControls
                 sb.Append("<input type=""button"" id=""" & ClientID & "_" & CtlDB.Attr(a(0)) & """ value=""" & CtlDB.Attr((a(1) & ",").Split(","c)(0)) & """ onclick=""" & CtlDB.Attr(a(2)) & """ /> ")
             Next
             If m_oData IsNot Nothing Then
-                Dim lFirst As Integer = If(CBool(If(ViewState("FirstKey"), True)) AndAlso m_oData.Columns.Count > 1, 1, 0)
                 sb.Append("<table class=""ListTable"" border=""1"" cellspacing=""0"" cellpadding=""2"">")
-                sb.Append(HeaderHtml(Captions(), lFirst))
+                sb.Append(HeaderHtml(Captions()))
                 For Each oRow As DataRow In m_oData.Rows
                     sb.Append("<tr>")
-                    For i As Integer = lFirst To m_oData.Columns.Count - 1
+                    For i As Integer = 0 To m_oData.Columns.Count - 1
                         Dim lColor As Integer = -1
                         For Each c As Integer() In m_oColors
-                            If c(0) = i - lFirst Then lColor = c(1)
+                            If c(0) = i Then lColor = c(1)
                         Next
                         Dim strVal As String = If(TypeOf oRow(i) Is Date, CDate(oRow(i)).ToString("yyyy-MM-dd"), CtlDB.Str(oRow(i)))
                         sb.Append("<td" & If(lColor >= 0, " class=""Color" & lColor & """", "") & ">" & CtlDB.Html(strVal) & "</td>")
@@ -410,11 +411,11 @@ Namespace Global.AWWebSvrCtl.CustomControls
             m_oGroups.Add(New Object() {lFrom, lCount, strCaption})
         End Sub
 
-        Protected Overrides Function HeaderHtml(ByVal aCap() As String, ByVal lFirst As Integer) As String
-            If m_oGroups.Count = 0 Then Return MyBase.HeaderHtml(aCap, lFirst)
+        Protected Overrides Function HeaderHtml(ByVal aCap() As String) As String
+            If m_oGroups.Count = 0 Then Return MyBase.HeaderHtml(aCap)
             Dim sb As New System.Text.StringBuilder("<tr>")
             Dim i As Integer = 0
-            Do While i < m_oData.Columns.Count - lFirst
+            Do While i < m_oData.Columns.Count
                 Dim oGrp As Object() = m_oGroups.Find(Function(g) CInt(g(0)) = i)
                 If oGrp IsNot Nothing Then
                     sb.Append("<th colspan=""" & CInt(oGrp(1)) & """>" & CtlDB.Html(oGrp(2)) & "</th>")
@@ -424,7 +425,7 @@ Namespace Global.AWWebSvrCtl.CustomControls
                     i += 1
                 End If
             Loop
-            Return sb.Append("</tr>").ToString() & MyBase.HeaderHtml(aCap, lFirst)
+            Return sb.Append("</tr>").ToString() & MyBase.HeaderHtml(aCap)
         End Function
     End Class
 End Namespace

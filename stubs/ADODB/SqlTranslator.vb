@@ -329,7 +329,7 @@ Namespace ADODB
                     For Each a In args
                         Dim sa = Sig(a)
                         If sa.Count = 1 AndAlso sa(0).Kind = TK.Str AndAlso StrContent(sa(0)).Trim() = "" Then
-                            sa(0).Kind = TK.Raw : sa(0).Text = "''::tsql_blank"
+                            sa(0).Kind = TK.Raw : sa(0).Text = "''::tsql_blank "
                         End If
                     Next
                 End If
@@ -539,10 +539,10 @@ Namespace ADODB
                             t.Kind = TK.Raw : t.Text = AliasName(a)
                         ElseIf StrContent(t).Trim().Length = 0 AndAlso inSet AndAlso pt IsNot Nothing AndAlso pt.Text = "=" AndAlso
                                (nt Is Nothing OrElse nt.Kind = TK.Comma OrElse IsKw(nt, "where", "from")) Then
-                            t.Kind = TK.Raw : t.Text = "''::tsql_blank"   ' UPDATE ... SET col = ''
+                            t.Kind = TK.Raw : t.Text = "''::tsql_blank "   ' UPDATE ... SET col = ''
                         ElseIf StrContent(t).Trim().Length = 0 AndAlso Not inSet AndAlso
                                (IsComparison(pt) OrElse IsComparison(nt)) Then
-                            t.Kind = TK.Raw : t.Text = "''::text"
+                            t.Kind = TK.Raw : t.Text = "''::text "
                         ElseIf pt IsNot Nothing AndAlso EndsExpression(pt) AndAlso
                                (nt Is Nothing OrElse nt.Kind = TK.Comma OrElse IsKw(nt, "from", "into", "where", "union", "order", "group")) Then
                             Dim a = StrContent(t)

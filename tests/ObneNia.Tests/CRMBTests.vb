@@ -40,35 +40,30 @@ Public Class CRMBTests
 
     <Fact>
     Public Sub ReminderAndProjectConfirmMailsReachTheMailServer()
-        Dim sink As New ObneNiaStubs.SmtpSink(2525)
-        sink.Start()
-        Try
-            Dim d = PageDriver.Login()
-            Dim n As String = Code("推送")
-            d.Open("CRMBaseRec.aspx")
-            d.Post("BtnSave", PageDriver.Fields("txtCRMBaseNameC", n, "ctObjectType", "1"))
-            Dim k As String = CStr(PageDriver.Scalar("select CRMBaseNo from CRMBase where CRMBaseNameC=@p0", n))
-            d.Open("CRMBasePushReminder.aspx?CRMBaseNo=" & k)
-            Assert.Equal("marketing@example.com", d.Value("txtMailbox"))
-            d.Post("BtnSave", PageDriver.Fields("txtMailbox", ""))
-            Assert.Contains("该推送用户未设置邮箱", d.Html)
-            d.Post("BtnSave", PageDriver.Fields("txtMailbox", "sales@example.com"))
-            Assert.Contains("推送邮件成功", d.Html)
-            Assert.Equal("sales@example.com", sink.Mails.Single().RcptTo.Single())
+        Dim d = PageDriver.Login()
+        Dim n As String = Code("推送")
+        d.Open("CRMBaseRec.aspx")
+        d.Post("BtnSave", PageDriver.Fields("txtCRMBaseNameC", n, "ctObjectType", "1"))
+        Dim k As String = CStr(PageDriver.Scalar("select CRMBaseNo from CRMBase where CRMBaseNameC=@p0", n))
+        d.Open("CRMBasePushReminder.aspx?CRMBaseNo=" & k)
+        Assert.Equal("marketing@example.com", d.Value("txtMailbox"))
+        d.Post("BtnSave", PageDriver.Fields("txtMailbox", ""))
+        Assert.Contains("该推送用户未设置邮箱", d.Html)
+        Dim lMails As Integer = PageDriver.Mails().Count
+        d.Post("BtnSave", PageDriver.Fields("txtMailbox", "sales@example.com"))
+        Assert.Contains("推送邮件成功", d.Html)
+        Assert.StartsWith("X-Rcpt-To: sales@example.com" & vbCrLf, PageDriver.Mails().Skip(lMails).Single())
 
-            Dim p As String = Code("项目")
-            d.Open("CRMProObjectRec.aspx?CRMBaseNo=" & k)
-            d.Post("BtnSave", PageDriver.Fields("txtCRMProObjectName", p))
-            Dim x As String = CStr(PageDriver.Scalar("select CRMProObjectNo from CRMProObject where CRMProObjectName=@p0 and CRMBaseNo=@p1", p, k))
-            Assert.StartsWith("XM", x)
-            d.Open("CRMProObjectRec.aspx?MainKey=" & x)
-            Assert.Equal(p, d.Value("txtCRMProObjectName"))
-            d.Post("BtnProCon")
-            Assert.Equal(1, CInt(PageDriver.Scalar("select ConfirmFlag from CRMProObject where CRMProObjectNo=@p0", x)))
-            Assert.Equal("marketing@example.com", sink.Mails.Last().RcptTo.Single())
-        Finally
-            sink.Stop()
-        End Try
+        Dim p As String = Code("项目")
+        d.Open("CRMProObjectRec.aspx?CRMBaseNo=" & k)
+        d.Post("BtnSave", PageDriver.Fields("txtCRMProObjectName", p))
+        Dim x As String = CStr(PageDriver.Scalar("select CRMProObjectNo from CRMProObject where CRMProObjectName=@p0 and CRMBaseNo=@p1", p, k))
+        Assert.StartsWith("XM", x)
+        d.Open("CRMProObjectRec.aspx?MainKey=" & x)
+        Assert.Equal(p, d.Value("txtCRMProObjectName"))
+        d.Post("BtnProCon")
+        Assert.Equal(1, CInt(PageDriver.Scalar("select ConfirmFlag from CRMProObject where CRMProObjectNo=@p0", x)))
+        Assert.StartsWith("X-Rcpt-To: marketing@example.com" & vbCrLf, PageDriver.Mails().Last())
     End Sub
 
     <Fact>

@@ -1,0 +1,17 @@
+<%@ Page Language="C#" AutoEventWireup="false" Inherits="ObneNia.BMSInvoiceFeeTaxRec" %>
+<%@ Register TagPrefix="cc1" Namespace="AWWebSvrCtl.CustomControls" Assembly="ObneNia" %>
+<!DOCTYPE html>
+<html>
+<head runat="server" id="Head1">
+    <meta charset="utf-8" />
+    <title>发票费用税差</title>
+</head>
+<body>
+    <form id="Form1" runat="server">
+        <cc1:CtlNumber ID="nmTaxDifference" runat="server" />
+        <cc1:CtlButton ID="BtnSave1" runat="server" />
+        <cc1:CtlButton ID="BtnBack" runat="server" />
+        <input type="button" id="BtnSave" runat="server" value="保存" style="display:none" />
+    </form>
+</body>
+</html>

@@ -1,0 +1,14 @@
+<%@ Page Language="C#" AutoEventWireup="false" Inherits="ObneNia.FMSCWScustoms" %>
+<%@ Register TagPrefix="cc1" Namespace="AWWebSvrCtl.CustomControls" Assembly="ObneNia" %>
+<!DOCTYPE html>
+<html>
+<head>
+    <meta charset="utf-8" />
+    <title>财务查询</title>
+</head>
+<body>
+    <form id="Form1" runat="server">
+        <cc1:CtlQuery ID="CtlQuery1" runat="server" QryIdx="13050" />
+    </form>
+</body>
+</html>

@@ -1,0 +1,15 @@
+<%@ Page Language="C#" AutoEventWireup="false" Inherits="ObneNia.FMSLockSheet" %>
+<%@ Register TagPrefix="cc1" Namespace="AWWebSvrCtl.CustomControls" Assembly="ObneNia" %>
+<!DOCTYPE html>
+<html>
+<head>
+    <meta charset="utf-8" />
+    <title>锁单统计</title>
+</head>
+<body>
+    <form id="Form1" runat="server">
+        <cc1:CtlQuery ID="CtlQuery1" runat="server" QryIdx="13050" />
+        <cc1:CtlListViewMy ID="CtlListViewMy1" runat="server" />
+    </form>
+</body>
+</html>

@@ -1,0 +1,14 @@
+<%@ Page Language="C#" AutoEventWireup="false" Inherits="ObneNia.SvcFinDetail" %>
+<%@ Register TagPrefix="cc1" Namespace="AWWebSvrCtl.CustomControls" Assembly="ObneNia" %>
+<!DOCTYPE html>
+<html>
+<head>
+    <meta charset="utf-8" />
+    <title>月结明细</title>
+</head>
+<body>
+    <form id="Form1" runat="server">
+        <cc1:CtlListView ID="Ctllistview1" runat="server" FormIndex="13013" />
+    </form>
+</body>
+</html>
