@@ -1,17 +1,20 @@
 ' Stands in for the GPS receiver that HandleRecvGPS forwards each handheld position to
 ' (.../AWWeiXin/SysForm/SysGPSRecv.aspx?CompanyNo=..&UserNo=..&Longitude=..&Latitude=..&GPSType=..;
 ' web.config appSettings GPSRecvUrl points it here). It answers every GET on 127.0.0.1 with
-' 200 OK and keeps the request's address and query values: nothing leaves the machine.
+' 200 OK and keeps the request's address and query values (in a folder, when given): nothing
+' leaves the machine.
 Imports System.Net
 
 Namespace Global.ObneNiaStubs
     ''' <summary>A local GPS receiver: keeps each request it gets (its path and query) and answers "OK".</summary>
     Public Class GPSRecv
         Private ReadOnly m_oListener As New HttpListener
+        Private ReadOnly m_strDir As String
         Public ReadOnly Property Requests As New List(Of Uri)
 
-        Public Sub New(Optional ByVal lPort As Integer = 8095)
+        Public Sub New(Optional ByVal lPort As Integer = 8095, Optional ByVal strDir As String = "")
             m_oListener.Prefixes.Add("http://127.0.0.1:" & lPort & "/")
+            m_strDir = strDir
         End Sub
 
         Public Sub Start()
@@ -34,6 +37,10 @@ Namespace Global.ObneNiaStubs
                 End Try
                 SyncLock Requests
                     Requests.Add(oCtx.Request.Url)
+                    If m_strDir.Length > 0 Then
+                        IO.Directory.CreateDirectory(m_strDir)
+                        IO.File.WriteAllText(IO.Path.Combine(m_strDir, Now.ToString("yyyyMMddHHmmssfff") & "_" & Requests.Count & ".txt"), oCtx.Request.Url.ToString())
+                    End If
                 End SyncLock
                 Dim aBody() As Byte = Text.Encoding.ASCII.GetBytes("OK")
                 oCtx.Response.StatusCode = 200

@@ -1,6 +1,6 @@
 ' Stands in for the WeChat official-account API (api.weixin.qq.com) that Tatium.AWWeiXin.WXMain
 ' calls: /cgi-bin/token gives an access token to any appid/secret, /cgi-bin/message/template/send
-' takes a template message and keeps it. web.config appSettings WeiXinApiURL points WXMain here
+' takes a template message and keeps it (in a folder, when given). web.config appSettings WeiXinApiURL points WXMain here
 ' (127.0.0.1); nothing leaves the machine.
 Imports System.Net
 Imports System.IO
@@ -11,9 +11,11 @@ Namespace Global.ObneNiaStubs
         Private ReadOnly m_oListener As New HttpListener
         ''' <summary>The bodies (JSON) of the template messages received, in order.</summary>
         Public ReadOnly Property Messages As New List(Of String)
+        Private ReadOnly m_strDir As String
 
-        Public Sub New(Optional ByVal lPort As Integer = 8091)
+        Public Sub New(Optional ByVal lPort As Integer = 8091, Optional ByVal strDir As String = "")
             m_oListener.Prefixes.Add("http://127.0.0.1:" & lPort & "/")
+            m_strDir = strDir
         End Sub
 
         Public Sub Start()
@@ -46,6 +48,10 @@ Namespace Global.ObneNiaStubs
                         Using oReader As New StreamReader(oCtx.Request.InputStream, Encoding.UTF8)
                             SyncLock Messages
                                 Messages.Add(oReader.ReadToEnd())
+                                If m_strDir.Length > 0 Then
+                                    Directory.CreateDirectory(m_strDir)
+                                    File.WriteAllText(Path.Combine(m_strDir, Now.ToString("yyyyMMddHHmmssfff") & "_" & Messages.Count & ".json"), Messages.Last())
+                                End If
                             End SyncLock
                         End Using
                         strAns = "{""errcode"":0,""errmsg"":""ok"",""msgid"":" & Messages.Count & "}"

@@ -49,10 +49,10 @@ Public Class CRMBTests
         Assert.Equal("marketing@example.com", d.Value("txtMailbox"))
         d.Post("BtnSave", PageDriver.Fields("txtMailbox", ""))
         Assert.Contains("该推送用户未设置邮箱", d.Html)
-        Dim lMails As Integer = PageDriver.Mails().Count
+        Dim lMails As Integer = PageDriver.Received("SmtpSink").Count
         d.Post("BtnSave", PageDriver.Fields("txtMailbox", "sales@example.com"))
         Assert.Contains("推送邮件成功", d.Html)
-        Assert.StartsWith("X-Rcpt-To: sales@example.com" & vbCrLf, PageDriver.Mails().Skip(lMails).Single())
+        Assert.StartsWith("X-Rcpt-To: sales@example.com" & vbCrLf, PageDriver.Received("SmtpSink").Skip(lMails).Single())
 
         Dim p As String = Code("项目")
         d.Open("CRMProObjectRec.aspx?CRMBaseNo=" & k)
@@ -63,7 +63,7 @@ Public Class CRMBTests
         Assert.Equal(p, d.Value("txtCRMProObjectName"))
         d.Post("BtnProCon")
         Assert.Equal(1, CInt(PageDriver.Scalar("select ConfirmFlag from CRMProObject where CRMProObjectNo=@p0", x)))
-        Assert.StartsWith("X-Rcpt-To: marketing@example.com" & vbCrLf, PageDriver.Mails().Last())
+        Assert.StartsWith("X-Rcpt-To: marketing@example.com" & vbCrLf, PageDriver.Received("SmtpSink").Last())
     End Sub
 
     <Fact>

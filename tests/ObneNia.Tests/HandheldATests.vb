@@ -36,16 +36,10 @@ Public Class HandheldATests
     <Fact>
     Public Sub HandleRecvGPSKeepsThePositionUnderTheDriversNameAndForwardsIt()
         Dim no As String = NewEmployee(0, 1)
-        Dim recv As New ObneNiaStubs.GPSRecv(8095)
-        recv.Start()
-        Try
-            Dim d As New PageDriver()
-            d.Open("WMSHandle/HandleRecvGPS.aspx?UserNo=" & no & "&Longitude=121.5&Latitude=31.25&GPSType=2")
-            Assert.Equal(121.5D, CDec(PageDriver.Scalar("select Longitude from SysGPS where Driver=@p0 and Latitude=31.25 and GPSType=2", "手持" & no)))
-            Assert.Contains(recv.Requests, Function(u) u.AbsolutePath = "/AWWeiXin/SysForm/SysGPSRecv.aspx" AndAlso u.Query.Contains("&UserNo=" & no & "&Longitude=121.5&Latitude=31.25&GPSType=2"))
-        Finally
-            recv.Stop()
-        End Try
+        Dim d As New PageDriver()
+        d.Open("WMSHandle/HandleRecvGPS.aspx?UserNo=" & no & "&Longitude=121.5&Latitude=31.25&GPSType=2")
+        Assert.Equal(121.5D, CDec(PageDriver.Scalar("select Longitude from SysGPS where Driver=@p0 and Latitude=31.25 and GPSType=2", "手持" & no)))
+        Assert.Contains(PageDriver.Received("GPSRecv"), Function(u) u.Contains("/AWWeiXin/SysForm/SysGPSRecv.aspx?") AndAlso u.Contains("&UserNo=" & no & "&Longitude=121.5&Latitude=31.25&GPSType=2"))
     End Sub
 
     <Fact>

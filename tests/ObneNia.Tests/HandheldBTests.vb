@@ -56,16 +56,11 @@ Public Class HandheldBTests
     Public Sub NoticeSendsOnlyTheLeadingFilledFieldsToEachFollower()
         PageDriver.Scalar("update WXMTCustomer set AppID='wxapp', AppSecret='sec' where WXCustomerID=1")
         Dim o = "o" & Rnd.Next(100000, 999999), id = CInt(PageDriver.Scalar("insert into WXMTUser (OpenID) values (@p0) returning WXUserID", o))
-        Dim api As New ObneNiaStubs.WeiXinApi(8091)
-        api.Start()
-        Try
-            Dim d = PageDriver.Login()
-            d.Open("WXSendNotiMsg.aspx?KeyNo=" & id)
-            d.Post("BtnSend", PageDriver.Fields("txtTempletID", "T1", "txtMSG0", "a", "txtMSG1", "b", "txtMSG2", "", "txtMSG3", "d"))
-        Finally
-            api.Stop()
-        End Try
-        Dim msg = Assert.Single(api.Messages)
+        Dim lKept As Integer = PageDriver.Received("WeiXin").Count
+        Dim d = PageDriver.Login()
+        d.Open("WXSendNotiMsg.aspx?KeyNo=" & id)
+        d.Post("BtnSend", PageDriver.Fields("txtTempletID", "T1", "txtMSG0", "a", "txtMSG1", "b", "txtMSG2", "", "txtMSG3", "d"))
+        Dim msg = Assert.Single(PageDriver.Received("WeiXin").Skip(lKept))
         Assert.Contains("""touser"":""" & o & """", msg)
         Assert.Contains("""keyword1"":{""value"":""b""}", msg)
         Assert.DoesNotContain("keyword3", msg)

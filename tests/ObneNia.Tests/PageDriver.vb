@@ -73,15 +73,15 @@ Public Class PageDriver
         Return d
     End Function
 
-    ''' <summary>The mails that the mail stand-in (stubs/SmtpSink, started by start.sh) keeps in .run/mail, oldest first.</summary>
-    Public Shared Function Mails() As List(Of String)
+    ''' <summary>What a stand-in of stubs/ (SmtpSink, WeiXin, GPSRecv: start.sh runs them) has received, oldest first.</summary>
+    Public Shared Function Received(ByVal strStandIn As String) As List(Of String)
         Dim strDir As String = AppContext.BaseDirectory
         Do Until IO.File.Exists(IO.Path.Combine(strDir, "start.sh"))
             strDir = IO.Path.GetDirectoryName(strDir.TrimEnd(IO.Path.DirectorySeparatorChar))
         Loop
-        strDir = IO.Path.Combine(strDir, ".run", "mail")
+        strDir = IO.Path.Combine(strDir, ".run", strStandIn)
         If Not IO.Directory.Exists(strDir) Then Return New List(Of String)
-        Return IO.Directory.GetFiles(strDir, "*.eml").OrderBy(Function(f) f).Select(Function(f) IO.File.ReadAllText(f)).ToList()
+        Return IO.Directory.GetFiles(strDir).OrderBy(Function(f) f).Select(Function(f) IO.File.ReadAllText(f)).ToList()
     End Function
 
     ''' <summary>Reads one value from the database; parameters are @p0, @p1 ...</summary>
