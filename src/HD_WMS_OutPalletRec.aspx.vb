@@ -2,7 +2,7 @@ Imports System.Web.UI
 Imports System.Web.UI.WebControls
 Imports System.Web.UI.HtmlControls
 Imports AWWebSvrCtl
-Imports Fennoza.AWWMSMain
+Imports Tatium.AWWMSMain
 Public Class HD_WMS_OutPalletRec
     Inherits SysPageBase
     Public strUID As String = ""

@@ -1,7 +1,7 @@
 Imports AWWebSvrCtl
 Imports AWSysBase.CommFunc
 Imports AWSysBase.SysConst
-Imports Fennoza.AWWMSMain
+Imports Tatium.AWWMSMain
 Public Class JXCInItemRec
     Inherits AWWebSvrCtl.SysPageBase
     Public oMMSInItem As New MMSInItem
@@ -116,7 +116,7 @@ Public Class JXCInItemRec
         If m_lKeyID > 0 Then
             Dim oMMSInMain As New MMSInMain
             oMMSInMain.SetService(G_objService)
-            If oMMSInMain.LoadFromDB(m_lKeyID) = True Then
+            If oMMSInMain.LoadFromDB(oMMSInItem.InMainID) = True Then
                 If oMMSInMain.ConfirmFlag = 1 Then
                     PageLockForm()
                 End If

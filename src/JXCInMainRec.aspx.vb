@@ -1,5 +1,5 @@
 Imports AWSysBase
-Imports Fennoza.AWWMSMain
+Imports Tatium.AWWMSMain
 
 
 Partial Class JXCInMainRec

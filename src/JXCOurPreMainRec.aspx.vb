@@ -1,6 +1,6 @@
 Imports System.Math
 Imports System.Web
-Imports Fennoza.AWWMSMain
+Imports Tatium.AWWMSMain
 Imports AWWebSvrCtl
 Public Class WMSJXCOurPreMainRec
     Inherits SysPageBase

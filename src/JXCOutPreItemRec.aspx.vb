@@ -107,7 +107,7 @@ Public Class JXCOutPreItemRec
         If m_lKeyID > 0 Then '防止攻击
             Dim oMMSOutPreMain As New MMSOutPreMain()
             oMMSOutPreMain.SetService(G_objService)
-            If oMMSOutPreMain.LoadFromDB(m_lKeyID) Then
+            If oMMSOutPreMain.LoadFromDB(oMMSOutPreItem.OutPreMainID) Then
                 If oMMSOutPreMain.PreConfirmFlag = 1 Then
                     PageLockForm()
                 End If

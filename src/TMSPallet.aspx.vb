@@ -1,5 +1,5 @@
 Imports AWWebSvrCtl
-Imports Fennoza.AWTruckMain
+Imports Tatium.AWTruckMain
 Public Class TMSPalletRec
     Inherits SysPageBase
     ''' <summary>

@@ -30,7 +30,7 @@ Public Class WMSMTLocationMixOrder
     End Sub
     Private Sub BtnSave_ServerClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnSave.ServerClick
         Dim i As Integer
-        Dim objLocation As New Fennoza.AWWMSMain.MTLocation
+        Dim objLocation As New Tatium.AWWMSMain.MTLocation
         ' Items are numbered from 1. One location object is reused for every number in the
         ' comma-separated list.
         For i = 1 To G_objService.SB_SeperateGetCount(strLocationNos, ",")

@@ -1,12 +1,12 @@
 Imports System.Data.SqlClient
 Imports System.Web.UI
 Imports System.Web.UI.WebControls
-Imports Fennoza.AWWMSMain
+Imports Tatium.AWWMSMain
 Imports AWSysBase.SysConst
 
 Public Class WMSMTPrcDetailRec
     Inherits AWWebSvrCtl.SysPageBase
-    Public oWMSMTPrcDetail As New Fennoza.AWWMSMain.WMSMTPrcDetail
+    Public oWMSMTPrcDetail As New Tatium.AWWMSMain.WMSMTPrcDetail
 
 #Region " Web 窗体设计器生成的代码 "
     '该调用是 Web 窗体设计器所必需的。

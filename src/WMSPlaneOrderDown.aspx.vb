@@ -1,4 +1,4 @@
-Imports Fennoza.AWWMSMain
+Imports Tatium.AWWMSMain
 Imports NPOI.SS.UserModel
 Imports NPOI.HSSF.UserModel
 Imports NPOI.XSSF.UserModel

@@ -19,7 +19,7 @@ Imports AWFMSMain.CostAccountClass
 Imports FRMMain.ReportClass
 Imports AWFinance.FACommon
 Imports AWConYard.ConYardClass
-Imports Fennoza.AWWMSMain
+Imports Tatium.AWWMSMain
 
 Public Class WMSQuickWorker
     Inherits AWWebSvrCtl.SysPageBase

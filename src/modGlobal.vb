@@ -35,4 +35,27 @@ Public Module modGlobal
     Public Function HandleGetURLBase(ByVal oService As AWSysBase.SysServer, ByVal strAbsoluteUri As String) As String
         Return New Uri(strAbsoluteUri).GetLeftPart(UriPartial.Authority) & HttpContext.Current.Request.ApplicationPath.TrimEnd("/"c)
     End Function
+
+    ''' <summary>
+    ''' Copies the records of rs into dt, field by field in order (bAppend keeps the rows dt holds).
+    ''' The columns named in strConstCols (comma list) show the caption of their value in constant
+    ''' type lConstType instead.
+    ''' </summary>
+    Public Sub MakeRsToTableAndCvtConst(ByVal oService As AWSysBase.SysServer, ByVal dt As DataTable, ByVal rs As ADODB.Recordset, ByVal strConstCols As String, ByVal lConstType As Integer, ByVal bAppend As Boolean)
+        If Not bAppend Then dt.Rows.Clear()
+        Dim aConst As New List(Of String)(strConstCols.Split(","c).Select(Function(x) x.Trim().ToLower()).Where(Function(x) x.Length > 0))
+        Do While Not rs.EOF
+            Dim oRow As DataRow = dt.NewRow()
+            For i As Integer = 0 To Math.Min(dt.Columns.Count, rs.Fields.Count) - 1
+                Dim oVal As Object = rs.Fields(i).Value
+                If aConst.Contains(dt.Columns(i).ColumnName.ToLower()) Then
+                    Dim oName As DataTable = oService.DB_CmdTable("Select Language0 From SysConst Where ConstTypeID=? And ConstValue=?", lConstType, CInt(oService.SB_MyVal(oVal)))
+                    oVal = If(oName.Rows.Count > 0, oName.Rows(0)(0), oVal)
+                End If
+                oRow(i) = If(IsDBNull(oVal) OrElse oVal Is Nothing, DBNull.Value, oVal)
+            Next
+            dt.Rows.Add(oRow)
+            rs.MoveNext()
+        Loop
+    End Sub
 End Module

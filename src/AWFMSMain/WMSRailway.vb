@@ -11,5 +11,12 @@ Namespace Global.AWFMSMain
         Public Property CompensateCount As Decimal
         Public Property CompensateDate As Date
         Public Property CompensatePersonNo As String = ""
+        Public Property GoodsTrafficRecordCode As String = ""
+        Public Property GoodsTrafficRecordUnit As String = ""
+        Public Property GoodsTrafficRecordPersonNo As String = ""
+        Public Property GoodsTrafficRecordDate As Date
+        Public Property TraceNote As String = ""
+        Public Property TracePersonNo As String = ""
+        Public Property TraceDate As Date
     End Class
 End Namespace

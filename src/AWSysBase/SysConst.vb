@@ -5,6 +5,11 @@ Namespace Global.AWSysBase
     ''' </summary>
     Public Class SysConst
 
+        ''' <summary>Numbers of the login parameters (SysServer.LG_GetParaStr): 100 the department, 101 the employee, 110 the warehouse.</summary>
+        Public Const SysParaID_Br As Integer = 100
+        Public Const SysParaID_Emp As Integer = 101
+        Public Const SysParaID_Cd As Integer = 110
+
         ''' <summary>
         ''' State of a record on a form (ViewState "VS_ObjStatus") and of a business object
         ''' (ObjStatus): 0 = new, not yet in the database; 1 = in the database (loaded or saved).
@@ -14,6 +19,8 @@ Namespace Global.AWSysBase
         Public Enum SysObjStatusConstants
             sysStCreateNew = 0
             sysStSearchLoad = 1
+            SYS_OBJ_STATUS_LOAD = 1
+            osoPrepare = 1
             enuEdit = 1
             SS_OPENED = 1
             SysObjStatus_Load = 1
@@ -53,6 +60,11 @@ Namespace Global.AWSysBase
             Status_View = 0
             Status_Save = 1
             G_ObjDraft = 0
+            Draft = 0
+            syOSDraft = 0
+            Read = 1
+            DBReady = 1
+            objSaved = 1
             G_ObjEdit = 1
             IsLoaded = 1
             SysObj_StatusUpdate = 1
@@ -69,6 +81,9 @@ Namespace Global.AWSysBase
             EditMode = 1
             SB_OBJ_MODIFIED = 1
             CST_Sys_ObjStatus_New = 0
+            [ReadOnly] = 1
+            eSysSaveOK = 1
+            SYS_OBJSTATUS_SAVED = 1
         End Enum
 
         ''' <summary>
@@ -158,6 +173,16 @@ Namespace Global.AWSysBase
             LoginInPersonNo = 101
         End Enum
 
+        ''' <summary>Flow-number rules (SysFlowNo.FlowNoIndex) of the system module: SysMgr numbers the carrier lines (MTLiner).</summary>
+        Public Enum SysModuleNo
+            SysMgr = 15000
+        End Enum
+
+        ''' <summary>Kinds of record whose rights PageChkPrvObject checks.</summary>
+        Public Enum SysMgrObjectConstants
+            ContainerType = 15000
+        End Enum
+
         ''' <summary>Which part of a record's rights PageChkPrvObject checks: 0 the data.</summary>
         Public Enum SecrityPartConstants
             SB_SCT_DATAOK = 0
@@ -193,5 +218,16 @@ Namespace Global.AWSysBase
     ''' <summary>Object types and forms of the privilege checks; OPR_NONE (0) checks none.</summary>
     Public Enum SysOprConstants
         OPR_NONE = 0
+    End Enum
+
+    ''' <summary>System values (SystemSet.SetIndex) by name: 21500 the default owner (customer) of a new order.</summary>
+    Public Enum SysIDConstants
+        SysOwnerNoIDX = 21500
+    End Enum
+
+    ''' <summary>Tab sets (CtlTabExt.FormPageIndex) and input checks (SysInputChk.InputChkIdx) of the stock pages.</summary>
+    Public Enum FormPageIdxConst
+        WMSInMainRec = 140000
+        InStkInMainRec = 140001
     End Enum
 End Namespace

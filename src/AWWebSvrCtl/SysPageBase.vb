@@ -85,11 +85,8 @@ Namespace Global.AWWebSvrCtl
             Dim strHtml As String = "<div id=""SysErrorMsg"" class=""SysErrorMsg"" style=""color:red"">" &
                 System.Web.HttpUtility.HtmlEncode(m_strErrorMsg) & "</div>" &
                 "<script type=""text/javascript"">alert(" & System.Web.HttpUtility.JavaScriptStringEncode(m_strErrorMsg, True) & ");</script>"
-            If Form IsNot Nothing Then
-                Form.Controls.Add(New LiteralControl(strHtml))
-            Else
-                ClientScript.RegisterStartupScript(GetType(SysPageBase), "SysErrorMsg", strHtml, False)
-            End If
+            ' At the end of the form (a form holding <%= %> blocks takes no added control).
+            ClientScript.RegisterStartupScript(GetType(SysPageBase), "SysErrorMsg", strHtml, False)
         End Sub
 
         ''' <summary>

@@ -10,5 +10,6 @@ Namespace Global.Tatium.AWTruckMain
         Public Property TrkCarBillID As Integer
         Public Property CarBillStatus As Integer
         Public Property CarActDepartDate As Date
+        Public Property CarTypeNo As String = ""
     End Class
 End Namespace

@@ -12,5 +12,15 @@ Namespace Global.Tatium.AWWMSMain
         Public Property WareHouseNo As String = ""
         Public Property CustomerNo As String = ""
         Public Property Note As String = ""
+        Public Property InventoryCode As String = ""
+        Public Property InventoryDate As Date
+        Public Property InventoryPersonNo As String = ""
+        Public Property DepartmentNo As String = ""
+        Public Property MakingDate As Date
+        Public Property MakingPersonNo As String = ""
+        Public Property OverFlag As Integer
+        Public Property OverDate As Date
+        Public Property OverPersonNo As String = ""
+        Public Property InventoryType As Integer
     End Class
 End Namespace

@@ -1,0 +1,15 @@
+<%@ Page Language="C#" AutoEventWireup="false" Inherits="ObneNia.HD_WMS_SysList" %>
+<%@ Register TagPrefix="cc1" Namespace="AWWebSvrCtl.CustomControls" Assembly="ObneNia" %>
+<!DOCTYPE html>
+<html>
+<head id="Head1" runat="server">
+    <meta charset="utf-8" />
+    <meta name="viewport" content="width=device-width, initial-scale=1" />
+    <title>列表</title>
+</head>
+<body>
+    <form id="form1" runat="server">
+        <cc1:CtlTabExt ID="CtlTabExt1" runat="server" />
+    </form>
+</body>
+</html>

@@ -1,0 +1,13 @@
+<%@ Page Language="C#" AutoEventWireup="false" Inherits="ObneNia.TMSStowageDeliveryOrder" %>
+<%@ Register TagPrefix="cc1" Namespace="AWWebSvrCtl.CustomControls" Assembly="ObneNia" %>
+<!DOCTYPE html>
+<html>
+<head>
+    <meta charset="utf-8" />
+    <title>送货配载订单</title>
+</head>
+<body>
+    <form id="Form1" runat="server">
+    </form>
+</body>
+</html>

@@ -1,0 +1,20 @@
+<%@ Page Language="C#" AutoEventWireup="false" Inherits="ObneNia.TMSTrainTrackInfo" %>
+<%@ Register TagPrefix="cc1" Namespace="AWWebSvrCtl.CustomControls" Assembly="ObneNia" %>
+<!DOCTYPE html>
+<html>
+<head>
+    <meta charset="utf-8" />
+    <title>铁路跟踪</title>
+</head>
+<body>
+    <form id="Form1" runat="server">
+        <div id="lok"><%= lok %></div><div id="strMsg"><%= strMsg %></div>
+        <table>
+            <tr><td>TraceNote</td><td><cc1:CtlText ID="txtTraceNote" runat="server" /></td></tr>
+            <tr><td>TracePersonNo</td><td><cc1:CtlMT ID="mtTracePersonNo" runat="server" MTType="1" /></td></tr>
+            <tr><td>TraceDate</td><td><cc1:CtlDate ID="dtTraceDate" runat="server" /></td></tr>
+        </table>
+        <div><cc1:CtlButton ID="BtnSave1" runat="server" CaptionIndex="7004008" ClickFunction="document.getElementById('BtnSave').click()" /> <input type="button" id="BtnSave" runat="server" value="保存" /></div>
+    </form>
+</body>
+</html>

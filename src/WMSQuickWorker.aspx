@@ -1,0 +1,16 @@
+<%@ Page Language="C#" AutoEventWireup="false" Inherits="ObneNia.WMSQuickWorker" %>
+<%@ Register TagPrefix="cc1" Namespace="AWWebSvrCtl.CustomControls" Assembly="ObneNia" %>
+<!DOCTYPE html>
+<html>
+<head runat="server">
+    <meta charset="utf-8" />
+    <meta name="viewport" content="width=device-width, initial-scale=1" />
+    <title>装卸工</title>
+</head>
+<body>
+    <form id="Form1" runat="server">
+        <cc1:CtlGridEdit ID="CtlGridEdit1" runat="server" FormIndex="16004" NewRowCount="5" />
+        <input type="button" id="BtnSave" runat="server" value="保存" />
+    </form>
+</body>
+</html>
