@@ -3,7 +3,7 @@ Imports System.Text.RegularExpressions
 Partial Class BMSAutomaticLessenRec
     Inherits AWWebSvrCtl.SysPageBase
 
-    Protected oVoucher As New Tatium.AWFinMain.FinVoucher
+    Protected oVoucher As New Fennoza.AWFinMain.FinVoucher
     Protected oinv As New Tatium.AWFinMain.SvcInvoice
     Protected bancash As New Tatium.AWFinMain.FinBankCash
     Dim strInvID As String = ""

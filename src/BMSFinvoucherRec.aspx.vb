@@ -37,7 +37,7 @@ Public Class BMSFinvoucherRec
     Protected WithEvents CtlTabExt1 As Global.AWWebSvrCtl.CustomControls.CtlTabExt
     Protected WithEvents BtnOK As Global.System.Web.UI.HtmlControls.HtmlInputButton
     Protected WithEvents BtnSave As Global.System.Web.UI.HtmlControls.HtmlInputButton
-    Public oVoucher As New Tatium.AWFinMain.FinVoucher
+    Public oVoucher As New Fennoza.AWFinMain.FinVoucher
     Public MatchIndex As Integer
     Public lMainKey As Integer
     Dim strTabInvisible As String = ""
@@ -69,7 +69,7 @@ Public Class BMSFinvoucherRec
                 oVoucher.DepartmentNo = G_objService.LG_GetParaStr(Tatium.SysInterface.Const.GSysSharedMemoryVarID.strCurrentDepartmentNo)
                 oVoucher.VoucherDate = Now
                 oVoucher.USDExchangRate = 1
-                oVoucher.VoucherType = AWFMSMainBase.FinVoucher.VoucherTypeConst.vt_Receipt
+                oVoucher.VoucherType = Fennoza.AWFinMain.FinVoucher.VoucherTypeConst.vt_Receipt
 
                 Call ShowFrObj()
             End If

@@ -1,4 +1,4 @@
-Imports Fennoza.AWFinMain
+Imports Tatium.AWFinMain
 
 ''' <summary>
 ''' Runs the same checks as BMSBWInvoicePrint and stamps the same names, but sends nothing. Failures
@@ -28,9 +28,9 @@ Public Class BMSFullPrint
     ''' </summary>
     Protected Sub Page_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
-        Dim NewSvcInvoice As Fennoza.AWFinMain.SvcInvoice
+        Dim NewSvcInvoice As Tatium.AWFinMain.SvcInvoice
 
-        NewSvcInvoice = New Fennoza.AWFinMain.SvcInvoice()
+        NewSvcInvoice = New Tatium.AWFinMain.SvcInvoice()
 
         NewSvcInvoice.SetService(G_objService)
 

@@ -1,4 +1,4 @@
-Imports Fennoza.AWFinMain
+Imports Tatium.AWFinMain
 Imports AWSysBase
 
 Partial Public Class BMSInvoiceFeeRec

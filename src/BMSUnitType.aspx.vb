@@ -9,7 +9,7 @@ Public Class BMSUnitType
     ''' </summary>
     Public lOK As Integer = -1
     Dim lmyinvoID As Integer
-    Protected objInvoiceFee As New Fennoza.AWFinMain.SvcInvoiceFee
+    Protected objInvoiceFee As New Tatium.AWFinMain.SvcInvoiceFee
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         objInvoiceFee.SetService(G_objService)
 

@@ -17,7 +17,7 @@ Imports NPOI.SS.UserModel
 Imports NPOI.HSSF.Util
 Imports CalvoBex.ObroRex
 Partial Public Class FMSCompanyCost
-    Inherits WelraVio.SysPageBase
+    Inherits AWWebSvrCtl.SysPageBase
     ''' <summary>
     ''' Fills one month's row on sheet index 14 with cost totals for voucher session 062. Changes
     ''' stay in the caller's workbook; nothing here saves or streams it.

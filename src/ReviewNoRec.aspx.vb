@@ -9,7 +9,7 @@ Public Class ReviewNoRec
     Protected WithEvents BtnSave1 As Global.AWWebSvrCtl.CustomControls.CtlButton
     Protected WithEvents BtnSave As Global.System.Web.UI.HtmlControls.HtmlInputButton
 
-    Dim oCRMBase As New AWCRMBase.CRMBase
+    Dim oCRMBase As New AWCRMBase.CRMBaseBusiness
     Public lok As Integer = 0
     Public strMyTitle As String = ""
     Dim strCRMBaseNo As String = ""

@@ -1,4 +1,4 @@
-Imports System.Data.OleDb
+Imports System.Data.Odbc
 
 Public Class SvcInMainLstPicViewNew
     Inherits AWWebSvrCtl.SysPageBase
@@ -51,15 +51,15 @@ Public Class SvcInMainLstPicViewNew
         sSQL2 = "Select * from CRMPic where  " & sSQL & "   and (PicFileName like '%.gif' or PicFileName like '%.bmp' or PicFileName like '%.jpeg' or PicFileName like '%.psd'or " _
                     & "PicFileName like '%.jpg' or PicFileName like '%.png'  )"
 
-        Dim Conn As OleDbConnection = New OleDbConnection(G_objService.Sys_ConnString(0))
+        Dim Conn As OdbcConnection = New OdbcConnection(G_objService.Sys_ConnString(0))
         Try
             Conn.Open()
         Catch ex As Exception
 
         End Try
 
-        Dim oCmd As OleDbCommand
-        oCmd = New OleDbCommand()
+        Dim oCmd As OdbcCommand
+        oCmd = New OdbcCommand()
         oCmd.Connection = Conn
         oCmd.CommandType = CommandType.Text
         oCmd.CommandText = sSQL2
@@ -67,7 +67,7 @@ Public Class SvcInMainLstPicViewNew
             oCmd.Parameters.AddWithValue("@MainKey", If(strMainKey, ""))
         End If
 
-        Dim da As OleDbDataAdapter = New OleDbDataAdapter
+        Dim da As OdbcDataAdapter = New OdbcDataAdapter
         da.SelectCommand = oCmd
         '创建数据集
         Dim ds As DataSet = New DataSet

@@ -3,7 +3,7 @@ Imports AWSysBase.TypeDefine
 Imports AWWebSvrCtl.SpecServerCtl
 Imports AWWebSvrCtl.CustomControls
 Imports AWWebSvrCtl.sysFunctions
-Imports AWSvcMain
+Imports AWFMSMain
 
 ''' <summary>
 ''' Edit page for one trucking order record. A positive m_lKeyID means an existing order. Otherwise

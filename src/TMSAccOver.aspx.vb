@@ -71,7 +71,7 @@ Public Class TMSAccOver
         If ctOverFlag.Value = 1 Then '全部超额
             For i = 1 To G_objService.SB_SeperateGetCount(strAccIDs, ",")
                 iMyAccount = Val(G_objService.SB_SeperateGetItem(strAccIDs, i, ","))
-                Dim oSvcAccount As New Fennoza.AWFinMain.SvcAccount
+                Dim oSvcAccount As New AWFMSMainBase.SvcAccount
                 oSvcAccount.SetService(G_objService)
                 oSvcAccount.LoadFromDB(iMyAccount)
                 oFin.MakeAccountOver(lVoucherID, iMyAccount, oSvcAccount.TotalFeeAmount - oSvcAccount.OverFeeAmount, dtCommitDate.Value)
@@ -79,7 +79,7 @@ Public Class TMSAccOver
             Next
 
         Else
-            Dim oSvcAccount As New Fennoza.AWFinMain.SvcAccount
+            Dim oSvcAccount As New AWFMSMainBase.SvcAccount
             oSvcAccount.SetService(G_objService)
             oFin.SetService(G_objService)
             ' On postback, Page_Load does not load the voucher. Its currency, rate and direction

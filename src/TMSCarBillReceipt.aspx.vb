@@ -12,7 +12,7 @@ Public Class TMSCarBillReceipt
     Protected WithEvents BtnBack As AWWebSvrCtl.CustomControls.CtlButton
     Protected WithEvents BtnSave As System.Web.UI.HtmlControls.HtmlInputButton
 
-    Private oTrkCarBill As Fennoza.AWTruckMain.TrkCarBill = New Fennoza.AWTruckMain.TrkCarBill
+    Private oTrkCarBill As Tatium.AWTruckMain.TrkCarBill = New Tatium.AWTruckMain.TrkCarBill
 
     Protected Sub Page_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         '在此处放置初始化页面的用户代码

@@ -6,7 +6,7 @@ Imports Tatium.AWTruckMain
 Partial Public Class TMSCargoItemWagonQuantity
     Inherits AWWebSvrCtl.SysPageBase
     Public lok As Integer = 0
-    Dim oTrkCargoItem As New TrkCargoItem
+    Dim oTrkCargoItem As New Fennoza.AWTruckMain.TrkCargoItem
     Dim strTrkStockItemID As String = ""
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         oTrkCargoItem.SetService(G_objService)

@@ -1,7 +1,7 @@
 Option Strict Off
 Public Class TMSChkPaymentRec
     Inherits AWWebSvrCtl.SysPageBase
-    Public oChk As New Fennoza.AWFinMain.SvcCheckNote
+    Public oChk As New Tatium.AWFinMain.SvcCheckNote
     Public lMainKey As Integer
 
     Private Sub Page_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load

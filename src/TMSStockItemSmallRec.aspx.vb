@@ -9,7 +9,7 @@ Imports System.Web.UI.WebControls
 ''' </summary>
 Public Class TMSStockItemSmallRec
     Inherits AWWebSvrCtl.SysPageBase
-    Public oTrkCargoItem As New TrkCargoItem '主操作表对象
+    Public oTrkCargoItem As New Fennoza.AWTruckMain.TrkCargoItem '主操作表对象
     Public oOBL As New TrkOrderBill
     Dim oTrkStockItem As New Tatium.AWTruckMain.TrkStockItem
     Dim lMyTrkStockItemID As Integer = 0

@@ -10,8 +10,8 @@ Imports ADODB
 Imports AWFMSMainBase
 Imports AWFMSMain
 Partial Public Class TMSTruckBillRec : Inherits AWWebSvrCtl.SysPageBase
-    Dim oTruckBill As New AWFMSMainBase.SvcTruckBill
-    Dim oOBL As New AWFMSMainBase.SvcCBWholeBill
+    Dim oTruckBill As New AWFMSMain.SvcTruckBill
+    Dim oOBL As New AWFMSMain.SvcCBWholeBill
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         ' Both service objects are page fields, recreated on every request, so the service must be
         ' attached before any load or save, postbacks included.

@@ -8,7 +8,7 @@ Imports Tatium.AWTruckMain
 Public Class TrkAccidentRec
     Inherits AWWebSvrCtl.SysPageBase
 
-    Public oTrkAccident As New TrkAccident
+    Public oTrkAccident As New Fennoza.AWTruckMain.TrkAccident
     Public oOBL As New TrkOrderBill
     Public oTrkCarBill As New Tatium.AWTruckMain.TrkCarBill
     Public strKey As String

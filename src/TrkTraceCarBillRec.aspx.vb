@@ -5,7 +5,7 @@ Partial Public Class TrkTraceCarBillRec
     Inherits AWWebSvrCtl.SysPageBase
 #Region "变量定义"
 
-    Public oTrkTrace As New Tatium.AWTruckBase.TrkTrace
+    Public oTrkTrace As New Tatium.AWTruckMain.TrkTrace
     Public oTrkCarBill As New Tatium.AWTruckMain.TrkCarBill
     Public strKey As String
     Public lCarID As String

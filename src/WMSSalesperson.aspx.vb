@@ -1,10 +1,10 @@
-Imports AWSvcMain.SvcCBWholeBill
+Imports AWFMSMain.SvcCBWholeBill
 
 Public Class WMSSalesperson
     Inherits AWWebSvrCtl.SysPageBase
     Public lALLMainKey As String = ""
     Public lMainKey As String = ""
-    Public oOBL As New AWSvcMain.SvcCBWholeBill
+    Public oOBL As New AWFMSMain.SvcCBWholeBill
 
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         ' Read on every request, postbacks included, because the save handler needs both keys.

@@ -3,13 +3,44 @@ Namespace Global.AWFMSMain
     Public Class SvcTruckBill
         Inherits AWSysBase.SysBusinessObject
 
+        ''' <summary>Flow-number rule (SysFlowNo) of trucking order codes.</summary>
+        Public Const FlowNoIndex As Integer = 17002
+
         Public Sub New()
             MyBase.New("SvcTruckBill", "TruckBillID")
         End Sub
 
         Public Property TruckBillID As Integer
+        Public Property TruckBillCode As String
         Public Property CarBillID As Integer
         Public Property StatusTruckFlag As Integer
         Public Property ActDepDate As Date
+        Public Property MakingPersonNo As String
+        Public Property MakingDate As Date
+        Public Property TransportType As Integer
+        Public Property BadQtyCount As Decimal
+        Public Property TrkCustomerNo As String
+        Public Property CargoAddress As String
+        Public Property CusWearHouseNo As String
+        Public Property CusWHAddress As String
+        Public Property ArrangePersonNo As String
+        Public Property ArrangeDate As Date
+        Public Property ProcessFrmDate As Date
+        Public Property ProcessToDate As Date
+        Public Property OverDate As Date
+        Public Property TrkQtyCount As Decimal
+        Public Property CarQtyCount As Decimal
+        Public Property TrkVolumnCount As Decimal
+        Public Property TrkWeightCount As Decimal
+        Public Property LinkManNo1 As String
+        Public Property LinkTel1 As String
+
+        ''' <summary>Saves the trucking order; one that has no code yet is given the next one of its flow-number rule.</summary>
+        Public Function SaveToDBTMS() As Boolean
+            If Len(Trim(TruckBillCode & "")) = 0 Then
+                TruckBillCode = m_objService.FL_GenerateFlowNo(FlowNoIndex)
+            End If
+            Return SaveToDB()
+        End Function
     End Class
 End Namespace

@@ -8,6 +8,8 @@ Namespace Global.AWSysBase
         ''' <summary>Numbers of the login parameters (SysServer.LG_GetParaStr): 100 the department, 101 the employee, 110 the warehouse.</summary>
         Public Const SysParaID_Br As Integer = 100
         Public Const SysParaID_Emp As Integer = 101
+        Public Const OBJ_STATUS_NEW As Integer = 0
+        Public Const OBJ_STATUS_LOADED As Integer = 1
         Public Const SysParaID_Cd As Integer = 110
 
         ''' <summary>
@@ -18,6 +20,17 @@ Namespace Global.AWSysBase
         ''' </summary>
         Public Enum SysObjStatusConstants
             sysStCreateNew = 0
+            ModuleObjStatus_Create = 0
+            objStatusNew = 0
+            新增 = 0
+            SysObjStatus_Init = 0
+            New1 = 0
+            stNew = 0
+            SysObjStatusNew = 0
+            NotAssigned = 0
+            Loaded = 1
+            objNone = 1
+            objStatusEdit = 1
             sysStSearchLoad = 1
             SYS_OBJ_STATUS_LOAD = 1
             osoPrepare = 1
@@ -25,11 +38,24 @@ Namespace Global.AWSysBase
             SS_OPENED = 1
             SysObjStatus_Load = 1
             SysObjStatusView = 1
+            STATUS_SYNCED = 1
+            objStatus2Modify = 1
+            SSME_Edit = 1
+            OBJ_UPDATED = 1
+            ObjStatus_BrowsePrv = 1
+            SysNormalOnly = 1
+            SysObjStatusDisplay = 1
             SysObjStatus_SavedToDB = 1
             OBJECTSTATUS_EXIST = 1
             SheetOldSaved = 1
             SB_ObjLoadedUnchanged = 1
             sbEdit = 1
+            gc_lEditStatus = 1
+            objStatusActive = 1
+            修改 = 2
+            SysObjStatus_Viewed = 1
+            SysObjStatus_Edit = 1
+            stEdit = 1
             SOS_Saved = 1
             ewObjStatusUpdate = 1
             ewAfterSaveAdd = 0

@@ -53,9 +53,11 @@ Namespace Global.AWSysBase
             Return SB_SeperateItems(strSource, strSep).Length
         End Function
 
-        ''' <summary>Item lIdx (from 1) of strSource split at strSep; "" when there is none.</summary>
+        ''' <summary>Item lIdx (from 1; 0 also reads the first, as several callers pass) of strSource split at
+        ''' strSep; "" when there is none.</summary>
         Public Function SB_SeperateGetItem(ByVal strSource As String, ByVal lIdx As Integer, ByVal strSep As String) As String
             Dim a() As String = SB_SeperateItems(strSource, strSep)
+            If lIdx = 0 Then lIdx = 1
             If lIdx < 1 OrElse lIdx > a.Length Then Return ""
             Return a(lIdx - 1)
         End Function

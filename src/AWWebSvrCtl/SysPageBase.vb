@@ -81,6 +81,15 @@ Namespace Global.AWWebSvrCtl
 
         Protected Overrides Sub OnPreRenderComplete(ByVal e As EventArgs)
             MyBase.OnPreRenderComplete(e)
+            ' A message of a request that PageAfterSaveInit sends on to the saved record shows there.
+            If Response.IsRequestBeingRedirected Then
+                If Not String.IsNullOrEmpty(m_strErrorMsg) AndAlso Session IsNot Nothing Then Session("SysErrorMsg") = m_strErrorMsg
+                Return
+            End If
+            If Session IsNot Nothing AndAlso Session("SysErrorMsg") IsNot Nothing Then
+                m_strErrorMsg = CStr(Session("SysErrorMsg")) & If(String.IsNullOrEmpty(m_strErrorMsg), "", vbLf & m_strErrorMsg)
+                Session.Remove("SysErrorMsg")
+            End If
             If String.IsNullOrEmpty(m_strErrorMsg) Then Return
             Dim strHtml As String = "<div id=""SysErrorMsg"" class=""SysErrorMsg"" style=""color:red"">" &
                 System.Web.HttpUtility.HtmlEncode(m_strErrorMsg) & "</div>" &

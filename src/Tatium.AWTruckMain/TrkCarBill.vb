@@ -11,5 +11,20 @@ Namespace Global.Tatium.AWTruckMain
         Public Property CarBillStatus As Integer
         Public Property CarActDepartDate As Date
         Public Property CarTypeNo As String = ""
+        Public Property ReceiptCode As String = ""
+        Public Property ReceiptPersonNo As String = ""
+        Public Property ReceiptDate As Date
+        Public Property ReceiptNote As String = ""
+        Public Property CarBillFlowNo As String = ""
+        Public Property CarBillType As Integer
+        Public Property CarBillOpType As Integer
+        Public Property LocLoadNo As String = ""
+
+        ''' <summary>The name (MTSite.SiteNameC) of site strSiteNo; "" when there is none.</summary>
+        Public Function SubSiteNamec(ByVal strSiteNo As String) As String
+            Dim oRows As DataTable = m_objService.DB_CmdTable("Select SiteNameC From MTSite Where SiteNo=?", If(strSiteNo, ""))
+            If oRows.Rows.Count = 0 OrElse IsDBNull(oRows.Rows(0)(0)) Then Return ""
+            Return CStr(oRows.Rows(0)(0))
+        End Function
     End Class
 End Namespace

@@ -1,0 +1,18 @@
+Namespace Global.AWFMSMain
+    ''' <summary>A house bill with its parts: the bill (Obj_HBill), its customer (Obj_Customer), ports (Obj_Port) and customs (Obj_Custom).</summary>
+    Public Class SvcCBPartBill
+        Inherits SvcCompositeBill
+
+        Public ReadOnly Property Obj_HBill As New SvcHBill
+        Public ReadOnly Property Obj_Customer As New AWFMSMainBase.SvcOrderCustomer
+        Public ReadOnly Property Obj_Port As New SvcOrderPort
+        Public ReadOnly Property Obj_Custom As New SvcOrderCustom
+
+        Public Sub New()
+            SetMain(Obj_HBill)
+            AddPart("OrderCustomerID", Obj_Customer)
+            AddPart("OrderPortID", Obj_Port)
+            AddPart("OrderCustomID", Obj_Custom)
+        End Sub
+    End Class
+End Namespace

@@ -1,0 +1,16 @@
+Namespace Global.AWFMSMainBase
+    ''' <summary>The customer part of a freight order or house bill (table SvcOrderCustomer, key OrderCustomerID): who it is and how to reach them.</summary>
+    Public Class SvcOrderCustomer
+        Inherits AWSysBase.SysBusinessObject
+
+        Public Sub New()
+            MyBase.New("SvcOrderCustomer", "OrderCustomerID")
+        End Sub
+
+        Public Property OrderCustomerID As Integer
+        Public Property CustomerNo As String
+        Public Property Contactor As String
+        Public Property Tel As String
+        Public Property Fax As String
+    End Class
+End Namespace

@@ -1,0 +1,13 @@
+Namespace Global.AWFMSMainBase
+    ''' <summary>The quantity part of a freight order (table SvcOrderQuantity, key OrderQuantityID): the goods and how much of them.</summary>
+    Public Class SvcOrderQuantity
+        Inherits AWSysBase.SysBusinessObject
+
+        Public Sub New()
+            MyBase.New("SvcOrderQuantity", "OrderQuantityID")
+        End Sub
+
+        Public Property OrderQuantityID As Integer
+        Public Property CargoType As Integer
+    End Class
+End Namespace

@@ -1,0 +1,16 @@
+Namespace Global.AWSvcMain
+    ''' <summary>A freight order (table SvcOrderBill, key OrderBillID): sea or air, import or export, its salesman; its quantity is a part of its own (OrderQuantityID).</summary>
+    Public Class SvcOrderBill
+        Inherits AWSysBase.SysBusinessObject
+
+        Public Sub New()
+            MyBase.New("SvcOrderBill", "OrderBillID")
+        End Sub
+
+        Public Property OrderBillID As Integer
+        Public Property OrderQuantityID As Integer
+        Public Property AirSeaType As Integer
+        Public Property ImExType As Integer
+        Public Property SalesNo As String
+    End Class
+End Namespace

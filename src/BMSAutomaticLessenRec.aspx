@@ -1,0 +1,19 @@
+<%@ Page Language="C#" AutoEventWireup="false" Inherits="ObneNia.BMSAutomaticLessenRec" %>
+<%@ Register TagPrefix="cc1" Namespace="AWWebSvrCtl.CustomControls" Assembly="ObneNia" %>
+<!DOCTYPE html>
+<html>
+<head>
+    <meta charset="utf-8" />
+    <title>发票销账</title>
+</head>
+<body>
+    <form id="Form1" runat="server">
+        <table>
+            <tr><td>销账金额</td><td><cc1:CtlNumber ID="nmOverFeeAmount" runat="server" /></td></tr>
+            <tr><td>销账日期</td><td><cc1:CtlDate ID="dtCommitDate" runat="server" /></td></tr>
+            <tr><td>摘要</td><td><cc1:CtlText ID="txtVoucherNote" runat="server" /></td></tr>
+            <tr><td></td><td><cc1:CtlButton ID="BtnSave1" runat="server" CaptionIndex="7004008" ClickFunction="document.getElementById('BtnSave').click()" /> <cc1:CtlButton ID="BtnBack" runat="server" Text="返回" ClickFunction="history.back()" /> <input type="button" id="BtnSave" runat="server" value="保存" /></td></tr>
+        </table>
+    </form>
+</body>
+</html>

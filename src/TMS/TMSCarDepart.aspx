@@ -1,0 +1,17 @@
+<%@ Page Language="C#" AutoEventWireup="false" Inherits="ObneNia.TMSCarDepart" %>
+<%@ Register TagPrefix="cc1" Namespace="AWWebSvrCtl.CustomControls" Assembly="ObneNia" %>
+<!DOCTYPE html>
+<html>
+<head>
+    <meta charset="utf-8" />
+    <title>发车</title>
+</head>
+<body>
+    <form id="Form1" runat="server">
+        <table>
+            <tr><td>发车时间</td><td><cc1:CtlDate ID="dtOrderNode3Date" runat="server" /></td></tr>
+        </table>
+        <div><cc1:CtlButton ID="BtnSave1" runat="server" CaptionIndex="7004008" ClickFunction="document.getElementById('BtnSave').click()" /> <input type="button" id="BtnSave" runat="server" value="保存" /></div>
+    </form>
+</body>
+</html>

@@ -1,0 +1,18 @@
+<%@ Page Language="C#" AutoEventWireup="false" Inherits="ObneNia.TMSCargoItemWagonQuantity" %>
+<%@ Register TagPrefix="cc1" Namespace="AWWebSvrCtl.CustomControls" Assembly="ObneNia" %>
+<!DOCTYPE html>
+<html>
+<head>
+    <meta charset="utf-8" />
+    <title>车皮到站数量</title>
+</head>
+<body>
+    <form id="Form1" runat="server">
+        <table>
+            <tr><td>到站时间</td><td><cc1:CtlDate ID="dtOrderNode9Date" runat="server" /></td></tr>
+            <tr><td colspan="2"><cc1:CtlGridEdit ID="CtlGridEdit1" runat="server" FormIndex="19000" /></td></tr>
+        </table>
+        <div><cc1:CtlButton ID="BtnSave1" runat="server" CaptionIndex="7004008" ClickFunction="document.getElementById('BtnSave').click()" /> <input type="button" id="BtnSave" runat="server" value="保存" /></div>
+    </form>
+</body>
+</html>

@@ -1,0 +1,113 @@
+Imports NPOI.HSSF.UserModel
+
+' REP-C: finance Excel exports. Rows come from db/93_fin_reports.sql (cost centre RC01, customer RCOBJ,
+' the voucher of March 2024) and from what each test inserts.
+Public Class ReportsCTests
+    Private Shared ReadOnly Rnd As New Random()
+
+    Private Shared Function Book(ByVal d As PageDriver, ByVal path As String) As HSSFWorkbook
+        Return New HSSFWorkbook(New IO.MemoryStream(d.Download(path)))
+    End Function
+
+    ' page, debit/credit, account type, over flag (2 = part written off: 400 of 1000), locked, job closed,
+    ' and the total the first sheet shows for that one account
+    <Theory>
+    <InlineData("JobCostCenterExl", 1, 0, 0, True, 1, 1000.0)>
+    <InlineData("JobCostCenterExl2", 0, 0, 0, True, 1, 1000.0)>
+    <InlineData("JobCostCenterExl3", 1, 0, 2, False, 1, 400.0)>
+    <InlineData("JobCostCenterExl4", 0, 0, 2, False, 1, 400.0)>
+    <InlineData("JobCostCenterExl5", 1, 2, 0, True, 1, 1000.0)>
+    <InlineData("JobCostCenterExl6", 1, 2, 2, False, 1, 400.0)>
+    <InlineData("JobCostCenterExl7", 0, 2, 0, True, 1, 1000.0)>
+    <InlineData("JobCostCenterExl8", 0, 2, 2, False, 1, 400.0)>
+    <InlineData("JobUncollectedExl", 1, 0, 0, True, 1, 1000.0)>
+    <InlineData("UnlockedJobExl", 0, 0, 1, True, 0, 7000.0)>
+    Public Sub JobExportsTotalTheAccountsTheyCover(page As String, cdt As Integer, accType As Integer, overFlag As Integer, locked As Boolean, closed As Integer, total As Double)
+        Dim m As String = "RC" & Rnd.Next(1000000, 9999999)
+        Dim over As Integer = If(overFlag = 2, 400, If(overFlag = 1, 1000, 0))
+        PageDriver.Scalar("with h as (insert into SvcHBill (MasterCode, OrderCustomerID, ImExType, MakingDate, ETDDate, MBLCloseFlag, MBLCloseDate, DeleteFlag) values (@p0, 920001, 0, '2024-03-05', '2024-03-06', @p1, '2024-03-20', 0) returning HBillID) " &
+            "insert into SvcAccount (HBillID, FeeTypeNo, CreditDebitType, ConfirmFlag, AccountType, InnerFeeType, CurrencyType, ExchangeRate, TotalFeeAmount, OverFeeAmount, OverFlag, LockFeeDate, Costcenter, FeeObjectNo) " &
+            "select HBillID, 'RCF', @p2, 1, @p3, 0, 1, 7, 1000, @p4, @p5, @p6, 'RC01', 'RCOBJ' from h", m, closed, cdt, accType, over, overFlag, If(locked, #3/10/2024#, #1/1/1900#))
+        Dim wb = Book(PageDriver.Login(), page & ".aspx?StrSQL=" & Uri.EscapeDataString(" and SvcHBill.MasterCode='" & m & "'"))
+        Dim r = wb.GetSheetAt(0).GetRow(2)
+        Assert.Equal(total, r.GetCell(r.LastCellNum - 1).NumericCellValue)
+        Dim detail = wb.GetSheet("费用详情表")
+        Assert.Equal(m, detail.GetRow(2).GetCell(0).StringCellValue)
+    End Sub
+
+    ' voucher reports of March 2024: sheet, row, cell and what it shows from the seeded voucher
+    <Theory>
+    <InlineData("HospitalityDetail", 2, 3, "300.00")>
+    <InlineData("HospitalityDetailcopy", 4, 3, "300.00")>
+    <InlineData("NonoperatingRsAndEs", 3, 2, "70.00")>
+    <InlineData("OtherReceivables", 3, 4, "200.0000")>
+    <InlineData("RevenueReport", 2, 3, "5000.00")>
+    <InlineData("HospitalityDetailNew", 4, 3, "500.00", "202404")>
+    Public Sub VoucherReportsShowTheMonth(page As String, row As Integer, cell As Integer, shown As String, Optional period As String = "202403")
+        Dim wb = Book(PageDriver.Login(), page & ".aspx?MatchSQL=" & period)
+        Assert.Equal(shown, wb.GetSheetAt(0).GetRow(row).GetCell(cell).ToString())
+    End Sub
+
+    <Fact>
+    Public Sub InternalCheckListsOnlyInternalPartiesInLocalCurrency()
+        Dim m As String = "RC" & Rnd.Next(1000000, 9999999)
+        PageDriver.Scalar("with h as (insert into SvcHBill (MasterCode, DeleteFlag) values (@p0, 0) returning HBillID) " &
+            "insert into SvcAccount (HBillID, CreditDebitType, AccountType, InnerFeeType, ExchangeRate, TotalFeeAmount, Costcenter, FeeObjectNo) " &
+            "select HBillID, 1, 0, 0, 7, 100, 'RC01', o from h, (values ('RCINT'), ('RCOBJ')) v(o)", m)
+        Dim s = Book(PageDriver.Login(), "InternalCheck.aspx?StrSQL=" & Uri.EscapeDataString(" and SvcHBill.MasterCode='" & m & "'")).GetSheetAt(0)
+        Assert.Equal("RC内部公司", s.GetRow(2).GetCell(0).StringCellValue)
+        Assert.Equal(700.0, Double.Parse(s.GetRow(2).GetCell(1).ToString()))
+        Assert.Equal(m, s.GetRow(2).GetCell(4).StringCellValue)
+        Assert.Null(s.GetRow(3))   ' RCOBJ is no internal party
+    End Sub
+
+    <Fact>
+    Public Sub BusinessAnalysisShowsWhatIsLeftOfCollectedForPaymentAccounts()
+        Dim m As String = "RC" & Rnd.Next(1000000, 9999999)
+        PageDriver.Scalar("with h as (insert into SvcHBill (MasterCode, OrderCustomerID, ImExType, ETDDate, MBLCloseFlag, DeleteFlag) values (@p0, 920001, 0, '2024-03-06', 1, 0) returning HBillID), " &
+            "a as (insert into SvcAccount (HBillID, FeeTypeNo, CreditDebitType, ConfirmFlag, AccountType, InnerFeeType, CurrencyType, ExchangeRate, TotalFeeAmount, OverFeeAmount, Costcenter, FeeObjectNo) " &
+            "select HBillID, 'RCF', 1, 1, 4, 0, 1, 7, 1000, 300, 'RC01', 'RCOBJ' from h returning AccountID) insert into SysAccOverLog (AccountID, OverFee) select AccountID, 300 from a", m)
+        Dim wb = Book(PageDriver.Login(), "BusinessAnalysis.aspx?StrSQL=" & Uri.EscapeDataString(" and SvcHBill.MasterCode='" & m & "'"))
+        Dim r = wb.GetSheet("USD").GetRow(2)
+        Assert.Equal("RC利润中心", r.GetCell(0).StringCellValue)
+        Assert.Equal(700.0, Double.Parse(r.GetCell(r.LastCellNum - 1).ToString()))
+    End Sub
+
+    ' template reports (blank stand-in templates in src/SysExclTemple): the figures land in the cells the code names
+    <Fact>
+    Public Sub TemplateReportsFillTheMonth()
+        Dim d = PageDriver.Login()
+        Dim dept = Book(d, "FinLogisticsDepartmentFee.aspx?MatchSQL=2024-05").GetSheetAt(2)   ' cost centre 051, May = column 7
+        Assert.Equal(2000.0, dept.GetRow(5).GetCell(7).NumericCellValue)
+        Assert.Equal(600.0, dept.GetRow(10).GetCell(7).NumericCellValue)
+        Assert.Equal(750.0, Book(d, "FinancialReports.aspx?MatchSQL=2024-03").GetSheetAt(0).GetRow(3).GetCell(1).NumericCellValue)
+        Assert.Equal(800.0, Book(d, "NoteCostExl.aspx?MatchSQL=2024-03").GetSheetAt(0).GetRow(2).GetCell(3).NumericCellValue)   ' salaries 55020101
+        Assert.Equal(0.0, Book(d, "FinancialAnalysis.aspx?MatchSQL=2024-03").GetSheetAt(0).GetRow(4).GetCell(1).NumericCellValue)
+        Dim cost = Book(d, "FMSCompanyCost.aspx?MatchSQL=2024-05")
+        Assert.Equal(18, cost.NumberOfSheets)
+        Assert.Equal("SUM(D23:L23)", cost.GetSheetAt(0).GetRow(22).GetCell(12).CellFormula)   ' May's block
+    End Sub
+
+    <Fact>
+    Public Sub ReviewNoRecRejectsACustomerOnceAndOnlyWithAReason()
+        Dim k As String = "RC" & Rnd.Next(1000000, 9999999)
+        PageDriver.Scalar("insert into CRMBase (CRMBaseNo, CRMBaseNameC, MakingPersonNo, ReviewFlag) values (@p0, @p0, 'admin', 0)", k)
+        Dim d = PageDriver.Login()
+        d.Open("ReviewNoRec.aspx?MainKey=" & k)
+        Assert.Contains("请输入拒绝原因", d.Post("BtnSave", PageDriver.Fields("txtReviewnote", "")))
+        d.Post("BtnSave", PageDriver.Fields("txtReviewnote", "资料不全"))
+        Assert.Equal(2, CInt(PageDriver.Scalar("select ReviewFlag from CRMBase where CRMBaseNo=@p0", k)))
+        Assert.Equal("资料不全", CStr(PageDriver.Scalar("select Reviewnote from CRMBase where CRMBaseNo=@p0", k)))
+        Assert.Contains("无需再次进行该操作", d.Open("ReviewNoRec.aspx?MainKey=" & k))
+    End Sub
+
+    <Fact>
+    Public Sub PicViewShowsOnlyTheKeysPicturesUnderTheirUploadFolder()
+        Dim k As String = "RC" & Rnd.Next(1000000, 9999999)
+        PageDriver.Scalar("insert into CRMPic (CRMBaseNo, PicFileName, PicPath, PicFromType) values (@p0, 'a.jpg', 'crm\a.jpg', 3), (@p0, 'b.pdf', 'crm\b.pdf', 1), (@p0, 'c.png', 'crm\c.png', 1)", k)
+        Dim h = PageDriver.Login().Open("SvcInMainLstPicViewNew.aspx?PicType=1&Mainkey=" & k)
+        Assert.Contains("src='/UpLoadFileApp/crm/a.jpg'", h)   ' taken by phone: folder 10214
+        Assert.Contains("src='/UpLoadFile/crm/c.png'", h)
+        Assert.DoesNotContain("b.pdf", h)
+    End Sub
+End Class
