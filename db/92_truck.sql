@@ -197,3 +197,20 @@ INSERT INTO SysCaption (CaptionIndex, Caption0, Caption1) VALUES
     (19000013, '货物ID', 'Cargo item id'), (19000014, '到站日期', 'Arrived at the station'),
     (19000015, '订单ID', 'Order id'), (19000016, '单件重量', 'Weight per piece')
 ON CONFLICT DO NOTHING;
+
+-- TrkTraceOrderBillRec: the order bill's code and arrival date.
+ALTER TABLE SvcOrderBill ADD COLUMN IF NOT EXISTS OrderBillCode varchar(200);
+ALTER TABLE SvcOrderBill ADD COLUMN IF NOT EXISTS PortOverDate timestamp;
+-- TMSPicOrderShow: pictures picked by their date type (FromType=7).
+ALTER TABLE SvcOrderPic ADD COLUMN IF NOT EXISTS DateTypeNo varchar(200);
+-- TMSCarBillRecNew: the car bill's own fields.
+ALTER TABLE TrkCarBill ADD COLUMN IF NOT EXISTS CarBillCode varchar(200), ADD COLUMN IF NOT EXISTS CarCode varchar(200),
+    ADD COLUMN IF NOT EXISTS TruckCarrierNo varchar(200), ADD COLUMN IF NOT EXISTS DriverName1 varchar(200),
+    ADD COLUMN IF NOT EXISTS DriverName2 varchar(200), ADD COLUMN IF NOT EXISTS DriverMobile varchar(200),
+    ADD COLUMN IF NOT EXISTS LoadAddress varchar(200), ADD COLUMN IF NOT EXISTS DestAddress varchar(200),
+    ADD COLUMN IF NOT EXISTS CarPreDepartDate timestamp, ADD COLUMN IF NOT EXISTS DepartmentNo varchar(200),
+    ADD COLUMN IF NOT EXISTS DistanceStd numeric(18,4), ADD COLUMN IF NOT EXISTS DistanceReal numeric(18,4),
+    ADD COLUMN IF NOT EXISTS MeterStart numeric(18,4), ADD COLUMN IF NOT EXISTS MeterEnd numeric(18,4),
+    ADD COLUMN IF NOT EXISTS OilStd numeric(18,4), ADD COLUMN IF NOT EXISTS OilReal numeric(18,4),
+    ADD COLUMN IF NOT EXISTS CarBillNote varchar(200), ADD COLUMN IF NOT EXISTS MakingPersonNo varchar(200),
+    ADD COLUMN IF NOT EXISTS MakingDate timestamp;

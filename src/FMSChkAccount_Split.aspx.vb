@@ -12,7 +12,7 @@ Public Class FMSChkAccount_Split
     Protected invId As String = String.Empty
     Protected strAccInfo As String = ""
 
-    Protected oSvcAccount As New Tatium.AWFinMain.FinFee
+    Protected oSvcAccount As New Fennoza.AWFinMain.FinFee
     Protected Sub Page_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Request values are trimmed, and an absent parameter ends up as an empty string.
         accId = G_objService.SB_MyTrim(Me.Request("AccID"))

@@ -2,7 +2,7 @@ Public Class SVCUpdTaxAmountRec : Inherits AWWebSvrCtl.SysPageBase
     Public lMyFeeID As Integer
     Public lInvoiceID As Integer
     Public lOK As Integer = -1
-    Public fee As New Tatium.AWFinMain.SvcAccount
+    Public fee As New AWFMSMainBase.SvcAccount
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         lMyFeeID = G_objService.SB_MyTrim(Request("lMyFeeID"))
         fee.SetService(G_objService)
@@ -36,7 +36,7 @@ Public Class SVCUpdTaxAmountRec : Inherits AWWebSvrCtl.SysPageBase
             If -1 < Val(h) And Val(h) < 1 Then
                 G_objService.DB_ExecUpdateSQL("update svcaccount set TaxRateType='" & Replace(CStr(fee.TaxRateType), "'", "''") & "',TotalTaxAmount='" & fee.TotalTaxAmount & "', TaxAmount='" & fee.TaxAmount & "'," & _
                     "TotalFeeAmount='" & nmTotalFeeAmount.Value & "' where accountID >0 and accountID=" & fee.AccountID, False)
-                Tatium.AWFinMain.SysAccLog.OblAccountLog(G_objService, fee.AccountID, fee.OrderBillID, "强制修改税率 ，修改人" + G_objService.LG_GetParaStr(101) + "主单ID为" & fee.OrderBillID)
+                Tatium.AWSysPrevlige.SysAccLog.OblAccountLog(G_objService, fee.AccountID, fee.OrderBillID, "强制修改税率 ，修改人" + G_objService.LG_GetParaStr(101) + "主单ID为" & fee.OrderBillID)
                 Response.Write("<script>alert('修改成功！');</script>")
                 lOK = 1
             Else

@@ -1,5 +1,6 @@
 Imports AWCRMBase
 Imports AWSvcMain
+Imports AWFMSMain
 Imports System.Web
 Imports System.Web.HttpServerUtility
 Imports System.Web.UI.Page

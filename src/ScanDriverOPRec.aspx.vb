@@ -1,4 +1,5 @@
 Imports AWSvcMain
+Imports AWFMSMain
 Imports AWWebSvrCtl
 Imports Tatium.SysInterface
 

@@ -1,7 +1,7 @@
 Public Class ScanOrderOperateList
     Inherits AWWebSvrCtl.SysPageBase
 
-    Public oOBL As New AWSvcMain.SvcCBWholeBill
+    Public oOBL As New AWFMSMain.SvcCBWholeBill
 
 
     Public strOrderBillCode As String

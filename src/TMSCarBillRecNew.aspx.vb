@@ -1,4 +1,4 @@
-Imports AWFMSMainBase
+Imports Tatium.AWTruckMain
 Public Class TMSCarBillRecNew
     Inherits AWWebSvrCtl.SysPageBase
     ''' <summary>

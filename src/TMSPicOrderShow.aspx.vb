@@ -75,19 +75,19 @@ Public Class TMSPicOrderShow
         End If
         Dim datatable As New DataTable
         Dim sql As String = "Select * from SvcOrderPic where  " & poWhere & "   and (PicFileName like '%.gif' or PicFileName like '%.bmp' or PicFileName like '%.jpeg' or PicFileName like '%.psd'or PicFileName like '%.jpg' or PicFileName like '%.png')"
-        Dim myconn As New System.Data.OleDb.OleDbConnection(G_objService.Sys_ConnString(0))
+        Dim myconn As New System.Data.Odbc.OdbcConnection(G_objService.Sys_ConnString(0))
         Try
             myconn.Open()
         Catch ex As Exception
         End Try
-        Dim sqlcom As New System.Data.OleDb.OleDbCommand
+        Dim sqlcom As New System.Data.Odbc.OdbcCommand
         sqlcom.Connection = myconn
         sqlcom.CommandType = CommandType.Text
         sqlcom.CommandText = sql
         If lFromType = 7 Then
             sqlcom.Parameters.AddWithValue("DateTypeNo", If(DateTypeNo, String.Empty))
         End If
-        Dim sqlda As New System.Data.OleDb.OleDbDataAdapter
+        Dim sqlda As New System.Data.Odbc.OdbcDataAdapter
         sqlda.SelectCommand = sqlcom
         Dim dsq As New DataSet
         sqlda.Fill(dsq, "PicPath")

@@ -8,7 +8,7 @@ Public Class TMSTest
 
     Private designerPlaceholderDeclaration As System.Object
 
-    Private oChk As New AWFMSMainBase.SvcCheckNote
+    Private oChk As New Tatium.AWFinMain.SvcCheckNote
 
     Private lMainKey As Integer = -1
 

@@ -7,7 +7,7 @@ Imports System.Web.UI.HtmlControls
 
 Partial Public Class TrkTraceOrderBillRec
     Inherits SysPageBase
-    Public oTrkTrace As New Tatium.AWTruckBase.TrkTrace
+    Public oTrkTrace As New Tatium.AWTruckMain.TrkTrace
     Public oOBL As New Tatium.AWTruckMain.TrkOrderBill
     Public strKey As String
     Public lOBLID As String

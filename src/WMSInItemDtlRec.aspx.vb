@@ -10,7 +10,7 @@ Imports AWSysBase
 Imports AWSysBase.SysConst
 Imports AWWebSvrCtl
 Imports AWWebSvrCtl.CustomControls
-Imports Fennoza.AWWMSMain
+Imports Tatium.AWWMSMain
 
 
 Partial Public Class WMSInItemDtlRec

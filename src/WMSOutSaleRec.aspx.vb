@@ -4,7 +4,7 @@ Imports System.web.ui.Page
 Partial Class WMSOutSaleRec
     Inherits AWWebSvrCtl.SysPageBase
 
-    Public oWMSOPOutSale As New Fennoza.AWWMSMain.WMSOPOutSale
+    Public oWMSOPOutSale As New Tatium.AWWMSMain.WMSOPOutSale
 
     Protected Sub Page_Load(sender As Object, e As System.EventArgs) Handles Me.Load
         ' The service must be set before LoadFromDB or SaveToDB is called.

@@ -1,13 +1,13 @@
 Imports System.Transactions
-Imports Fennoza.AWWMSMain
-Imports Fennoza.SysInterface
+Imports Tatium.AWWMSMain
+Imports Tatium.SysInterface
 Imports AWSysBase.SysConst
 
 Public Class WMSTsImpStkRec
     Inherits AWWebSvrCtl.SysPageBase
 
     '页面要加载的数据对象
-    Public oWMSTsImpStkMain As New Fennoza.AWWMSMain.WMSTsImpStkMain
+    Public oWMSTsImpStkMain As New Tatium.AWWMSMain.WMSTsImpStkMain
 
     '页面加载
     Private Sub Page_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load

@@ -6,7 +6,7 @@ Imports System.EventArgs
 Partial Public Class WMSUseWorkerRec
 	Inherits AWWebSvrCtl.SysPageBase
 
-    Public oOBL As New AWSvcMain.SvcCBWholeBill
+    Public oOBL As New AWFMSMain.SvcCBWholeBill
     Dim oWMSUseWorker As New Tatium.AWWMSMain.WMSUseWorker
 
     Public lOK As Integer = 0

@@ -11,6 +11,12 @@ Public Module modGlobal
         para_Sys_UserNo = 101
     End Enum
 
+    ''' <summary>Login parameters (SysServer.LG_GetParaStr) by name, as the order pages name them: 100 the department, 101 the employee.</summary>
+    Public Enum LoginPara
+        loginDeptNo = 100
+        loginPersonNo = 101
+    End Enum
+
     ''' <summary>The DoNewUpdate flags report lists take by default (none: a report adds and changes nothing).</summary>
     Public G_DoNewUpdate As Integer = 0
     ''' <summary>A form's ViewState("VS_ObjStatus"): new (0) when unset.</summary>

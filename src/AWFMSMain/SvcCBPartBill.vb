@@ -1,5 +1,5 @@
 Namespace Global.AWFMSMain
-    ''' <summary>A house bill with its parts: the bill (Obj_HBill), its customer (Obj_Customer), ports (Obj_Port) and customs (Obj_Custom).</summary>
+    ''' <summary>A house bill with its parts: the bill (Obj_HBill), its customer (Obj_Customer), ports (Obj_Port) and customs (Obj_Custom) and warehouse (Obj_Stock).</summary>
     Public Class SvcCBPartBill
         Inherits SvcCompositeBill
 
@@ -7,12 +7,14 @@ Namespace Global.AWFMSMain
         Public ReadOnly Property Obj_Customer As New AWFMSMainBase.SvcOrderCustomer
         Public ReadOnly Property Obj_Port As New SvcOrderPort
         Public ReadOnly Property Obj_Custom As New SvcOrderCustom
+        Public ReadOnly Property Obj_Stock As New SvcOrderStock
 
         Public Sub New()
             SetMain(Obj_HBill)
             AddPart("OrderCustomerID", Obj_Customer)
             AddPart("OrderPortID", Obj_Port)
             AddPart("OrderCustomID", Obj_Custom)
+            AddPart("OrderStockID", Obj_Stock)
         End Sub
     End Class
 End Namespace

@@ -10,6 +10,7 @@ Namespace Global.AWFMSMain
         Public Property HBillID As Integer
         Public Property OrderBillID As Integer
         Public Property OrderCustomerID As Integer
+        Public Property OrderStockID As Integer
         Public Property OrderPortID As Integer
         Public Property OrderCustomID As Integer
         Public Property OMSLSOrderID As Integer

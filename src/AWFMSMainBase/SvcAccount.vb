@@ -9,10 +9,15 @@ Namespace Global.AWFMSMainBase
         End Sub
 
         Public Property AccountID As Integer
+        Public Property FeeTypeNo As String
         Public Property CreditDebitType As Integer
         Public Property CurrencyType As Integer
         Public Property ExchangeRate As Decimal
         Public Property TotalFeeAmount As Decimal
         Public Property OverFeeAmount As Decimal
+        Public Property OrderBillID As Integer
+        Public Property TaxRateType As Integer
+        Public Property TaxAmount As Decimal
+        Public Property TotalTaxAmount As Decimal
     End Class
 End Namespace

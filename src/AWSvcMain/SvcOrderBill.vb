@@ -12,5 +12,6 @@ Namespace Global.AWSvcMain
         Public Property AirSeaType As Integer
         Public Property ImExType As Integer
         Public Property SalesNo As String
+        Public Property OrderBillCode As String
     End Class
 End Namespace

@@ -94,6 +94,9 @@ Namespace Global.AWSysBase
             G_ObjEdit = 1
             IsLoaded = 1
             SysObj_StatusUpdate = 1
+            SysObjStatusConstants_EditObj = 1
+            SysObj_Modify = 1
+            SysOBJSTATUS_UPDATE = 1
             SaveOK = 1
             OBJ_SAVED = 1
             stsDBChanged = 1
@@ -221,6 +224,23 @@ Namespace Global.AWSysBase
             LG_CURRENT_SECTIONNO = 111
             UserName = 101
             StompMask = 116
+        End Enum
+
+        ''' <summary>Login values (SysServer.LG_GetParaStr indexes).</summary>
+        Public Enum GlobeParaConst
+            GPC_DEPARTMENTID = 100
+            GPC_PERSONID = 101
+            GPC_WAREHOUSENO = 110
+        End Enum
+
+        ''' <summary>Kinds of fee group (MTFeeGroup.FeeGroupType).</summary>
+        Public Enum FeeGroupTypeConst
+            DiffFeeGroup_OUT = 2
+        End Enum
+
+        ''' <summary>How a warehouse bill is paid (constant type 9002405).</summary>
+        Public Enum PayModeConst
+            PAY_PREPAID = 0
         End Enum
 
     End Class

@@ -12,6 +12,21 @@ Namespace Global.Tatium.AWSysPrevlige
         Public Property OperatePersonNo As String
         Public Property OperateNote As String
         Public Property CRMAgreementNo As String
+        Public Property AccountID As Integer
+        Public Property ObjectNo As String
+
+        ''' <summary>Logs a change of a fee account: the account, its order bill (as ObjectNo) and the note,
+        ''' by the logged-in user, now.</summary>
+        Public Shared Sub OblAccountLog(ByVal oService As AWSysBase.SysServer, ByVal lAccountID As Integer, ByVal lOrderBillID As Integer, ByVal strNote As String)
+            Dim oLog As New SysAccLog
+            oLog.SetService(oService)
+            oLog.AccountID = lAccountID
+            oLog.ObjectNo = CStr(lOrderBillID)
+            oLog.OperateDate = Now
+            oLog.OperatePersonNo = oService.LG_GetParaStr(101)
+            oLog.OperateNote = strNote
+            oLog.SaveToDB()
+        End Sub
 
     End Class
 End Namespace

@@ -19,6 +19,25 @@ Namespace Global.Tatium.AWTruckMain
         Public Property CarBillType As Integer
         Public Property CarBillOpType As Integer
         Public Property LocLoadNo As String = ""
+        Public Property CarBillCode As String = ""
+        Public Property CarCode As String = ""
+        Public Property TruckCarrierNo As String = ""
+        Public Property DriverName1 As String = ""
+        Public Property DriverName2 As String = ""
+        Public Property DriverMobile As String = ""
+        Public Property LoadAddress As String = ""
+        Public Property DestAddress As String = ""
+        Public Property CarPreDepartDate As Date
+        Public Property DepartmentNo As String = ""
+        Public Property DistanceStd As Decimal
+        Public Property DistanceReal As Decimal
+        Public Property MeterStart As Decimal
+        Public Property MeterEnd As Decimal
+        Public Property OilStd As Decimal
+        Public Property OilReal As Decimal
+        Public Property CarBillNote As String = ""
+        Public Property MakingPersonNo As String = ""
+        Public Property MakingDate As Date
 
         ''' <summary>The name (MTSite.SiteNameC) of site strSiteNo; "" when there is none.</summary>
         Public Function SubSiteNamec(ByVal strSiteNo As String) As String

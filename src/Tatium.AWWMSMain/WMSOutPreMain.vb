@@ -14,5 +14,6 @@ Namespace Global.Tatium.AWWMSMain
         Public Property OutPreBarCode As String = ""
         Public Property WareHouseNo As String = ""
         Public Property OrderBillID As Integer
+        Public Property OutMainID As Integer
     End Class
 End Namespace

@@ -14,5 +14,12 @@ Namespace Global.Tatium.AWWMSMain
         Public Property WorkerNo As String = ""
         Public Property WorkerCount As Decimal
         Public Property WorkerNote As String = ""
+        Public Property OrderBillID As Integer
+        Public Property RepairCode As String = ""
+        Public Property MakingDate As Date
+        Public Property MakingPersonNo As String = ""
+        Public Property UnitPrice As Decimal
+        Public Property TotalAmount As Decimal
+        Public Property TotalWorkerCount As Decimal
     End Class
 End Namespace

@@ -244,4 +244,36 @@ Public Class FinanceTests
         Assert.Equal("5|" & m & "|" & n, CStr(PageDriver.Scalar("select v.VoucherType||'|'||round(v.VOverFeeAmount,2)||'|'||v.VoucherObjNo from FinVoucher v join FinBankCashDtl t on t.VoucherID=v.VoucherID where t.BankCashID=@p0", k)))
         Assert.Equal(m & "|0.00", CStr(PageDriver.Scalar("select round(OverFeeAmount,2)||'|'||round(OccupyAmount,2) from FinBankCash where BankCashID=@p0", k)))
     End Sub
+    <Fact>
+    Public Sub SVCUpdTaxAmountRecSavesWithinOneAndLogsElseRefuses()
+        Dim k As Integer = CInt(PageDriver.Scalar("insert into SvcAccount (TotalFeeAmount, OrderBillID, TaxRateType, TaxAmount, TotalTaxAmount) values (100, 55, 0, 6, 94) returning AccountID"))
+        Dim d = PageDriver.Login()
+        d.Open("SVCUpdTaxAmountRec.aspx?lMyFeeID=" & k)
+        Assert.Equal("6", d.Value("nmTaxAmount").TrimEnd("0"c).TrimEnd("."c))
+        d.Post("BtnSave", PageDriver.Fields("ctTaxRateType", "2", "nmTotalFeeAmount", "100.5", "nmTaxAmount", "13", "nmTotalTaxAmount", "87.5"))
+        Assert.Contains("修改成功", d.Html)
+        Assert.Equal("2|13.0000|100.5", CStr(PageDriver.Scalar("select TaxRateType||'|'||TaxAmount||'|'||TotalFeeAmount::float8 from SvcAccount where AccountID=@p0", k)))
+        Assert.Equal("55|admin", CStr(PageDriver.Scalar("select ObjectNo||'|'||OperatePersonNo from SysAccLog where AccountID=@p0", k)))
+        d.Post("BtnSave", PageDriver.Fields("nmTotalFeeAmount", "102"))
+        Assert.Contains("修改错误", d.Html)
+        d.Open("SvcInvoiceFefuse.aspx")
+        Assert.Contains("退回原因", d.Html)
+    End Sub
+    <Fact>
+    Public Sub FMSChkAccountSplitShowsTheFeeTypeAndAmountOrAsksForAFee()
+        PageDriver.Scalar("insert into MTFeeType (FeeTypeNo, FeeTypeNameC) values ('F22', '海运费') on conflict do nothing")
+        Dim k As Integer = CInt(PageDriver.Scalar("insert into SvcAccount (FeeTypeNo, TotalFeeAmount) values ('F22', 12.5) returning AccountID"))
+        Dim d = PageDriver.Login()
+        Assert.Contains("<b>海运费: 12.5</b>", d.Open("FMSChkAccount_Split.aspx?AccID=" & k))
+        Assert.Contains("未选择费用", d.Open("FMSChkAccount_Split.aspx"))
+    End Sub
+    <Fact>
+    Public Sub TMSTestSavesAStatementWithAnAPAFlowCode()
+        Dim d = PageDriver.Login()
+        d.Open("TMSTest.aspx")
+        d.Post("BtnSave", PageDriver.Fields("mtChkObject", "TT-CUST"))
+        Dim strCode As String = CStr(PageDriver.Scalar("select CheckNoteFlowCode from SvcCheckNote where CheckObjectNo='TT-CUST' order by CheckNoteID desc limit 1"))
+        Assert.Matches("^APA\d{9}$", strCode)
+        Assert.Contains("MainKey=", d.Html)
+    End Sub
 End Class

@@ -158,4 +158,56 @@ Public Class FreightTests
         Assert.Equal("UN-9", d.Value("txtUNO"))
         Assert.Matches("name=""txtCargoName""[^>]*(readonly|disabled)", d.Html)
     End Sub
+    <Fact>
+    Public Sub HandheldFinishesAStepOfAnOrderAndScoresIt()
+        Dim c As String = "OB" & Rnd.Next(100000, 999999).ToString()
+        Dim o As Integer = CInt(PageDriver.Scalar("insert into SvcOrderBill (OrderBillCode) values (@p0) returning OrderBillID", c))
+        Dim k As Integer = CInt(PageDriver.Scalar("insert into SvcOrderProcess (OrderBillID, DriverPersonNo, WorkCode) values (@p0, 'D1', 'W1') returning OrderProcessID", o))
+        Dim d = PageDriver.Login()
+        d.Open("WMSHandle/ScanOrderProcessRec.aspx?UID=D1&OrderBillID=" & o & "&OrderProcessID=" & k)
+        Assert.Equal(c, d.Value("txtOrderBillCode"))
+        d.Post("BtnSave", PageDriver.Fields("txtPrcNote", "done"))
+        Assert.Equal(1, CInt(PageDriver.Scalar("select OverFlag from SvcOrderProcess where OrderProcessID=@p0 and OverPersonNo='D1' and PrcNote='done'", k)))
+        d.Open("WMSHandle/ScanAttitudeRec.aspx?UID=C1&OrderBillID=" & o & "&OrderProcessID=" & k)
+        d.Post("", PageDriver.Fields("RdbSvcAttitudeFlag", "1", "RdbSvcQualityFlag", "2", "RdbSvcScoreFlag", "4", "ImageButton1.x", "1", "ImageButton1.y", "1"))
+        Assert.Equal(4, CInt(PageDriver.Scalar("select SvcScoreFlag from SvcOrderProcess where OrderProcessID=@p0 and SvcAttitudeFlag=1 and SvcQualityFlag=2 and SvcScorePersonNo='C1'", k)))
+        Assert.Contains("物流订单", PageDriver.Login().Open("OMSLogiOrderRecNew.aspx"))
+        PageDriver.Scalar("update SvcOrderBill set OrderOperateID=@p1 where OrderBillID=@p0", o, k)
+        Assert.Contains("OrderOperateID=" & k & "&", d.Open("WMSHandle/ScanOrderOperateList.aspx?UID=C1&OrderBillID=" & o).Replace("&amp;", "&"))
+        Assert.Equal(c, d.Value("txtOrderBillCode"))
+    End Sub
+    <Fact>
+    Public Sub DriverStartsAStepOnceAndFinishesItAudited()
+        Dim k As Integer = CInt(PageDriver.Scalar("insert into SvcOrderProcess (WorkCode) values ('W2') returning OrderProcessID"))
+        Dim d = PageDriver.Login()
+        Dim u As String = "WMSHandle/ScanDriverOPRec.aspx?UID=D2&OrderProcessID=" & k
+        d.Open(u)
+        d.Post("", PageDriver.Fields("txtProcessNote", "go", "ImageButton2.x", "1", "ImageButton2.y", "1"))
+        Assert.Equal("D2", CStr(PageDriver.Scalar("select BeginPersonNo from SvcOrderProcess where OrderProcessID=@p0 and BeginDate > '2000-01-01' and ProcessNote='go'", k)))
+        Assert.DoesNotContain("ImageButton2", d.Open(u))
+        d.Post("", PageDriver.Fields("txtOverNote", "ok", "ImageButton3.x", "1", "ImageButton3.y", "1"))
+        Assert.Equal(1, CInt(PageDriver.Scalar("select OverFlag from SvcOrderProcess where OrderProcessID=@p0 and OverNote='ok'", k)))
+        PageDriver.Scalar("update SvcOrderProcess set DriverPersonNo='D2', PrcAddr='P' || OrderProcessID where OrderProcessID=@p0", k)
+        Assert.Contains("ScanDriverOPRec.aspx?OrderProcessID=" & k & "&", d.Open("WMSHandle/ScanDriverOPList.aspx?UID=D2").Replace("&amp;", "&"))
+        Assert.DoesNotContain("P" & k, d.Open("WMSHandle/ScanAttitudeList.aspx?UID=D3"))
+    End Sub
+    <Fact>
+    Public Sub NewLogisticsOrderOpensThePageOfItsKind()
+        Dim d = PageDriver.Login()
+        d.Open("OMSLogiOrderNew.aspx?ImExType=1")
+        Assert.Equal("40", d.Value("ctAirSeaType"))
+        Assert.Equal("1", d.Value("ctImExType"))
+        ' the order pages themselves are not joined yet: the redirect's target names the kind
+        Dim ex = Assert.ThrowsAny(Of Exception)(Function() d.Post("BtnSave", PageDriver.Fields("ctAirSeaType", "30")))
+        Assert.Contains("/WMSNew/WMSOBLRecInNew.aspx", ex.Message)
+    End Sub
+    <Fact>
+    Public Sub StockOutMarksEachHouseBillGivenOut()
+        Dim a As Integer = CInt(PageDriver.Scalar("insert into SvcHBill default values returning HBillID"))
+        Dim b As Integer = CInt(PageDriver.Scalar("insert into SvcHBill default values returning HBillID"))
+        Dim d = PageDriver.Login()
+        d.Open("FMSWMSOutItem.aspx?HBLIDs=" & a & "," & b)
+        d.Post("BtnSave", PageDriver.Fields("dtStockOutDate", "2026-05-06"))
+        Assert.Equal(2L, CLng(PageDriver.Scalar("select count(*) from SvcHBill h join SvcOrderStock s on s.OrderStockID=h.OrderStockID where h.HBillID in (@p0, @p1) and s.StockOutFlag=1 and s.StockOutPerNo='admin' and s.StockOutDate='2026-05-06'", a, b)))
+    End Sub
 End Class

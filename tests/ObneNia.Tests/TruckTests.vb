@@ -153,4 +153,38 @@ Public Class TruckTests
         d.Open("TMS/TMSCargoItemWagonQuantity.aspx?TrkStockItemID=" & i)
         Assert.DoesNotContain("WQ-1", d.Html)
     End Sub
+    <Fact>
+    Public Sub TraceOrderBillRecSavesTheEntryAndMovesTheOrderStatusForward()
+        Dim o As Integer = NewId("insert into SvcOrderBill(OrderBillCode,StatusOrderBillType) values ('TO-1',5) returning OrderBillID")
+        Dim d = PageDriver.Login()
+        d.Open("TMS/TrkTraceOrderBillRec.aspx?OrderBillID=" & o)
+        Assert.Equal("TO-1", d.Value("txtOrderBillCode"))
+        d.Post("BtnSave", PageDriver.Fields("ctCurrOBLStatus", "200", "txtTraceAddress", "Dock 3"))
+        Assert.Contains("新增成功", d.Html)
+        Assert.Equal(200, CInt(PageDriver.Scalar("select CurrOBLStatus from TrkTrace where OrderBillID=@p0 and TraceAddress='Dock 3'", o)))
+        Assert.Equal(200, CInt(PageDriver.Scalar("select StatusOrderBillType from SvcOrderBill where OrderBillID=@p0", o)))
+        Assert.False(PageDriver.Scalar("select PortOverDate from SvcOrderBill where OrderBillID=@p0", o) Is DBNull.Value)
+    End Sub
+    <Fact>
+    Public Sub PicOrderShowListsOnlyThePicturesOfTheOrderOrDateType()
+        Dim o As Integer = NewId("insert into SvcOrderBill(OrderBillCode) values ('PIC') returning OrderBillID")
+        PageDriver.Scalar("insert into SvcOrderPic(OrderBillID,PicFileName,PicPath,DateTypeNo) values (@p0,'p1.jpg','x\p1.jpg','DT9'),(@p0,'p2.txt','p2.txt','DT9')", o)
+        Dim d = PageDriver.Login()
+        d.Open("TMS/TMSPicOrderShow.aspx?OBLID=" & o)
+        Assert.Contains("/UpLoadFile/x/p1.jpg", d.Html)
+        Assert.DoesNotContain("p2.txt", d.Html)
+        d.Open("TMS/TMSPicOrderShow.aspx?FromType=7&DateTypeNo=DT9")
+        Assert.Contains("p1.jpg", d.Html)
+    End Sub
+    <Fact>
+    Public Sub CarBillRecNewShowsAndSavesTheCarBill()
+        Dim b As Integer = NewId("insert into TrkCarBill(CarBillCode,CarCode,DistanceStd) values ('CB-N','A123',12) returning TrkCarBillID")
+        Dim d = PageDriver.Login()
+        d.Open("TMS/TMSCarBillRecNew.aspx?MainKey=" & b)
+        Assert.Equal("A123", d.Value("txtCarCode"))
+        d.Post("BtnSave", PageDriver.Fields("txtCarCode", "B456", "nmDistanceReal", "15.5", "txtLoadAddress", "Yard"))
+        Assert.Equal("B456", CStr(PageDriver.Scalar("select CarCode from TrkCarBill where TrkCarBillID=@p0", b)))
+        Assert.Equal(15.5D, CDec(PageDriver.Scalar("select DistanceReal from TrkCarBill where TrkCarBillID=@p0", b)))
+        Assert.Equal(12D, CDec(PageDriver.Scalar("select DistanceStd from TrkCarBill where TrkCarBillID=@p0", b)))
+    End Sub
 End Class

@@ -1,0 +1,15 @@
+Namespace Global.AWFMSMain
+    ''' <summary>The warehouse part of a house bill (table SvcOrderStock, key OrderStockID): whether, when and by whom its goods left the warehouse.</summary>
+    Public Class SvcOrderStock
+        Inherits AWSysBase.SysBusinessObject
+
+        Public Sub New()
+            MyBase.New("SvcOrderStock", "OrderStockID")
+        End Sub
+
+        Public Property OrderStockID As Integer
+        Public Property StockOutFlag As Integer
+        Public Property StockOutDate As Date
+        Public Property StockOutPerNo As String
+    End Class
+End Namespace

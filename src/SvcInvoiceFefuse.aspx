@@ -1,0 +1,18 @@
+<%@ Page Language="C#" AutoEventWireup="false" Inherits="ObneNia.SvcInvoiceFefuse" %>
+<%@ Register TagPrefix="cc1" Namespace="AWWebSvrCtl.CustomControls" Assembly="ObneNia" %>
+<!DOCTYPE html>
+<html>
+<head>
+    <meta charset="utf-8" />
+    <title>发票退回</title>
+</head>
+<body>
+    <form id="Form1" runat="server">
+        <div><label>退回</label> <cc1:CtlConst ID="ctRefFlag" runat="server" ConstType="9002200" /></div>
+        <div><label>退回原因</label> <cc1:CtlText ID="txtRefNote" runat="server" /></div>
+        <cc1:CtlButton ID="BtnSave1" runat="server" Text="确定" />
+        <cc1:CtlButton ID="BtnBack" runat="server" Text="返回" />
+        <input type="button" id="BtnSave" runat="server" value="保存" />
+    </form>
+</body>
+</html>

@@ -1,0 +1,10 @@
+<%@ Page Language="C#" AutoEventWireup="false" Inherits="ObneNia.TMSPicOrderShow" %>
+<%@ Register TagPrefix="cc1" Namespace="AWWebSvrCtl.CustomControls" Assembly="ObneNia" %>
+<html><head><title>订单图片</title></head>
+<body><form id="Form1" runat="server">
+<asp:DataList ID="DataList1" runat="server" RepeatColumns="4">
+    <ItemTemplate><a href='<%# GetPosition(Convert.ToString(Eval("PicPath"))) %>' target="_blank"><img src='<%# GetPosition(Convert.ToString(Eval("PicPath"))) %>' width="200" alt='<%# Eval("PicFileName") %>' /></a></ItemTemplate>
+</asp:DataList>
+<cc1:CtlButton id="BtnBack" runat="server" />
+<cc1:CtlListView id="Ctllistview1" runat="server" Visible="false" />
+</form></body></html>

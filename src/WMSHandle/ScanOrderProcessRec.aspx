@@ -1,0 +1,28 @@
+<%@ Page Language="C#" AutoEventWireup="false" Inherits="ObneNia.ScanOrderProcessRec" %>
+<%@ Register TagPrefix="cc1" Namespace="AWWebSvrCtl.CustomControls" Assembly="ObneNia" %>
+<!DOCTYPE html>
+<html>
+<head id="Head1" runat="server">
+    <meta charset="utf-8" />
+    <meta name="viewport" content="width=device-width" />
+    <title>订单流程</title>
+</head>
+<body>
+    <form id="Form1" runat="server">
+        订单号<cc1:CtlText ID="txtOrderBillCode" runat="server" />
+        状态<cc1:CtlConst ID="ctBillStatus" runat="server" />
+        开始<cc1:CtlDate ID="dtBeginDate" runat="server" />
+        作业<cc1:CtlText ID="txtWorkCode" runat="server" />
+        联系人<cc1:CtlText ID="txtPrcContact" runat="server" />
+        电话<cc1:CtlText ID="txtPrcTel" runat="server" />
+        地址<cc1:CtlText ID="txtPrcAddr" runat="server" />
+        说明<cc1:CtlText ID="txtProcessNote" runat="server" />
+        完成<cc1:CtlDate ID="dtOverDate" runat="server" />
+        子作业<cc1:CtlText ID="txtSubWorkCode" runat="server" />
+        备注<cc1:CtlText ID="txtPrcNote" runat="server" />
+        <input type="button" id="BtnSave" runat="server" />
+        <asp:HyperLink ID="HyperLink1" runat="server" />
+        <asp:HyperLink ID="HyperLink2" runat="server" />
+    </form>
+</body>
+</html>
