@@ -67,8 +67,8 @@ Namespace Global.AWSysBase
 
         ''' <summary>
         ''' Writes the object: a loaded row is updated; a new one with an empty key is inserted and
-        ''' takes the key the database gives; a new one with a key updates that row, or inserts it
-        ''' with that key when there is none.
+        ''' takes the key the database gives; a new one with a key is inserted with that key (a key
+        ''' already taken is refused, as by the table's primary key).
         ''' </summary>
         Public Overridable Function SaveToDB() As Boolean
             ErrorMessage = ""
@@ -91,12 +91,9 @@ Namespace Global.AWSysBase
                 ElseIf IsEmptyKey(oKey) Then
                     oResult = InsertRow(aCols, aParas)
                 Else
-                    oResult = UpdateRow(aCols, aParas, oKey, oKey)
-                    If oResult.Rows.Count = 0 Then
-                        aCols.Insert(0, m_strKeyField)
-                        aParas.Insert(0, ColumnPara(m_strKeyField, oKey))
-                        oResult = InsertRow(aCols, aParas)
-                    End If
+                    aCols.Insert(0, m_strKeyField)
+                    aParas.Insert(0, ColumnPara(m_strKeyField, oKey))
+                    oResult = InsertRow(aCols, aParas)
                 End If
                 If oKeyProp IsNot Nothing AndAlso oResult.Rows.Count > 0 Then
                     oKeyProp.SetValue(Me, FromDb(oResult.Rows(0)(0), oKeyProp.PropertyType), Nothing)

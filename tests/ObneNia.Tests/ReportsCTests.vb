@@ -1,6 +1,6 @@
 Imports NPOI.HSSF.UserModel
 
-' REP-C: finance Excel exports. Rows come from db/93_fin_reports.sql (cost centre RC01, customer RCOBJ,
+' REP-C: finance Excel exports. Rows come from db/93_fin_reports.sql (cost centre RC01, customer RCOBJ01,
 ' the voucher of March 2024) and from what each test inserts.
 Public Class ReportsCTests
     Private Shared ReadOnly Rnd As New Random()
@@ -27,7 +27,7 @@ Public Class ReportsCTests
         Dim over As Integer = If(overFlag = 2, 400, If(overFlag = 1, 1000, 0))
         PageDriver.Scalar("with h as (insert into SvcHBill (MasterCode, OrderCustomerID, ImExType, MakingDate, ETDDate, MBLCloseFlag, MBLCloseDate, DeleteFlag) values (@p0, 920001, 0, '2024-03-05', '2024-03-06', @p1, '2024-03-20', 0) returning HBillID) " &
             "insert into SvcAccount (HBillID, FeeTypeNo, CreditDebitType, ConfirmFlag, AccountType, InnerFeeType, CurrencyType, ExchangeRate, TotalFeeAmount, OverFeeAmount, OverFlag, LockFeeDate, Costcenter, FeeObjectNo) " &
-            "select HBillID, 'RCF', @p2, 1, @p3, 0, 1, 7, 1000, @p4, @p5, @p6, 'RC01', 'RCOBJ' from h", m, closed, cdt, accType, over, overFlag, If(locked, #3/10/2024#, #1/1/1900#))
+            "select HBillID, 'RCF', @p2, 1, @p3, 0, 1, 7, 1000, @p4, @p5, @p6, 'RC01', 'RCOBJ01' from h", m, closed, cdt, accType, over, overFlag, If(locked, #3/10/2024#, #1/1/1900#))
         Dim wb = Book(PageDriver.Login(), page & ".aspx?StrSQL=" & Uri.EscapeDataString(" and SvcHBill.MasterCode='" & m & "'"))
         Dim r = wb.GetSheetAt(0).GetRow(2)
         Assert.Equal(total, r.GetCell(r.LastCellNum - 1).NumericCellValue)
@@ -53,12 +53,12 @@ Public Class ReportsCTests
         Dim m As String = "RC" & Rnd.Next(1000000, 9999999)
         PageDriver.Scalar("with h as (insert into SvcHBill (MasterCode, DeleteFlag) values (@p0, 0) returning HBillID) " &
             "insert into SvcAccount (HBillID, CreditDebitType, AccountType, InnerFeeType, ExchangeRate, TotalFeeAmount, Costcenter, FeeObjectNo) " &
-            "select HBillID, 1, 0, 0, 7, 100, 'RC01', o from h, (values ('RCINT'), ('RCOBJ')) v(o)", m)
+            "select HBillID, 1, 0, 0, 7, 100, 'RC01', o from h, (values ('RCINT01'), ('RCOBJ01')) v(o)", m)
         Dim s = Book(PageDriver.Login(), "InternalCheck.aspx?StrSQL=" & Uri.EscapeDataString(" and SvcHBill.MasterCode='" & m & "'")).GetSheetAt(0)
         Assert.Equal("RC内部公司", s.GetRow(2).GetCell(0).StringCellValue)
         Assert.Equal(700.0, Double.Parse(s.GetRow(2).GetCell(1).ToString()))
         Assert.Equal(m, s.GetRow(2).GetCell(4).StringCellValue)
-        Assert.Null(s.GetRow(3))   ' RCOBJ is no internal party
+        Assert.Null(s.GetRow(3))   ' RCOBJ01 is no internal party
     End Sub
 
     <Fact>
@@ -66,7 +66,7 @@ Public Class ReportsCTests
         Dim m As String = "RC" & Rnd.Next(1000000, 9999999)
         PageDriver.Scalar("with h as (insert into SvcHBill (MasterCode, OrderCustomerID, ImExType, ETDDate, MBLCloseFlag, DeleteFlag) values (@p0, 920001, 0, '2024-03-06', 1, 0) returning HBillID), " &
             "a as (insert into SvcAccount (HBillID, FeeTypeNo, CreditDebitType, ConfirmFlag, AccountType, InnerFeeType, CurrencyType, ExchangeRate, TotalFeeAmount, OverFeeAmount, Costcenter, FeeObjectNo) " &
-            "select HBillID, 'RCF', 1, 1, 4, 0, 1, 7, 1000, 300, 'RC01', 'RCOBJ' from h returning AccountID) insert into SysAccOverLog (AccountID, OverFee) select AccountID, 300 from a", m)
+            "select HBillID, 'RCF', 1, 1, 4, 0, 1, 7, 1000, 300, 'RC01', 'RCOBJ01' from h returning AccountID) insert into SysAccOverLog (AccountID, OverFee) select AccountID, 300 from a", m)
         Dim wb = Book(PageDriver.Login(), "BusinessAnalysis.aspx?StrSQL=" & Uri.EscapeDataString(" and SvcHBill.MasterCode='" & m & "'"))
         Dim r = wb.GetSheet("USD").GetRow(2)
         Assert.Equal("RC利润中心", r.GetCell(0).StringCellValue)
