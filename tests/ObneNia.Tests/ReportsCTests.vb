@@ -1,9 +1,13 @@
 Imports NPOI.HSSF.UserModel
 
-' REP-C: finance Excel exports. Rows come from db/93_fin_reports.sql (cost centre RC01, customer RCOBJ01,
-' the voucher of March 2024) and from what each test inserts.
+' Finance Excel exports. Rows come from ReportsCData.sql (cost centre RC01, customer RCOBJ01, the
+' voucher of March 2024), loaded once before the first test, and from what each test inserts.
 Public Class ReportsCTests
     Private Shared ReadOnly Rnd As New Random()
+
+    Shared Sub New()
+        PageDriver.Scalar(IO.File.ReadAllText(IO.Path.Combine(AppContext.BaseDirectory, "ReportsCData.sql")))
+    End Sub
 
     Private Shared Function Book(ByVal d As PageDriver, ByVal path As String) As HSSFWorkbook
         Return New HSSFWorkbook(New IO.MemoryStream(d.Download(path)))
