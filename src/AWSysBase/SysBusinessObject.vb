@@ -31,7 +31,7 @@ Namespace Global.AWSysBase
 
         Public Property ErrorMessage As String = ""
 
-        ''' <summary>SysConst.SysObjStatusConstants: 0 new, 1 in the database.</summary>
+        ''' <summary>SysConst.SysObjStatusConstants: 0 new, 1 in the database, 2 in the database and edited.</summary>
         Public Property ObjStatus As Integer
 
         Public Sub SetService(ByVal oService As SysServer)
@@ -66,7 +66,7 @@ Namespace Global.AWSysBase
         End Function
 
         ''' <summary>
-        ''' Writes the object: a loaded row is updated; a new one with an empty key is inserted and
+        ''' Writes the object: a loaded row (status 1 or 2) is updated; a new one with an empty key is inserted and
         ''' takes the key the database gives; a new one with a key is inserted with that key (a key
         ''' already taken is refused, as by the table's primary key).
         ''' </summary>
@@ -82,7 +82,7 @@ Namespace Global.AWSysBase
                 Next
                 Dim oKey As Object = KeyValue()
                 Dim oResult As DataTable
-                If ObjStatus = SysConst.SysObjStatusConstants.sysStSearchLoad AndAlso m_oLoadedKey IsNot Nothing Then
+                If ObjStatus <> SysConst.SysObjStatusConstants.sysStCreateNew AndAlso m_oLoadedKey IsNot Nothing Then
                     oResult = UpdateRow(aCols, aParas, oKey, m_oLoadedKey)
                     If oResult.Rows.Count = 0 Then
                         ErrorMessage = m_strTable & ": no record " & m_strKeyField & "=" & CStr(m_oLoadedKey)

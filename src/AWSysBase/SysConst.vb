@@ -14,7 +14,8 @@ Namespace Global.AWSysBase
 
         ''' <summary>
         ''' State of a record on a form (ViewState "VS_ObjStatus") and of a business object
-        ''' (ObjStatus): 0 = new, not yet in the database; 1 = in the database (loaded or saved).
+        ''' (ObjStatus): 0 = new, not yet in the database; 1 = in the database (loaded or saved);
+        ''' 2 = in the database and being edited.
         ''' The ewAfterSave* values tell PageAfterSaveInit whether a record was added (0) or
         ''' updated (1).
         ''' </summary>
@@ -72,7 +73,7 @@ Namespace Global.AWSysBase
             Writedata = 1
             EditFromDB = 1
             STATUS_OLD = 1
-            scsNew = 0
+            scsNew = 2
             SysObjStatusEdit = 1
             sysObjEmpty = 0
             sysObjAvail = 1
