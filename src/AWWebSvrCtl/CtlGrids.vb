@@ -42,15 +42,17 @@ Namespace Global.AWWebSvrCtl.CustomControls
 
         ''' <summary>
         ''' Setting AttSQL ("And ...") fills the grid with the definition's rows on the page's first
-        ''' request; on a postback the grid keeps the rows as posted.
+        ''' request and when the condition changes (a query posted back); else a postback keeps the
+        ''' rows as posted.
         ''' </summary>
         Public Overrides Property AttSQL As String
             Get
                 Return CStr(If(ViewState("AttSQL"), ""))
             End Get
             Set(ByVal value As String)
+                Dim bChanged As Boolean = (value <> AttSQL)
                 ViewState("AttSQL") = value
-                If Page Is Nothing OrElse Not Page.IsPostBack Then MakingData(value)
+                If Page Is Nothing OrElse Not Page.IsPostBack OrElse bChanged Then MakingData(value)
             End Set
         End Property
 

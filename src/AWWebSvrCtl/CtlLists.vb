@@ -105,15 +105,8 @@ Namespace Global.AWWebSvrCtl.CustomControls
             End Set
         End Property
 
-        ''' <summary>False: the list shows no rows (the query does not run).</summary>
-        Public Property Running As Boolean
-            Get
-                Return CBool(If(ViewState("Running"), True))
-            End Get
-            Set(ByVal value As Boolean)
-                ViewState("Running") = value
-            End Set
-        End Property
+        ''' <summary>False: the list shows no rows on this request (the query does not run).</summary>
+        Public Property Running As Boolean = True
 
         Public Property IsMultiGrid As Boolean
         ''' <summary>Shows a check box per row, posted as UniqueID$chk with the row's key.</summary>

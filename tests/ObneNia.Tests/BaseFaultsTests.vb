@@ -27,4 +27,25 @@ Public Class BaseFaultsTests
         d.Post("BtnSave", PageDriver.Fields("txtContactTel", "021-2"))
         Assert.Equal("021-2", CStr(PageDriver.Scalar("select ContactTel from TsObjAddressContact where TsObjAddressContactID=@p0 and ContactName='李四'", c)))
     End Sub
+
+    <Fact>
+    Public Sub AListOffOnOpeningShowsTheRowsOfAPostedQuery()
+        Dim d = PageDriver.Login(), car = Code("C")
+        PageDriver.Scalar("insert into TrkCarBill (CarTypeNo) values (@p0)", car)
+        d.Open("TMS/TMSEDIReserveFactory.aspx")
+        Assert.DoesNotContain(car, d.Html)
+        d.Post("CtlQuery1$go", PageDriver.Fields("CtlQuery1$f15000012", car))
+        Assert.Contains("<td>" & car & "</td>", d.Html)
+    End Sub
+
+    <Fact>
+    Public Sub AnEditGridRequeriesWhenItsQueryChanges()
+        Dim d = PageDriver.Login(), emp = Code("E")
+        PageDriver.Scalar("insert into MTEmployee (EmployeeNo, EmployeeNameC) values (@p0, '王五')", emp)
+        d.Open("TestEditGridList.aspx")
+        Assert.Equal("admin", d.Value("CtlEditGrid1$0_1"))
+        d.Post("CtlQuery1$go", PageDriver.Fields("CtlQuery1$f920201", emp))
+        Assert.Equal(emp, d.Value("CtlEditGrid1$0_1"))
+        Assert.Equal("王五", d.Value("CtlEditGrid1$0_2"))
+    End Sub
 End Class
