@@ -48,4 +48,15 @@ Public Class BaseFaultsTests
         Assert.Equal(emp, d.Value("CtlEditGrid1$0_1"))
         Assert.Equal("王五", d.Value("CtlEditGrid1$0_2"))
     End Sub
+
+    <Fact>
+    Public Sub SysApiTakesAJsonPost()
+        Dim method = Code("Test.Json"), body = "{""n"":""" & method & """}"
+        PageDriver.Scalar("insert into SysEDIOpMTType (EDIOpTypeIdx, EDIOpMethod, MTInOutType, ValidFlag) values (9304, @p0, 1, 1)", method)
+        Using c As New HttpClient()
+            Dim r = c.PostAsync("http://127.0.0.1:8080/SysApi.aspx?Method=" & method, New StringContent(body, Text.Encoding.UTF8, "application/json")).Result
+            Assert.Contains("""Result"":1", r.Content.ReadAsStringAsync().Result)
+        End Using
+        Assert.Equal(body, CStr(PageDriver.Scalar("select HisData from SysEDIOpHis where EDIOpTypeIdx=9304 and HisData like @p0", "%" & method & "%")))
+    End Sub
 End Class
