@@ -18,7 +18,7 @@
             <tr><td>VisitPersonT</td><td><cc1:CtlText ID="txtVisitPersonT" runat="server" /></td></tr>
             <tr><td>项目</td><td><cc1:CtlMT ID="mtCRMProObjectNo" runat="server" MTType="901" /></td></tr>
             <tr><td>任务</td><td><cc1:CtlMT ID="mtCRMTaskNo" runat="server" MTType="902" /></td></tr>
-            <tr><td>拜访时间</td><td><cc1:CtlDate ID="dtVisitTime" runat="server" /></td></tr>
+            <tr><td>拜访时间</td><td><cc1:CtlDate ID="dtVisitTime" runat="server" ShowTime="true" /></td></tr>
             <tr><td>VisitStartDate</td><td><cc1:CtlDate ID="dtVisitStartDate" runat="server" /></td></tr>
             <tr><td>VisitEndDate</td><td><cc1:CtlDate ID="dtVisitEndDate" runat="server" /></td></tr>
             <tr><td>VisitPlaces</td><td><cc1:CtlText ID="txtVisitPlaces" runat="server" /></td></tr>

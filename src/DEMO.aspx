@@ -10,7 +10,7 @@
     <form id="Form1" runat="server">
         <table>
             <tr><td>拜访编号</td><td><cc1:CtlText ID="txtVisitcode" runat="server" /></td></tr>
-            <tr><td>拜访时间</td><td><cc1:CtlDate ID="dtVisitTime" runat="server" /></td></tr>
+            <tr><td>拜访时间</td><td><cc1:CtlDate ID="dtVisitTime" runat="server" ShowTime="true" /></td></tr>
             <tr><td>拜访状态</td><td><cc1:CtlConst ID="ctVisitStatus" runat="server" ConstType="9000902" /></td></tr>
             <tr><td>客户</td><td><cc1:CtlMT ID="mtCRMBaseNo" runat="server" MTType="800" /></td></tr>
             <tr><td>ContentWay</td><td><cc1:CtlConst ID="ctContentWay" runat="server" /></td></tr>

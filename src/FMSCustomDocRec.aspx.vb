@@ -98,7 +98,7 @@ Public Class FMSCustomDocRec
                 Else
                     ' Redirecting with the saved ID as MainKey reloads the page in edit mode and
                     ' shows the stored record.
-                    Response.Write("<script>alert('Save Successfully!');window.location.href='" + Request.Url.GetLeftPart(System.UriPartial.Path).ToString() + "?MainKey=" + CStr(oOCD.OrderCustomDocID) + "';</script>")
+                    Response.Write("<script>alert('Save Successfully!');window.location.href='" + Request.Url.GetLeftPart(System.UriPartial.Path).ToString() + "?MainKey=" + CStr(oOCD.OrderCustomDocID) + "&HBillID=" + CStr(lHBillID) + "';</script>")
 
                 End If
             End If
@@ -127,7 +127,7 @@ Public Class FMSCustomDocRec
                 m_strErrorMsg = "Save Data Error!" & oOCD.ErrorMessage
 
             Else
-                Response.Write("<script>alert('Save Successfully!');window.location.href='" + Request.Url.GetLeftPart(System.UriPartial.Path).ToString() + "?MainKey=" + CStr(oOCD.OrderCustomDocID) + "';</script>")
+                Response.Write("<script>alert('Save Successfully!');window.location.href='" + Request.Url.GetLeftPart(System.UriPartial.Path).ToString() + "?MainKey=" + CStr(oOCD.OrderCustomDocID) + "&HBillID=" + CStr(lHBillID) + "';</script>")
             End If
         End If
 

@@ -14,7 +14,7 @@
     <form id="Form1" runat="server">
         <table>
             <tr><td>调度单</td><td><%= strTrkCarBillID %></td></tr>
-            <tr><td>实际发车时间</td><td><cc1:CtlDate ID="dtCarActDepartDate" runat="server" /></td></tr>
+            <tr><td>实际发车时间</td><td><cc1:CtlDate ID="dtCarActDepartDate" runat="server" ShowTime="true" /></td></tr>
             <tr><td></td><td><input type="button" id="BtnSave" runat="server" value="保存" />
                 <cc1:CtlButton ID="BtnSave1" runat="server" Text="确定" ClickFunction="document.getElementById('BtnSave').click()" />
                 <cc1:CtlButton ID="BtnBack" runat="server" Text="返回" ClickFunction="window.close()" /></td></tr>

@@ -155,20 +155,23 @@ Namespace Global.AWWebSvrCtl.CustomControls
         End Sub
     End Class
 
-    ''' <summary>A date box (yyyy-MM-dd, with the time when it has one); empty is 1900-01-01.</summary>
+    ''' <summary>A date box (yyyy-MM-dd; with the time when it has one and ShowTime is set); empty is 1900-01-01.</summary>
     Public Class CtlDate
         Inherits CtlInputBase
+
+        ''' <summary>True (markup): the box shows and returns the time too, else the date alone.</summary>
+        Public Property ShowTime As Boolean
 
         Public Property Value As Date
             Get
                 Dim d As Date
-                If Date.TryParse(Text, Globalization.CultureInfo.InvariantCulture, Globalization.DateTimeStyles.None, d) Then Return d
+                If Date.TryParse(Text, Globalization.CultureInfo.InvariantCulture, Globalization.DateTimeStyles.None, d) Then Return If(ShowTime, d, d.Date)
                 Return New Date(1900, 1, 1) ' no date, as the pages test it
             End Get
             Set(ByVal value As Date)
                 If value.Year <= 1900 Then
                     Text = ""
-                ElseIf value.TimeOfDay.Ticks = 0 Then
+                ElseIf value.TimeOfDay.Ticks = 0 OrElse Not ShowTime Then
                     Text = value.ToString("yyyy-MM-dd", Globalization.CultureInfo.InvariantCulture)
                 Else
                     Text = value.ToString("yyyy-MM-dd HH:mm:ss", Globalization.CultureInfo.InvariantCulture)

@@ -9,7 +9,7 @@
 <body>
     <form id="Form1" runat="server">
         <table>
-            <tr><td>发车时间</td><td><cc1:CtlDate ID="dtOrderNode3Date" runat="server" /></td></tr>
+            <tr><td>发车时间</td><td><cc1:CtlDate ID="dtOrderNode3Date" runat="server" ShowTime="true" /></td></tr>
         </table>
         <div><cc1:CtlButton ID="BtnSave1" runat="server" CaptionIndex="7004008" ClickFunction="document.getElementById('BtnSave').click()" /> <input type="button" id="BtnSave" runat="server" value="保存" /></div>
     </form>

@@ -17,7 +17,7 @@
         电话<cc1:CtlText ID="txtPrcTel" runat="server" />
         地址<cc1:CtlText ID="txtPrcAddr" runat="server" />
         调度说明<cc1:CtlText ID="txtScheduleNote" runat="server" />
-        到达<cc1:CtlDate ID="dtArriveDate" runat="server" />
+        到达<cc1:CtlDate ID="dtArriveDate" runat="server" ShowTime="true" />
         子作业<cc1:CtlText ID="txtSubWorkCode" runat="server" />
         到达说明<cc1:CtlText ID="txtArriveNote" runat="server" />
         <asp:ImageButton ID="ImageButton1" runat="server" AlternateText="到达" />

@@ -59,4 +59,28 @@ Public Class BaseFaultsTests
         End Using
         Assert.Equal(body, CStr(PageDriver.Scalar("select HisData from SysEDIOpHis where EDIOpTypeIdx=9304 and HisData like @p0", "%" & method & "%")))
     End Sub
+
+    <Fact>
+    Public Sub AProjectSavedAgainKeepsItsEndDateAndARefusedPublishSaysWhy()
+        Dim d = PageDriver.Login(), t = Code("项目")
+        d.Open("FRMProject.aspx")
+        d.Post("BtnSave", PageDriver.Fields("txtProjectTitle", t, "dtStartDate", "2026-01-01", "dtEndDate", "2026-03-31"))
+        Assert.Equal("2026-03-31", d.Value("dtEndDate"))
+        d.Post("BtnSave")
+        Assert.Equal(New Date(2026, 3, 31, 23, 59, 59), CDate(PageDriver.Scalar("select date_trunc('second', EndDate) from FRMProject where ProjectTitle=@p0", t)))
+        d.Post("BtnPublish")
+        Assert.Contains("项目没有线路，不能发布！</div>", d.Html)
+    End Sub
+
+    <Fact>
+    Public Sub ACustomsDocumentSavedTwiceStaysWithItsHouseBill()
+        Dim d = PageDriver.Login(), u = Code("UN")
+        Dim h = CInt(PageDriver.Scalar("insert into SvcHBill (MasterCode) values ('4712') returning HBillID"))
+        d.Open("FMSCustomDocRec.aspx?HBillID=" & h)
+        d.Post("BtnSave", PageDriver.Fields("txtUNO", u))
+        Dim k = CInt(PageDriver.Scalar("select OrderCustomDocID from SvcOrderCustomDoc where UNO=@p0", u))
+        d.Open(Regex.Match(d.Html, "location\.href='[^']*/(FMSCustomDocRec\.aspx\?[^']*)'").Groups(1).Value)
+        d.Post("BtnSave", PageDriver.Fields("nmTariff", "9"))
+        Assert.Equal(h, CInt(PageDriver.Scalar("select HBillID from SvcOrderCustomDoc where OrderCustomDocID=@p0 and Tariff=9", k)))
+    End Sub
 End Class
