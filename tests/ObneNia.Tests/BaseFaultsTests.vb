@@ -83,4 +83,13 @@ Public Class BaseFaultsTests
         d.Post("BtnSave", PageDriver.Fields("nmTariff", "9"))
         Assert.Equal(h, CInt(PageDriver.Scalar("select HBillID from SvcOrderCustomDoc where OrderCustomDocID=@p0 and Tariff=9", k)))
     End Sub
+
+    <Fact>
+    Public Sub DangerousGoodsEnteredOnTheirPageShowInTheBillsList()
+        Dim d = PageDriver.Login(), h = New Random().Next(100000, 999999), un = Code("U")
+        d.Open("FMSMBLDangerRec.aspx?HBLID=" & h)
+        d.Post("BtnSave", PageDriver.Fields("txtUNCode", un, "txtClassCode", "8", "txtProperShpNameC", "硫酸", "txtPackage", "桶"))
+        d.Open("FMSMBLDangerList.aspx?HBLID=" & h)
+        Assert.Matches("<td>硫酸</td><td>" & un & "</td><td>8</td><td>桶</td>", d.Html)
+    End Sub
 End Class

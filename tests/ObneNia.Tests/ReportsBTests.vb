@@ -91,7 +91,7 @@ Public Class ReportsBTests
     <Fact>
     Public Sub ListsShowOnlyTheirBillsRows()
         Dim h As Integer, job = NewJob(h)
-        PageDriver.Scalar("insert into SvcOrderDanger (HBillID, DangerNo, UNNo) values (@p0, 'DG', @p1)", h, "UN" & job)
+        PageDriver.Scalar("insert into SvcOrderDanger (HBillID, ProperShpNameC, UNCode) values (@p0, 'DG', @p1)", h, "UN" & job)
         PageDriver.Scalar("insert into SvcTruckBill (HBillID, TrkOpType, TruckBillCode) values (@p0, 0, @p1)", h, "T" & job)
         Dim d = PageDriver.Login()
         Assert.Contains("UN" & job, d.Open("FMSMBLDangerList.aspx?HBLID=" & h))
