@@ -7,6 +7,38 @@ Partial Public Class DeclarePreCustomDetailRec
 
 #End Region
 
+    ''' <summary>Opens the line of MainKey (a new line of the bill FatherKey without it).</summary>
+    Private Sub Page_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        If IsPostBack OrElse m_lKeyID <= 0 Then Exit Sub
+        Dim objSvcPreCusDetail As New AWFMSMain.SvcPreCusDetail
+        objSvcPreCusDetail.SetService(G_objService)
+        If objSvcPreCusDetail.LoadFromDB(m_lKeyID) Then
+            ShowData(objSvcPreCusDetail)
+        Else
+            m_strErrorMsg = "Load Data Error!" & objSvcPreCusDetail.ErrorMessage
+        End If
+    End Sub
+
+    ''' <summary>Saves the form over the stored line (a new line of the bill FatherKey when there is none) and opens it again.</summary>
+    Private Sub BtnSave_ServerClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles BtnSave.ServerClick
+        Dim objSvcPreCusDetail As New AWFMSMain.SvcPreCusDetail
+        objSvcPreCusDetail.SetService(G_objService)
+        If m_lKeyID > 0 Then
+            If Not objSvcPreCusDetail.LoadFromDB(m_lKeyID) Then
+                m_strErrorMsg = "Save Data But Load Error!" & objSvcPreCusDetail.ErrorMessage
+                Exit Sub
+            End If
+        Else
+            objSvcPreCusDetail.PreCusBillID = m_lFatherID
+        End If
+        SaveData(objSvcPreCusDetail)
+        If objSvcPreCusDetail.SaveToDB() Then
+            PageAfterSaveInit(objSvcPreCusDetail.PreCusDetailID)
+        Else
+            m_strErrorMsg = "Save Data Error!" & objSvcPreCusDetail.ErrorMessage
+        End If
+    End Sub
+
     ''' <summary>
     ''' Copies one stored product line into the form controls. SaveData reverses it field for field,
     ''' so a field added here needs its matching line there.

@@ -20,6 +20,35 @@ Partial Public Class DeclarePreCustomRec
         InitializeComponent()
     End Sub
 
+    ''' <summary>Opens the bill of MainKey (a new one without it).</summary>
+    Private Sub Page_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        lPreCusBillID = m_lKeyID
+        If IsPostBack OrElse lPreCusBillID <= 0 Then Exit Sub
+        Dim objSvcPreCusBill As New AWFMSMain.SvcPreCusBill
+        objSvcPreCusBill.SetService(G_objService)
+        If objSvcPreCusBill.LoadFromDB(lPreCusBillID) Then
+            ShowData(objSvcPreCusBill)
+        Else
+            m_strErrorMsg = "Load Data Error!" & objSvcPreCusBill.ErrorMessage
+        End If
+    End Sub
+
+    ''' <summary>Saves the form over the stored bill (a new one when there is none) and opens it again.</summary>
+    Private Sub BtnSave_ServerClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles BtnSave.ServerClick
+        Dim objSvcPreCusBill As New AWFMSMain.SvcPreCusBill
+        objSvcPreCusBill.SetService(G_objService)
+        If lPreCusBillID > 0 AndAlso Not objSvcPreCusBill.LoadFromDB(lPreCusBillID) Then
+            m_strErrorMsg = "Save Data But Load Error!" & objSvcPreCusBill.ErrorMessage
+            Exit Sub
+        End If
+        SaveData(objSvcPreCusBill)
+        If objSvcPreCusBill.SaveToDB() Then
+            PageAfterSaveInit(objSvcPreCusBill.PreCusBillID)
+        Else
+            m_strErrorMsg = "Save Data Error!" & objSvcPreCusBill.ErrorMessage
+        End If
+    End Sub
+
 
     ''' <summary>
     ''' Fills the header controls from one pre-declaration bill. Keep this field list matched with

@@ -37,7 +37,7 @@ Partial Public Class SvcFinDetail
 
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
 
-        Dim strid As Integer = G_objService.SB_MyVal(Request.QueryString("strid "))
+        Dim strid As Integer = G_objService.SB_MyVal(Request.QueryString("strid"))
         Dim YQM As String
         Dim CloseFinItem_ As String
         Dim Department_ As String

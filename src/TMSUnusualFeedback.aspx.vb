@@ -151,14 +151,14 @@ Partial Public Class TMSUnusualFeedback
                     objMail.Fields.Add("http://schemas.microsoft.com/cdo/configuration/smtpauthenticate", "1") '这里是使用邮箱的权限
                     objMail.Fields.Add("http://schemas.microsoft.com/cdo/configuration/sendusername", "notify@mailhost.example")
                     objMail.Fields.Add("http://schemas.microsoft.com/cdo/configuration/sendpassword", "<SMTP_PASSWORD>")
-                    objMail.Fields.Add("http://schemas.microsoft.com/cdo/configuration/smtpserverport", 465)
+                    objMail.Fields.Add("http://schemas.microsoft.com/cdo/configuration/smtpserverport", System.Configuration.ConfigurationManager.AppSettings("SmtpPort"))
                     objMail.Fields.Add("http://schemas.microsoft.com/cdo/configuration/smtpusessl", "true")
 
                     If filename.Length > 0 Then  ' this code add attach
                         objMail.Attachments.Add(New System.Web.Mail.MailAttachment(filename))
                     End If
 
-                    Web.Mail.SmtpMail.SmtpServer = "smtp.ee-post.com"
+                    Web.Mail.SmtpMail.SmtpServer = System.Configuration.ConfigurationManager.AppSettings("SmtpServer")
                     Web.Mail.SmtpMail.Send(objMail)
 
                     Return True

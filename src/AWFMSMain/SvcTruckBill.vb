@@ -35,6 +35,68 @@ Namespace Global.AWFMSMain
         Public Property LinkManNo1 As String
         Public Property LinkTel1 As String
 
+        ' SvcTruckBillRec: the rest of the order's form
+        Public Property TruckCompanyNo As String
+        Public Property DepartmentNo As String
+        Public Property OverPersonNo As String
+        Public Property GettingAddress As String
+        Public Property LoadingAddress As String
+        Public Property SendingAddress As String
+        Public Property TruckNote As String
+        Public Property ClassNo As String
+        Public Property GetContactor As String
+        Public Property GetTel As String
+        Public Property GetFax As String
+        Public Property TkContainerChar As String
+        Public Property TkContainerCode As String
+        Public Property TkSealCode As String
+        Public Property TruckFeeNote As String
+        Public Property ProcessNote As String
+        Public Property ArrangeTime As String
+        Public Property ProcessFrmTime As String
+        Public Property ProcessToTime As String
+        Public Property OverTime As String
+        Public Property GetCompanyNo As String
+        Public Property LoadCompanyNo As String
+        Public Property SendCompanyNo As String
+        Public Property RetCompanyNo As String
+        Public Property ReturnAddress As String
+        Public Property LoadContactor As String
+        Public Property LoadTel As String
+        Public Property LoadFax As String
+        Public Property SendContactor As String
+        Public Property SendTel As String
+        Public Property SendFax As String
+        Public Property RetContactor As String
+        Public Property RetTel As String
+        Public Property RetFax As String
+        Public Property GetBegDate As Date
+        Public Property LoadBegDate As Date
+        Public Property SendBegDate As Date
+        Public Property RetBegDate As Date
+        Public Property TruckCode As String
+        Public Property FullEmptyFlag As Integer
+        Public Property TruckCarType As Integer
+        Public Property DistantCount As Decimal
+        Public Property OilCount As Decimal
+        Public Property TruckLoadNo As String
+        Public Property TruckDestNo As String
+        Public Property SendAddressNo As String
+        Public Property LoadingProvinceNo As String
+        Public Property LoadingCityNo As String
+        Public Property LoadingAreaNo As String
+        Public Property LoadingDestination As String
+        Public Property DeliveryProvinceNo As String
+        Public Property DeliveryCityNo As String
+        Public Property DeliveryAreaNo As String
+        Public Property DeliveryDestination As String
+        Public Property TruckBillType As Integer
+        Public Property TransferResult As Integer
+        Public Property TrkResultPerSon As String
+        Public Property TrkResultDate As Date
+        Public Property FeeWeightCount As Decimal
+        Public Property TrkResultNote As String
+
         ''' <summary>Saves the trucking order; one that has no code yet is given the next one of its flow-number rule.</summary>
         Public Function SaveToDBTMS() As Boolean
             If Len(Trim(TruckBillCode & "")) = 0 Then

@@ -106,7 +106,7 @@ Public Class ReportsBTests
         Dim id = CInt(PageDriver.Scalar("insert into FinMonthlyCloseDetail (CloseYear, CloseMonth, CloseFinItem, CloseDepartment, CloseSession, CloseUser, CloseCostCenter, CloseObject, FinItemProjectType, CloseAmount) " &
             "values ('2026', '11', @p0, 'D', 'S', 'U', 'C', 'O', 'P', 321) returning MonthlyCloseDetailID", "F" & k))
         Dim d = PageDriver.Login()
-        Assert.Contains("F" & k, d.Open("SvcFinDetail.aspx?strid%20=" & id))
+        Assert.Contains("F" & k, d.Open("SvcFinDetail.aspx?strid=" & id))
         PageDriver.Scalar("insert into MTFinItem (FinItemNo, FinItemNameC, ValidFlag) values (@p0, '父', 1), (@p1, '子', 1)", "P" & k, "P" & k & "01")
         PageDriver.Scalar("update MTFinItem set FatherNo=@p0 where FinItemNo=@p1", "P" & k, "P" & k & "01")
         Dim json = d.Open("SvcGetWangLai.aspx?Type=2&q=P" & k)
