@@ -24,6 +24,26 @@ Partial Public Class BMSOperatingStatement
     Public comp1 As String = ""
 
     Public Sub New()
+        AddHandler Me.Load, AddressOf Page_Load
+    End Sub
+
+    ''' <summary>
+    ''' The query (QueryIndex, else 84001) gives the period and the profit centre; GetJurisdiction
+    ''' narrows both to what the login may see. Each profit centre's income, cost and profit against
+    ''' its sales plan, then comp (the group) over them.
+    ''' </summary>
+    Private Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+        Dim dis_Param As Dictionary(Of String, String) = BMSReport.QryConditions(Me, CtlQuery1, CtlListViewMy1, 84001, AddressOf GET_QryEle)
+        If dis_Param Is Nothing Then Exit Sub
+        Dim strCenter As String = BMSReport.QryValue(dis_Param, LCase("FinVoucherFee.VouCostCenterNo"), AddressOf Replace_Operator)
+        If strCenter <> "" Then comp1 = ToSqlStringLiteral(strCenter)
+        Dim dFrom, dTo As Date
+        BMSReport.QryPeriod(dis_Param, AddressOf Replace_Operator, "begintime", "overtime", dFrom, dTo)
+        Begintime = Format(dFrom, "yyyy-MM-dd")
+        OVertime = Format(dTo, "yyyy-MM-dd")
+        If Not GetJurisdiction(dis_Param) Then Exit Sub
+        BMSReport.Show(CtlListViewMy1, BMSReport.ProfitPlan(G_objService, dFrom, dTo, strAttSQL, strsql, False, comp),
+            "利润中心[1500/0],计划收入[1500/1],收入[1500/1],收入完成率%[1000/1],成本[1500/1],毛利[1500/1],计划毛利[1500/1],毛利完成率%[1000/1],期间费用[1500/1],利润[1500/1]")
     End Sub
 
 

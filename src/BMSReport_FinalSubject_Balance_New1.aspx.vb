@@ -4,7 +4,24 @@ Imports Newtonsoft.Json
 Partial Public Class BMSReport_FinalSubject_Balance_New1
     Inherits AWWebSvrCtl.SysPageBase
 
+    ''' <summary>
+    ''' Page_Load is attached here rather than by a Handles clause. Adding Handles Me.Load as well
+    ''' would run it twice per load.
+    ''' </summary>
     Public Sub New()
+        AddHandler Me.Load, AddressOf Page_Load
+    End Sub
+
+    ''' <summary>
+    ''' The query (QueryIndex, else 84002) gives the period, the subjects (code like) and whether the
+    ''' auxiliary accounts and the original currency show; the balances of each subject from its lines.
+    ''' </summary>
+    Private Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+        Dim dis As Dictionary(Of String, String) = BMSReport.QryConditions(Me, CtlQuery1, CtlListViewMy1, 84002, AddressOf GET_QryEle)
+        If dis Is Nothing Then Exit Sub
+        Dim strCaption As String = _GETNOAvxiliary(BMSReport.QryValue(dis, "foreigncurrency", AddressOf Replace_Operator) = "1")
+        If BMSReport.QryValue(dis, "auxiliary", AddressOf Replace_Operator) = "1" Then strCaption = _GETInitCaption()
+        BMSReport.ShowLedger(G_objService, CtlListViewMy1, dis, AddressOf Replace_Operator, strCaption, False)
     End Sub
 
     ''' <summary>

@@ -4,7 +4,24 @@ Imports Newtonsoft.Json
 Partial Public Class BMSReport_FinalSubject_Detail
     Inherits AWWebSvrCtl.SysPageBase
 
+    ''' <summary>
+    ''' Page_Load is wired here, not through Handles. A Handles Me.Load clause on it as well would
+    ''' make it run twice.
+    ''' </summary>
     Public Sub New()
+        AddHandler Me.Load, AddressOf Page_Load
+    End Sub
+
+    ''' <summary>
+    ''' The query (QueryIndex, else 84003) gives the period, the subjects (code like) and whether the
+    ''' original currency shows; each line of those subjects with the balance after it.
+    ''' </summary>
+    Private Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+        Dim dis As Dictionary(Of String, String) = BMSReport.QryConditions(Me, CtlQuery1, CtlListViewMy1, 84003, AddressOf GET_QryEle)
+        If dis Is Nothing Then Exit Sub
+        Dim strCaption As String = _GETInitCaption()
+        If dis.ContainsKey("foreigncurrency") Then strCaption = _GETNoForeignCurrency(BMSReport.QryValue(dis, "foreigncurrency", AddressOf Replace_Operator) = "1")
+        BMSReport.ShowLedger(G_objService, CtlListViewMy1, dis, AddressOf Replace_Operator, strCaption, True)
     End Sub
 
     ''' <summary>

@@ -5,7 +5,26 @@ Partial Public Class BMSsalesMarginPlan
     Inherits AWWebSvrCtl.SysPageBase
     Public ltype As Integer
 
+    ''' <summary>
+    ''' Attaches Page_Load to Load. A Handles Me.Load clause on Page_Load as well would run it
+    ''' twice.
+    ''' </summary>
     Public Sub New()
+        AddHandler Me.Load, AddressOf Page_Load
+    End Sub
+
+    ''' <summary>
+    ''' The query (QueryIndex, else 84004) gives the year (this year without one) and the profit
+    ''' centre; each centre's sales and gross profit of each month against its plan.
+    ''' </summary>
+    Private Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+        Dim dis As Dictionary(Of String, String) = BMSReport.QryConditions(Me, CtlQuery1, CtlListViewMy1, 84004, AddressOf GET_QryEle)
+        If dis Is Nothing Then Exit Sub
+        Dim lYear As Integer = CInt(Val(BMSReport.QryValue(dis, LCase("SvcSalesPlan.SalesPlanYear"), AddressOf Replace_Operator)))
+        If lYear < 1900 OrElse lYear > 9999 Then lYear = Today.Year
+        Dim strCenter As String = BMSReport.QryValue(dis, LCase("SvcSalesPlan.SalesPlansessionNo"), AddressOf Replace_Operator)
+        BMSReport.Show(CtlListViewMy1, BMSReport.ProfitPlan(G_objService, New Date(lYear, 1, 1), New Date(lYear, 12, 31), "", "", True, "", strCenter),
+            "利润中心[1500/0],月份[1000/0],计划收入[1500/1],收入[1500/1],收入完成率%[1000/1],计划毛利[1500/1],毛利[1500/1],毛利完成率%[1000/1]")
     End Sub
 
     ''' <summary>

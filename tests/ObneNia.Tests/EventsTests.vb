@@ -81,4 +81,88 @@ Public Class EventsTests
         Assert.Contains("JOB" & k, mail)
         Assert.Contains("退货重发", mail)
     End Sub
+
+    ' A voucher of date d (written off) with lines (subject, debit, credit, profit centre, party); rate 0 is RMB.
+    Private Shared Sub NewVoucher(ByVal d As String, ByVal code As String, ByVal rate As Decimal, ParamArray lines()() As Object)
+        Dim v = NewId("insert into FinVoucher (VoucherDate, VoucherCode, VOverFlag, VInitCurrType, USDExchangRate) values (cast(@p0 as timestamp), @p1, 1, @p2, @p3) returning VoucherID",
+                      d, code, If(rate = 0, 0, 1), rate)
+        For Each l In lines
+            PageDriver.Scalar("insert into FinVoucherFee (VoucherID, FinFeeTypeNo, VouDebitFee, VouCreditFee, VouCostCenterNo, VouObjectNo, FeeNote) values (@p0, @p1, @p2, @p3, @p4, @p5, @p6)",
+                              v, l(0), l(1), l(2), l(3), l(4), "摘要" & code)
+        Next
+    End Sub
+
+    Private Shared Function Rows(ByVal html As String) As String
+        Return String.Join(vbLf, Regex.Matches(html, "<tr>(.*?)</tr>").Select(Function(m) Regex.Replace(m.Groups(1).Value, "</?t[dh]>", "|")))
+    End Function
+
+    <Fact>
+    Public Sub OperatingStatementsAndMarginPlanSetEachCentresProfitAgainstItsPlan()
+        Dim y = Rnd.Next(2200, 2900), k = Rnd.Next(100000, 999999).ToString()
+        PageDriver.Scalar("insert into MTEmployee (EmployeeNo, EmployeeNameC, Password, PreviligeID, ValidFlag) values ('110000005', '大客户部', 'bms', 1, 1) on conflict do nothing")
+        PageDriver.Scalar("insert into MTFinItem (FinItemNo, FinItemNameC, FinItemCDType) values (@p0, '收入', 1), (@p1, '成本', 0), (@p2, '费用', 0)", "5101" & k, "5401" & k, "5502" & k)
+        NewVoucher(y & "-03-10", "V1" & k, 0, {"5101" & k, 0, 1000, "055", ""}, {"5401" & k, 600, 0, "055", ""}, {"5502" & k, 100, 0, "055", ""}, {"5101" & k, 0, 500, "056", ""})
+        NewVoucher(y & "-05-02", "V2" & k, 0, {"5101" & k, 0, 9999, "055", ""})
+        PageDriver.Scalar("insert into SvcSalesPlan (SalesPlanYear, SalesPlanMonth, SalesPlansessionNo, SalesPlanAmount, SalesPlanMarginAcount) values (@p0, 3, '055', 2000, 500)", y)
+        Dim march = PageDriver.Fields("CtlQuery1$f84001002", y & "-03-01", "CtlQuery1$f84001003", y & "-03-31")
+        For Each page In {"BMSOperatingStatement", "BMSOperatingStatementNew"}
+            Dim d = PageDriver.Login("110000005", "bms")
+            d.Open(page & ".aspx")
+            Dim all = Rows(d.Post("", march))
+            Assert.Contains("|055||2000.00||1000.00||50.00||600.00||400.00||500.00||80.00||100.00||300.00|", all)
+            Assert.Contains("|056||0.00||500.00||||0.00||500.00||0.00||||0.00||500.00|", all)
+            Assert.Contains("|集团||2000.00||1500.00||75.00||600.00||900.00||500.00||180.00||100.00||800.00|", all)
+            march("CtlQuery1$f84001001") = "055"
+            Dim one = Rows(d.Post("", march))
+            Assert.DoesNotContain("|056|", one)
+            Assert.Contains("|集团||2000.00||1000.00|", one)
+            march("CtlQuery1$f84001001") = "099"
+            Assert.Contains("您只可查看集团数据以及大客户部", d.Post("", march))
+            march.Remove("CtlQuery1$f84001001")
+            d = PageDriver.Login()
+            d.Open(page & ".aspx")
+            Assert.Contains("您无权查看该表的数据", d.Post("", march))
+        Next
+        Dim p = PageDriver.Login()
+        p.Open("BMSsalesMarginPlan.aspx")
+        Dim plan = Rows(p.Post("", PageDriver.Fields("CtlQuery1$f84004001", y.ToString(), "CtlQuery1$f84004002", "055")))
+        Assert.Contains("|055||" & y & "-03||2000.00||1000.00||50.00||500.00||400.00||80.00|", plan)
+        Assert.Contains("|055||" & y & "-05||0.00||9999.00||||0.00||9999.00|||", plan)
+        Assert.DoesNotContain("|056|", plan)
+    End Sub
+
+    <Fact>
+    Public Sub SubjectBalanceAndDetailCarryTheOpeningIntoThePeriod()
+        Dim y = Rnd.Next(2200, 2900), k = Rnd.Next(100000, 999999).ToString()
+        Dim p = "11" & k, c = p & "01", o = p & "02"
+        PageDriver.Scalar("insert into MTFinItem (FinItemNo, FinItemNameC, FinItemCDType) values (@p0, '应收', 0), (@p1, '应收客户', 0), (@p2, '应收其他', 0)", p, c, o)
+        NewVoucher(y & "-01-15", "VA" & k, 7, {c, 700, 0, "055", "OBJ1"}, {o, 0, 700, "055", "OBJ1"})
+        NewVoucher(y & "-03-10", "VB" & k, 0, {c, 0, 200, "055", "OBJ1"}, {o, 200, 0, "055", "OBJ1"})
+        NewVoucher(y & "-03-20", "VC" & k, 0, {c, 50, 0, "056", ""}, {o, 0, 50, "056", ""})
+        NewVoucher(y & "-04-01", "VD" & k, 0, {c, 1, 0, "056", ""}, {o, 0, 1, "056", ""})
+        Dim d = PageDriver.Login()
+        Dim march = PageDriver.Fields("CtlQuery1$f84002001", y & "-03-01", "CtlQuery1$f84002002", y & "-03-31", "CtlQuery1$f84002003", c)
+        ' level, code, name, then opening, period and closing, debit and credit
+        d.Open("BMSReport_FinalSubject_Balance.aspx")
+        Assert.Contains("|4||" & c & "||应收客户||700.00||0.00||50.00||200.00||550.00||0.00|", Rows(d.Post("", march)))
+        ' the later copy keeps the currency: the USD voucher's 100 (700 at 7) opens, the RMB ones move
+        d.Open("BMSReport_FinalSubject_Balance_New1.aspx")
+        march("CtlQuery1$f84002005") = "1"
+        Dim cur = Rows(d.Post("", march))
+        Assert.Contains("|" & c & "||应收客户||RMB||0.00||0.00||0.00||0.00||50.00||50.00||200.00||200.00||0.00||0.00||150.00||150.00|", cur)
+        Assert.Contains("|" & c & "||应收客户||USD||100.00||700.00||0.00||0.00||0.00||0.00||0.00||0.00||100.00||700.00||0.00||0.00|", cur)
+        ' the parent holds both children; by auxiliary account, one row each
+        march("CtlQuery1$f84002003") = p : march("CtlQuery1$f84002004") = "1"
+        Dim aux = Rows(d.Post("", march))
+        Assert.Contains("|3||" & p & "||应收||RMB||0.00||0.00||0.00||0.00||200.00||200.00||200.00||200.00||0.00||0.00||0.00||0.00||055||OBJ1|", aux)
+        Assert.Contains("|4||" & c & "||应收客户||RMB||0.00||0.00||0.00||0.00||50.00||50.00||0.00||0.00||50.00||50.00||0.00||0.00||056||", aux)
+
+        ' each line of March with the balance after it, and the other subject of its voucher
+        d.Open("BMSReport_FinalSubject_Detail.aspx")
+        Dim lines = Rows(d.Post("", PageDriver.Fields("CtlQuery1$f84002001", y & "-03-01", "CtlQuery1$f84002002", y & "-03-31", "CtlQuery1$f84002003", c, "CtlQuery1$f84002005", "0")))
+        Assert.Contains("|" & y & "-03-10||" & c & "||VB" & k & "||摘要VB" & k & "||1||0.00||200.00||500.00||0.00||" & o & "||055||OBJ1|", lines)
+        Assert.Contains("|" & y & "-03-20||" & c & "||VC" & k & "||摘要VC" & k & "||1||50.00||0.00||550.00||0.00||" & o & "||056|", lines)
+        Assert.DoesNotContain("VA" & k, lines)
+        Assert.DoesNotContain("VD" & k, lines)
+    End Sub
 End Class
