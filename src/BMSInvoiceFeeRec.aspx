@@ -5,6 +5,11 @@
 <head>
     <meta charset="utf-8" />
     <title>发票费用</title>
+    <script type="text/javascript">
+        function FeeNum(s) { var v = parseFloat(document.getElementById(s).value); return isNaN(v) ? 0 : v; }
+        function UpUnit() { document.getElementById('nmFeeAmount').value = Math.round(FeeNum('nmUnit') * FeeNum('nmUnitPrice') * 100) / 100; }
+        function UpUnitPrice() { UpUnit(); }
+    </script>
 </head>
 <body>
     <form id="Form1" runat="server">
@@ -15,5 +20,7 @@
             <tr><td></td><td><cc1:CtlButton ID="BtnSave1" runat="server" CaptionIndex="7004008" ClickFunction="document.getElementById('BtnSave').click()" /> <cc1:CtlButton ID="BtnBack" runat="server" Text="返回" ClickFunction="history.back()" /> <input type="button" id="BtnSave" runat="server" value="保存" /></td></tr>
         </table>
     </form>
+    <input type="hidden" id="lOK" value="<%= lOK %>" />
+    <script type="text/javascript">if (document.getElementById('lOK').value == '1') { if (window.parent !== window) window.parent.location.href = window.parent.location.href; else if (window.opener) window.close(); }</script>
 </body>
 </html>

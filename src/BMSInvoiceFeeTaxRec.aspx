@@ -9,9 +9,11 @@
 <body>
     <form id="Form1" runat="server">
         <cc1:CtlNumber ID="nmTaxDifference" runat="server" />
-        <cc1:CtlButton ID="BtnSave1" runat="server" />
-        <cc1:CtlButton ID="BtnBack" runat="server" />
+        <cc1:CtlButton ID="BtnSave1" runat="server" CaptionIndex="7004008" ClickFunction="document.getElementById('BtnSave').click()" />
+        <cc1:CtlButton ID="BtnBack" runat="server" Text="返回" ClickFunction="history.back()" />
         <input type="button" id="BtnSave" runat="server" value="保存" style="display:none" />
     </form>
+    <input type="hidden" id="lOK" value="<%= lOK %>" />
+    <script type="text/javascript">if (document.getElementById('lOK').value == '1') { if (window.parent !== window) window.parent.location.href = window.parent.location.href; else if (window.opener) window.close(); }</script>
 </body>
 </html>

@@ -5,14 +5,21 @@
 <head runat="server">
     <meta charset="utf-8" />
     <title>出库预约货物</title>
+    <script type="text/javascript">
+        function PreNum(s) { var v = parseFloat(document.getElementById(s).value); return isNaN(v) ? 0 : v; }
+        function OnCheckAmount() {
+            if (PreNum('nmOutPrePackageQty') > 0 && PreNum('nmOutPreQtyPerPackage') > 0) document.getElementById('nmOutPreItemQty').value = PreNum('nmOutPrePackageQty') * PreNum('nmOutPreQtyPerPackage');
+            document.getElementById('nmOutPreItemAmount').value = Math.round(PreNum('nmOutPreItemQty') * PreNum('nmOutPreItemPri') * 100) / 100;
+        }
+    </script>
 </head>
 <body>
     <form id="Form1" runat="server">
         <input type="button" id="BtnSave" runat="server" value="保存" />
         <input type="button" id="BtnNew" runat="server" value="新增" />
-        <cc1:CtlButton ID="BtnSave1" runat="server" />
-        <cc1:CtlButton ID="BtnNew1" runat="server" />
-        <cc1:CtlButton ID="BtnBack" runat="server" />
+        <cc1:CtlButton ID="BtnSave1" runat="server" CaptionIndex="7004008" ClickFunction="document.getElementById('BtnSave').click()" />
+        <cc1:CtlButton ID="BtnNew1" runat="server" Text="新增" ClickFunction="document.getElementById('BtnNew').click()" />
+        <cc1:CtlButton ID="BtnBack" runat="server" Text="返回" ClickFunction="history.back()" />
         <div>OutPreItemCargoNo: <cc1:CtlMT ID="mtOutPreItemCargoNo" runat="server" MTType="651" /></div>
         <cc1:CtlText ID="txtOutPreItemCargoNo" runat="server" Visible="false" />
         <div>OutPreItemStyleNo: <cc1:CtlText ID="txtOutPreItemStyleNo" runat="server" /></div>
@@ -36,5 +43,6 @@
         <div>OutPreItemNote: <cc1:CtlText ID="txtOutPreItemNote" runat="server" /></div>
         <div>OutPreItemTye: <cc1:CtlConst ID="ctOutPreItemTye" runat="server" ConstType="9002410" /></div>
     </form>
+    <input type="hidden" id="lOK" value="<%= lOK %>" />
 </body>
 </html>

@@ -8,6 +8,7 @@
 </head>
 <body>
     <form id="Form1" runat="server">
+        <input type="submit" id="BtnQuery" value="查询" />
         <cc1:CtlListViewMy ID="CtlListViewMy1" runat="server" />
     </form>
 </body>

@@ -39,7 +39,7 @@
             <cc1:CtlConst ID="ctGrantFlag" runat="server" ConstType="9000105" />
             <cc1:CtlDate ID="dtGrantDate" runat="server" />
             <cc1:CtlMT ID="mtGrantPersonNo" runat="server" MTType="1" />
-            <cc1:CtlButton ID="BtnSave1" runat="server" />
+            <cc1:CtlButton ID="BtnSave1" runat="server" CaptionIndex="7004008" ClickFunction="document.getElementById('BtnSave').click()" />
             <input type="button" id="BtnSave" runat="server" value="保存" />
     </form>
 </body>

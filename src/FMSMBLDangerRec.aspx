@@ -5,6 +5,21 @@
 <head>
     <meta charset="utf-8" />
     <title>危险品</title>
+    <script type="text/javascript">
+        // Fills the goods' data from the dangerous goods master (MTDanger) by the UN code entered.
+        function GetDangerInfo() {
+            var un = document.getElementById('txtUNCode').value, x = new XMLHttpRequest();
+            if (!un) return;
+            x.open('GET', 'MTDanger.aspx?MainKey=' + encodeURIComponent(un), true);
+            x.onload = function () {
+                var d = new DOMParser().parseFromString(x.responseText, 'text/html'), m = { txtClassCode: 'txtClass', txtPackage: 'txtPackage', txtEMS: 'txtEms', txtIMDGCode: 'txtIMDGCode', txtFlashPoint: 'txtFlashPoint', txtProperShpNameC: 'txtDangerNameC', txtProperShpName: 'txtTransName' };
+                var g = function (id) { var e = d.getElementById(id); return e ? e.value : ''; };
+                if (g('txtUNCode') != un) return;
+                for (var k in m) document.getElementById(k).value = g(m[k]);
+            };
+            x.send();
+        }
+    </script>
 </head>
 <body>
     <form id="Form1" runat="server">
@@ -20,7 +35,7 @@
             <tr><td>EMS</td><td><cc1:CtlText ID="txtEMS" runat="server" /></td></tr>
             <tr><td>海洋污染</td><td><cc1:CtlConst ID="ctMarinePollute" runat="server" ConstType="9001701" /></td></tr>
             <tr><td>备注</td><td><cc1:CtlText ID="txtDangerNote" runat="server" /></td></tr>
-            <tr><td></td><td><cc1:CtlButton ID="BtnSave1" runat="server" /> <input type="button" id="BtnSave" runat="server" value="保存" /></td></tr>
+            <tr><td></td><td><cc1:CtlButton ID="BtnSave1" runat="server" CaptionIndex="7004008" ClickFunction="document.getElementById('BtnSave').click()" /> <input type="button" id="BtnSave" runat="server" value="保存" /></td></tr>
         </table>
     </form>
 </body>

@@ -5,6 +5,10 @@
 <head>
     <meta charset="utf-8" />
     <title>报关明细</title>
+    <script type="text/javascript">
+        function ItemNum(s) { var v = parseFloat(document.getElementById(s).value); return isNaN(v) ? 0 : v; }
+        function calculate() { document.getElementById('nmAmount').value = Math.round(ItemNum('nmOrderQty') * ItemNum('nmUnitPrice') * 100) / 100; }
+    </script>
 </head>
 <body>
     <form id="Form1" runat="server">
@@ -34,8 +38,8 @@
             <cc1:CtlText ID="txtCargoNameE" runat="server" />
             <cc1:CtlText ID="txtCargoName" runat="server" />
             <cc1:CtlText ID="txtGRemarks" runat="server" />
-            <cc1:CtlButton ID="BtnSave1" runat="server" />
-            <cc1:CtlButton ID="BtnBack" runat="server" />
+            <cc1:CtlButton ID="BtnSave1" runat="server" CaptionIndex="7004008" ClickFunction="document.getElementById('BtnSave').click()" />
+            <cc1:CtlButton ID="BtnBack" runat="server" Text="返回" ClickFunction="history.back()" />
             <input type="button" id="BtnSave" runat="server" value="保存" />
     </form>
 </body>

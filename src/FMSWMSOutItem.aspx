@@ -14,5 +14,7 @@
         <cc1:CtlButton ID="BtnBack" runat="server" Text="返回" ClickFunction="history.back()" />
         <input type="button" id="BtnSave" runat="server" style="display:none" />
     </form>
+    <input type="hidden" id="lOK" value="<%= lOK %>" />
+    <script type="text/javascript">if (document.getElementById('lOK').value == '1') { if (window.parent !== window) window.parent.location.href = window.parent.location.href; else if (window.opener) window.close(); }</script>
 </body>
 </html>

@@ -11,6 +11,7 @@
         <div><label>项目名称</label> <cc1:CtlText ID="txtProjectTitle" runat="server" /></div>
         <div><label>起始地</label> <cc1:CtlText ID="txtDeparture" runat="server" /></div>
         <div><label>目的地</label> <cc1:CtlText ID="txtDestination" runat="server" /></div>
+        <input type="submit" id="BtnQuery" value="查询" />
         <cc1:CtlListViewMy ID="Ctllistview1" runat="server" />
     </form>
 </body>

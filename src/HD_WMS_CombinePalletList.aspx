@@ -16,5 +16,6 @@
         <div>PalletPcsQty: <cc1:CtlNumber ID="nmPalletPcsQty" runat="server" /></div>
         <cc1:CtlTabExt ID="CtlTabExt1" runat="server" />
     </form>
+    <script type="text/javascript">var strUID = '<%= HttpUtility.JavaScriptStringEncode(strUID) %>', lLoginType = <%= lLoginType %>;</script>
 </body>
 </html>

@@ -12,5 +12,6 @@
         <asp:Label ID="Label1" runat="server" />
         <cc1:CtlTabExt ID="CtlTabExt1" runat="server" />
     </form>
+    <script type="text/javascript">var strUID = '<%= HttpUtility.JavaScriptStringEncode(strUID) %>', lLoginType = <%= lLoginType %>;</script>
 </body>
 </html>

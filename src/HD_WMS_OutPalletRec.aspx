@@ -16,5 +16,6 @@
         <div>OutPalletPcsQty: <cc1:CtlNumber ID="nmOutPalletPcsQty" runat="server" /></div>
         <cc1:CtlTabExt ID="CtlTabExt1" runat="server" />
     </form>
+    <script type="text/javascript">var strUID = '<%= HttpUtility.JavaScriptStringEncode(strUID) %>', lLoginType = <%= lLoginType %>;</script>
 </body>
 </html>

@@ -18,5 +18,6 @@
         <div>PreOutCustomerNo: <cc1:CtlMT ID="mtPreOutCustomerNo" runat="server" MTType="7" /></div>
         <cc1:CtlTabExt ID="CtlTabExt1" runat="server" />
     </form>
+    <script type="text/javascript">var strUID = '<%= HttpUtility.JavaScriptStringEncode(strUID) %>', lLoginType = <%= lLoginType %>;</script>
 </body>
 </html>

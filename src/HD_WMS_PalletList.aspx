@@ -11,5 +11,6 @@
     <form id="form1" runat="server">
         <cc1:CtlTabExt ID="CtlTabExt1" runat="server" />
     </form>
+    <script type="text/javascript">var strUID = '<%= HttpUtility.JavaScriptStringEncode(strUID) %>', lLoginType = <%= lLoginType %>;</script>
 </body>
 </html>

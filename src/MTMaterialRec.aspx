@@ -5,6 +5,12 @@
 <head>
     <meta charset="utf-8" />
     <title>物料</title>
+    <script type="text/javascript">
+        function MatNum(s) { var v = parseFloat(document.getElementById(s).value); return isNaN(v) ? 0 : v; }
+        function OnCheckAmount() { document.getElementById('nmVOLCount').value = Math.round(MatNum('nmLenCount') * MatNum('nmWidCount') * MatNum('nmHeiCount') * 10000) / 10000; }
+        // Counted by quantity (1): a piece weighs 1, as a new material starts.
+        function DoOnChange() { if (document.getElementById('ctTolWtType').value == '1') document.getElementById('nmWTCount').value = 1; }
+    </script>
 </head>
 <body>
     <form id="Form2" runat="server">

@@ -5,6 +5,9 @@
 <head>
     <meta charset="utf-8" />
     <title>业务对象</title>
+    <script type="text/javascript">
+        function ExtMsgAlert(title, text) { alert(title + '\n' + text); }
+    </script>
 </head>
 <body>
     <form id="Form1" runat="server">

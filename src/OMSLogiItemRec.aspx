@@ -5,6 +5,19 @@
 <head>
     <meta charset="utf-8" />
     <title>货物明细</title>
+    <script type="text/javascript">
+        function LogiNum(s) { var v = parseFloat(document.getElementById(s).value); return isNaN(v) ? 0 : v; }
+        function LogiSet(s, v) { document.getElementById(s).value = Math.round(v * 10000) / 10000; }
+        // The line's totals from its quantity, as the line computes them when saved.
+        function OnCheckAmount() {
+            var q = LogiNum('nmLogiItemQty');
+            if (LogiNum('nmLogiItemLen') > 0 && LogiNum('nmLogiItemWid') > 0 && LogiNum('nmLogiItemHei') > 0) LogiSet('nmLogiItemPerVol', LogiNum('nmLogiItemLen') * LogiNum('nmLogiItemWid') * LogiNum('nmLogiItemHei'));
+            LogiSet('nmLogiItemAmount', Math.round(q * LogiNum('nmLogiItemPri') * 100) / 100);
+            LogiSet('nmLogiItemWT', q * LogiNum('nmLogiItemPerWT'));
+            LogiSet('nmLogiItemVol', q * LogiNum('nmLogiItemPerVol'));
+            if (LogiNum('nmLogiQtyPerPkg') > 0) LogiSet('nmLogiPkgQty', Math.ceil(q / LogiNum('nmLogiQtyPerPkg')));
+        }
+    </script>
 </head>
 <body>
     <form id="Form1" runat="server">
@@ -46,9 +59,9 @@
             <cc1:CtlText ID="txtLogiItemMatch5No" runat="server" />
             <cc1:CtlText ID="txtLogiItemMatch6No" runat="server" />
             <cc1:CtlText ID="txtLogiItemMatch7No" runat="server" />
-            <cc1:CtlButton ID="BtnSave1" runat="server" />
-            <cc1:CtlButton ID="BtnNew1" runat="server" />
-            <cc1:CtlButton ID="BtnBack" runat="server" />
+            <cc1:CtlButton ID="BtnSave1" runat="server" CaptionIndex="7004008" ClickFunction="document.getElementById('BtnSave').click()" />
+            <cc1:CtlButton ID="BtnNew1" runat="server" Text="新增" ClickFunction="document.getElementById('BtnNew').click()" />
+            <cc1:CtlButton ID="BtnBack" runat="server" Text="返回" ClickFunction="history.back()" />
             <input type="button" id="BtnSave" runat="server" value="保存" />
             <input type="button" id="BtnNew" runat="server" value="新增" />
     </form>

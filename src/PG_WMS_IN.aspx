@@ -11,5 +11,6 @@
         <h3>入库扫描</h3>
         <div id="WHNo">仓库: <%: strWHNo %></div>
     </form>
+    <script type="text/javascript">var strURLBase = '<%= HttpUtility.JavaScriptStringEncode(strURLBase) %>', strUID = '<%= HttpUtility.JavaScriptStringEncode(strUID) %>', lLoginType = <%= lLoginType %>;</script>
 </body>
 </html>

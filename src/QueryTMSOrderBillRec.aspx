@@ -15,5 +15,6 @@
         <div>InBarCode: <cc1:CtlText ID="txtInBarCode" runat="server" /></div>
         <cc1:CtlTabExt ID="CtlTabExt1" runat="server" />
     </form>
+    <script type="text/javascript">var strUID = '<%= HttpUtility.JavaScriptStringEncode(strUID) %>', lLoginType = <%= lLoginType %>;</script>
 </body>
 </html>

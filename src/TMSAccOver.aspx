@@ -5,6 +5,11 @@
 <head>
     <meta charset="utf-8" />
     <title>费用核销</title>
+    <script type="text/javascript">
+        // All that is open (1) writes off the open amount; an amount typed other than that is a part (0).
+        function OnOverFlagChange() { if (document.getElementById('ctOverFlag').value == '1') document.getElementById('nmOverFeeAmount').value = document.getElementById('nmUnOverFeeAmount').value; }
+        function ReSetOverFee() { document.getElementById('ctOverFlag').value = parseFloat(document.getElementById('nmOverFeeAmount').value) == parseFloat(document.getElementById('nmUnOverFeeAmount').value) ? '1' : '0'; }
+    </script>
 </head>
 <body>
     <form id="Form1" runat="server">

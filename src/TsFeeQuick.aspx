@@ -5,6 +5,11 @@
 <head id="Head1" runat="server">
     <meta charset="utf-8" />
     <title>快速录入费用</title>
+    <script type="text/javascript">
+        function GridCell(r, c) { return document.getElementsByName('CtlGridEdit1$' + r + '_' + c)[0]; }
+        // A line's second unit follows its first until set apart.
+        function OnChangeUnit(r, lUnit, lUnit1) { var u = GridCell(r, lUnit), u1 = GridCell(r, lUnit1); if (u && u1 && u1.value == '') u1.value = u.value; }
+    </script>
 </head>
 <body>
     <form id="Form1" runat="server">

@@ -21,5 +21,6 @@
         <cc1:CtlQuery ID="CtlQuery1" runat="server" QryIdx="9502" />
         <cc1:CtlListView ID="CtlListView1" runat="server" FormIndex="9502" QueryID="CtlQuery1" />
     </form>
+    <input type="hidden" id="lOK" value="<%= lOK %>" />
 </body>
 </html>

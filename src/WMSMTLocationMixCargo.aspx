@@ -16,5 +16,7 @@
         <div>PalletInCount: <cc1:CtlNumber ID="nmPalletInCount" runat="server" /></div>
         <input type="button" id="BtnOK" runat="server" value="确定" />
     </form>
+    <input type="hidden" id="bOK" value="<%= bOK ? 1 : 0 %>" />
+    <script type="text/javascript">if (document.getElementById('bOK').value == '1') { if (window.parent !== window) window.parent.location.href = window.parent.location.href; else if (window.opener) window.close(); }</script>
 </body>
 </html>

@@ -12,5 +12,7 @@
         <cc1:CtlGridEdit ID="CtlGridEdit1" runat="server" FormIndex="16004" NewRowCount="5" />
         <input type="button" id="BtnSave" runat="server" value="保存" />
     </form>
+    <input type="hidden" id="bOK" value="<%= bOK ? 1 : 0 %>" />
+    <script type="text/javascript">if (document.getElementById('bOK').value == '1') { if (window.parent !== window) window.parent.location.href = window.parent.location.href; else if (window.opener) window.close(); }</script>
 </body>
 </html>

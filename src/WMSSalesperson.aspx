@@ -10,9 +10,9 @@
     <form id="Form1" runat="server">
             <cc1:CtlMT ID="mtSalesNo" runat="server" MTType="1" />
             <cc1:CtlMT ID="mtSalesNo1" runat="server" MTType="1" />
-            <cc1:CtlButton ID="BtnSave1" runat="server" />
+            <cc1:CtlButton ID="BtnSave1" runat="server" CaptionIndex="7004008" ClickFunction="document.getElementById('BtnSave').click()" />
             <input type="button" id="BtnSave" runat="server" value="保存" />
-            <cc1:CtlButton ID="BtnBack" runat="server" />
+            <cc1:CtlButton ID="BtnBack" runat="server" Text="返回" ClickFunction="history.back()" />
     </form>
 </body>
 </html>

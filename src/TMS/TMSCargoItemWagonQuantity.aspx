@@ -5,6 +5,13 @@
 <head>
     <meta charset="utf-8" />
     <title>车皮到站数量</title>
+    <script type="text/javascript">
+        function GridCell(r, c) { return document.getElementsByName('CtlGridEdit1$' + r + '_' + c)[0]; }
+        function GridNum(r, c) { var v = parseFloat(GridCell(r, c).value); return isNaN(v) ? 0 : v; }
+        // The weight of the bad (short) pieces: their count times the weight a piece.
+        function OnGridTotalBadQty(r, lQty, lWT, lPerWT) { GridCell(r, lWT).value = Math.round(GridNum(r, lQty) * GridNum(r, lPerWT) * 1000) / 1000; }
+        function OnGridTotalSmallQty(r, lQty, lWT, lPerWT) { OnGridTotalBadQty(r, lQty, lWT, lPerWT); }
+    </script>
 </head>
 <body>
     <form id="Form1" runat="server">

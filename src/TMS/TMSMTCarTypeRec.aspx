@@ -5,6 +5,11 @@
 <head>
     <meta charset="utf-8" />
     <title>车型</title>
+    <script type="text/javascript">
+        function ConNum(s) { var v = parseFloat(document.getElementById(s).value); return isNaN(v) ? 0 : v; }
+        // The capacity (volume) from the inner length, width and height.
+        function OnCheckAmount() { document.getElementById('nmConCapacity').value = Math.round(ConNum('nmConLength') * ConNum('nmConWidth') * ConNum('nmConHeight') * 10000) / 10000; }
+    </script>
 </head>
 <body>
     <form id="Form1" runat="server">

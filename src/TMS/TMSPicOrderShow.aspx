@@ -5,6 +5,6 @@
 <asp:DataList ID="DataList1" runat="server" RepeatColumns="4">
     <ItemTemplate><a href='<%# GetPosition(Convert.ToString(Eval("PicPath"))) %>' target="_blank"><img src='<%# GetPosition(Convert.ToString(Eval("PicPath"))) %>' width="200" alt='<%# Eval("PicFileName") %>' /></a></ItemTemplate>
 </asp:DataList>
-<cc1:CtlButton id="BtnBack" runat="server" />
+<cc1:CtlButton id="BtnBack" runat="server" Text="返回" ClickFunction="history.back()" />
 <cc1:CtlListView id="Ctllistview1" runat="server" Visible="false" />
 </form></body></html>

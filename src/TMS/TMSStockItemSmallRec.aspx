@@ -5,6 +5,23 @@
 <head>
     <meta charset="utf-8" />
     <title>库存小件</title>
+    <script type="text/javascript">
+        // The small part of the item: at most what the item holds as loaded; weight and volume follow the pieces.
+        var StkWhole = {};
+        function StkNum(s) { var v = parseFloat(document.getElementById(s).value); return isNaN(v) ? 0 : v; }
+        function StkCap(s) { if (StkWhole[s] > 0 && StkNum(s) > StkWhole[s]) document.getElementById(s).value = StkWhole[s]; }
+        function CargoItemQty() {
+            StkCap('nmCargoItemQty');
+            if (StkWhole.nmCargoItemQty > 0) {
+                var f = StkNum('nmCargoItemQty') / StkWhole.nmCargoItemQty;
+                document.getElementById('nmCargoItemWT').value = Math.round(StkWhole.nmCargoItemWT * f * 1000) / 1000;
+                document.getElementById('nmCargoItemVol').value = Math.round(StkWhole.nmCargoItemVol * f * 1000) / 1000;
+            }
+        }
+        function CargoItemWT() { StkCap('nmCargoItemWT'); }
+        function CargoItemVol() { StkCap('nmCargoItemVol'); }
+        window.onload = function () { ['nmCargoItemQty', 'nmCargoItemWT', 'nmCargoItemVol'].forEach(function (s) { StkWhole[s] = StkNum(s); }); };
+    </script>
 </head>
 <body>
     <form id="Form1" runat="server">

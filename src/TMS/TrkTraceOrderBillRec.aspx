@@ -21,7 +21,7 @@
             <tr><td>制单日期</td><td><cc1:CtlDate ID="dtMakingDate" runat="server" /></td></tr>
             <tr><td colspan="2"><cc1:CtlTabExt ID="CtlTabExt1" runat="server" /></td></tr>
         </table>
-        <div><cc1:CtlButton ID="BtnSave1" runat="server" CaptionIndex="7004008" ClickFunction="document.getElementById('BtnSave').click()" /> <input type="button" id="BtnSave" runat="server" value="保存" /> <cc1:CtlButton ID="BtnNew1" runat="server" /> <cc1:CtlButton ID="BtnBack" runat="server" /> <input type="button" id="Button1" runat="server" /> <input type="button" id="BtnNew" runat="server" /></div>
+        <div><cc1:CtlButton ID="BtnSave1" runat="server" CaptionIndex="7004008" ClickFunction="document.getElementById('BtnSave').click()" /> <input type="button" id="BtnSave" runat="server" value="保存" /> <cc1:CtlButton ID="BtnNew1" runat="server" Text="新增" ClickFunction="document.getElementById('BtnNew').click()" /> <cc1:CtlButton ID="BtnBack" runat="server" Text="返回" ClickFunction="history.back()" /> <input type="button" id="Button1" runat="server" /> <input type="button" id="BtnNew" runat="server" /></div>
     </form>
 </body>
 </html>

@@ -17,5 +17,6 @@
             <li><a id="lnkBack" href="HandleMainWMS.aspx?UID=<%: strUID %>">返回</a></li>
         </ul>
     </form>
+    <script type="text/javascript">var lLoginType = <%= lLoginType %>;</script>
 </body>
 </html>

@@ -17,5 +17,6 @@
             <li><a id="lnkTMS" href="<%: strUrlBase %>/WMSHandle/HandleMainTMS.aspx?UID=<%: strUID %>">运输</a></li>
         </ul>
     </form>
+    <script type="text/javascript">var lLoginType = <%= lLoginType %>;</script>
 </body>
 </html>

@@ -20,6 +20,7 @@
         </asp:RadioButtonList>
         备注<cc1:CtlText ID="txtPrcNote" runat="server" />
         <asp:ImageButton ID="ImageButton1" runat="server" ImageUrl="../SysBase/Images/WareHouse/InsertBarCode.png" AlternateText="提交" />
+        <% if (bSaveOK) { %><div id="SaveOK">保存成功</div><% } %>
     </form>
 </body>
 </html>

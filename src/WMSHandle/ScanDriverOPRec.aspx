@@ -27,6 +27,7 @@
         完成<cc1:CtlDate ID="dtOverDate" runat="server" />
         完成说明<cc1:CtlText ID="txtOverNote" runat="server" />
         <asp:ImageButton ID="ImageButton3" runat="server" AlternateText="完成" />
+        <% if (bSaveOK) { %><div id="SaveOK">保存成功</div><% } %>
     </form>
 </body>
 </html>

@@ -20,5 +20,6 @@
             <tr><td>阅读</td><td><cc1:CtlConst ID="ctReadFlag" runat="server" ConstType="9001100" /></td></tr>
         </table>
     </form>
+    <script type="text/javascript">var strUrlBase = '<%= HttpUtility.JavaScriptStringEncode(strUrlBase) %>', strUID = '<%= HttpUtility.JavaScriptStringEncode(strUID) %>', lLoginType = <%= lLoginType %>;</script>
 </body>
 </html>

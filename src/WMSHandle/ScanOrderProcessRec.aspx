@@ -23,6 +23,7 @@
         <input type="button" id="BtnSave" runat="server" />
         <asp:HyperLink ID="HyperLink1" runat="server" />
         <asp:HyperLink ID="HyperLink2" runat="server" />
+        <% if (bSaveOK) { %><div id="SaveOK">保存成功</div><% } %>
     </form>
 </body>
 </html>

@@ -92,4 +92,49 @@ Public Class BaseFaultsTests
         d.Open("FMSMBLDangerList.aspx?HBLID=" & h)
         Assert.Matches("<td>硫酸</td><td>" & un & "</td><td>8</td><td>桶</td>", d.Html)
     End Sub
+
+    <Fact>
+    Public Sub ViewsDefineTheScriptsTheirCodeWiresAndPostBackWhereTheCodeCountsOnIt()
+        Dim d = PageDriver.Login()
+        Dim bill = PageDriver.Scalar("insert into SvcOrderBill default values returning OrderBillID")
+        Dim cargo = PageDriver.Scalar("insert into TrkCargoItem (OrderBillID, CargoItemQty) values (@p0, 10) returning TrkCargoItemID", bill)
+        Dim item = PageDriver.Scalar("insert into TrkStockItem (TrkCargoItemID) values (@p0) returning TrkStockItemID", cargo)
+        For Each p In {"SVCUpdTaxAmountRec.aspx?lMyFeeID=0", "BMSInvoiceFeeRec.aspx", "DRPOutPreItemRec.aspx", "FMSLSOrderItemRec.aspx", "FMSSvcCusdetail.aspx",
+                       "FMSMBLDangerRec.aspx", "MTMaterialRec.aspx", "OMSLogiItemRec.aspx", "TMSAccOver.aspx", "TMS/TMSMTCarTypeRec.aspx", "TMS/TMSMTWorkBinRec.aspx",
+                       "TMS/TMSStockItemSmallRec.aspx", "TsFeeQuick.aspx", "WMSUseWorkerRec.aspx", "WMSInItemSepRec.aspx", "TMS/TMSCargoItemWagonQuantity.aspx?TrkStockItemID=" & item.ToString()}
+            Dim html = d.Open(p)
+            Dim wired = Regex.Matches(html, "\son[a-z]+=""([A-Za-z_]\w*)\(").Select(Function(m) m.Groups(1).Value).Where(Function(n) n <> "if" AndAlso n <> "__doPostBack").Distinct().ToList()
+            Assert.True(wired.Count > 0, p & " wires no script")
+            For Each n In wired
+                Assert.True(html.Contains("function " & n & "("), p & " lacks " & n & "()")
+            Next
+        Next
+        Assert.Contains("function ExtMsgAlert(title, text)", d.Open("MTObjectRec.aspx"))
+        For Each p In {"FMSYWZLMX.aspx", "FRMQuoteReportByRoute.aspx", "FMACWRecivable2.aspx"}
+            Assert.Contains("type=""submit""", d.Open(p))
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub AnInvoiceFeesTaxDifferenceSavesFromItsVisibleButtonAndHandsBackItsResult()
+        Dim d = PageDriver.Login()
+        Dim k = PageDriver.Scalar("insert into SvcInvoiceFee (TaxDifference) values (1) returning InvoiceFeeID")
+        d.Open("BMSInvoiceFeeTaxRec.aspx?InvoiceFee=" & k.ToString())
+        Assert.Matches("<input type=""button"" id=""BtnSave1"" value=""[^""]+"" onclick=""document.getElementById\(&#39;BtnSave&#39;\).click\(\)""", d.Html)
+        Assert.Contains("id=""lOK"" value=""-1""", d.Html)
+        d.Post("BtnSave", PageDriver.Fields("nmTaxDifference", "3.5"))
+        Assert.Equal(3.5D, CDec(PageDriver.Scalar("select TaxDifference from SvcInvoiceFee where InvoiceFeeID=@p0", k)))
+        Assert.Contains("id=""lOK"" value=""1""", d.Html)
+    End Sub
+
+    <Fact>
+    Public Sub TheFreightHandheldMenuLeadsTheLoginOnWithItsLoginType()
+        Dim d As New PageDriver(), u = Code("H")
+        PageDriver.Scalar("insert into MTEmployee (EmployeeNo, EmployeeNameC, LoginType) values (@p0, '手持', 10)", u)
+        d.Open("PG_FMS_ALL.aspx?UID=" & u)
+        Assert.Contains("var lLoginType = 10;", d.Html)
+        Dim link = Regex.Match(d.Html, "href=""(WMSHandle/ScanDriverOPList\.aspx\?UID=[^""]+)""").Groups(1).Value
+        Assert.Equal("WMSHandle/ScanDriverOPList.aspx?UID=" & u, link)
+        Assert.Contains("<form", d.Open(link))
+    End Sub
 End Class
