@@ -1,7 +1,7 @@
 Imports AWSysBase.SysConst
 Imports Fennoza
 Imports Fennoza.AWFinMain
-Imports Fennoza.AWSysPrevlige
+Imports Tatium.AWSysPrevlige
 Imports AWwebSvrCtl
 Imports System.Math
 Imports System.Web

@@ -15,6 +15,8 @@ Public Module modGlobal
     Public Enum LoginPara
         loginDeptNo = 100
         loginPersonNo = 101
+        BelongDepNo = 100
+        UserNo = 101
     End Enum
 
     ''' <summary>The DoNewUpdate flags report lists take by default (none: a report adds and changes nothing).</summary>

@@ -113,6 +113,15 @@ Namespace Global.AWSysBase
             [ReadOnly] = 1
             eSysSaveOK = 1
             SYS_OBJSTATUS_SAVED = 1
+            ObjAddNew = 0
+            NEW_VALUE = 0
+            AWUS_ADD = 0
+            EDIT_LookAdd = 0
+            OBJ_NEW = 0
+            SysObjStatus_Initial = 0
+            OBJ_LOADING = 1
+            SysObjStatus_Modify = 1
+            SysObjStatusModify = 1
         End Enum
 
         ''' <summary>

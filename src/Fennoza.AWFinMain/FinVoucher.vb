@@ -48,6 +48,11 @@ Namespace Global.Fennoza.AWFinMain
         Public Property ISTMSFlag As Integer
         Public Property DepartmentNo As String
         Public Property SectionNo As String
+        Public Property VCurrType As Integer
+        Public Property VPayType As Integer
+        Public Property PrePayAmount As Decimal
+        Public Property ExchLostAmount As Decimal
+        Public Property Taxpayment As Decimal
         Public Property MakingPersonNo As String
         Public Property MakingDate As Date
         Public Property LastPersonNo As String
@@ -76,10 +81,15 @@ Namespace Global.Fennoza.AWFinMain
             Return m_objService.FL_GenerateFlowNo(14, "")
         End Function
 
-        ''' <summary>Checks the date given for a voucher: it must be filled in.</summary>
+        ''' <summary>Checks the date given for a voucher: it must be filled in and after the books' close date (system value 10800).</summary>
         Public Function GetVouDate(ByVal dVouDate As Date, ByVal lType As Integer) As Boolean
             If dVouDate.Year <= 1900 Then
                 ErrorMessage = "请输入凭证日期！"
+                Return False
+            End If
+            Dim strClose As String = m_objService.DB_GetSystemValue(SET_CLOSE_DATE)
+            If IsDate(strClose) AndAlso dVouDate <= CDate(strClose) Then
+                ErrorMessage = "凭证日期在已关账期间，禁止登账！"
                 Return False
             End If
             Return True
@@ -185,5 +195,100 @@ Namespace Global.Fennoza.AWFinMain
             If lAccSide <> lVouSide Then dAmount = -dAmount
             Return dAmount
         End Function
+
+#Region "closing the books"
+        ' System values of the closed books: 10801 the last closed month (yyyyMM), 10800 the end of it.
+        Private Const SET_CLOSE_DATE As Integer = 10800, SET_CLOSE_MONTH As Integer = 10801
+
+        ''' <summary>
+        ''' Closes month strZhangQi (yyyyMM), the one after the last closed month: the fees made up to its end
+        ''' are closed (SvcAccount.FinCloseFlag 1) and it becomes the last closed month (system values 10801,
+        ''' 10800), so no voucher is posted into it any more (GetVouDate).
+        ''' </summary>
+        Public Function MakeGuanZhang(ByVal dStart As Date, ByVal strZhangQi As String) As Boolean
+            Dim strLast As String = m_objService.DB_GetSystemValue(SET_CLOSE_MONTH)
+            If Not IsPeriod(strZhangQi) Then ErrorMessage = "账期格式不正确！" : Return False
+            If strLast <> "" AndAlso String.CompareOrdinal(strZhangQi, strLast) <= 0 Then ErrorMessage = "账期" & strZhangQi & "已关账！" : Return False
+            If IsPeriod(strLast) AndAlso strZhangQi <> NextPeriod(strLast) Then ErrorMessage = "请先关账" & NextPeriod(strLast) & "！" : Return False
+            Return CloseFees(strZhangQi) AndAlso SetClosed(strZhangQi)
+        End Function
+
+        ''' <summary>Opens the last closed month strZhangQi again: its fees and the later ones are open, the
+        ''' balances its close carried into the next month are dropped and the month before is the last closed.</summary>
+        Public Function CancelGuanZhang(ByVal strZhangQi As String) As Boolean
+            If strZhangQi <> m_objService.DB_GetSystemValue(SET_CLOSE_MONTH) OrElse Not IsPeriod(strZhangQi) Then
+                ErrorMessage = "只能取消最后关账的账期！"
+                Return False
+            End If
+            Dim strNext As String = NextPeriod(strZhangQi)
+            Try
+                m_objService.DB_CmdTable("update SvcAccount set FinCloseFlag = 0 where FinCloseFlag = 1 and MakingDate >= ?", PeriodStart(strZhangQi))
+                m_objService.DB_CmdTable("delete from FinMonthlyCloseDetail where CloseYear = ? and CloseMonth = ?", Left(strNext, 4), Right(strNext, 2))
+            Catch ex As Exception
+                ErrorMessage = ex.Message
+                Return False
+            End Try
+            Return SetClosed(Format(PeriodStart(strZhangQi).AddMonths(-1), "yyyyMM"))
+        End Function
+
+        ''' <summary>Closes the closed month strZhangQi again: fees made in it since are closed and the balances
+        ''' of each month from it to the last closed one are carried forward anew.</summary>
+        Public Function ResetGuanZhang(ByVal dStart As Date, ByVal strZhangQi As String) As Boolean
+            Dim strLast As String = m_objService.DB_GetSystemValue(SET_CLOSE_MONTH)
+            If Not IsPeriod(strZhangQi) OrElse strLast = "" OrElse String.CompareOrdinal(strZhangQi, strLast) > 0 Then
+                ErrorMessage = "账期" & strZhangQi & "未关账！"
+                Return False
+            End If
+            If Not CloseFees(strLast) Then Return False
+            Dim oClose As New FinMonthlyCloseDetail
+            oClose.SetService(m_objService)
+            Dim strPeriod As String = strZhangQi
+            Do While String.CompareOrdinal(strPeriod, strLast) <= 0
+                If Not oClose.FinMonthlyClosenew(strPeriod) Then ErrorMessage = oClose.ErrorMessage : Return False
+                strPeriod = NextPeriod(strPeriod)
+            Loop
+            Return True
+        End Function
+
+        Private Function CloseFees(ByVal strZhangQi As String) As Boolean
+            Try
+                m_objService.DB_CmdTable("update SvcAccount set FinCloseFlag = 1 where coalesce(FinCloseFlag, 0) = 0 and MakingDate < ?", PeriodStart(strZhangQi).AddMonths(1))
+                Return True
+            Catch ex As Exception
+                ErrorMessage = ex.Message
+                Return False
+            End Try
+        End Function
+
+        Private Function SetClosed(ByVal strZhangQi As String) As Boolean
+            Try
+                SetSystemValue(SET_CLOSE_MONTH, "已结账月份", strZhangQi)
+                SetSystemValue(SET_CLOSE_DATE, "关账日期", Format(PeriodStart(strZhangQi).AddMonths(1).AddSeconds(-1), "yyyy-MM-dd HH:mm:ss"))
+                Return True
+            Catch ex As Exception
+                ErrorMessage = ex.Message
+                Return False
+            End Try
+        End Function
+
+        Private Sub SetSystemValue(ByVal lIdx As Integer, ByVal strDescription As String, ByVal strValue As String)
+            If m_objService.DB_CmdTable("update SystemSet set SetValue = ? where SetIndex = ? returning SetIndex", strValue, lIdx).Rows.Count = 0 Then
+                m_objService.DB_CmdTable("insert into SystemSet (SetIndex, SetDescription, SetValue) values (?, ?, ?)", lIdx, strDescription, strValue)
+            End If
+        End Sub
+
+        ''' <summary>Whether strPeriod is a month yyyyMM.</summary>
+        Friend Shared Function IsPeriod(ByVal strPeriod As String) As Boolean
+            Return Regex.IsMatch(strPeriod & "", "^\d{4}(0[1-9]|1[0-2])$")
+        End Function
+
+        Friend Shared Function PeriodStart(ByVal strPeriod As String) As Date
+            Return New Date(CInt(Left(strPeriod, 4)), CInt(Right(strPeriod, 2)), 1)
+        End Function
+
+        Friend Shared Function NextPeriod(ByVal strPeriod As String) As String
+            Return Format(PeriodStart(strPeriod).AddMonths(1), "yyyyMM")
+        End Function
+#End Region
     End Class
 End Namespace

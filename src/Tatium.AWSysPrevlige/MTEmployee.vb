@@ -3,6 +3,12 @@ Namespace Global.Tatium.AWSysPrevlige
     Public Class MTEmployee
         Inherits AWSysBase.SysBusinessObject
 
+        ''' <summary>Login parameters (SysServer.LG_GetParaStr) as the fee pages name them.</summary>
+        Public Enum EnmPara
+            ptDepartmentNo = 100
+            ptUserID = 101
+        End Enum
+
         Public Sub New()
             MyBase.New("MTEmployee", "EmployeeNo")
         End Sub
