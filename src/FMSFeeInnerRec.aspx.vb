@@ -8,7 +8,7 @@ Imports System.Runtime.CompilerServices
 
 Public Class FMSFeeInnerRec
         Inherits SysPageBase
-        Public oFinFee As New Tatium.AWFinMain.FinFee
+        Public oFinFee As New Fennoza.AWFinMain.FinFee
         Public oHBill As New AWFMSMain.SvcCBPartBill
         Public omte As New Tatium.AWSysPrevlige.MTEmployee
         Public lMainKey As Integer
@@ -49,7 +49,7 @@ Public Class FMSFeeInnerRec
                     oFinFee.Obj_Acc.ExchangeRate = 1
 
                     laccID = G_objService.SB_MyVal(Request("accID"))
-                    Dim oFinFee1 As New Tatium.AWFinMain.FinFee
+                    Dim oFinFee1 As New Fennoza.AWFinMain.FinFee
                     oFinFee1.SetService(G_objService)
                     If oFinFee1.LoadFromDB(laccID) = True Then
 

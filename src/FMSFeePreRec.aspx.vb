@@ -3,7 +3,7 @@ Imports System.Web.UI
 Imports System.Web.UI.WebControls
 Imports AWSysBase
 Imports AWWebSvrCtl
-Imports Tatium.AWFinMain
+Imports Fennoza.AWFinMain
 Imports AWFMSMainBase
 Imports AWFMSMain
 

@@ -1,5 +1,5 @@
 Imports AWFMSMainBase
-Imports Fennoza.AWSysPrevlige
+Imports Tatium.AWSysPrevlige
 Imports AWFMSMain
 Imports AWWebSvrCtl
 ''' <summary>

@@ -1,6 +1,6 @@
 Partial Public Class FMSMgrFeeRec
     Inherits AWWebSvrCtl.SysPageBase
-    Public oFinFee As New Tatium.AWFinMain.FinFee()
+    Public oFinFee As New Fennoza.AWFinMain.FinFee()
     Public lMainKey, lolderID As Int32
     Dim lCreditDebitType As Int32
     Dim lAccountType As Int32
@@ -75,7 +75,7 @@ Partial Public Class FMSMgrFeeRec
         Dim strMsg As String = ""
         ' The allocation fields are checked before the record is touched. On failure the message
         ' is shown and nothing is saved.
-        If Not Tatium.AWFinMain.FinVoucherFee.ChangeLoad(G_objService, mtMgrcostFeeTypeNo.Value, mtMgrcostFeeDepartmentNo.Value, mtMgrcostFeeSessionNo.Value, _
+        If Not Fennoza.AWFinMain.FinVoucherFee.ChangeLoad(G_objService, mtMgrcostFeeTypeNo.Value, mtMgrcostFeeDepartmentNo.Value, mtMgrcostFeeSessionNo.Value, _
             mtMgrcostFeeUserNo.Value, mtMgrcostFeeCostCenterNo.Value, mtMgrcostFeeObjectNo.Value, 1, strMsg) Then
             Response.Write("<script>alert('" + System.Web.HttpUtility.JavaScriptStringEncode(strMsg) + "');</script>")
             Return False

@@ -1,7 +1,7 @@
 Option Strict On
 Imports System.Data.SqlClient
 Imports Fennoza.AWFinMain
-Imports Fennoza.AWSysPrevlige
+Imports Tatium.AWSysPrevlige
 Imports System.CodeDom
 Imports System.Drawing
 Imports System.Web.UI.WebControls.Table
@@ -40,6 +40,84 @@ Partial Class FMSSXFeeRec
     End Sub
 #End Region
 
+
+    ''' <summary>
+    ''' Opens on the fees FeeIDs (OrderFeeIDs, comma separated) of house bill HBillID: cAmount is their sum and
+    ''' a new handling fee starts as a receivable of the login's department, by him, today, on that sum. A bill
+    ''' whose handling fees were made already is refused.
+    ''' </summary>
+    Private Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+        lHBillID = CInt(G_objService.SB_MyVal(Request("HBillID")))
+        strFeeIDs = G_objService.SB_MyTrim(Request("FeeIDs"))
+        oFinFee.SetService(G_objService)
+        oHBill.SetService(G_objService)
+        omte.SetService(G_objService)
+        oHBill.LoadFromDB(lHBillID)
+        Dim dt As DataTable = GetDatable(strFeeIDs)
+        If dt IsNot Nothing Then
+            For Each r As DataRow In dt.Rows
+                cAmount += CDec(G_objService.SB_MyVal(r("TotalAmount")))
+            Next
+        End If
+        If Not IsPostBack Then
+            dtFeeMakingDate.Value = Now
+            mtFeeMakingPersonNo.Value = G_objService.LG_GetParaStr(101)
+            mtDepartmentNo.Value = G_objService.LG_GetParaStr(100)
+            ctCreditDebitType.Value = 1
+            ctExternalAuthority.Value = 1
+            nmUnitPrice.Value = CDbl(cAmount)
+            nmUnit.Value = 0
+            nmExchangeRate.Value = 1
+            Dim strErr As String = ""
+            CheckSXFee(strFeeIDs, lHBillID, strErr)
+            If strErr <> "" Then
+                m_strErrorMsg = strErr
+                PageLockForm()
+            End If
+        End If
+        nmFeeTax.AttEvents = "onkeyup|calculate()"
+        nmUnitPrice.AttEvents = "onkeyup|calculate()"
+        nmUnit.AttEvents = "onkeyup|calculate()"
+        PrvCheck()
+    End Sub
+
+    ''' <summary>
+    ''' Makes the handling fees of the chosen fees: one per customer, transfer type and cost center of them
+    ''' (GetDatable), at the rate nmFeeTax (percent) of their sum, as the form gives it otherwise (its party, or
+    ''' else the customer), marked as handling fees of the bill (SXFeeFlag 1).
+    ''' </summary>
+    Private Function DoSave() As Boolean
+        Dim strErr As String = ""
+        CheckSXFee(strFeeIDs, lHBillID, strErr)
+        If strErr <> "" Then
+            m_strErrorMsg = strErr
+            Return False
+        End If
+        Dim dt As DataTable = GetDatable(strFeeIDs)
+        If dt Is Nothing OrElse dt.Rows.Count = 0 Then
+            m_strErrorMsg = "请选择费用！"
+            Return False
+        End If
+        For Each r As DataRow In dt.Rows
+            oFinFee.ClearData()
+            SaveToObj()
+            Dim dBase As Double = G_objService.SB_MyVal(r("TotalAmount"))
+            oFinFee.Obj_Acc.UnitPrice = dBase
+            oFinFee.Obj_Acc.Unit = nmFeeTax.Value / 100
+            oFinFee.Obj_Acc.TotalFeeAmount = Math.Round(dBase * nmFeeTax.Value / 100, 2)
+            If oFinFee.Obj_Acc.FeeObjectNo = "" Then oFinFee.Obj_Acc.FeeObjectNo = G_objService.SB_MyTrim(r("CustomerNo"))
+            oFinFee.Obj_Acc.TranseferType = CInt(G_objService.SB_MyVal(r("TranseferType")))
+            oFinFee.Obj_Acc.Costcenter = G_objService.SB_MyTrim(r("Costcenter"))
+            oFinFee.Obj_Acc.HBillID = lHBillID
+            oFinFee.Obj_Acc.SXFeeFlag = 1
+            If Not oFinFee.SaveToDB() Then
+                m_strErrorMsg = "Save Data Error!" & oFinFee.ErrorMessage
+                Return False
+            End If
+        Next
+        lOK = 1
+        Return True
+    End Function
 
     Private Sub BtnSave_ServerClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnSave.ServerClick
         DoSave()

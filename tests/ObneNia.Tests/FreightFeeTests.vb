@@ -45,4 +45,110 @@ Public Class FreightFeeTests
         ' EUR, USD and CNY receivable and payable, then local receivable, payable and profit
         Assert.Contains("<td>0.00</td><td>0.00</td><td>0.00</td><td>10.00</td><td>300.00</td><td>0.00</td><td>300.00</td><td>70.00</td><td>230.00</td>", strRow)
     End Sub
+    <Fact>
+    Public Sub FMSFeeRecRefusesAFeeOnADeletedJobAndAChangeToALockedFee()
+        Dim h As Integer = NewJob("JOBD" & Rnd.Next(100000, 999999).ToString(), "C86")
+        Dim d = Clerk()
+        d.Open("FMSFeeRec.aspx?HBillID=" & h & "&CreditDebitType=1")
+        d.Post("BtnSave", PageDriver.Fields("mtFeeTypeNo", "F86", "nmTotalFeeAmount", "50"))
+        Dim k As Integer = Key(d)
+        PageDriver.Scalar("update SvcAccount set LockFeeDate = '2026-01-31' where AccountID=@p0", k)
+        d.Post("BtnSave", PageDriver.Fields("nmTotalFeeAmount", "60"))
+        Assert.Contains("已锁费，无法修改", d.Html)
+        PageDriver.Scalar("update SvcHBill set DeleteFlag = 1 where HBillID=@p0", h)
+        d.Open("FMSFeeRec.aspx?HBillID=" & h & "&CreditDebitType=1")
+        d.Post("BtnSave", PageDriver.Fields("mtFeeTypeNo", "F86", "nmTotalFeeAmount", "70"))
+        Assert.Contains("该分单已被人删除", d.Html)
+        Assert.Equal("50", CStr(PageDriver.Scalar("select string_agg(TotalFeeAmount::float8::text, ',') from SvcAccount where HBillID=@p0", h)))
+    End Sub
+
+    <Fact>
+    Public Sub FMSFeePreRecKeepsAnEstimatedCostNegativeAndShowsItPositive()
+        Dim h As Integer = NewJob("JOBP" & Rnd.Next(100000, 999999).ToString(), "C86")
+        Dim d = Clerk()
+        d.Open("FMSFeePreRec.aspx?HBillID=" & h & "&CreditDebitType=0&AccountType=2")
+        d.Post("BtnSave", PageDriver.Fields("mtFeeObjectNo", "S86", "mtFeeTypeNo", "F86", "nmUnitPrice", "40", "nmUnit", "2", "nmTotalFeeAmount", "80", "txtOrderFeeNote", "预估"))
+        Dim k As Integer = Key(d)
+        Assert.Equal("-80|-40|0|2|p11fee|预估", CStr(PageDriver.Scalar("select a.TotalFeeAmount::float8||'|'||a.UnitPrice::float8||'|'||a.CreditDebitType||'|'||a.AccountType||'|'||f.FeeMakingPersonNo||'|'||f.OrderFeeNote from SvcAccount a join SvcOrderFee f on f.AccountID=a.AccountID where a.AccountID=@p0 and a.HBillID=@p1", k, h)))
+        Assert.Equal("80", d.Value("nmTotalFeeAmount"))
+        Assert.Equal("预估", d.Value("txtOrderFeeNote"))
+    End Sub
+
+    <Fact>
+    Public Sub FMSFeeInnerRecBooksAnInnerFeeAndItsMirrorAtTheOtherProfitCenter()
+        Dim n As String = Rnd.Next(100000, 999999).ToString()
+        PageDriver.Scalar("insert into MTProfitCenter (ProfitCenterNo, ProfitCenterNameC, DepartmentNo) values (@p0, '内部中心', 'DA86')", "PA" & n)
+        PageDriver.Scalar("insert into MTObject (ObjectNo, ObjectNameC, ProfitCenterNo) values (@p0, '内部公司A', @p1), (@p2, '内部公司B', @p3)", "OA" & n, "PA" & n, "OB" & n, "PB" & n)
+        Dim h As Integer = NewJob("JOBI" & n, "C86")
+        Dim d = Clerk()
+        d.Open("FMSFeeInnerRec.aspx?HBillID=" & h & "&CreditDebitType=1&AccountType=0")
+        d.Post("BtnSave", PageDriver.Fields("mtFeeObjectNo", "OA" & n, "mtFeeTypeNo", "F86", "nmAmount", "80", "ctCurrencyType", "0", "mtCostCenter", "PB" & n, "ctIsPrintFlag", "1"))
+        Dim k As Integer = Key(d)
+        Dim k1 As Integer = CInt(PageDriver.Scalar("select AccountID from SvcAccount where HBillID=@p0 and AccountID<>@p1", h, k))
+        Assert.Equal("OA" & n & "|1|PB" & n & "|1|80|0", CStr(PageDriver.Scalar("select FeeObjectNo||'|'||CreditDebitType||'|'||Costcenter||'|'||InnerFeeType||'|'||TotalFeeAmount::float8||'|'||coalesce(ConfirmFlag,0) from SvcAccount where AccountID=@p0", k1)))
+        Assert.Equal("OB" & n & "|0|PA" & n & "|DA86|1|80|" & k1, CStr(PageDriver.Scalar("select a.FeeObjectNo||'|'||a.CreditDebitType||'|'||a.Costcenter||'|'||a.DepartmentNo||'|'||a.ConfirmFlag||'|'||a.TotalFeeAmount::float8||'|'||f.Out5ID from SvcAccount a join SvcOrderFee f on f.OrderFeeID=a.AccountID where a.AccountID=@p0", k)))
+        Assert.Equal("OB" & n, d.Value("mtFeeObjectNo"))
+    End Sub
+
+    <Fact>
+    Public Sub FMSMgrFeeRecNumbersAManagementFeeOnlyWithTheHelpersItsSubjectAsksForAndCopiesIt()
+        PageDriver.Scalar("insert into MTFinItem (FinItemNo, FinItemNameC, FatherNo, ValidFlag, FinItemDepartmentFlag) values ('6602', '管理费用', '', 1, 0), ('660286', '办公费', '6602', 1, 1) on conflict do nothing")
+        Dim d = Clerk()
+        d.Open("CargoFMS/FMSMgrFeeRec.aspx?CreditDebitType=0")
+        Assert.Equal("0001", d.Value("mtFeeObjectNo"))
+        Dim f = PageDriver.Fields("mtFeeTypeNo", "F86", "nmUnitPrice", "25", "nmTotalFeeAmount", "25", "mtMgrcostFeeTypeNo", "660286", "txtOrderFeeNote", "MGR" & Rnd.Next(100000, 999999).ToString())
+        d.Post("BtnSave", f)
+        Assert.Contains("需要辅助核算：部门", d.Html)
+        f("mtMgrcostFeeTypeNo") = "6602"
+        d.Post("BtnSave", f)
+        Assert.Contains("不是末级科目", d.Html)
+        f("mtMgrcostFeeTypeNo") = "660286" : f("mtMgrcostFeeDepartmentNo") = "101"
+        d.Post("BtnSave", f)
+        Dim k As Integer = Key(d)
+        Assert.Matches("^FY\d{4}\d{4}\|-1\|1\|660286\|101\|25$", CStr(PageDriver.Scalar("select a.AccountCode||'|'||a.HBillID||'|'||a.MgrcostFeeFlag||'|'||a.MgrcostFeeTypeNo||'|'||a.MgrcostFeeDepartmentNo||'|'||a.TotalFeeAmount::float8 from SvcAccount a where a.AccountID=@p0", k)))
+        Assert.Equal(f("txtOrderFeeNote"), d.Value("txtOrderFeeNote"))
+        d.Post("BtnNew")
+        Assert.Contains("OldID=" & k, d.Url)
+        d.Post("BtnSave")
+        Assert.Equal(2L, CLng(PageDriver.Scalar("select count(distinct a.AccountCode) from SvcAccount a join SvcOrderFee o on o.AccountID=a.AccountID where o.OrderFeeNote=@p0 and a.MgrcostFeeTypeNo='660286'", f("txtOrderFeeNote"))))
+    End Sub
+
+    <Fact>
+    Public Sub FMSSXFeeRecChargesTheHandlingFeeOfTheChosenFeesOncePerJob()
+        Dim h As Integer = NewJob("JOBS" & Rnd.Next(100000, 999999).ToString(), "C86")
+        Dim aKeys As New List(Of String)
+        For Each dAmount As Decimal In {100D, 200D}
+            Dim a As Integer = CInt(PageDriver.Scalar("insert into SvcAccount (HBillID, FeeTypeNo, FeeObjectNo, CreditDebitType, TotalFeeAmount, Costcenter) values (@p0, 'F86', 'C86', 1, @p1, 'PC86') returning AccountID", h, dAmount))
+            PageDriver.Scalar("insert into SvcOrderFee (OrderFeeID, AccountID, HBillID) values (@p0, @p0, @p1)", a, h)
+            aKeys.Add(CStr(a))
+        Next
+        Dim d = Clerk()
+        d.Open("FMSSXFeeRec.aspx?HBillID=" & h & "&FeeIDs=" & String.Join(",", aKeys))
+        Assert.Contains("所选费用合计: 300", d.Html)
+        d.Post("BtnSave", PageDriver.Fields("mtFeeTypeNo", "SX86", "nmFeeTax", "2", "ctCurrencyType", "0"))
+        Assert.Equal("C86|6|PC86|300", CStr(PageDriver.Scalar("select FeeObjectNo||'|'||TotalFeeAmount::float8||'|'||Costcenter||'|'||UnitPrice::float8 from SvcAccount where HBillID=@p0 and SXFeeFlag=1", h)))
+        d.Open("FMSSXFeeRec.aspx?HBillID=" & h & "&FeeIDs=" & String.Join(",", aKeys))
+        Assert.Contains("已生成手续费", d.Html)
+        d.Post("BtnSave", PageDriver.Fields("mtFeeTypeNo", "SX86", "nmFeeTax", "2"))
+        Assert.Equal(1L, CLng(PageDriver.Scalar("select count(*) from SvcAccount where HBillID=@p0 and SXFeeFlag=1", h)))
+    End Sub
+
+    <Fact>
+    Public Sub FMSHBLFeeQuickGroupPricesAJobByAFeeGroupAndSavesTheFees()
+        Dim n As String = Rnd.Next(100000, 999999).ToString()
+        PageDriver.Scalar("insert into MTFeeGroup (FeeGroupNo, FeeGroupNameC, FeeGroupType, CustomerNo, ClassNo) values (@p0, '海运出口', 0, '', 'K1')", "G" & n)
+        PageDriver.Scalar("insert into TsInputFee (FeeGroupNo, FeeTypeNo, CreditDebitType, AccountType, CurrencyType, UnitPrice, UnitType, MinFee, Note) values (@p0, 'F86', 1, 0, 0, 0.5, 12, 0, '按重量'), (@p0, 'DOC86', 1, 0, 0, 30, 0, 100, '文件费')", "G" & n)
+        Dim h As Integer = NewJob("JOBG" & n, "C86")
+        Dim d = Clerk()
+        d.Open("FMSHBLFeeQuickGroup.aspx?HBillID=" & h & "&otype=1")
+        Assert.Equal("C86", d.Value("CtlGridEdit1$0_1"))
+        d.Post("", PageDriver.Fields("mtFeeGroupNo", "G" & n))
+        Assert.Equal(750D, CDec(d.Value("CtlGridEdit1$0_5")))
+        Assert.Equal(1500D, CDec(d.Value("CtlGridEdit1$0_4")))
+        Assert.Equal(100D, CDec(d.Value("CtlGridEdit1$1_5")))
+        Assert.Null(d.Value("CtlGridEdit1$2_1"))
+        d.Post("BtnSave", PageDriver.Fields("CtlGridEdit1$0_14", "PC86", "CtlGridEdit1$1_14", "PC86"))
+        Assert.Contains("Save Successfully", d.Html)
+        Assert.Equal("DOC86:100:C86,F86:750:C86", CStr(PageDriver.Scalar("select string_agg(a.FeeTypeNo||':'||a.TotalFeeAmount::float8||':'||a.FeeObjectNo, ',' order by a.FeeTypeNo) from SvcAccount a join SvcOrderFee f on f.AccountID=a.AccountID and f.ClassNo='K1' where a.HBillID=@p0 and a.CreditDebitType=1", h)))
+    End Sub
 End Class

@@ -1,0 +1,31 @@
+<%@ Page Language="C#" AutoEventWireup="false" Inherits="ObneNia.FMSMgrFeeRec" %>
+<%@ Register TagPrefix="cc1" Namespace="AWWebSvrCtl.CustomControls" Assembly="ObneNia" %>
+<!DOCTYPE html>
+<html>
+<head>
+    <meta charset="utf-8" />
+    <title>管理费用</title>
+    <script type="text/javascript" src="../FMSFee.js"></script>
+</head>
+<body>
+    <form id="Form1" runat="server">
+        <table>
+            <tr><td>账目编号</td><td><cc1:CtlText ID="txtAccountCode" runat="server" /></td><td>费用对象</td><td><cc1:CtlMT ID="mtFeeObjectNo" runat="server" MTType="7" /></td></tr>
+            <tr><td>费用类型</td><td><cc1:CtlMT ID="mtFeeTypeNo" runat="server" MTType="8600" /></td><td>管理费用</td><td><cc1:CtlConst ID="ctMgrcostFeeFlag" runat="server" ConstType="9008604" /></td></tr>
+            <tr><td>收付</td><td><cc1:CtlConst ID="ctCreditDebitType" runat="server" ConstType="9000700" /></td><td>税率</td><td><cc1:CtlConst ID="ctTaxRateType" runat="server" ConstType="9000803" /></td></tr>
+            <tr><td>单价</td><td><cc1:CtlNumber ID="nmUnitPrice" runat="server" /></td><td>数量</td><td><cc1:CtlNumber ID="nmUnit" runat="server" /></td></tr>
+            <tr><td>金额</td><td><cc1:CtlNumber ID="nmTotalFeeAmount" runat="server" /></td><td>币种</td><td><cc1:CtlConst ID="ctCurrencyType" runat="server" ConstType="61" /></td></tr>
+            <tr><td>汇率</td><td><cc1:CtlNumber ID="nmExchangeRate" runat="server" /></td><td>项目类型</td><td><cc1:CtlConst ID="ctFinItemProjectType" runat="server" ConstType="9008607" /></td></tr>
+            <tr><td>科目</td><td><cc1:CtlMT ID="mtMgrcostFeeTypeNo" runat="server" MTType="8601" /></td><td>分公司辅助</td><td><cc1:CtlMT ID="mtMgrcostFeeDepartmentNo" runat="server" MTType="400" /></td></tr>
+            <tr><td>部门辅助</td><td><cc1:CtlMT ID="mtMgrcostFeeSessionNo" runat="server" MTType="401" /></td><td>人员辅助</td><td><cc1:CtlMT ID="mtMgrcostFeeUserNo" runat="server" MTType="1" /></td></tr>
+            <tr><td>利润中心辅助</td><td><cc1:CtlMT ID="mtMgrcostFeeCostCenterNo" runat="server" MTType="402" /></td><td>往来辅助</td><td><cc1:CtlMT ID="mtMgrcostFeeObjectNo" runat="server" MTType="7" /></td></tr>
+            <tr><td>辅助说明</td><td><cc1:CtlText ID="txtMgrcostFeeRemark" runat="server" /></td><td>归属分公司</td><td><cc1:CtlMT ID="mtDepartmentNo" runat="server" MTType="400" /></td></tr>
+            <tr><td>制单人</td><td><cc1:CtlMT ID="mtFeeMakingPersonNo" runat="server" MTType="1" /></td><td>制单日期</td><td><cc1:CtlDate ID="dtFeeMakingDate" runat="server" /></td></tr>
+            <tr><td>备注</td><td><cc1:CtlText ID="txtOrderFeeNote" runat="server" Rows="3" /></td><td></td><td><cc1:CtlButton ID="BtnSave1" runat="server" Text="保存" ClickFunction="FeeSave();" />
+            <input type="button" id="BtnSave" runat="server" value="保存" style="display:none" />
+            <cc1:CtlButton ID="BtnNew1" runat="server" Text="复制" ClickFunction="document.getElementById('BtnNew').click();" />
+            <input type="button" id="BtnNew" runat="server" value="复制" style="display:none" /></td></tr>
+        </table>
+    </form>
+</body>
+</html>
