@@ -55,7 +55,7 @@ Public Class FMSBalanceSheetDetail
                 Dim oldmonthindex As Integer = strAttSQL.IndexOf("oldmonth")
                 If oldmonthindex > 0 Then
                     oldmonthindex = oldmonthindex + 11
-                    oldmonth = strAttSQL.Substring(oldmonthindex, 2)
+                    oldmonth = strAttSQL.Substring(oldmonthindex, 2).Trim()
                     ' Pads a single-digit month, e.g. 7 becomes 07, so CloseMonth compares as
                     ' two-digit text.
                     If Val(oldmonth) < 10 Then
@@ -70,7 +70,7 @@ Public Class FMSBalanceSheetDetail
                 Dim newmonthindex As Integer = strAttSQL.IndexOf("newmonth")
                 If newmonthindex > 0 Then
                     newmonthindex = newmonthindex + 11
-                    newmonth = strAttSQL.Substring(newmonthindex, 2)
+                    newmonth = strAttSQL.Substring(newmonthindex, 2).Trim()
                     If Val(newmonth) < 10 Then
                         newmonth = "0" & newmonth
                     End If

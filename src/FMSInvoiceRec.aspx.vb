@@ -3,7 +3,7 @@ Imports AWFMSMainBase
 
 Partial Class FMSInvoiceRec
     Inherits AWWebSvrCtl.SysPageBase
-    Public oInvo As New Fennoza.AWFinMain.SvcInvoice
+    Public oInvo As New Tatium.AWFinMain.SvcInvoice
     Public lMainKey As Integer
 #Region " Web Form 设计器生成的代码 "
 

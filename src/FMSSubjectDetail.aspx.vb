@@ -134,7 +134,7 @@ Public Class FMSSubjectDetail
             If VconfirmFlag <> "" Then
                 VoucherSql = VoucherSql & " and finvoucher.VConfirmFlag='" & Val(VconfirmFlag) & "'"
             End If
-            Dim objJournaling As New Tatium.AWFinMain.FunJournaling
+            Dim objJournaling As New Fennoza.AWFinMain.FunJournaling
             objJournaling.SetService(G_objService)
             Dim dt As DataTable
             dt = objJournaling.getKMYE(Wsql, VoucherSql)

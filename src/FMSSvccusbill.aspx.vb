@@ -71,7 +71,7 @@ Public Class FMSSvccusbill
                     ViewState("VS_ObjStatus") = SysConst.SysObjStatusConstants.SysObjStatusModify
                     Response.Write("<script>alert('Save Successfully!');window.location.href='" _
                                                   & Request.Url.GetLeftPart(UriPartial.Path).ToString() _
-                                                  & "?MainKey=" & Me.oItem.CusBillID & "&Type=" & Me.lType & "';</script>")
+                                                  & "?MainKey=" & Me.oItem.CusDetailID & "&Type=" & Me.lType & "';</script>")
                 Else
                     m_strErrorMsg = "objStatus=" & Convert.ToString(oItem.ObjStatus) & "Save Data Error!" & oItem.ErrorMessage
                 End If
@@ -83,7 +83,7 @@ Public Class FMSSvccusbill
             If oItem.SaveToDB Then
                 Response.Write("<script>alert('Save Successfully!');window.location.href='" _
                                                             & Request.Url.GetLeftPart(UriPartial.Path).ToString() _
-                                                            & "?MainKey=" & Me.oItem.CusBillID _
+                                                            & "?MainKey=" & Me.oItem.CusDetailID _
                                                             & "';</script>")
             Else
                 m_strErrorMsg = "Save Data Error!" & oItem.ErrorMessage

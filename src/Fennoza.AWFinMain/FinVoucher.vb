@@ -112,8 +112,13 @@ Namespace Global.Fennoza.AWFinMain
         ''' <summary>Sets the voucher's debit and credit totals (VPayMakeAmount, VPayMakeCreditAmount) to the sums
         ''' of its lines (FinVoucherFee.VouDebitFee, VouCreditFee).</summary>
         Public Function SetVoucherCreditDebitAmount(ByVal lVoucherID As Integer) As Boolean
+            Return Exec("update FinVoucher set VPayMakeAmount = coalesce((select sum(VouDebitFee) from FinVoucherFee f where f.VoucherID = FinVoucher.VoucherID), 0), VPayMakeCreditAmount = coalesce((select sum(VouCreditFee) from FinVoucherFee f where f.VoucherID = FinVoucher.VoucherID), 0) where VoucherID = ?", lVoucherID)
+        End Function
+
+        ''' <summary>Runs strSQL with its parameters; False with the error in ErrorMessage when it fails.</summary>
+        Private Function Exec(ByVal strSQL As String, ByVal ParamArray aArgs() As Object) As Boolean
             Try
-                m_objService.DB_CmdTable("update FinVoucher set VPayMakeAmount = coalesce((select sum(VouDebitFee) from FinVoucherFee f where f.VoucherID = FinVoucher.VoucherID), 0), VPayMakeCreditAmount = coalesce((select sum(VouCreditFee) from FinVoucherFee f where f.VoucherID = FinVoucher.VoucherID), 0) where VoucherID = ?", lVoucherID)
+                m_objService.DB_CmdTable(strSQL, aArgs)
                 Return True
             Catch ex As Exception
                 ErrorMessage = ex.Message
@@ -221,14 +226,9 @@ Namespace Global.Fennoza.AWFinMain
                 Return False
             End If
             Dim strNext As String = NextPeriod(strZhangQi)
-            Try
-                m_objService.DB_CmdTable("update SvcAccount set FinCloseFlag = 0 where FinCloseFlag = 1 and MakingDate >= ?", PeriodStart(strZhangQi))
-                m_objService.DB_CmdTable("delete from FinMonthlyCloseDetail where CloseYear = ? and CloseMonth = ?", Left(strNext, 4), Right(strNext, 2))
-            Catch ex As Exception
-                ErrorMessage = ex.Message
-                Return False
-            End Try
-            Return SetClosed(Format(PeriodStart(strZhangQi).AddMonths(-1), "yyyyMM"))
+            Return Exec("update SvcAccount set FinCloseFlag = 0 where FinCloseFlag = 1 and MakingDate >= ?", PeriodStart(strZhangQi)) AndAlso
+                Exec("delete from FinMonthlyCloseDetail where CloseYear = ? and CloseMonth = ?", Left(strNext, 4), Right(strNext, 2)) AndAlso
+                SetClosed(Format(PeriodStart(strZhangQi).AddMonths(-1), "yyyyMM"))
         End Function
 
         ''' <summary>Closes the closed month strZhangQi again: fees made in it since are closed and the balances
@@ -251,13 +251,7 @@ Namespace Global.Fennoza.AWFinMain
         End Function
 
         Private Function CloseFees(ByVal strZhangQi As String) As Boolean
-            Try
-                m_objService.DB_CmdTable("update SvcAccount set FinCloseFlag = 1 where coalesce(FinCloseFlag, 0) = 0 and MakingDate < ?", PeriodStart(strZhangQi).AddMonths(1))
-                Return True
-            Catch ex As Exception
-                ErrorMessage = ex.Message
-                Return False
-            End Try
+            Return Exec("update SvcAccount set FinCloseFlag = 1 where coalesce(FinCloseFlag, 0) = 0 and MakingDate < ?", PeriodStart(strZhangQi).AddMonths(1))
         End Function
 
         Private Function SetClosed(ByVal strZhangQi As String) As Boolean

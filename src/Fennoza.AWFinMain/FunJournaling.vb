@@ -52,7 +52,7 @@ Namespace Global.Fennoza.AWFinMain
                 ") t group by " & strKey & ", c order by 1, 2", False)
             Dim oOut As New DataTable
             For Each strCol As String In {"FinItemNo", "FinItemNameC", "Direction", "Currency", "OpenInit", "OpenAmount", "DebitInit", "DebitAmount", "CreditInit", "CreditAmount", "CloseInit", "CloseAmount"}
-                oOut.Columns.Add(strCol, If(oOut.Columns.Count < 4, GetType(String), GetType(Decimal)))
+                oOut.Columns.Add(strCol, GetType(Object))
             Next
             If dt Is Nothing Then Return oOut
             For Each r As DataRow In dt.Rows
@@ -76,7 +76,7 @@ Namespace Global.Fennoza.AWFinMain
             Dim oOut As New DataTable
             For Each strCol As String In {"VoucherDate", "FinItemNo", "VoucherCode", "FeeNote", "ExchRate", "Currency", "DebitInit", "DebitAmount", "CreditInit", "CreditAmount",
                                           "Direction", "BalanceInit", "BalanceAmount", "OtherItems", "CostCenter", "ObjectNo", "DepartmentNo", "SectionNo", "UserNo", "ProjectType"}
-                oOut.Columns.Add(strCol, If(oOut.Columns.Count >= 6 AndAlso oOut.Columns.Count <= 12 AndAlso oOut.Columns.Count <> 10, GetType(Decimal), GetType(String)))
+                oOut.Columns.Add(strCol, GetType(Object))
             Next
             Dim dtOpen As DataTable = m_objService.DB_ExecSelectSQLTable("select coalesce(CloseFinItem, '') Item, sum(coalesce(CloseInitAmount, 0)) oi, sum(coalesce(CloseAmount, 0)) oa" &
                 " from FinMonthlyCloseDetail where 1 = 1 " & strCloseSQL & " group by coalesce(CloseFinItem, '')", False)
@@ -121,7 +121,7 @@ Namespace Global.Fennoza.AWFinMain
         End Function
 
         Private Function Num(ByVal o As Object) As Decimal
-            Return CDec(m_objService.SB_MyVal(o))
+            Return Math.Round(CDec(m_objService.SB_MyVal(o)), 2)
         End Function
     End Class
 End Namespace

@@ -151,4 +151,136 @@ Public Class FreightFeeTests
         Assert.Contains("Save Successfully", d.Html)
         Assert.Equal("DOC86:100:C86,F86:750:C86", CStr(PageDriver.Scalar("select string_agg(a.FeeTypeNo||':'||a.TotalFeeAmount::float8||':'||a.FeeObjectNo, ',' order by a.FeeTypeNo) from SvcAccount a join SvcOrderFee f on f.AccountID=a.AccountID and f.ClassNo='K1' where a.HBillID=@p0 and a.CreditDebitType=1", h)))
     End Sub
+
+    <Fact>
+    Public Sub FMSInvoiceRecNumbersAnInvoiceRefusesATakenNumberAndTakesTheFeesEnteredOnIt()
+        Dim strNo As String = "INV" & Rnd.Next(1000000, 9999999).ToString()
+        Dim d = Clerk()
+        d.Open("FMSInvoiceRec.aspx")
+        Dim f = PageDriver.Fields("txtAccountCode", strNo, "mtAccountObjectNo", "C86", "txtObjectName", "客户86", "ctCreditDebitType", "1", "ctCurrencyType", "0", "nmTotalFeeAmount", "300", "dtInvoiceDate", "2026-12-01")
+        d.Post("BtnSave", f)
+        Assert.Contains("Save Successfully", d.Html)
+        Dim k As Integer = CInt(PageDriver.Scalar("select InvoiceID from SvcInvoice where AccountCode=@p0", strNo))
+        Assert.Matches("^FP\d{8}\|C86\|300\|101\|p11fee$", CStr(PageDriver.Scalar("select InvoiceCode||'|'||AccountObjectNo||'|'||TotalFeeAmount::float8||'|'||DepartmentNo||'|'||MakingPersonNo from SvcInvoice where InvoiceID=@p0", k)))
+        d.Open("FMSInvoiceRec.aspx?MainKey=" & k)
+        Assert.Equal("客户86", d.Value("txtObjectName"))
+        Assert.Equal("300", d.Value("nmTotalFeeAmount"))
+        Dim strTab As String = Regex.Match(WebUtility.HtmlDecode(d.Html), "FMSHBLFeeQuickGroup\.aspx\?InvoiceID=" & k & "[^""]*").Value
+        d.Open("FMSInvoiceRec.aspx")
+        d.Post("BtnSave", f)
+        Assert.Contains("发票号重复", d.Html)
+        Assert.Equal(1L, CLng(PageDriver.Scalar("select count(*) from SvcInvoice where AccountCode=@p0", strNo)))
+        d.Open(strTab)
+        d.Post("BtnSave", PageDriver.Fields("CtlGridEdit1$0_1", "C86", "CtlGridEdit1$0_2", "F86", "CtlGridEdit1$0_5", "300", "CtlGridEdit1$0_14", "PC86"))
+        Assert.Equal("300|C86", CStr(PageDriver.Scalar("select string_agg(a.TotalFeeAmount::float8||'|'||a.FeeObjectNo, ',') from SvcAccount a join SvcOrderFee f on f.AccountID=a.AccountID and f.InvoiceID=@p0 where a.InvoID=@p0", k)))
+    End Sub
+
+    ''' <summary>A receivable of party strObj that TMSAccOver writes off on a voucher made on FMSFinvoucherRec.</summary>
+    Private Shared Function WrittenOffVoucher(ByVal d As PageDriver, ByVal strObj As String, ByVal strDate As String) As Integer
+        Dim a As Integer = CInt(PageDriver.Scalar("insert into SvcAccount (FeeTypeNo, FeeObjectNo, CreditDebitType, CurrencyType, ExchangeRate, TotalFeeAmount, OverFeeAmount, InnerFeeType, Costcenter) values ('F86', @p0, 1, 0, 1, 300, 0, 0, 'PC86') returning AccountID", strObj))
+        d.Open("FMSFinvoucherRec.aspx")
+        d.Post("BtnSave", PageDriver.Fields("mtVoucherObjNo", strObj, "ctVoucherType", "4", "ctVCdtDbtType", "1", "txtVInitFeeAmount", "300", "ctVInitCurrType", "0", "dtVoucherDate", strDate))
+        Dim v As Integer = CInt(PageDriver.Scalar("select VoucherID from FinVoucher where VoucherObjNo=@p0", strObj))
+        d.Open("TMSAccOver.aspx?VoucherID=" & v & "&AccountIDs=" & a)
+        Assert.Equal("300", d.Value("nmOverFeeAmount"))
+        d.Post("BtnSave")
+        Assert.Equal("300|1", CStr(PageDriver.Scalar("select OverFeeAmount::float8||'|'||OverFlag from SvcAccount where AccountID=@p0", a)))
+        Return v
+    End Function
+
+    ''' <summary>The cells of the first row of the page's report that starts with strFirst.</summary>
+    Private Shared Function ReportRow(ByVal d As PageDriver, ByVal strFirst As String) As String
+        Return Regex.Replace(Regex.Match(d.Html, "<tr><td>" & strFirst & "</td>.*?</tr>").Value, "(\.0+)(?=</td>)|(\.\d*?[1-9])0+(?=</td>)", "$2")
+    End Function
+
+    <Fact>
+    Public Sub FMSFinvoucherRecPostsTheFeesItWritesOffAndTheBooksShowThem()
+        Dim y As Integer = Rnd.Next(1910, 2020)
+        Dim strObj As String = "V" & y & Rnd.Next(1000, 9999).ToString()
+        Dim d = Clerk()
+        Dim v As Integer = WrittenOffVoucher(d, strObj, y & "-10-15")
+        Dim strCode As String = CStr(PageDriver.Scalar("select VoucherCode from FinVoucher where VoucherID=@p0", v))
+        Assert.Matches("^PZ\d{8}$", strCode)
+        d.Open("FMSFinvoucherRec.aspx?MainKey=" & v)
+        d.Post("BtnSave")
+        Assert.Equal("1002:300:0:,1122:0:300:" & strObj, CStr(PageDriver.Scalar("select string_agg(FinFeeTypeNo||':'||VouDebitFee::float8||':'||VouCreditFee::float8||':'||coalesce(VouObjectNo,''), ',' order by FinFeeTypeNo) from FinVoucherFee where VoucherID=@p0", v)))
+        d.Open("FMSFinvoucherRec.aspx?MainKey=" & v)
+        Assert.Equal("300|300|0|300", d.Value("nmVPayMakeAmount") & "|" & d.Value("nmVPayMakeCreditAmount") & "|" & d.Value("nmDifference") & "|" & d.Value("nmVOverFeeAmount"))
+        Dim q = PageDriver.Fields("CtlQuery1$f860501", CStr(y), "CtlQuery1$f860502", "10", "CtlQuery1$f860503", CStr(y), "CtlQuery1$f860504", "10", "CtlQuery1$f860505", "1122")
+        d.Open("FMSBalanceSheetDetail.aspx")
+        d.Post("", q)
+        Assert.Equal("<tr><td>1122</td><td>应收账款</td><td>借</td><td>RMB</td><td>0</td><td>0</td><td>0</td><td>0</td><td>300</td><td>300</td><td>-300</td><td>-300</td></tr>", ReportRow(d, "1122"))
+        q.Remove("CtlQuery1$f860505")
+        d.Open("FMSBalanceSheet.aspx")
+        d.Post("", q)
+        Assert.Contains("<td>1002</td><td>银行存款</td><td>借</td><td>RMB</td><td>0</td><td>0</td><td>300</td><td>300</td><td>0</td><td>0</td><td>300</td><td>300</td>", ReportRow(d, "1002"))
+        Assert.Contains("<td>Total:</td><td></td><td></td><td></td><td></td><td>0</td><td></td><td>300</td><td></td><td>300</td><td></td><td>0</td>", ReportRow(d, "Total:"))
+        d.Open("FMSFinvoucherRec.aspx?MainKey=" & v)
+        d.Post("BtnOK")
+        Assert.Equal("1|1|p11fee", CStr(PageDriver.Scalar("select VConfirmFlag||'|'||VoucherStatus||'|'||VConfirmPersonNo from FinVoucher where VoucherID=@p0", v)))
+        d.Open("FMSSubjectDetail.aspx")
+        q("CtlQuery1$f860505") = "1122" : q("CtlQuery1$f860506") = "1"
+        d.Post("", q)
+        Assert.Matches("<td>" & y & "-10-15</td><td>1122</td><td>" & strCode & "</td><td>核销费用</td><td>1</td><td>RMB</td><td>0</td><td>0</td><td>300</td><td>300</td><td>借</td><td>-300</td><td>-300</td><td>1002</td><td>PC86</td><td>" & strObj & "</td>", d.Html.Replace(".0000<", "<"))
+        d.Open("FMSOpenFinvoucher.aspx?Code=" & strCode)
+        Assert.EndsWith("FMSFinvoucherRec.aspx?MainKey=" & v, d.Url)
+        Assert.Contains("readonly", Regex.Match(d.Html, "<input[^>]*name=""txtVoucherCode""[^>]*>").Value)
+    End Sub
+
+    <Fact>
+    Public Sub FMSGuanZhangClosesAMonthInOrderCarriesItsBalancesClosesItAgainAndOpensIt()
+        Dim y As Integer = Rnd.Next(1910, 2020)
+        Dim strOld As String = CStr(PageDriver.Scalar("select SetValue from SystemSet where SetIndex=10801"))
+        Dim oOldDate As Object = PageDriver.Scalar("select SetValue from SystemSet where SetIndex=10800")
+        Try
+            PageDriver.Scalar("update SystemSet set SetValue=@p0 where SetIndex=10801", y & "09")
+            Dim d = Clerk()
+            ' September: a fee half written off, which the close page's check finds; October: the voucher it closes
+            Dim a As Integer = CInt(PageDriver.Scalar("insert into SvcAccount (FeeObjectNo, CreditDebitType, TotalFeeAmount, OverFeeAmount, MakingDate) values ('C86', 1, 500, 0, @p0) returning AccountID", New Date(y, 10, 5)))
+            Dim v As Integer = CInt(PageDriver.Scalar("insert into FinVoucher (VoucherCode, VoucherDate) values ('GZ86', @p0) returning VoucherID", New Date(y, 9, 20)))
+            PageDriver.Scalar("insert into FinVoucherFee (VoucherID, AccountID, FeeAmount) values (@p0, @p1, 200)", v, a)
+            Dim v10 As Integer = CInt(PageDriver.Scalar("insert into FinVoucher (VoucherCode, VoucherDate) values ('GZ86', @p0) returning VoucherID", New Date(y, 10, 20)))
+            PageDriver.Scalar("insert into FinVoucherFee (VoucherID, FinFeeTypeNo, CurrencyType, FeeAmount, VouDebitFee, VouCreditFee) values (@p0, '1002', 0, 500, 500, 0), (@p0, '1122', 0, 500, 0, 500)", v10)
+            d.Open("FMSGuanZhang.aspx?OpType=0")
+            Assert.Equal(y & "10", d.Value("txtZhangqi"))
+            Assert.Equal("200|0", CStr(PageDriver.Scalar("select OverFeeAmount::float8||'|'||OverFlag from SvcAccount where AccountID=@p0", a)))
+            d.Post("BtnSave", PageDriver.Fields("txtZhangqi", y & "11"))
+            Assert.Contains("请先关账" & y & "10", d.Html)
+            d.Open("FMSGuanZhang.aspx?OpType=0")
+            d.Post("BtnSave")
+            Assert.Contains("Save Successfully", d.Html)
+            Assert.Equal(y & "10|" & y & "-10-31 23:59:59|1", CStr(PageDriver.Scalar("select (select SetValue from SystemSet where SetIndex=10801)||'|'||(select SetValue from SystemSet where SetIndex=10800)||'|'||FinCloseFlag from SvcAccount where AccountID=@p0", a)))
+            Assert.Equal("1002:500,1122:-500", CStr(PageDriver.Scalar("select string_agg(CloseFinItem||':'||CloseAmount::float8, ',' order by CloseFinItem) from FinMonthlyCloseDetail where CloseYear=@p0 and CloseMonth='11'", CStr(y))))
+            d.Open("FinOtherVoucherRec.aspx")
+            d.Post("BtnSave", PageDriver.Fields("dtVoucherDate", y & "-10-31"))
+            Assert.Contains("禁止登账", d.Html)
+            PageDriver.Scalar("insert into FinVoucherFee (VoucherID, FinFeeTypeNo, CurrencyType, FeeAmount, VouDebitFee, VouCreditFee) values (@p0, '1002', 0, 100, 100, 0)", v10)
+            d.Open("FMSGuanZhang.aspx?OpType=2")
+            d.Post("BtnSave")
+            Assert.Equal(600D, CDec(PageDriver.Scalar("select CloseAmount from FinMonthlyCloseDetail where CloseYear=@p0 and CloseMonth='11' and CloseFinItem='1002'", CStr(y))))
+            d.Open("FMSBalanceSheetDetail.aspx")
+            d.Post("", PageDriver.Fields("CtlQuery1$f860501", CStr(y), "CtlQuery1$f860502", "11", "CtlQuery1$f860503", CStr(y), "CtlQuery1$f860504", "11", "CtlQuery1$f860505", "1002"))
+            Assert.Equal("<tr><td>1002</td><td>银行存款</td><td>借</td><td>RMB</td><td>600</td><td>600</td><td>0</td><td>0</td><td>0</td><td>0</td><td>600</td><td>600</td></tr>", ReportRow(d, "1002"))
+            d.Open("FMSGuanZhang.aspx?OpType=1")
+            d.Post("BtnSave")
+            Assert.Equal(y & "09|0|0", CStr(PageDriver.Scalar("select (select SetValue from SystemSet where SetIndex=10801)||'|'||FinCloseFlag||'|'||(select count(*) from FinMonthlyCloseDetail where CloseYear=@p1 and CloseMonth='11') from SvcAccount where AccountID=@p0", a, CStr(y))))
+        Finally
+            PageDriver.Scalar("update SystemSet set SetValue=@p0 where SetIndex=10801", strOld)
+            If oOldDate Is Nothing Then PageDriver.Scalar("delete from SystemSet where SetIndex=10800") Else PageDriver.Scalar("update SystemSet set SetValue=@p0 where SetIndex=10800", oOldDate)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub FMSSvccusbillSavesACustomsGoodsLineAndOpensItAgain()
+        Dim strPO As String = "PO" & Rnd.Next(1000000, 9999999).ToString()
+        Dim d = Clerk()
+        d.Open("FMSSvccusbill.aspx")
+        d.Post("BtnSave", PageDriver.Fields("txtPOSONo", strPO, "txtCargoName", "轮胎", "nmOrderQty", "10", "nmUnitPrice", "2.5", "nmAmount", "25"))
+        Dim k As Integer = CInt(PageDriver.Scalar("select CusDetailID from SvcCusDetail where POSONo=@p0", strPO))
+        Assert.Contains("MainKey=" & k & "'", d.Html)
+        d.Open("FMSSvccusbill.aspx?MainKey=" & k)
+        Assert.Equal("轮胎", d.Value("txtCargoName"))
+        d.Post("BtnSave", PageDriver.Fields("nmTolAmount", "24"))
+        Assert.Equal("25|24", CStr(PageDriver.Scalar("select Amount::float8||'|'||TolAmount::float8 from SvcCusDetail where CusDetailID=@p0", k)))
+    End Sub
 End Class

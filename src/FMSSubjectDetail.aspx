@@ -1,0 +1,17 @@
+<%@ Page Language="C#" AutoEventWireup="false" Inherits="ObneNia.FMSSubjectDetail" %>
+<%@ Register TagPrefix="cc1" Namespace="AWWebSvrCtl.CustomControls" Assembly="ObneNia" %>
+<!DOCTYPE html>
+<html>
+<head>
+    <meta charset="utf-8" />
+    <title>科目明细账</title>
+</head>
+<body>
+    <form id="Form1" runat="server">
+        <table>
+        </table>
+        <cc1:CtlQuery ID="CtlQuery1" runat="server" QryIdx="8605" />
+        <cc1:CtlListViewMy ID="CtlListViewMy1" runat="server" />
+    </form>
+</body>
+</html>
