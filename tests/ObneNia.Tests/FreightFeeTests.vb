@@ -44,6 +44,8 @@ Public Class FreightFeeTests
         Dim strRow As String = Regex.Match(d.Html, "<tr><td>" & strJob & "</td>.*?</tr>").Value
         ' EUR, USD and CNY receivable and payable, then local receivable, payable and profit
         Assert.Contains("<td>0.00</td><td>0.00</td><td>0.00</td><td>10.00</td><td>300.00</td><td>0.00</td><td>300.00</td><td>70.00</td><td>230.00</td>", strRow)
+        d.Post("BtnSave")
+        Assert.StartsWith(ChrW(&HFFFD), d.Html) ' the workbook (an OLE file) comes first
     End Sub
     <Fact>
     Public Sub FMSFeeRecRefusesAFeeOnADeletedJobAndAChangeToALockedFee()
