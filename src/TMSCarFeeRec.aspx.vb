@@ -3,7 +3,7 @@ Imports ADODB
 Imports AWFMSMain
 Imports Tatium.AWWMSMain
 Imports AWSysBase
-Imports Tatium.AWFinMain
+Imports Fennoza.AWFinMain
 Imports Tatium.AWSysPrevlige
 Imports Tatium.AWTruckMain
 Imports AWWebSvrCtl
@@ -203,7 +203,7 @@ Public Class TMSCarFeeRec
                         ' its own fee record.
                         oFinFee.SetService(G_objService)
                         oFinFee.ClearData()
-                        oFinFee.ObjStatus = SysConst.SysObjStatusConstants.SYS_OS_NEW
+                        oFinFee.ObjStatus = AWSysBase.SysConst.SysObjStatusConstants.SYS_OS_NEW
                         ' Form values are copied first so the per-order values below override
                         ' them. For example, CreditDebitType is forced to 0 whatever the form
                         ' shows.
@@ -305,7 +305,7 @@ Public Class TMSCarFeeRec
         Else
             oFinFee.SetService(G_objService)
             oFinFee.ClearData()
-            oFinFee.ObjStatus = SysConst.SysObjStatusConstants.SYS_OS_NEW
+            oFinFee.ObjStatus = AWSysBase.SysConst.SysObjStatusConstants.SYS_OS_NEW
             SaveToObj()
             oFinFee.Obj_Fee.OrderBillID = lOrdetBillID
             oFinFee.Obj_Fee.TrkCarBillID = lMyTrkCarBillID

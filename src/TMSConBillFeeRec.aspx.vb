@@ -4,7 +4,7 @@ Imports AWSysBase.SysConst
 Imports System.Math
 Imports AWFMSMainBase
 Imports AWFMSMain
-Imports Tatium.AWFinMain
+Imports Fennoza.AWFinMain
 
 Partial Public Class TMSConBillFeeRec
     Inherits AWWebSvrCtl.SysPageBase

@@ -1,5 +1,5 @@
 Imports AWSysBase.SysConst
-Imports Tatium.AWWMSMain.FunMakeFee
+Imports Fennoza.AWFinMain.FunMakeFee
 Imports ADODB.DataTypeEnum
 Imports ADODB.ParameterDirectionEnum
 Imports ADODB.CursorLocationEnum
@@ -24,7 +24,7 @@ Public Class TMSFeeInputGrp
     Public lOK As Integer = 0
     Public lTrkCarBillID As Integer
 
-    Dim oMakeFee As New Tatium.AWWMSMain.FunMakeFee
+    Dim oMakeFee As New Fennoza.AWFinMain.FunMakeFee
 
     Private Sub Page_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         oMakeFee.SetService(G_objService)
@@ -145,7 +145,7 @@ Public Class TMSFeeInputGrp
     End Sub
 
     Private Sub SaveFeeToDB()
-        Dim detFee As New AWSvcMain.SvcOrderFee
+        Dim detFee As New AWFMSMainBase.SvcOrderFee
         detFee.SetService(G_objService)
         Dim i As Integer
 
@@ -204,7 +204,7 @@ Public Class TMSFeeInputGrp
     ''' Copies every positive ID in the query string onto a new fee. Zero or missing values leave
     ''' the fee's field unchanged.
     ''' </summary>
-    Private Sub SubSetAllID(ByVal oFee As AWSvcMain.SvcOrderFee)
+    Private Sub SubSetAllID(ByVal oFee As AWFMSMainBase.SvcOrderFee)
 
         If G_objService.SB_MyVal(Request("HBillID")) > 0 Then oFee.HBillID = G_objService.SB_MyVal(Request("HBillID"))
         If G_objService.SB_MyVal(Request("ConBillID")) > 0 Then oFee.ConBillID = G_objService.SB_MyVal(Request("ConBillID"))

@@ -7,7 +7,7 @@ Public Class TMSFeeRec
     Inherits AWWebSvrCtl.SysPageBase
     Public oFinFee As New Fennoza.AWFinMain.FinFee 'Account 费用类
     Public oOBill As New AWFMSMain.SvcCBWholeBill '单品类
-    Public omte As New Fennoza.AWSysPrevlige.MTEmployee '员工
+    Public omte As New Tatium.AWSysPrevlige.MTEmployee '员工
     Public lMainKey As Integer
     Public lOrdetBillID As Integer
     Public dtETD As Date
@@ -111,7 +111,7 @@ Public Class TMSFeeRec
                 omte.LoadFromDB(G_objService.LG_GetParaStr(101))
                 DirectCast(oFinFee.Obj_Acc, AWFMSMainBase.SvcAccount).SectionNo = G_objService.LG_GetParaStr(111) '公司代码默认当前员工公司
                 DirectCast(oFinFee.Obj_Acc, AWFMSMainBase.SvcAccount).CreditDebitType = lCreditDebitType
-                DirectCast(oFinFee.Obj_Acc, AWFMSMainBase.SvcAccount).CostBranchNo = DirectCast(oOBill.Obj_OrderBill, AWFMSMainBase.SvcOrderBill).DepartmentNo
+                DirectCast(oFinFee.Obj_Acc, AWFMSMainBase.SvcAccount).CostBranchNo = DirectCast(oOBill.Obj_OrderBill, AWSvcMain.SvcOrderBill).DepartmentNo
                 DirectCast(oFinFee.Obj_Acc, AWFMSMainBase.SvcAccount).AccountType = lAccountType
                 DirectCast(oFinFee.Obj_Acc, AWFMSMainBase.SvcAccount).ExchangeRate = 1
                 DirectCast(oFinFee.Obj_Acc, AWFMSMainBase.SvcAccount).DepartmentNo = G_objService.LG_GetParaStr(100)

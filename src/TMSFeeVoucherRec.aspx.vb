@@ -1,6 +1,6 @@
 Imports AWSysBase
 Imports AWWebSvrCtl
-Imports AWSvcMain
+Imports Fennoza.AWFinMain
 
 Imports System.Web.UI
 Imports System.Web.UI.WebControls

@@ -1,5 +1,6 @@
 Imports System.IO
-Imports Tatium.AWFinMain
+Imports Fennoza.AWFinMain
+Imports AWSysBase
 Public Class TMSFinvoucherRec
     Inherits AWWebSvrCtl.SysPageBase
     Public oVoucher As New FinVoucher
@@ -93,7 +94,7 @@ Public Class TMSFinvoucherRec
                     If Not oVoucher.SetVoucherCreditDebitAmount(lMainKey) Then G_objService.Sys_WriteDebug("错误提示：", oVoucher.ErrorMessage)
 
                     ' V2保存
-                    Dim oTsMain As New Tatium.AWFinMain.FinTsVoucherMain
+                    Dim oTsMain As New Fennoza.AWFinMain.FinTsVoucherMain
                     oTsMain.SetService(G_objService)
                     oTsMain.MakeVoucher(lMainKey)
 

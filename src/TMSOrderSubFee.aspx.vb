@@ -10,7 +10,7 @@ Imports ADODB
 
 Public Class TMSOrderSubFee
     Inherits AWWebSvrCtl.SysPageBase
-    Dim oFee As New AWSvcMain.SvcOrderFee
+    Dim oFee As New AWFMSMainBase.SvcOrderFee
     Public lOK As Int32 = 0
     Private Sub Page_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         '加载信息  
@@ -156,7 +156,7 @@ Public Class TMSOrderSubFee
 
     End Sub
 
-    Private Sub SubSetAllID(ByVal oFee As SvcOrderFee)
+    Private Sub SubSetAllID(ByVal oFee As AWFMSMainBase.SvcOrderFee)
         If (G_objService.SB_MyVal(Request("OrderBillID"))) > 0 Then oFee.OrderBillID = G_objService.SB_MyVal(Request("OrderBillID"))
         If (G_objService.SB_MyVal(Request("HBillID"))) > 0 Then oFee.HBillID = G_objService.SB_MyVal(Request("HBillID"))
         If (G_objService.SB_MyVal(Request("ConBillID"))) > 0 Then oFee.ConBillID = G_objService.SB_MyVal(Request("ConBillID"))
@@ -182,7 +182,7 @@ Public Class TMSOrderSubFee
     End Sub
 
     ' 费用新增按专票和普票按客户默认值
-    Private Sub SubSetDefValue(ByVal oFee As SvcOrderFee)
+    Private Sub SubSetDefValue(ByVal oFee As AWFMSMainBase.SvcOrderFee)
         Dim rsTemp As Recordset
         Dim strSQL As String = ""
 

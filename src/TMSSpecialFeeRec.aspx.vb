@@ -6,7 +6,7 @@ Imports AWFMSMainBase
 Imports AWFMSMain
 Imports Fennoza.AWFinMain
 Imports ADODB
-Imports Fennoza.AWSysPrevlige
+Imports Tatium.AWSysPrevlige
 
 Public Class TMSSpecialFeeRec
     Inherits SysPageBase
@@ -167,7 +167,7 @@ Public Class TMSSpecialFeeRec
         Else
             oFinFee.SetService(G_objService)
             oFinFee.ClearData()
-            oFinFee.ObjStatus = SysConst.SysObjStatusConstants.SYS_OBJ_STATUS_INIT
+            oFinFee.ObjStatus = AWSysBase.SysConst.SysObjStatusConstants.SYS_OBJ_STATUS_INIT
 
             SaveToObj()
             If lMyTrkCarBillID > 0 Then

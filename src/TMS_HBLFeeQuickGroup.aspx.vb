@@ -3,6 +3,7 @@ Imports System.Web.UI
 
 Imports AWFMSMain
 Imports AWFMSMainBase
+Imports AWSvcMain
 Imports Fennoza.AWFinMain
 Imports Fennoza.AWFinMain.FinFee
 Imports AWSysBase.SysConst
@@ -21,7 +22,7 @@ Public Class TMSHBLFeeQuickGroup
     Public lOK As Integer = 0
     Public Otype As Integer   '1-sub ,2-company
     Dim oMakeFee As New FunMakeFee
-    Public omte As New Fennoza.AWSysPrevlige.MTEmployee
+    Public omte As New Tatium.AWSysPrevlige.MTEmployee
     Protected oOBL As New SvcCBWholeBill
     Dim lOBL As Integer
     Dim lCreditDebitType As Integer

@@ -123,6 +123,17 @@ Namespace Global.AWSysBase
             OBJ_LOADING = 1
             SysObjStatus_Modify = 1
             SysObjStatusModify = 1
+            OBJ_READY4EDIT = 1
+            SysObjStatusSaved = 1
+            SysObjStatusAdd = 0
+            SYS_OBJ_STATUS_INIT = 0
+            SYS_OS_NEW = 0
+            ObjNew = 0
+            ObjLoadFromDB = 1
+            SysObjStatus_Add = 0
+            SysObjStatus_SaveForEdit = 1
+            LG_EditStatus = 1
+            LG_NewStatus = 0
         End Enum
 
         ''' <summary>
@@ -234,6 +245,8 @@ Namespace Global.AWSysBase
             LG_CURRENT_SECTIONNO = 111
             UserName = 101
             StompMask = 116
+            CurGUserNo = 101
+            CurGUserDep = 100
         End Enum
 
         ''' <summary>Login values (SysServer.LG_GetParaStr indexes).</summary>
@@ -251,6 +264,50 @@ Namespace Global.AWSysBase
         ''' <summary>How a warehouse bill is paid (constant type 9002405).</summary>
         Public Enum PayModeConst
             PAY_PREPAID = 0
+        End Enum
+
+        ''' <summary>What a fee page works on (its FromType): 0 nothing given, 1 an order, 2 a car bill.</summary>
+        Public Enum SvcTabShareTypeConstants
+            ShareType_None = 0
+            TabShare_Order_Bill = 1
+            TabShare_Truckcar_Bill = 2
+        End Enum
+
+        ''' <summary>Kinds of fee account (SvcAccount.AccountType, constant type 9008600): a receivable's or a payable's normal fee is 0.</summary>
+        Public Enum SvcAccountTypeConstants
+            Account_Income = 0
+            Account_Outcome = 0
+        End Enum
+
+        ''' <summary>Sides of a fee (CreditDebitType, constant type 9000700): 1 receivable (income), 0 payable.</summary>
+        Public Enum SvcCreditDebitConstants
+            Debit_Balance = 0
+            Credit_Balance = 1
+        End Enum
+
+        ''' <summary>A business object's state (ObjStatus) as the fee grids test it: 0 new.</summary>
+        Public Enum EnumObjStatus
+            Obj_Is_New = 0
+        End Enum
+
+        ''' <summary>A business object's state (ObjStatus): ST_None (0) not yet in the database.</summary>
+        Public Enum EditStatus
+            ST_None = 0
+        End Enum
+
+        ''' <summary>Flow-number rules (SysFlowNo.FlowNoIndex): 14 the vouchers.</summary>
+        Public Enum SysFlowNoConstants
+            VoucherCode = 14
+        End Enum
+
+        ''' <summary>Currencies (constant type 61): 1 USD.</summary>
+        Public Enum SysBaseCurrConstants
+            CurrUSD = 1
+        End Enum
+
+        ''' <summary>Tab sets (CtlTabExt.FormPageIndex): 70200 the fees of a voucher.</summary>
+        Public Enum CtlTabExtFormPageIndex
+            CRM_Account_RecDetail = 70200
         End Enum
 
     End Class
