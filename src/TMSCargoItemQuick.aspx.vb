@@ -1,6 +1,6 @@
 Imports System.Web.UI.WebControls
 Imports System.Web.UI.HtmlControls
-Imports Tatium.AWTruckMain
+Imports Fennoza.AWTruckMain
 Imports Tatium.AWWMSMain
 Imports ADODB
 Imports AWWebSvrCtl

@@ -2,7 +2,7 @@ Imports ADODB
 Imports Fennoza.AWFinMain
 Imports AWFMSMain
 Imports AWSysBase.SysConst
-Imports Fennoza.AWSysPrevlige
+Imports Tatium.AWSysPrevlige
 Imports AWFMSMainBase
 
 ''' <summary>

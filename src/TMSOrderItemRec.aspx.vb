@@ -23,7 +23,7 @@ Public Class TMSOrderItemRec
     Inherits SysPageBase
 
     Public oTrkCargoItem As New Fennoza.AWTruckMain.TrkCargoItem
-    Public oOBL As New Fennoza.AWTruckMain.TrkOrderBill
+    Public oOBL As New Tatium.AWTruckMain.TrkOrderBill
     Private Sub Page_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         oTrkCargoItem.SetService(G_objService)
         oOBL.SetService(G_objService)

@@ -2,6 +2,7 @@ Imports System.Web.UI
 Imports System.Web.UI.WebControls
 Imports AWSysBase
 Imports Tatium.AWTruckMain
+Imports Fennoza.AWTruckMain
 Imports AWFMSMain
 Imports System.Data
 Imports System.Web

@@ -1,7 +1,7 @@
 Imports AWSysBase.SysConst
 Imports AWSysBase.Sys_Fld_Index
 Imports AWSvcMain
-Imports Fennoza.AWTruckMain
+Imports Tatium.AWTruckMain
 Imports AWSysBase
 Imports AWWebSvrCtl.SysDataConvert
 Imports AWWebSvrCtl.CustomControls
@@ -92,7 +92,7 @@ Public Class TMSOrderRecregistration
 End Class
 
 
-Class SysBase_SysData_GetDataFormIndex
+Public Class SysBase_SysData_GetDataFormIndex
     Inherits AWWebSvrCtl.SysPageBase
 
     Private objData As DataTable = New DataTable
@@ -176,7 +176,7 @@ Public Class GetDataFormList
         Else
             Dim oSysMonGRUN As New AWSysMonthGrp.SysMonthGrpRun
             oSysMonGRUN.SetService(G_objService)
-            If oSysMonGRUN.LoadMonthData(0, sAttSQL) Then Response.Write(oSysMonGRUN.MonthData)
+            If oSysMonGRUN.LoadMonthData(lFormListIndex, sAttSQL) Then Response.Write(oSysMonGRUN.MonthData)
         End If
         If lHeader > 0 Then Response.Write("</xml>")
 PageExit:

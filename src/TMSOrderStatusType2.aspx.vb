@@ -6,7 +6,7 @@ Imports System.Web.UI
 Public Class TMSOrderStatusType2
     Inherits AWWebSvrCtl.SysPageBase
 
-    Public oNode As New AWSvcMain.SvcOrderNode
+    Public oNode As New Tatium.AWTruckMain.SvcOrderNode
     Public lMainKey As Integer = 0
     Private Sub Page_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
         lMainKey = CInt(G_objService.SB_MyVal(Request.Item("MainKey")))
@@ -85,21 +85,21 @@ Public Class TMSOrderStatusType2
                         ' saved.
                         If oNode.OrderNode10Flag = 1 Then
                         ElseIf oNode.OrderNode9Flag = 1 Then
-                            oOBL.StatusOrderBillType = AWSvcMain.SysConst.SvcOrderStatusTypeConstants.ostConsigneeConfirm
+                            oOBL.StatusOrderBillType = AWSysBase.SysConst.SvcOrderStatusTypeConstants.ostConsigneeConfirm
                         ElseIf oNode.OrderNode7Flag = 1 Then
-                            oOBL.StatusOrderBillType = AWSvcMain.SysConst.SvcOrderStatusTypeConstants.ostMainPointMiles
+                            oOBL.StatusOrderBillType = AWSysBase.SysConst.SvcOrderStatusTypeConstants.ostMainPointMiles
                         ElseIf oNode.OrderNode6Flag = 1 Then
-                            oOBL.StatusOrderBillType = AWSvcMain.SysConst.SvcOrderStatusTypeConstants.ostUnLoadSure
+                            oOBL.StatusOrderBillType = AWSysBase.SysConst.SvcOrderStatusTypeConstants.ostUnLoadSure
                         ElseIf oNode.OrderNode5Flag = 1 Then
-                            oOBL.StatusOrderBillType = AWSvcMain.SysConst.SvcOrderStatusTypeConstants.ostARCargoGet
+                            oOBL.StatusOrderBillType = AWSysBase.SysConst.SvcOrderStatusTypeConstants.ostARCargoGet
                         ElseIf oNode.OrderNode4Flag = 1 Then
-                            oOBL.StatusOrderBillType = AWSvcMain.SysConst.SvcOrderStatusTypeConstants.ostSctiConfirm
+                            oOBL.StatusOrderBillType = AWSysBase.SysConst.SvcOrderStatusTypeConstants.ostSctiConfirm
                         ElseIf oNode.OrderNode3Flag = 1 Then
-                            oOBL.StatusOrderBillType = AWSvcMain.SysConst.SvcOrderStatusTypeConstants.ostCSCCreate
+                            oOBL.StatusOrderBillType = AWSysBase.SysConst.SvcOrderStatusTypeConstants.ostCSCCreate
                         ElseIf oNode.OrderNode2Flag = 1 Then
-                            oOBL.StatusOrderBillType = AWSvcMain.SysConst.SvcOrderStatusTypeConstants.ostLoadRequest
+                            oOBL.StatusOrderBillType = AWSysBase.SysConst.SvcOrderStatusTypeConstants.ostLoadRequest
                         ElseIf oNode.OrderNode1Flag = 1 Then
-                            oOBL.StatusOrderBillType = AWSvcMain.SysConst.SvcOrderStatusTypeConstants.ostBillCreated
+                            oOBL.StatusOrderBillType = AWSysBase.SysConst.SvcOrderStatusTypeConstants.ostBillCreated
                         End If
                         If oOBL.SaveToDB(-1) Then
                             Response.Write("<script>alert('Save Successfully!');</script>")

@@ -14,7 +14,7 @@ Partial Public Class TMSTransCompany
     ''' Used only to run stowage onto the new waybill and to read its error text.
     ''' </summary>
     Private oCarBill As New Tatium.AWTruckMain.TrkCarBill   '配载
-    Public oOBLNode As New AWSvcMain.SvcOrderNode       '接单网点
+    Public oOBLNode As New Tatium.AWTruckMain.SvcOrderNode       '接单网点
     Private lMyCarBillID As Integer = -1
     Private lMyCarBillType As Integer = 0
     Private lMyCarBillOpType As Integer = 0
@@ -52,7 +52,7 @@ Partial Public Class TMSTransCompany
             oOBLNode.OrderNode1Date = Now()                                     '日期
             oOBLNode.SaveToDB()
 
-            oTrkCarBill.SubMakeCarBillStatusChg(oTrkCarBill.TrkCarBillID, CType(5, Tatium.AWTruckMain.SysConst.TMSCarBillStatus), Now, False)
+            oTrkCarBill.SubMakeCarBillStatusChg(oTrkCarBill.TrkCarBillID, CType(5, AWSysBase.SysConst.TMSCarBillStatus), Now, False)
 
             lNewCarBillID = G_objService.SB_MyVal(oTrkCarBill.TrkCarBillID)
         End If

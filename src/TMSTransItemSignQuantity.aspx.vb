@@ -4,6 +4,7 @@ Imports System.Data.OleDb
 Imports AWSvcMain
 Imports AWSysBase
 Imports Tatium.AWTruckMain
+Imports Fennoza.AWTruckMain
 
 Public Class TMSTransItemSignQuantity
     Inherits AWWebSvrCtl.SysPageBase
@@ -243,7 +244,7 @@ Public Class TMSTransItemSignQuantity
 
                 Dim i As Integer
 
-                Dim oFinFee As New Tatium.AWFinMain.FinFee
+                Dim oFinFee As New Fennoza.AWFinMain.FinFee
                 oFinFee.SetService(G_objService)
                 Dim lMyOrderBillID As Integer = 0
                 Dim lMyOrderCargoItem As Integer = 0

@@ -7,8 +7,8 @@ Public Class TMSTruckItemUnOpQuantity
     Dim lMyTrkCarBillID As Integer = 0
     Dim lMyOrderBillID As Integer = 0
     Dim lMySiteType As Integer = 0
-    Dim oTrkStock As New Fennoza.AWTruckMain.TrkStock
-    Dim oTrkTransItem As New Fennoza.AWTruckMain.TrkTransItem
+    Dim oTrkStock As New Tatium.AWTruckMain.TrkStock
+    Dim oTrkTransItem As New Tatium.AWTruckMain.TrkTransItem
     Public lok As Integer = 0
     Public strTitle As String = ""
     Dim strTransBillID As String
@@ -150,9 +150,9 @@ Public Class TMSTruckItemUnOpQuantity
     ''' </summary>
     Private Sub SaveToDB()
         Dim i As Integer
-        Dim objCarBill As Fennoza.AWTruckMain.TrkCarBill
+        Dim objCarBill As Tatium.AWTruckMain.TrkCarBill
         If lMyTrkCarBillID > 0 Then
-            objCarBill = New Fennoza.AWTruckMain.TrkCarBill
+            objCarBill = New Tatium.AWTruckMain.TrkCarBill
             objCarBill.SetService(G_objService)
             If objCarBill.LoadFromDB(lMyTrkCarBillID) = True Then
 
@@ -195,7 +195,7 @@ Public Class TMSTruckItemUnOpQuantity
     ''' succeeds.
     ''' </summary>
     Private Sub MakeStatusCarBill(ByRef lMyTrkCarBillID As Integer)
-        Dim oSubOrderBill As New Fennoza.AWTruckMain.TrkCarBill_Status
+        Dim oSubOrderBill As New Tatium.AWTruckMain.TrkCarBill_Status
         oSubOrderBill.SetService(G_objService)
         Dim strSQL As String
         Dim tb As DataTable
@@ -203,14 +203,14 @@ Public Class TMSTruckItemUnOpQuantity
         strSQL = ""
         strSQL = "Update TrkCarBill Set CarBillStatus=" & 80 & " Where TrkCarBillID=" & lMyTrkCarBillID
         If G_objService.DB_ExecUpdateSQL(strSQL, False) = True Then
-            Dim objSvcOrderNode As New Fennoza.AWTruckMain.SvcOrderNode
+            Dim objSvcOrderNode As New Tatium.AWTruckMain.SvcOrderNode
             objSvcOrderNode.SetService(G_objService)
 
             ' The whole-bill node entry passes -1 for the order. The per-order entries below swap
             ' the positions and pass -1 for the bill.
             objSvcOrderNode.MakeEachSave(-1, lMyTrkCarBillID, 6, dtOrderNode9Date.Value, "")
 
-            Dim objTrkTrace As New Fennoza.AWTruckMain.TrkTrace
+            Dim objTrkTrace As New Tatium.AWTruckMain.TrkTrace
             objTrkTrace.SetService(G_objService)
             objTrkTrace.ClearData(False)
             ' The trace address carries the current time as text, in addition to MakingDate and
@@ -282,7 +282,7 @@ Public Class TMSTruckItemUnOpQuantity
     ''' the same source the incident record uses.
     ''' </summary>
     Public Sub log(G_objService As AWSysBase.SysServer, strOperateNote As String, lTrkCarBillID As Integer, lOrderBillID As Integer)
-        Dim oSysAccLog As New Fennoza.AWSysPrevlige.SysAccLog
+        Dim oSysAccLog As New Tatium.AWSysPrevlige.SysAccLog
         oSysAccLog.SetService(G_objService)
         oSysAccLog.OperateDate = Now()
         oSysAccLog.OperatePersonNo = G_objService.LG_GetParaStr(101)

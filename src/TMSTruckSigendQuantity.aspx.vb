@@ -2,6 +2,7 @@ Imports AWWebSvrCtl.DBUTILLib
 Imports AWWebSvrCtl
 Imports AWWebSvrCtl.CustomControls
 Imports Fennoza.AWTruckMain
+Imports Tatium.AWTruckMain
 Imports Fennoza.AWFinMain
 Partial Public Class TMSTruckSigendQuantity
     Inherits SysPageBase

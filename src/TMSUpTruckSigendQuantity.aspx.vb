@@ -112,7 +112,7 @@ Public Class TMSUpTruckSigendQuantity
     ''' Every row is checked before anything is saved, so one over-limit row blocks the whole save.
     ''' </summary>
     Private Sub BtnSave_ServerClick(sender As Object, e As EventArgs) Handles BtnSave.ServerClick
-        Dim oTrkCargoItem As New Tatium.AWTruckMain.TrkCargoItem
+        Dim oTrkCargoItem As New Fennoza.AWTruckMain.TrkCargoItem
         oTrkCargoItem.SetService(G_objService)
         For ii As Integer = 0 To CtlGridEdit1.Rows - 1
             ' Rows whose cargo item cannot be loaded skip the check.
@@ -144,7 +144,7 @@ Public Class TMSUpTruckSigendQuantity
             oTrkTransItem.SetService(G_objService)
             If oTrkCarBill.LoadFromDB(lMyTrkCarBillID) Then
                 Dim ii As Integer
-                Dim oFee As New Tatium.AWFinMain.FinFee
+                Dim oFee As New Fennoza.AWFinMain.FinFee
                 oFee.SetService(G_objService)
                 Dim StkQty As Integer = 0, lCargoItemID As Integer = 0, lTrkTransItemID As Integer = 0, dQty As Decimal, dvol As Decimal, dwt As Decimal,
                     dSignQty As Decimal, dSignWT As Decimal, dSignVol As Decimal

@@ -3,11 +3,11 @@ Imports AWSysBase.SysConst
 Partial Public Class TMSOrderBook
     Inherits AWWebSvrCtl.SysPageBase
 
-    Public oOBL As New Fennoza.AWTruckMain.TrkOrderBill
+    Public oOBL As New Tatium.AWTruckMain.TrkOrderBill
     Private Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' A new object is built on every request, postbacks included. On a postback it holds
         ' nothing from the database until BtnSave loads it.
-        oOBL = New Fennoza.AWTruckMain.TrkOrderBill
+        oOBL = New Tatium.AWTruckMain.TrkOrderBill
         oOBL.SetService(G_objService)
         Dim eObjStatus As SysObjStatusConstants = SysObjStatusConstants.STATUS_NOTCONSTRUCTION
         If Me.IsPostBack = False Then

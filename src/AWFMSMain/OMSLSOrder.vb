@@ -13,6 +13,8 @@ Namespace Global.AWFMSMain
         Public Property QtyCount As Decimal
         Public Property VolCount As Decimal
         Public Property WeightCount As Decimal
+        Public Property CargoName As String = ""
+        Public Property Model As String = ""
 
         ''' <summary>The order's totals: quantity, volume and net weight of all its lines.</summary>
         Public Function MakeLSTotal(ByVal lOMSLSOrderID As Integer) As Boolean

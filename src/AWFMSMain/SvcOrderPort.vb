@@ -10,5 +10,13 @@ Namespace Global.AWFMSMain
         Public Property OrderPortID As Integer
         Public Property LoadingPortNo As String
         Public Property DeliveryPortNo As String
+        Public Property LoadProvinceNo As String = ""
+        Public Property LoadCityNo As String = ""
+        Public Property LoadAreaNo As String = ""
+        Public Property DestProvinceNo As String = ""
+        Public Property DestCityNo As String = ""
+        Public Property DestAreaNo As String = ""
+        Public Property CargoSource As String = ""
+        Public Property Destination As String = ""
     End Class
 End Namespace

@@ -11,5 +11,8 @@ Namespace Global.AWFMSMain
         Public Property StockOutFlag As Integer
         Public Property StockOutDate As Date
         Public Property StockOutPerNo As String
+        Public Property StockCompanyNo As String = ""
+        Public Property StockDate As Date
+        Public Property StockNote As String = ""
     End Class
 End Namespace

@@ -12,5 +12,15 @@ Namespace Global.AWFMSMainBase
         Public Property Contactor As String
         Public Property Tel As String
         Public Property Fax As String
+        Public Property CustomerCode As String = ""
+        Public Property SubCustomerNo As String = ""
+        Public Property ContactorNo As String = ""
+        Public Property FixCarrierNo As String = ""
+        Public Property FixConsigneeNo As String = ""
+        Public Property FixDocType As Integer
+        Public Property FixDocIndex As Integer
+        Public Property FixShippingDate As Date
+        Public Property FixArriveDate As Date
+        Public Property DebitCount As Decimal
     End Class
 End Namespace

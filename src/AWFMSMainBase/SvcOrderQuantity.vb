@@ -9,5 +9,9 @@ Namespace Global.AWFMSMainBase
 
         Public Property OrderQuantityID As Integer
         Public Property CargoType As Integer
+        Public Property QuantityCount As Decimal
+        Public Property WeightCount As Decimal
+        Public Property VolumnCount As Decimal
+        Public Property NewWtCount As Decimal
     End Class
 End Namespace

@@ -16,6 +16,9 @@ Namespace Global.AWSvcMain
         Public Property StandarCode As String = ""
         Public Property Note As String = ""
         Public Property ClassNo As String = ""
+        Public Property DeleteFlag As Integer
+        Public Property MakingDate As Date
+        Public Property MakingPersonNo As String = ""
 
         ''' <summary>Reads the line whose number is strLinerNo.</summary>
         Public Overloads Function LoadFromDB(ByVal strLinerNo As String) As Boolean

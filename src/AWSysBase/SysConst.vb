@@ -113,6 +113,93 @@ Namespace Global.AWSysBase
             [ReadOnly] = 1
             eSysSaveOK = 1
             SYS_OBJSTATUS_SAVED = 1
+            ToInit = 0
+            IsLoad = 1
+            SOS_NEW = 0
+            ObjReadOnly = 1
+            ossModify = 1
+            STATUS_NOTCONSTRUCTION = 0
+            STATUS_CONSTRUCTED = 1
+            iBTN_DISPLAY_CHECKING = 1
+            iBUTTON_FROMDISPLAY = 1
+        End Enum
+
+        ''' <summary>A saved record's form status (VS_ObjStatus) as some pages name it.</summary>
+        Public Const ObjReadOnly As Integer = 1
+
+        ''' <summary>Login parameters (SysServer.LG_GetParaStr) by name.</summary>
+        Public Enum ParaStr
+            ServerLoginPersonNo = 101
+            ServerCompanyNo = 110
+            ServerSectionNo = 111
+            ServerDepartNo = 112
+            ServerSmallDepartNo = 115
+        End Enum
+
+        Public Enum SvcReturnTypeConstants
+            No = 101
+        End Enum
+
+        Public Class ConstValue
+            Inherits Global.AWSysBase.ConstValue
+        End Class
+
+        ''' <summary>Statuses of an order (SvcOrderBill.StatusOrderBillType).</summary>
+        Public Enum StatusOrderBillType
+            Init = 0
+            Accepted = 5
+        End Enum
+
+        ''' <summary>The order statuses the milestones of an order (SvcOrderNode) stand for.</summary>
+        Public Enum SvcOrderStatusTypeConstants
+            ostBillCreated = 0
+            ostLoadRequest = 5
+            ostCSCCreate = 30
+            ostSctiConfirm = 50
+            ostARCargoGet = 50
+            ostUnLoadSure = 80
+            ostMainPointMiles = 100
+            ostConsigneeConfirm = 200
+        End Enum
+
+        ''' <summary>Order statuses: up to OptFinished (loaded on a car) its cargo items may change.</summary>
+        Public Enum SysOrderBillTypeConstants
+            OptFinished = 30
+        End Enum
+
+        ''' <summary>Statuses of a car bill (TrkCarBill.CarBillStatus).</summary>
+        Public Enum TMSCarBillStatus
+            NewBill = 1
+            Dispatched = 5
+            Loaded = 30
+            OnTheWay = 50
+            Exception = 80
+            Arrived = 100
+            Signed = 200
+            ReceiptBack = 215
+        End Enum
+
+        Public Enum SysFieldKey
+            f7004008 = 7004008
+            f7004009 = 7004009
+        End Enum
+
+        ''' <summary>Input-check rules (SysInputChk) of pages.</summary>
+        Public Enum SysFuncRightPara
+            UserPara6 = 40006
+        End Enum
+
+        ''' <summary>Kinds of order (SvcOrderBill.OBLInnerType).</summary>
+        Public Enum OrderQuoteBillType
+            ORDER = 182
+        End Enum
+
+        Public Enum SysClassWholePartTypeConstants
+            FULLSHIPING = 1101
+        End Enum
+
+        Public Enum SysAirSeaTypeticketConstants
+            LAND_TRANSPORT = 40
         End Enum
 
         ''' <summary>
@@ -246,6 +333,15 @@ Namespace Global.AWSysBase
     End Class
 
     ''' <summary>Tab sets of the pages (CtlTabExt.FormPageIndex, SysFormPage.FormPageIndex).</summary>
+    ''' <summary>Values of yes/no constants and of the fee lock of an order (SvcOrderBill.LockFeeFlag).</summary>
+    Public Class ConstValue
+        Public Const ConstValueTrue As Integer = 1
+        Public Enum LockFeeFlagFlag
+            UnLocked = 0
+            IsLocked = 1
+        End Enum
+    End Class
+
     Public Enum SysFormIndexConstants
         MT_WORKER_GROUP = 95001
     End Enum

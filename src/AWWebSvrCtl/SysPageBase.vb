@@ -82,7 +82,7 @@ Namespace Global.AWWebSvrCtl
         Protected Overrides Sub OnPreRenderComplete(ByVal e As EventArgs)
             MyBase.OnPreRenderComplete(e)
             ' A message of a request that PageAfterSaveInit sends on to the saved record shows there.
-            If Response.IsRequestBeingRedirected Then
+            If Response.IsRequestBeingRedirected OrElse Not String.IsNullOrEmpty(Response.RedirectLocation) Then
                 If Not String.IsNullOrEmpty(m_strErrorMsg) AndAlso Session IsNot Nothing Then Session("SysErrorMsg") = m_strErrorMsg
                 Return
             End If

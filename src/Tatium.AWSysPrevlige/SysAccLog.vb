@@ -14,6 +14,9 @@ Namespace Global.Tatium.AWSysPrevlige
         Public Property CRMAgreementNo As String
         Public Property AccountID As Integer
         Public Property ObjectNo As String
+        Public Property AccLogType As Integer
+        Public Property OrderBillID As Integer
+        Public Property TrkCarBillID As Integer
 
         ''' <summary>Logs a change of a fee account: the account, its order bill (as ObjectNo) and the note,
         ''' by the logged-in user, now.</summary>

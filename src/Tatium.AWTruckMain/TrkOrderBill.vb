@@ -1,46 +1,40 @@
 Namespace Global.Tatium.AWTruckMain
     ''' <summary>
-    ''' A truck order: the order bill (Obj_OrderBill, table SvcOrderBill) with its customer, port,
-    ''' quantity, shipper and stock parts. Only the parts the joined pages call are written.
+    ''' A truck order: the order bill (Obj_OrderBill, table SvcOrderBill) with its customer, shipper,
+    ''' port, quantity and stock parts, each a row whose key the order bill holds. Its goods are its
+    ''' cargo items (TrkCargoItem); the cars carry them as transport items (TrkTransItem).
     ''' </summary>
     Public Class TrkOrderBill
-        Protected m_objService As AWSysBase.SysServer
+        Inherits AWFMSMain.SvcCompositeBill
 
-        ''' <summary>The order bill row of the truck order.</summary>
-        Public Class OrderBillPart
-            Inherits AWSysBase.SysBusinessObject
+        Public ReadOnly Property Obj_OrderBill As New AWSvcMain.SvcOrderBill
+        Public ReadOnly Property Obj_Customer As New AWFMSMainBase.SvcOrderCustomer
+        Public ReadOnly Property Obj_Shipper As New AWFMSMain.SvcOrderShipper
+        Public ReadOnly Property Obj_Port As New AWFMSMain.SvcOrderPort
+        Public ReadOnly Property Obj_Quantity As New AWFMSMainBase.SvcOrderQuantity
+        Public ReadOnly Property Obj_Stock As New AWFMSMain.SvcOrderStock
 
-            Public Sub New()
-                MyBase.New("SvcOrderBill", "OrderBillID")
-            End Sub
-
-            Public Property OrderBillID As Integer
-            Public Property OrderBillCode As String = ""
-            Public Property StatusOrderBillType As Integer
-            Public Property PortOverDate As Date
-        End Class
-
-        Public Property Obj_OrderBill As New OrderBillPart
-        Public Property ErrorMessage As String = ""
-
-        Public Sub SetService(ByVal oService As AWSysBase.SysServer)
-            m_objService = oService
-            Obj_OrderBill.SetService(oService)
+        Public Sub New()
+            SetMain(Obj_OrderBill)
+            AddPart("OrderCustomerID", Obj_Customer)
+            AddPart("OrderShipperID", Obj_Shipper)
+            AddPart("OrderPortID", Obj_Port)
+            AddPart("OrderQuantityID", Obj_Quantity)
+            AddPart("OrderStockID", Obj_Stock)
         End Sub
 
-        ''' <summary>Loads the order bill lKeyID; False (and ErrorMessage) when there is none.</summary>
-        Public Function LoadFromDB(ByVal lKeyID As Integer) As Boolean
-            Obj_OrderBill.ClearData()
-            If Obj_OrderBill.LoadFromDB(lKeyID) Then Return True
-            ErrorMessage = Obj_OrderBill.ErrorMessage
-            Return False
-        End Function
-
-        ''' <summary>Writes the order bill back; False (and ErrorMessage) on failure.</summary>
-        Public Function SaveToDB() As Boolean
-            If Obj_OrderBill.SaveToDB() Then Return True
-            ErrorMessage = Obj_OrderBill.ErrorMessage
-            Return False
+        ''' <summary>
+        ''' Accepts order lKeyID (status Init to Accepted) and leaves it loaded. An order that is
+        ''' missing or past Init is refused (False and ErrorMessage).
+        ''' </summary>
+        Public Function MakeStatusCommit(ByVal lKeyID As Integer) As Boolean
+            If Not LoadFromDB(lKeyID) Then Return False
+            If Obj_OrderBill.StatusOrderBillType <> AWSysBase.SysConst.StatusOrderBillType.Init Then
+                ErrorMessage = "当前状态不为初始，不能修改为受理"
+                Return False
+            End If
+            Obj_OrderBill.StatusOrderBillType = AWSysBase.SysConst.StatusOrderBillType.Accepted
+            Return SaveToDB()
         End Function
 
         ''' <summary>Order lOrderBillID leaves for the long haul: status 50 (on the way), never moving a later status back.
@@ -58,6 +52,95 @@ Namespace Global.Tatium.AWTruckMain
             ErrorMessage = ""
             Try
                 m_objService.DB_CmdTable(strSql, lStatus, lOrderBillID, lStatus)
+                Return True
+            Catch ex As Exception
+                ErrorMessage = ex.Message
+                Return False
+            End Try
+        End Function
+
+        ''' <summary>
+        ''' Makes the receivable fees of order lOrderBillID from its fee group (CusAgentNo) for dUnitWT
+        ''' tons (a negative dUnitWT: the order's own weight), charged to its customer unless a rule
+        ''' names another; they replace the order's receivable fees made before and not yet confirmed.
+        ''' </summary>
+        Public Function GenerateOrderBillFee(ByVal lOrderBillID As Integer, ByVal dUnitWT As Decimal) As Boolean
+            If Not LoadFromDB(lOrderBillID) Then Return False
+            If dUnitWT < 0 Then dUnitWT = Obj_Quantity.WeightCount
+            ErrorMessage = MakeOrderFee(m_objService, lOrderBillID, 0, 1, Obj_OrderBill.CusAgentNo, dUnitWT, Obj_Customer.CustomerNo)
+            Return ErrorMessage.Length = 0
+        End Function
+
+        ''' <summary>
+        ''' The truck fees (SvcAccount InnerType 100 with its SvcOrderFee line) of order lOrderBillID,
+        ''' on car bill lTrkCarBillID (0: the order's own), receivable (lCreditDebit 1) or payable (0),
+        ''' from the rules of fee group strFeeGroupNo of that kind (TsInputFee): a rule applies when
+        ''' its quantity lies in its range (StkFromDayCount to StkToDayCount, 0 open), the quantity
+        ''' being dWT tons (UnitType 13), dWT × 1000 kg (UnitType 0) or 1 (UnitType 3); the fee is
+        ''' unit price × quantity, at least MinFee, charged to the rule's object or to strObjectNo.
+        ''' The fees of the same kind made before and not yet confirmed go. Returns the error, "" when none.
+        ''' </summary>
+        Friend Shared Function MakeOrderFee(ByVal oService As AWSysBase.SysServer, ByVal lOrderBillID As Integer, ByVal lTrkCarBillID As Integer, ByVal lCreditDebit As Integer,
+                                            ByVal strFeeGroupNo As String, ByVal dWT As Decimal, ByVal strObjectNo As String) As String
+            If strFeeGroupNo.Trim().Length = 0 Then Return "没有费用模板，订单ID=" & lOrderBillID
+            Try
+                Dim oRules As DataTable = oService.DB_CmdTable("Select FeeTypeNo, DefObjectNo, CurrencyType, UnitPrice, UnitType, MinFee, coalesce(StkFromDayCount,0), coalesce(StkToDayCount,0), DepartmentNo From TsInputFee Where FeeGroupNo=? And CreditDebitType=? Order By InputFeeID", strFeeGroupNo, lCreditDebit)
+                If oRules.Rows.Count = 0 Then Return "费用模板" & strFeeGroupNo & "没有费用"
+                oService.DB_CmdTable("Delete From SvcAccount Where AccountID In (Select f.AccountID From SvcOrderFee f Inner Join SvcAccount a On f.AccountID=a.AccountID Where f.OrderBillID=? And coalesce(f.TrkCarBillID,0)=? And a.CreditDebitType=? And a.InnerType=100 And coalesce(a.ConfirmFlag,0)=0)", lOrderBillID, lTrkCarBillID, lCreditDebit)
+                oService.DB_CmdTable("Delete From SvcOrderFee Where OrderBillID=? And coalesce(TrkCarBillID,0)=? And AccountID Not In (Select AccountID From SvcAccount)", lOrderBillID, lTrkCarBillID)
+                For Each oRule As DataRow In oRules.Rows
+                    Dim dUnit As Decimal
+                    Select Case CInt(oService.SB_MyVal(oRule(4)))
+                        Case 0 : dUnit = dWT * 1000
+                        Case 3 : dUnit = 1
+                        Case Else : dUnit = dWT
+                    End Select
+                    Dim dFrom As Double = oService.SB_MyVal(oRule(6)), dTo As Double = oService.SB_MyVal(oRule(7))
+                    If dUnit < dFrom OrElse (dTo > 0 AndAlso dUnit > dTo) Then Continue For
+                    Dim dPrice As Decimal = CDec(oService.SB_MyVal(oRule(3)))
+                    Dim dAmount As Decimal = Math.Max(Math.Round(dPrice * dUnit, 2), CDec(oService.SB_MyVal(oRule(5))))
+                    Dim strObject As String = If(oService.SB_MyTrim(oRule(1)).Length > 0, oService.SB_MyTrim(oRule(1)), strObjectNo)
+                    Dim lAccountID As Integer = CInt(oService.DB_CmdTable("Insert Into SvcAccount (OrderBillID, FeeTypeNo, FeeObjectNo, CreditDebitType, CurrencyType, ExchangeRate, UnitPrice, Unit, TotalFeeAmount, InnerType, ConfirmFlag, DepartmentNo, MakingDate, MakingPersonNo) Values (?, ?, ?, ?, ?, 1, ?, ?, ?, 100, 0, ?, ?, ?) Returning AccountID",
+                                                                          lOrderBillID, oService.SB_MyTrim(oRule(0)), strObject, lCreditDebit, CInt(oService.SB_MyVal(oRule(2))), dPrice, dUnit, dAmount, oService.SB_MyTrim(oRule(8)), Now, oService.LG_GetParaStr(101)).Rows(0)(0))
+                    oService.DB_CmdTable("Insert Into SvcOrderFee (AccountID, OrderBillID, TrkCarBillID) Values (?, ?, ?)", lAccountID, lOrderBillID, lTrkCarBillID)
+                Next
+                Return ""
+            Catch ex As Exception
+                Return ex.Message
+            End Try
+        End Function
+
+        ''' <summary>
+        ''' Totals what the cars signed for order lOrderBillID: each of its cargo items takes the
+        ''' signed quantity, weight and volume of its transport items (CargoItemSign*), each of its
+        ''' transport bills the signed amounts of its items (TransBillSign*), each car the signed
+        ''' weight of its transport bills (CarBillSignWT), and the order's signed quantity part
+        ''' (Obj_SubQty, OrderSubQtyID, made when missing) the signed amounts of the whole order.
+        ''' </summary>
+        Public Function MakeTotal(ByVal lOrderBillID As Integer) As Boolean
+            ErrorMessage = ""
+            Try
+                m_objService.DB_CmdTable("Update TrkCargoItem Set CargoItemSignQty=t.Qty, CargoItemSignWT=t.WT, CargoItemSignVol=t.Vol From (Select TrkCargoItemID, Sum(coalesce(TransItemSignQty,0)) As Qty, Sum(coalesce(TransItemSignWT,0)) As WT, Sum(coalesce(TransItemSignVol,0)) As Vol From TrkTransItem Group By TrkCargoItemID) t Where t.TrkCargoItemID=TrkCargoItem.TrkCargoItemID And TrkCargoItem.OrderBillID=?", lOrderBillID)
+                m_objService.DB_CmdTable("Update TrkTransBill Set TransBillSignQty=t.Qty, TransBillSignWT=t.WT, TransBillSignVol=t.Vol From (Select TrkTransBillID, Sum(coalesce(TransItemSignQty,0)) As Qty, Sum(coalesce(TransItemSignWT,0)) As WT, Sum(coalesce(TransItemSignVol,0)) As Vol From TrkTransItem Group By TrkTransBillID) t Where t.TrkTransBillID=TrkTransBill.TrkTransBillID And TrkTransBill.OrderBillID=?", lOrderBillID)
+                m_objService.DB_CmdTable("Update TrkCarBill Set CarBillSignWT=(Select Sum(coalesce(TransBillSignWT,0)) From TrkTransBill b Where b.TrkCarBillID=TrkCarBill.TrkCarBillID) Where TrkCarBillID In (Select TrkCarBillID From TrkTransBill Where OrderBillID=?)", lOrderBillID)
+                Dim oTotal As DataTable = m_objService.DB_CmdTable("Select coalesce(Sum(CargoItemSignQty),0), coalesce(Sum(CargoItemSignWT),0), coalesce(Sum(CargoItemSignVol),0) From TrkCargoItem Where OrderBillID=?", lOrderBillID)
+                Dim oBill As DataTable = m_objService.DB_CmdTable("Select OrderSubQtyID From SvcOrderBill Where OrderBillID=?", lOrderBillID)
+                If oBill.Rows.Count = 0 Then
+                    ErrorMessage = "找不到订单信息Key=" & lOrderBillID
+                    Return False
+                End If
+                Dim oSubQty As New AWFMSMainBase.SvcOrderQuantity
+                oSubQty.SetService(m_objService)
+                Dim lSubQtyID As Integer = CInt(m_objService.SB_MyVal(oBill.Rows(0)(0)))
+                If lSubQtyID > 0 Then oSubQty.LoadFromDB(lSubQtyID)
+                oSubQty.QuantityCount = CDec(oTotal.Rows(0)(0))
+                oSubQty.WeightCount = CDec(oTotal.Rows(0)(1))
+                oSubQty.VolumnCount = CDec(oTotal.Rows(0)(2))
+                If Not oSubQty.SaveToDB() Then
+                    ErrorMessage = oSubQty.ErrorMessage
+                    Return False
+                End If
+                m_objService.DB_CmdTable("Update SvcOrderBill Set OrderSubQtyID=? Where OrderBillID=?", oSubQty.OrderQuantityID, lOrderBillID)
                 Return True
             Catch ex As Exception
                 ErrorMessage = ex.Message

@@ -10,6 +10,12 @@ Namespace Global.Tatium.AWTruckMain
         Public Property TrkStockItemID As Integer
         Public Property TrkStockID As Integer
         Public Property TrkCargoItemID As Integer
+        Public Property StockItemInQty As Decimal
+        Public Property StockItemInWT As Decimal
+        Public Property StockItemInVol As Decimal
+        Public Property StockItemOutQty As Decimal
+        Public Property StockItemOutWT As Decimal
+        Public Property StockItemOutVol As Decimal
 
         ''' <summary>
         ''' The wagon of stock item lStockItemID arrived: its cargo item takes the arrived quantity,

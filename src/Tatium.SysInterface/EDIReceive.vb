@@ -8,6 +8,8 @@ Namespace Global.Tatium.SysInterface
         Public Property MainKey As String = ""
         Public Property FlowNo As String = ""
         Public Property Note As String = ""
+        Public Property KeyID As String = ""
+        Public Property ClientNo As String = ""
 
         Public Sub SetService(ByVal oService As AWSysBase.SysServer)
             m_objService = oService

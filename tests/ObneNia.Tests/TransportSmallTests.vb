@@ -84,14 +84,14 @@ Public Class TransportSmallTests
 
     <Fact>
     Public Sub OpAccountOpensTheTruckOrderOnlyForATruckOrderFee()
-        Dim lOrder As Integer = CInt(PageDriver.Scalar("insert into SvcOrderBill (OBLInnerType) values (182) returning OrderBillID"))
+        Dim lOrder As Integer = CInt(PageDriver.Scalar("insert into SvcOrderBill (OBLInnerType, OrderBillCode) values (182, 'TO-OPACC') returning OrderBillID"))
         Dim lAcc As Integer = CInt(PageDriver.Scalar("insert into SvcAccount (OrderBillID, InvoID) values (@p0, 1) returning AccountID", lOrder))
         Dim d = PageDriver.Login()
         d.Open("TMS/TMSOpAccount.aspx?Type=4&AccountID=" & lAcc)
         Assert.Contains("跳转失败", d.Html)
-        ' The truck order page is not joined yet: the jump ends at its address.
-        Dim ex = Assert.ThrowsAny(Of HttpRequestException)(Function() d.Open("TMS/TMSOpAccount.aspx?Type=1&AccountID=" & lAcc))
-        Assert.Contains("TMS/TMSOrderRec.aspx?MainKey=" & lOrder & ":", ex.Message)
+        d.Open("TMS/TMSOpAccount.aspx?Type=1&AccountID=" & lAcc)
+        Assert.EndsWith("TMS/TMSOrderRec.aspx?MainKey=" & lOrder, d.Url)
+        Assert.Equal("TO-OPACC", d.Value("txtOrderBillCode"))
     End Sub
 
     <Fact>
