@@ -110,6 +110,7 @@ Public Class SysBase_SysData_GetDataFormIndex
         Else
             Response.Write("[]")
         End If
+        On Error GoTo 0
         Response.End()
 L0:
         G_objService.Sys_WriteDebug("GetDataFormList Load Error", Err.Description)

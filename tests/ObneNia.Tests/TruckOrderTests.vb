@@ -24,5 +24,109 @@ Public Class TruckOrderTests
         d.Open("TMS/TMSOrderRec.aspx?MainKey=" & o)
         Assert.Equal("上海浦东3号", d.Value("txtConsignee"))
         Assert.Equal("SUB-1", d.Value("txtSubOderBillCode"))
+
+        d.Open("TMS/TMSOrderItemRec.aspx?OrderBillID=" & o)
+        Assert.Equal("上海浦东3号", d.Value("txtConsignee"))
+        d.Post("BtnSave", PageDriver.Fields("txtTrkCargoName", "钢卷", "nmCargoItemQty", "4", "nmCargoItemWT", "8.5", "txtUnNo", "宝钢"))
+        Assert.Contains("保存成功", d.Html)
+        Dim c As Integer = NewId("select TrkCargoItemID from TrkCargoItem where OrderBillID=@p0", o)
+        d.Open("TMS/TMSOrderItemRec.aspx?OrderBillID=" & o & "&MainKey=" & c)
+        Assert.Equal("钢卷", d.Value("txtTrkCargoName"))
+        d.Post("BtnSave", PageDriver.Fields("nmCargoItemWT", "9"))
+        Assert.Equal(9D, CDec(PageDriver.Scalar("select CargoItemWT from TrkCargoItem where TrkCargoItemID=@p0", c)))
+        Assert.Contains("CargoItemWT: 8.5", CStr(PageDriver.Scalar("select OperateNote from SysAccLog where OrderBillID=@p0 and ObjectNo=@p1", o, CStr(c))))
+    End Sub
+
+    ''' <summary>A truck order of customer strCustomer shipped on dtShip weighing dWT, with its customer, shipper, port and quantity parts.</summary>
+    Private Shared Function NewOrder(ByVal strCustomer As String, ByVal dtShip As Date, ByVal dWT As Decimal) As Integer
+        Dim c As Integer = NewId("insert into SvcOrderCustomer(CustomerNo) values (@p0) returning OrderCustomerID", strCustomer)
+        Dim q As Integer = NewId("insert into SvcOrderQuantity(WeightCount,QuantityCount) values (@p0,1) returning OrderQuantityID", dWT)
+        Dim s As Integer = NewId("insert into SvcOrderShipper(Consignee) values ('') returning OrderShipperID")
+        Dim p As Integer = NewId("insert into SvcOrderPort(LoadCityNo) values ('') returning OrderPortID")
+        Return NewId("insert into SvcOrderBill(OBLInnerType,OrderBillCode,ShippingDate,OrderCustomerID,OrderQuantityID,OrderShipperID,OrderPortID,StatusOrderBillType) values (182,'TM-'||@p0,@p1,@p2,@p3,@p4,@p5,0) returning OrderBillID",
+                     strCustomer, dtShip, c, q, s, p)
+    End Function
+
+    <Fact>
+    Public Sub DataFormListAnswersTheRowsAndTheMonthlySumsOfAListForAQuery()
+        Dim g As String = "CM" & Guid.NewGuid().ToString("N").Substring(0, 6)
+        Dim o1 As Integer = NewOrder(g, New Date(2026, 1, 5), 3)
+        NewOrder(g, New Date(2026, 2, 7), 5)
+        NewOrder(g, New Date(2026, 2, 20), 2)
+        NewOrder(g & "X", New Date(2026, 2, 20), 100)
+        Dim strQry As String = Uri.EscapeDataString(Convert.ToBase64String(Text.Encoding.UTF8.GetBytes(WebUtility.UrlEncode(" And SvcOrderCustomer.CustomerNo='" & g & "'"))))
+        Dim d = PageDriver.Login()
+        Dim strXml As String = d.Open("GetDataFormList.aspx?FormListIndex=88010&XMLHeader=1&AttSQL=" & strQry)
+        Assert.StartsWith("<xml id='xmlDataListViewMy'><rows><row><c_0>" & o1 & "</c_0><c_1>TM-" & g & "</c_1><c_2>" & g & "</c_2><c_3>2026-01-05</c_3><c_4>3.0000</c_4><c_5>初始</c_5></row>", strXml)
+        Assert.Equal(3, Regex.Matches(strXml, "<row>").Count)
+        Dim strMonth As String = d.Open("GetDataFormList.aspx?FormListIndex=88010&GridType=1&AttSQL=" & strQry)
+        Assert.Equal("<rows><row><c_0>" & g & "</c_0><c_1>2026</c_1><c_2>3</c_2><c_3>7</c_3>" & String.Concat(Enumerable.Range(4, 10).Select(Function(i) "<c_" & i & ">0</c_" & i & ">")) & "<c_14>10</c_14></row></rows>", strMonth)
+        Dim strJson As String = d.Open("SysBase/SysData/GetDataFormIndex.aspx?FormIndex=88010&AttSQL=" & Uri.EscapeDataString(Convert.ToBase64String(Text.Encoding.UTF8.GetBytes(" And SvcOrderBill.OrderBillID=" & o1))))
+        Assert.Equal("[{""OrderBillID"":""" & o1 & """,""OrderBillCode"":""TM-" & g & """,""CustomerNo"":""" & g & """,""ShippingDate"":""2026-01-05"",""WeightCount"":""3.0000"",""StatusOrderBillType"":""初始""}]", strJson)
+    End Sub
+
+    <Fact>
+    Public Sub CustomerProfitShowsEachTruckOrderWithItsFeesCostAndProfit()
+        Dim g As String = "CP" & Guid.NewGuid().ToString("N").Substring(0, 6)
+        Dim o As Integer = NewOrder(g, New Date(2026, 3, 1), 4)
+        PageDriver.Scalar("insert into SvcAccount(OrderBillID,FeeTypeNo,CreditDebitType,TotalFeeAmount) values (@p0,'398',1,1000),(@p0,'384',0,300)", o)
+        Dim b As Integer = NewId("insert into TrkCarBill(CarCode,DriverNo) values ('沪A'||@p0,'D1') returning TrkCarBillID", g)
+        PageDriver.Scalar("insert into TrkTransBill(TrkCarBillID,OrderBillID,TransBillType) values (@p0,@p1,10)", b, o)
+        Dim d = PageDriver.Login()
+        d.Open("TMS/TMSCustomerProfit.aspx?MonthGrpIdx=88001")
+        Assert.DoesNotContain("TM-" & g, d.Html)
+        d.Post()
+        Assert.Contains("<th>利润</th>", d.Html)
+        Dim strRow As String = Regex.Match(d.Html, "<tr><td>" & o & "</td>.*?</tr>").Value
+        Dim aCells = Regex.Matches(strRow, "<td[^>]*>([^<]*)</td>").Select(Function(m) m.Groups(1).Value).ToArray()
+        Assert.Equal("TM-" & g, aCells(2))
+        Assert.Equal("1000", aCells(23).Split("."c)(0))
+        Assert.Equal("1300", aCells(24).Split("."c)(0))
+        Assert.Equal("沪A" & g, aCells(26))
+        Assert.Equal("300", aCells(30).Split("."c)(0))
+        Assert.Equal("700", aCells(31).Split("."c)(0))
+        Assert.Contains("<td class=""Color1"">700", strRow)
+    End Sub
+
+    <Fact>
+    Public Sub OrderBookSavesANewOrderAndItsEdits()
+        Dim d = PageDriver.Login()
+        d.Open("TMS/TmsOrderBook3.aspx")
+        Assert.Equal("SGL", d.Value("mtSubDepNo"))
+        d.Post("BtnSave", PageDriver.Fields("mtCustomerNo", "C-BOOK", "txtConsignee", "苏州工业园", "nmNewWtCount", "6"))
+        Dim o As Integer = CInt(Regex.Match(d.Url, "MainKey=(\d+)").Groups(1).Value)
+        Assert.Equal("苏州工业园", d.Value("txtConsignee"))
+        Assert.StartsWith("TO", d.Value("txtOrderBillCode"))
+        Assert.Equal("admin|1101|40", CStr(PageDriver.Scalar("select MakingPersonNo||'|'||WholePartType||'|'||AirSeaType from SvcOrderBill where OrderBillID=@p0", o)))
+        d.Post("BtnSave", PageDriver.Fields("txtConsignee", "苏州新区"))
+        Assert.Equal("苏州新区", CStr(PageDriver.Scalar("select s.Consignee from SvcOrderBill b join SvcOrderShipper s on b.OrderShipperID=s.OrderShipperID where b.OrderBillID=@p0", o)))
+    End Sub
+
+    <Fact>
+    Public Sub RecRegistrationRegistersTheReceiptOfAnOrderOnce()
+        Dim o As Integer = NewOrder("C-REG", New Date(2026, 3, 2), 1)
+        Dim d = PageDriver.Login()
+        d.Open("TMS/TMSOrderRecregistration.aspx?MainKey=" & o)
+        Assert.Equal("admin", d.Value("mtWebMBLPersonNo"))
+        d.Post("BtnSave", PageDriver.Fields("txtOrderAgentNo", "HD-7", "txtTrcMBadNote", "外箱破损"))
+        Assert.Contains("登记成功", d.Html)
+        Assert.Equal("1|HD-7|外箱破损|admin", CStr(PageDriver.Scalar("select WebMBLFlag||'|'||OrderAgentNo||'|'||TrcMBadNote||'|'||WebMBLPersonNo from SvcOrderBill where OrderBillID=@p0", o)))
+        d.Open("TMS/TMSOrderRecregistration.aspx?MainKey=" & o)
+        d.Post("BtnSave", PageDriver.Fields("txtOrderAgentNo", "HD-8"))
+        Assert.Contains("已回单", d.Html)
+        Assert.Equal("HD-7", CStr(PageDriver.Scalar("select OrderAgentNo from SvcOrderBill where OrderBillID=@p0", o)))
+    End Sub
+
+    <Fact>
+    Public Sub StatusType2SetsTheOrderStatusFromTheFurthestFlaggedNode()
+        Dim o As Integer = NewOrder("C-NODE", New Date(2026, 3, 3), 1)
+        PageDriver.Scalar("insert into SvcOrderNode(OrderBillID,OrderNode1Flag,OrderNode3Flag,OrderNode5Flag) values (@p0,1,1,1)", o)
+        Dim d = PageDriver.Login()
+        d.Open("TMS/TMSOrderStatusType2.aspx?MainKey=" & o)
+        Assert.Null(d.Value("ctOrderNode2Flag"))
+        d.Post("BtnSave", PageDriver.Fields("ctOrderNode5Flag", "0", "ctOrderNode2Flag", "1"))
+        Assert.Contains("Save Successfully!", d.Html)
+        Assert.Equal("1|0|1|0", CStr(PageDriver.Scalar("select OrderNode1Flag||'|'||OrderNode2Flag||'|'||OrderNode3Flag||'|'||OrderNode5Flag from SvcOrderNode where OrderBillID=@p0", o)))
+        Assert.Equal(30, CInt(PageDriver.Scalar("select StatusOrderBillType from SvcOrderBill where OrderBillID=@p0", o)))
     End Sub
 End Class
