@@ -287,3 +287,55 @@ SELECT 88001, 31, 1, '利润<0' WHERE NOT EXISTS (SELECT 1 FROM SysMonthColorFun
 -- TMSCustomerProfit names the consignee's province.
 CREATE TABLE IF NOT EXISTS MTProvince (ProvinceNo varchar(50) PRIMARY KEY);
 ALTER TABLE MTProvince ADD COLUMN IF NOT EXISTS ProvinceNameC varchar(200);
+
+-- The grids of the truck pages: 88001 splitting a cargo item (TMSCargoItemQuick), 88002 the signed
+-- quantities (TMSTransItemSignQuantity, TMSUpTruckSigendQuantity), 88003 the returned packages
+-- (TMSTruckItemUnOpQuantity), 88004 the arrival at a site (TMSTruckSigendQuantity); the pages fill
+-- the last three themselves.
+INSERT INTO SysFormList (FormListIndex, FormListName, ListSQL, KeyField, RecURL, OrderSQL) VALUES
+    (88001, '货物分拆', 'Select TrkCargoItem.TrkCargoItemID, TrkCargoItem.TrkCargoNo, TrkCargoItem.CargoItemWT, TrkCargoItem.CargoItemVol, TrkCargoItem.CargoItemQty, TrkCargoItem.ItemShipper, TrkCargoItem.ItemActShipperName, TrkCargoItem.ItemShipperTel, TrkCargoItem.Consignee, TrkCargoItem.ActConsignee, TrkCargoItem.ConsigneeTel From TrkCargoItem Where 1=1', 'TrkCargoItemID', '', 'TrkCargoItemID'),
+    (88002, '运单签收', 'Select TrkTransItem.TrkTransItemID, TrkTransItem.TrkCargoItemID, TrkTransItem.TransItemQty, TrkTransItem.TransItemWT, TrkTransItem.TransItemVol, TrkTransItem.TransItemSignQty, TrkTransItem.TransItemSignWT, TrkTransItem.TransItemSignVol From TrkTransItem Where 1=1', 'TrkTransItemID', '', 'TrkTransItemID'),
+    (88003, '运输退包', 'Select TrkTransItem.TrkTransItemID, TrkTransItem.TrkCargoItemID, TrkTransItem.TransArriQty, TrkTransItem.TransArriWT, TrkTransItem.TransArriVol, TrkTransItem.TransItemSmallQty, TrkTransItem.TransItemSmallWT, TrkTransItem.TransItemSmallVol From TrkTransItem Where 1=1', 'TrkTransItemID', '', 'TrkTransItemID'),
+    (88004, '运输到站', 'Select TrkTransItem.TrkTransItemID, TrkTransItem.TrkCargoItemID, TrkTransItem.TransItemQty, TrkTransItem.TransItemWT, TrkTransItem.TransItemVol From TrkTransItem Where 1=1', 'TrkTransItemID', '', 'TrkTransItemID')
+ON CONFLICT DO NOTHING;
+INSERT INTO SysDBField (DBFieldIndex, TableName, FieldName, DataType, ConstTypeID, MaintainType) VALUES
+    (88001001, '', 'TrkCargoNo', 2, 0, 0), (88001002, '', 'CargoItemWT', 3, 0, 0), (88001003, '', 'CargoItemVol', 3, 0, 0), (88001004, '', 'CargoItemQty', 3, 0, 0),
+    (88001005, '', 'ItemShipper', 2, 0, 0), (88001006, '', 'ItemActShipperName', 2, 0, 0), (88001007, '', 'ItemShipperTel', 2, 0, 0), (88001008, '', 'Consignee', 2, 0, 0),
+    (88001009, '', 'ActConsignee', 2, 0, 0), (88001010, '', 'ConsigneeTel', 2, 0, 0), (88002001, '', 'TrkTransItemID', 5, 0, 0), (88002002, '', 'OrderBillID', 5, 0, 0),
+    (88002003, '', 'TrkCargoItemID', 5, 0, 0), (88002004, '', 'OrderBillCode', 2, 0, 0), (88002005, '', 'SubOrderBillCode', 2, 0, 0), (88002006, '', 'CustomerCode', 2, 0, 0),
+    (88002007, '', 'CustomerNo', 2, 0, 0), (88002008, '', 'TransItemQty', 3, 0, 0), (88002009, '', 'TransItemWT', 3, 0, 0), (88002010, '', 'TransItemVol', 3, 0, 0),
+    (88002011, '', 'TransItemSignQty', 3, 0, 0), (88002012, '', 'TransItemSignWT', 3, 0, 0), (88002013, '', 'TransItemSignVol', 3, 0, 0), (88002014, '', 'LocDestNo', 2, 0, 0),
+    (88002015, '', 'CargoItemPerWT', 3, 0, 0), (88003001, '', 'TrkTransItemID', 5, 0, 0), (88003002, '', 'OrderBillID', 5, 0, 0), (88003003, '', 'TrkCargoItemID', 5, 0, 0),
+    (88003004, '', 'OrderBillCode', 2, 0, 0), (88003005, '', 'SubOrderBillCode', 2, 0, 0), (88003006, '', 'CustomerCode', 2, 0, 0), (88003007, '', 'CustomerNo', 2, 0, 0),
+    (88003008, '', 'TrkCargoName', 2, 0, 0), (88003009, '', 'CargoItemPerWT', 3, 0, 0), (88003010, '', 'TransArriQty', 3, 0, 0), (88003011, '', 'TransArriWT', 3, 0, 0),
+    (88003012, '', 'TransArriVol', 3, 0, 0), (88003013, '', 'TransItemSmallQty', 3, 0, 0), (88003014, '', 'TransItemSmallWT', 3, 0, 0), (88003015, '', 'TransItemSmallVol', 3, 0, 0),
+    (88003016, '', 'TransItemBadQty', 3, 0, 0), (88003017, '', 'TransItemBadWT', 3, 0, 0), (88004001, '', 'TrkTransItemID', 5, 0, 0), (88004002, '', 'OrderBillID', 5, 0, 0),
+    (88004003, '', 'TrkCargoItemID', 5, 0, 0), (88004004, '', 'OrderBillCode', 2, 0, 0), (88004005, '', 'SubOrderBillCode', 2, 0, 0), (88004006, '', 'CustomerCode', 2, 0, 0),
+    (88004007, '', 'CustomerNo', 2, 0, 0), (88004008, '', 'TransItemQty', 3, 0, 0), (88004009, '', 'TransItemWT', 3, 0, 0), (88004010, '', 'TransItemVol', 3, 0, 0),
+    (88004011, '', 'TransItemBadQty', 3, 0, 0), (88004012, '', 'TransItemBadWT', 3, 0, 0), (88004013, '', 'TransItemBadVol', 3, 0, 0), (88004014, '', 'TransItemSmallQty', 3, 0, 0),
+    (88004015, '', 'TransItemSmallWT', 3, 0, 0), (88004016, '', 'TransItemSmallVol', 3, 0, 0), (88004017, '', 'LocDestNo', 2, 0, 0), (88004018, '', 'CargoItemPerWT', 3, 0, 0)
+ON CONFLICT DO NOTHING;
+INSERT INTO SysListDetail (FormListIndex, DBFieldIndex, OrderIndex, Width) VALUES
+    (88001, 88001001, 1, 1000), (88001, 88001002, 2, 1000), (88001, 88001003, 3, 1000), (88001, 88001004, 4, 1000), (88001, 88001005, 5, 1000), (88001, 88001006, 6, 1000),
+    (88001, 88001007, 7, 1000), (88001, 88001008, 8, 1000), (88001, 88001009, 9, 1000), (88001, 88001010, 10, 1000), (88002, 88002001, 1, 1000), (88002, 88002002, 2, 1000),
+    (88002, 88002003, 3, 1000), (88002, 88002004, 4, 1000), (88002, 88002005, 5, 1000), (88002, 88002006, 6, 1000), (88002, 88002007, 7, 1000), (88002, 88002008, 8, 1000),
+    (88002, 88002009, 9, 1000), (88002, 88002010, 10, 1000), (88002, 88002011, 11, 1000), (88002, 88002012, 12, 1000), (88002, 88002013, 13, 1000), (88002, 88002014, 14, 1000),
+    (88002, 88002015, 15, 1000), (88003, 88003001, 1, 1000), (88003, 88003002, 2, 1000), (88003, 88003003, 3, 1000), (88003, 88003004, 4, 1000), (88003, 88003005, 5, 1000),
+    (88003, 88003006, 6, 1000), (88003, 88003007, 7, 1000), (88003, 88003008, 8, 1000), (88003, 88003009, 9, 1000), (88003, 88003010, 10, 1000), (88003, 88003011, 11, 1000),
+    (88003, 88003012, 12, 1000), (88003, 88003013, 13, 1000), (88003, 88003014, 14, 1000), (88003, 88003015, 15, 1000), (88003, 88003016, 16, 1000), (88003, 88003017, 17, 1000),
+    (88004, 88004001, 1, 1000), (88004, 88004002, 2, 1000), (88004, 88004003, 3, 1000), (88004, 88004004, 4, 1000), (88004, 88004005, 5, 1000), (88004, 88004006, 6, 1000),
+    (88004, 88004007, 7, 1000), (88004, 88004008, 8, 1000), (88004, 88004009, 9, 1000), (88004, 88004010, 10, 1000), (88004, 88004011, 11, 1000), (88004, 88004012, 12, 1000),
+    (88004, 88004013, 13, 1000), (88004, 88004014, 14, 1000), (88004, 88004015, 15, 1000), (88004, 88004016, 16, 1000), (88004, 88004017, 17, 1000), (88004, 88004018, 18, 1000)
+ON CONFLICT DO NOTHING;
+INSERT INTO SysCaption (CaptionIndex, Caption0) VALUES
+    (88001001, '货物'), (88001002, '重量'), (88001003, '体积'), (88001004, '件数'), (88001005, '发货人'), (88001006, '实际发货人'),
+    (88001007, '发货电话'), (88001008, '收货人'), (88001009, '实际收货人'), (88001010, '收货电话'), (88002001, '运输明细ID'), (88002002, '订单ID'),
+    (88002003, '货物ID'), (88002004, '订单号'), (88002005, '客户单号'), (88002006, '客户编码'), (88002007, '客户'), (88002008, '配载件数'),
+    (88002009, '配载重量'), (88002010, '配载体积'), (88002011, '签收件数'), (88002012, '签收吨数'), (88002013, '签收体积'), (88002014, '到达站点'),
+    (88002015, '单件重量'), (88003001, '运输明细ID'), (88003002, '订单ID'), (88003003, '货物ID'), (88003004, '订单号'), (88003005, '客户单号'),
+    (88003006, '客户编码'), (88003007, '客户'), (88003008, '货物名称'), (88003009, '单件重量'), (88003010, '到达件数'), (88003011, '到达重量'),
+    (88003012, '到达体积'), (88003013, '退包件数'), (88003014, '退包重量'), (88003015, '退包体积'), (88003016, '破损件数'), (88003017, '破损重量'),
+    (88004001, '运输明细ID'), (88004002, '订单ID'), (88004003, '货物ID'), (88004004, '订单号'), (88004005, '客户单号'), (88004006, '客户编码'),
+    (88004007, '客户'), (88004008, '配载件数'), (88004009, '配载重量'), (88004010, '配载体积'), (88004011, '破损件数'), (88004012, '破损重量'),
+    (88004013, '破损体积'), (88004014, '少件件数'), (88004015, '少件重量'), (88004016, '少件体积'), (88004017, '到达站点'), (88004018, '单件重量')
+ON CONFLICT DO NOTHING;

@@ -39,6 +39,7 @@ Public Class TruckOrderTests
 
     ''' <summary>A truck order of customer strCustomer shipped on dtShip weighing dWT, with its customer, shipper, port and quantity parts.</summary>
     Private Shared Function NewOrder(ByVal strCustomer As String, ByVal dtShip As Date, ByVal dWT As Decimal) As Integer
+        PageDriver.Scalar("insert into MTObject(ObjectNo,ObjectNameC) values (@p0,@p0||'公司') on conflict do nothing", strCustomer)
         Dim c As Integer = NewId("insert into SvcOrderCustomer(CustomerNo) values (@p0) returning OrderCustomerID", strCustomer)
         Dim q As Integer = NewId("insert into SvcOrderQuantity(WeightCount,QuantityCount) values (@p0,1) returning OrderQuantityID", dWT)
         Dim s As Integer = NewId("insert into SvcOrderShipper(Consignee) values ('') returning OrderShipperID")
@@ -128,5 +129,81 @@ Public Class TruckOrderTests
         Assert.Contains("Save Successfully!", d.Html)
         Assert.Equal("1|0|1|0", CStr(PageDriver.Scalar("select OrderNode1Flag||'|'||OrderNode2Flag||'|'||OrderNode3Flag||'|'||OrderNode5Flag from SvcOrderNode where OrderBillID=@p0", o)))
         Assert.Equal(30, CInt(PageDriver.Scalar("select StatusOrderBillType from SvcOrderBill where OrderBillID=@p0", o)))
+    End Sub
+
+    ''' <summary>A car bill of status lStatus carrying order lOrder's new cargo item (10 pieces, 20 t, 5 m³, 2 t a piece) as one transport item: (car bill, cargo item, transport item).</summary>
+    Private Shared Function NewCarLoad(ByVal lOrder As Integer, ByVal lStatus As Integer) As Integer()
+        Dim c As Integer = NewId("insert into TrkCargoItem(OrderBillID,TrkCargoName,CargoItemQty,CargoItemWT,CargoItemVol,CargoItemPerWT) values (@p0,'钢管',10,20,5,2) returning TrkCargoItemID", lOrder)
+        Dim b As Integer = NewId("insert into TrkCarBill(CarBillStatus,LocDestNo,CarBillFlowNo) values (@p0,'S-DEST','CB-'||@p1) returning TrkCarBillID", lStatus, lOrder)
+        Dim tb As Integer = NewId("insert into TrkTransBill(TrkCarBillID,OrderBillID) values (@p0,@p1) returning TrkTransBillID", b, lOrder)
+        Dim ti As Integer = NewId("insert into TrkTransItem(TrkTransBillID,TrkCargoItemID,TransItemQty,TransItemWT,TransItemVol) values (@p0,@p1,10,20,5) returning TrkTransItemID", tb, c)
+        Return {b, c, ti}
+    End Function
+
+    Private Shared Function Row(ByVal sql As String, ParamArray args() As Object) As String
+        Return CStr(PageDriver.Scalar(sql, args))
+    End Function
+
+    <Fact>
+    Public Sub ArrivalAndUnloadPagesRecordDamagedMissingAndReturnedQuantities()
+        Dim o As Integer = NewOrder("C-ARR", New Date(2026, 4, 1), 20)
+        Dim a = NewCarLoad(o, 30)
+        Dim d = PageDriver.Login()
+        d.Open("TMS/TMSTruckSigendQuantity.aspx?TrkCarBillID=" & a(0))
+        d.Post("BtnSave", PageDriver.Fields("CtlGridEdit1$0_11", "1", "CtlGridEdit1$0_12", "2"))
+        Assert.Contains("状态不为在途", d.Html)
+        PageDriver.Scalar("update TrkCarBill set CarBillStatus=50 where TrkCarBillID=@p0", a(0))
+        d.Open("TMS/TMSTruckSigendQuantity.aspx?TrkCarBillID=" & a(0))
+        Assert.Equal("20", d.Value("CtlGridEdit1$0_9"))
+        d.Post("BtnSave", PageDriver.Fields("CtlGridEdit1$0_11", "1", "CtlGridEdit1$0_12", "2"))
+        Assert.Contains("Save Successfully", d.Html)
+        Assert.Equal("10.0000|20.0000|1.0000|2.0000", Row("select TransArriQty||'|'||TransArriWT||'|'||TransItemBadQty||'|'||TransItemBadWT from TrkTransItem where TrkTransItemID=@p0", a(2)))
+        Assert.Equal("1.0000|2.0000|0.0000", Row("select CargoItemBadQty||'|'||CargoItemBadWT||'|'||CargoItemSmallQty from TrkCargoItem where TrkCargoItemID=@p0", a(1)))
+        Assert.Equal("80|80", Row("select c.CarBillStatus||'|'||b.StatusOrderBillType from TrkCarBill c, SvcOrderBill b where c.TrkCarBillID=@p0 and b.OrderBillID=@p1", a(0), o))
+        Assert.Equal("S-DEST|9.0000|18.0000", Row("select s.StockSiteNo||'|'||i.StockItemInQty||'|'||i.StockItemInWT from TrkStock s join TrkStockItem i on i.TrkStockID=s.TrkStockID where s.OrderBillID=@p0", o))
+        Assert.Equal("运输破损登记", Row("select AcdDescription from TrkAccident where TrkCarBillID=@p0", a(0)))
+
+        d.Open("TMS/TMSTruckItemUnOpQuantity.aspx?TrkCarBillID=" & a(0))
+        Assert.Equal("9", d.Value("CtlGridEdit1$0_10"))
+        d.Post("BtnSave", PageDriver.Fields("CtlGridEdit1$0_13", "12"))
+        Assert.Contains("退包件数不允许超过签收件数", d.Html)
+        d.Post("BtnSave", PageDriver.Fields("CtlGridEdit1$0_13", "3", "CtlGridEdit1$0_14", "6"))
+        Assert.Contains("Save Successfully", d.Html)
+        Assert.Equal("3.0000|6.0000", Row("select TransItemSmallQty||'|'||TransItemSmallWT from TrkTransItem where TrkTransItemID=@p0", a(2)))
+        Assert.Equal("1.0000|3.0000|6.0000", Row("select CargoItemBadQty||'|'||CargoItemSmallQty||'|'||CargoItemSmallWT from TrkCargoItem where TrkCargoItemID=@p0", a(1)))
+        Assert.Equal("运输退包登记", Row("select AcdDescription from TrkAccident where TrkCarBillID=@p0 order by TrkAccidentID desc limit 1", a(0)))
+        Assert.Contains("退包件数:3", Row("select OperateNote from SysAccLog where TrkCarBillID=@p0", a(0)))
+    End Sub
+
+    <Fact>
+    Public Sub SignPagesSetTheSignedQuantitiesAndTotalThemOnTheOrder()
+        Dim o As Integer = NewOrder("C-SIGN", New Date(2026, 4, 2), 20)
+        Dim a = NewCarLoad(o, 80)
+        Dim d = PageDriver.Login()
+        d.Open("TMS/TMSTransItemSignQuantity.aspx?TrkCarBillID=" & a(0))
+        d.Post("BtnSave", PageDriver.Fields("CtlGridEdit1$0_11", "8", "CtlGridEdit1$0_12", "16"))
+        Assert.Contains("未上传附加信息", d.Html)
+        PageDriver.Scalar("insert into SvcOrderPic(TrkCarBillID,PicDocumentNo) values (@p0,'013')", a(0))
+        d.Post("BtnSave", PageDriver.Fields("CtlGridEdit1$0_11", "8", "CtlGridEdit1$0_12", "25"))
+        Assert.Contains("签收吨数已超出", d.Html)
+        d.Post("BtnSave", PageDriver.Fields("CtlGridEdit1$0_11", "8", "CtlGridEdit1$0_12", "16", "dtOrderNode9Date", "2026-04-05 09:00"))
+        Assert.Equal("8.0000|16.0000", Row("select TransItemSignQty||'|'||TransItemSignWT from TrkTransItem where TrkTransItemID=@p0", a(2)))
+        Assert.Equal("8.0000|16.0000", Row("select CargoItemSignQty||'|'||CargoItemSignWT from TrkCargoItem where TrkCargoItemID=@p0", a(1)))
+        Assert.Equal("200|200|16.0000", Row("select c.CarBillStatus||'|'||b.StatusOrderBillType||'|'||c.CarBillSignWT from TrkCarBill c, SvcOrderBill b where c.TrkCarBillID=@p0 and b.OrderBillID=@p1", a(0), o))
+        Assert.Equal(16D, CDec(PageDriver.Scalar("select q.WeightCount from SvcOrderBill b join SvcOrderQuantity q on b.OrderSubQtyID=q.OrderQuantityID where b.OrderBillID=@p0", o)))
+        Assert.Equal(1, CInt(PageDriver.Scalar("select OrderNode9Flag from SvcOrderNode where OrderBillID=@p0", o)))
+
+        PageDriver.Scalar("insert into MTEmployee(EmployeeNo,EmployeeNameC,Password,ValidFlag,PreviligeID) select 'HD01','签收员','hd',1,PreviligeID from MTEmployee where EmployeeNo='admin' on conflict do nothing")
+        d.Open("TMS/TMSUpTruckSigendQuantity.aspx?TrkCarBillID=" & a(0))
+        Assert.Contains("用户无权限", d.Html)
+        Dim h = PageDriver.Login("HD01", "hd")
+        h.Open("TMS/TMSUpTruckSigendQuantity.aspx?TrkCarBillID=" & a(0))
+        Assert.Equal("16", h.Value("CtlGridEdit1$0_12"))
+        h.Post("BtnSave", PageDriver.Fields("CtlGridEdit1$0_12", "5"))
+        Assert.Contains("签收吨数已超出", h.Html)
+        h.Post("BtnSave", PageDriver.Fields("CtlGridEdit1$0_11", "2", "CtlGridEdit1$0_12", "4", "dtOrderNode9Date", "2026-04-06 10:00"))
+        Assert.Contains("运单签收成功", h.Html)
+        Assert.Equal("2.0000|4.0000", Row("select TransItemSignQty||'|'||TransItemSignWT from TrkTransItem where TrkTransItemID=@p0", a(2)))
+        Assert.Equal(New Date(2026, 4, 6, 10, 0, 0), CDate(PageDriver.Scalar("select CargoItemSignDate from TrkCargoItem where TrkCargoItemID=@p0", a(1))))
     End Sub
 End Class
