@@ -271,4 +271,44 @@ Public Class TruckOrderTests
         d.Post("BtnSave", PageDriver.Fields("dtOrderNode3Date", "2026-05-09 12:00"))
         Assert.Equal(New Date(2026, 5, 9, 12, 0, 0), CDate(PageDriver.Scalar("select ArriveDate from SvcOrderBill where OrderBillID=@p0", o)))
     End Sub
+
+    <Fact>
+    Public Sub CargoItemQuickSplitsACargoItemWhoseTotalsStayTheSame()
+        Dim o As Integer = NewOrder("C-SPLIT", New Date(2026, 5, 3), 20)
+        Dim c As Integer = NewId("insert into TrkCargoItem(OrderBillID,TrkCargoName,TrkCargoNo,CargoItemQty,CargoItemWT,CargoItemVol) values (@p0,'铝锭','M-1',10,20,5) returning TrkCargoItemID", o)
+        Dim d = PageDriver.Login()
+        d.Open("TMS/TMSCargoItemQuick.aspx?OrderBillID=" & o & "&TrkCargoItemID=" & c)
+        Assert.Equal("M-1", d.Value("CtlGridEdit1$0_1"))
+        Dim f = PageDriver.Fields("CtlGridEdit1$new", "1", "CtlGridEdit1$0_2", "12", "CtlGridEdit1$0_3", "3", "CtlGridEdit1$0_4", "6",
+                                  "CtlGridEdit1$1_1", "M-1", "CtlGridEdit1$1_2", "9", "CtlGridEdit1$1_3", "2", "CtlGridEdit1$1_4", "4", "CtlGridEdit1$1_8", "乙方")
+        d.Post("BtnSave", f)
+        Assert.Contains("重量不可超出运单订单货物重量", d.Html)
+        f("CtlGridEdit1$1_2") = "8"
+        d.Open("TMS/TMSCargoItemQuick.aspx?OrderBillID=" & o & "&TrkCargoItemID=" & c)
+        d.Post("BtnSave", f)
+        Assert.Equal("铝锭:6:12:,铝锭:4:8:乙方", Row("select string_agg(TrkCargoName||':'||CargoItemQty::float||':'||CargoItemWT::float||':'||coalesce(Consignee,''), ',' order by TrkCargoItemID) from TrkCargoItem where OrderBillID=@p0", o))
+    End Sub
+
+    <Fact>
+    Public Sub OrderSpellConsolidatesOrdersAndMakesTheirFeesAgain()
+        Dim g As String = Guid.NewGuid().ToString("N").Substring(0, 6)
+        Dim o1 As Integer = NewOrder("C-SP1", New Date(2026, 5, 4), 3)
+        Dim o2 As Integer = NewOrder("C-SP2", New Date(2026, 5, 4), 5)
+        PageDriver.Scalar("update SvcOrderBill set CusAgentNo='FS'||@p2 where OrderBillID in (@p0,@p1); insert into TsInputFee(FeeGroupNo,FeeTypeNo,CreditDebitType,UnitPrice,UnitType,MinFee) values ('FS'||@p2,'398',1,10,13,40)", o1, o2, g)
+        Dim d = PageDriver.Login()
+        d.Open("TMS/TMSOrderSpell.aspx?MainKey=" & o1 & "," & o2)
+        d.Post("BtnSave", PageDriver.Fields("txtOP2No", "PD-" & g))
+        Assert.Contains("拼单成功 ！", d.Html)
+        Assert.Equal(2L, CLng(PageDriver.Scalar("select count(*) from SvcOrderBill where OP2No=@p0", "PD-" & g)))
+        Assert.Equal("C-SP1:40,C-SP2:50", Row("select string_agg(a.FeeObjectNo||':'||a.TotalFeeAmount::float, ',' order by a.FeeObjectNo) from SvcAccount a where a.OrderBillID in (@p0,@p1) and a.InnerType=100", o1, o2))
+        Dim o3 As Integer = NewOrder("C-SP3", New Date(2026, 5, 4), 1)
+        PageDriver.Scalar("update SvcOrderBill set OP2No='PD-OTHER' where OrderBillID=@p0", o3)
+        d.Open("TMS/TMSOrderSpell.aspx?MainKey=" & o1 & "," & o3)
+        d.Post("BtnSave", PageDriver.Fields("txtOP2No", "PD-" & g))
+        Assert.Contains("第2 条订单已存在拼单号", d.Html)
+        Assert.Equal("PD-OTHER", Row("select OP2No from SvcOrderBill where OrderBillID=@p0", o3))
+        PageDriver.Scalar("update SvcOrderBill set OP2No='' where OrderBillID=@p0", o3)
+        d.Post("BtnSave", PageDriver.Fields("txtOP2No", "PD-" & g))
+        Assert.Contains("第2,没有费用模板", d.Html)
+    End Sub
 End Class
