@@ -175,6 +175,7 @@ Partial Public Class TMSEDIAppointment
         Dim strApiUrl As String = ""
 
         strApiUrl = "https://srmapi.supplier.example/srm/srmMstAppointmentPeriod/getDriverAvailableSrmMstAppointmentPeriodAll"
+        If ConfigurationManager.AppSettings("SRMAppointmentUrl") <> "" Then strApiUrl = ConfigurationManager.AppSettings("SRMAppointmentUrl")
 
         Dim strMyEDI As String = ""
         strMyEDI = "{" & """companyName"":""" & Me.G_objService.SB_MyTrim(objMyTable.Rows(0).Item("ObjectNameC")) & """," & """date"": """ & dtCarActArrDate.Value.ToString("yyyy-MM-dd") & """}"

@@ -311,4 +311,25 @@ Public Class TruckOrderTests
         d.Post("BtnSave", PageDriver.Fields("txtOP2No", "PD-" & g))
         Assert.Contains("第2,没有费用模板", d.Html)
     End Sub
+
+    <Fact>
+    Public Sub EDIAppointmentAsksTheSuppliersApiForTheFreePeriodsOfTheConsigneesFactory()
+        Dim g As String = Guid.NewGuid().ToString("N").Substring(0, 6)
+        PageDriver.Scalar("insert into MTObject(ObjectNo,ObjectNameC) values ('1258','预约工厂'||@p0) on conflict (ObjectNo) do update set ObjectNameC=excluded.ObjectNameC", g)
+        Dim o As Integer = NewOrder(CStr(New Random().Next(100000, 999999)), New Date(2026, 5, 5), 2)
+        PageDriver.Scalar("update SvcOrderCustomer set FixConsigneeNo='1258' where OrderCustomerID=(select OrderCustomerID from SvcOrderBill where OrderBillID=@p0)", o)
+        Dim b As Integer = NewId("insert into TrkCarBill(CarBillCode,CarAirSeaType,CarCode) values ('CB-'||@p0,0,'沪B1') returning TrkCarBillID", g)
+        PageDriver.Scalar("insert into TrkTransBill(TrkCarBillID,OrderBillID) values (@p0,@p1)", b, o)
+        Dim d = PageDriver.Login()
+        d.Open("TMS/TMSEDIAppointment.aspx?TrkCarBillID=" & b)
+        Assert.Contains("存在运单未进行推送至SRM系统", d.Html)
+        PageDriver.Scalar("update TrkCarBill set CarAirSeaType=1 where TrkCarBillID=@p0", b)
+        Dim dtDay As Date = Enumerable.Range(0, 3).Select(Function(i) Date.Today.AddDays(i)).First(Function(x) x.DayOfWeek <> DayOfWeek.Saturday AndAlso x.DayOfWeek <> DayOfWeek.Sunday)
+        d.Open("TMS/TMSEDIAppointment.aspx?TrkCarBillID=" & b)
+        d.Post("", PageDriver.Fields("dtCarActArrDate", dtDay.ToString("yyyy-MM-dd")))
+        Assert.Equal("{""companyName"":""预约工厂" & g & """,""date"": """ & dtDay.ToString("yyyy-MM-dd") & """}", PageDriver.Received("Appointment").Last())
+        Assert.Matches("<tr><td>S\d{4}</td><td>预约工厂" & g & "</td><td>一厂</td><td>08:00-10:00</td><td>10</td><td>5</td><td>3</td>", d.Html)
+        d.Post("", PageDriver.Fields("dtCarActArrDate", Date.Today.AddDays(3).ToString("yyyy-MM-dd")))
+        Assert.Contains("预约时间不能超过3天", d.Html)
+    End Sub
 End Class
