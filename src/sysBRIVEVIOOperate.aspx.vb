@@ -80,7 +80,7 @@ Partial Public Class sysBRIVEVIOOperate
         Dim objInfo(0) As Object
         objInfo(0) = objAjax
 
-        If lRet > 0 Then
+        If lRet > 0 OrElse lRet = -1 Then
             sScriptCode = GetScriptCode(lRet)
             If sScriptCode.Length > 0 Then
                 Dim objScript As New SysScript(True)

@@ -18,7 +18,7 @@ Namespace My
 
         <Global.System.Configuration.ApplicationScopedSettingAttribute(),
          Global.System.Configuration.SpecialSettingAttribute(Global.System.Configuration.SpecialSetting.WebServiceUrl),
-         Global.System.Configuration.DefaultSettingValueAttribute("http://127.0.0.1:8090/axis2/services/SajtIssueInvoiceService")>
+         Global.System.Configuration.DefaultSettingValueAttribute("http://127.0.0.1:8094/axis2/services/SajtIssueInvoiceService")>
         Public ReadOnly Property ObneNia_ZSINVO_SajtIssueInvoiceService() As String
             Get
                 Return CType(Me("ObneNia_ZSINVO_SajtIssueInvoiceService"), String)
