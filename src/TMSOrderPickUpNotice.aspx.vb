@@ -164,7 +164,7 @@ Public Class TMSOrderPickUpNotice
 
 
         ' FileShare.Read lets concurrent requests open the same header image.
-        Dim drawStream As New System.IO.FileStream("C:\AWService\RptFile\Picture\SGL模板抬头.jpg", System.IO.FileMode.Open, IO.FileAccess.Read, IO.FileShare.Read)
+        Dim drawStream As New System.IO.FileStream(Server.MapPath("~/RptFile/Picture/SGL模板抬头.jpg"), System.IO.FileMode.Open, IO.FileAccess.Read, IO.FileShare.Read)
         oPDF.AddPicture(0, CurY - 37, 1, drawStream)
     End Sub
 

@@ -74,4 +74,51 @@ Public Class ScriptPrintTests
         Assert.Contains("<RetPara Name=""ErrMsg"" Value=""开票金额必须大于零"" />", strAns)
         Assert.Null(PageDriver.Scalar("select ServiceTransFlag from SvcInvoice where InvoiceID=@p0", id))
     End Sub
+
+    ''' <summary>A car bill (flow number FL+tag, carrier 承运+tag) carrying an order of consignee 收货+tag+n for each n; gives its TrkCarBillID and the OrderBillIDs.</summary>
+    Private Shared Function NewCarBill(ByVal strTag As String, ByVal lOrders As Integer) As Integer()
+        PageDriver.Scalar("insert into MTObject (ObjectNo, ObjectNameC) values (@p0, @p1), (@p2, @p3)", "C" & strTag, "承运" & strTag, "K" & strTag, "客户" & strTag)
+        Dim lCar = CInt(PageDriver.Scalar("insert into TrkCarBill (CarBillFlowNo, TruckCarrierNo) values (@p0, @p1) returning TrkCarBillID", "FL" & strTag, "C" & strTag))
+        Dim aIDs As New List(Of Integer) From {lCar}
+        For n = 1 To lOrders
+            Dim lShipper = CInt(PageDriver.Scalar("insert into SvcOrderShipper (Shipper, ShipperTel, Consignee, ActConsigneeNo, ConsigneeTel) values (@p0, '021-1', @p1, @p2, @p3) returning OrderShipperID",
+                "发货" & strTag & n, "收货" & strTag & n, "RC" & strTag & n, "139" & strTag & n))
+            Dim lCustomer = CInt(PageDriver.Scalar("insert into SvcOrderCustomer (CustomerNo) values (@p0) returning OrderCustomerID", "K" & strTag))
+            Dim lOrder = CInt(PageDriver.Scalar("insert into SvcOrderBill (OBLInnerType, OrderShipperID, OrderCustomerID, OrderBillCode) values (182, @p0, @p1, @p2) returning OrderBillID", lShipper, lCustomer, "OB" & strTag & n))
+            PageDriver.Scalar("insert into TrkTransBill (TrkCarBillID, OrderBillID) values (@p0, @p1)", lCar, lOrder)
+            aIDs.Add(lOrder)
+        Next
+        Return aIDs.ToArray()
+    End Function
+
+    <Fact>
+    Public Sub GetDataPrintAnswersThePrintDataOfTheRecordAndCondition()
+        Dim strTag = Rnd.Next(100000, 999999).ToString()
+        Dim aIDs = NewCarBill(strTag, 2)
+        Dim strCond = Convert.ToBase64String(Text.Encoding.UTF8.GetBytes(Uri.EscapeDataString(" And SvcOrderBill.OrderBillID=" & aIDs(2))))
+        Dim d = PageDriver.Login()
+        d.Open("GetDataPrint.aspx?PrtType=510&PrtTempletIdx=510&PrtMainKey=" & aIDs(0) & "&PrtAttSQL=" & Uri.EscapeDataString(strCond))
+        Assert.Contains("<PrintData PrtType=""510"" PrtTempletIdx=""510"" MainKey=""" & aIDs(0) & """><Row><CarBillFlowNo>FL" & strTag & "</CarBillFlowNo><ObjTruckCarrierNo>承运" & strTag & "</ObjTruckCarrierNo>", d.Html)
+        Assert.Contains("<Consignee>收货" & strTag & "2</Consignee>", d.Html)
+        Assert.DoesNotContain("收货" & strTag & "1", d.Html)
+        d.Open("GetDataPrint.aspx?PrtType=510&PrtTempletIdx=510&PrtMainKey=" & aIDs(0))
+        Assert.Equal(2, Regex.Matches(d.Html, "<Row>").Count)
+    End Sub
+
+    <Fact>
+    Public Sub PickUpNoticeIsAPdfPageForEachOrderOfTheCarBill()
+        Dim strTag = Rnd.Next(100000, 999999).ToString()
+        Dim aIDs = NewCarBill(strTag, 2)
+        Dim aPdf = PageDriver.Login().Download("TMSOrderPickUpNotice.aspx?TrkCarBillID=" & aIDs(0))
+        Using oPdf = UglyToad.PdfPig.PdfDocument.Open(aPdf)
+            Dim aPages = oPdf.GetPages().Select(Function(p) p.Text).ToList()
+            Assert.Equal(2, aPages.Count)
+            For n = 1 To 2
+                Dim strPage = aPages.Single(Function(t) t.Contains("收货" & strTag & n))
+                For Each strText In {"FL" & strTag, "承运" & strTag, "发货" & strTag & n, "RC" & strTag & n, "139" & strTag & n}
+                    Assert.Contains(strText, strPage)
+                Next
+            Next
+        End Using
+    End Sub
 End Class
