@@ -7,6 +7,7 @@ Imports AWWebSvrCtl
 Imports AWWebSvrCtl.Utils.my
 
 Imports AWSvcMain
+Imports AWFMSMain
 
 Public Class ScanOrderOperateRec
     Inherits SysPageBase

@@ -1,5 +1,6 @@
 Imports AWWebSvrCtl
 Imports AWSvcMain
+Imports AWFMSMain
 Imports AWSysBase
 Imports System.Math
 

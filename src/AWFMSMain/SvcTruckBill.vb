@@ -34,6 +34,13 @@ Namespace Global.AWFMSMain
         Public Property TrkWeightCount As Decimal
         Public Property LinkManNo1 As String
         Public Property LinkTel1 As String
+        Public Property OrderBillID As Integer
+        Public Property DeliveryCityNo As String
+        Public Property DeliveryAreaNo As String
+        Public Property DeliveryDestination As String
+        Public Property TransferResult As Integer
+        Public Property TrkResultDate As Date
+        Public Property TrkResultNote As String
 
         ''' <summary>Saves the trucking order; one that has no code yet is given the next one of its flow-number rule.</summary>
         Public Function SaveToDBTMS() As Boolean

@@ -13,5 +13,9 @@ Namespace Global.AWSvcMain
         Public Property ImExType As Integer
         Public Property SalesNo As String
         Public Property OrderBillCode As String
+        Public Property OrderCustomerID As Integer
+        Public Property OrderOperateID As Integer
+        Public Property ShippingDate As Date
+        Public Property ArriveDate As Date
     End Class
 End Namespace

@@ -121,4 +121,37 @@ Public Class ScriptPrintTests
             Next
         End Using
     End Sub
+
+    <Fact>
+    Public Sub HandheldOrderScanPagesOpenFromTheirLinksAndSaveTheSteps()
+        Dim strTag = Rnd.Next(100000, 999999).ToString()
+        Dim lCustomer = CInt(PageDriver.Scalar("insert into SvcOrderCustomer (CustomerNo) values (@p0) returning OrderCustomerID", "K" & strTag))
+        Dim lOper = CInt(PageDriver.Scalar("insert into SvcOrderOperate (Op11Note) values ('') returning OrderOperateID"))
+        Dim lOrder = CInt(PageDriver.Scalar("insert into SvcOrderBill (OrderBillCode, OrderCustomerID, OrderOperateID, ShippingDate) values (@p0, @p1, @p2, '2024-05-06') returning OrderBillID", "OB" & strTag, lCustomer, lOper))
+        PageDriver.Scalar("insert into SvcTruckBill (OrderBillID, TrkQtyCount, DeliveryDestination) values (@p0, 12, @p1)", lOrder, "目的" & strTag)
+        Dim lPrc = CInt(PageDriver.Scalar("insert into SvcOrderProcess (OrderBillID, WorkCode) values (@p0, @p1) returning OrderProcessID", lOrder, "W" & strTag))
+        Dim d = PageDriver.Login()
+        d.Open("WMSHandle/HandleMainTMS.aspx?UID=D" & strTag)
+        d.Open(Regex.Match(d.Html, "id=""lnkProcess"" href=""([^""]+)""").Groups(1).Value.Replace("&amp;", "&"))
+        Assert.Contains("/WMSHandle/ScanOrderProcess.aspx?UID=D" & strTag, d.Url)
+        d.Open("WMSHandle/ScanOrderProcess.aspx?UID=D" & strTag & "&OrderBillID=" & lOrder)
+        Assert.Equal("OB" & strTag, d.Value("txtOrderBillCode"))
+        Assert.Equal("目的" & strTag, d.Value("txtDeliveryDestination"))
+        Assert.Equal("12", d.Value("nmTrkQtyCount"))
+        Assert.Contains("/WMSHandle/ScanOrderProcessRec.aspx?OrderProcessID=" & lPrc & "&OrderBillID=" & lOrder, d.Html.Replace("&amp;", "&"))
+
+        d.Open("WMSHandle/ScanOrderOperateList.aspx?UID=D" & strTag & "&OrderBillID=" & lOrder)
+        Dim strRec = Regex.Match(WebUtility.HtmlDecode(d.Html), "http://[^""]*/WMSHandle/ScanOrderOperateRec\.aspx\?[^""]*").Value
+        d.Open(strRec)
+        Assert.Equal("K" & strTag, d.Value("mtCustomerNo"))
+        d.Post("", PageDriver.Fields("txtOp11Note", "提" & strTag, "ImageButton1.x", "1", "ImageButton1.y", "1"))
+        d.Open(strRec)
+        d.Post("", PageDriver.Fields("txtOp13Note", "到" & strTag, "ImageButton3.x", "1", "ImageButton3.y", "1"))
+        Assert.Equal(1L, PageDriver.Scalar("select count(*) from SvcOrderOperate where OrderOperateID=@p0 and Op11Flag=1 and Op11Note=@p1 and Op11PersonNo=@p2 and Op11Date > '2000-01-01' and Op13Flag=1 and Op13Note=@p3 and coalesce(Op12Flag, 0)=0",
+            lOper, "提" & strTag, "D" & strTag, "到" & strTag))
+        d.Open(strRec)
+        Assert.Equal("提" & strTag, d.Value("txtOp11Note"))
+        Assert.DoesNotContain("ImageButton1", d.Html)
+        Assert.Contains("ImageButton2", d.Html)
+    End Sub
 End Class
