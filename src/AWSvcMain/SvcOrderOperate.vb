@@ -29,39 +29,47 @@ Namespace Global.AWSvcMain
         Public Property Op14Flag As Integer
         Public Property Op14PersonNo As String
 
+        Private Function StepValue(ByVal n As Integer, ByVal strField As String) As Object
+            Return CallByName(Me, "Op" & n & strField, CallType.Get)
+        End Function
+
+        Private Sub SetStepValue(ByVal n As Integer, ByVal strField As String, ByVal oValue As Object)
+            CallByName(Me, "Op" & n & strField, CallType.Let, oValue)
+        End Sub
+
         Public Property OpDate(ByVal n As Integer) As Date
             Get
-                Return CDate(CallByName(Me, "Op" & n & "Date", CallType.Get))
+                Return CDate(StepValue(n, "Date"))
             End Get
             Set(ByVal value As Date)
-                CallByName(Me, "Op" & n & "Date", CallType.Let, value)
+                SetStepValue(n, "Date", value)
             End Set
         End Property
 
         Public Property OpNote(ByVal n As Integer) As String
             Get
-                Return CStr(CallByName(Me, "Op" & n & "Note", CallType.Get))
+                Return CStr(StepValue(n, "Note"))
             End Get
             Set(ByVal value As String)
-                CallByName(Me, "Op" & n & "Note", CallType.Let, value)
+                SetStepValue(n, "Note", value)
             End Set
         End Property
 
         Public Property OpFlag(ByVal n As Integer) As Integer
             Get
-                Return CInt(CallByName(Me, "Op" & n & "Flag", CallType.Get))
+                Return CInt(StepValue(n, "Flag"))
             End Get
             Set(ByVal value As Integer)
-                CallByName(Me, "Op" & n & "Flag", CallType.Let, value)
+                SetStepValue(n, "Flag", value)
             End Set
         End Property
 
         Public Property OpPersonNo(ByVal n As Integer) As String
             Get
-                Return CStr(CallByName(Me, "Op" & n & "PersonNo", CallType.Get))
+                Return CStr(StepValue(n, "PersonNo"))
             End Get
             Set(ByVal value As String)
-                CallByName(Me, "Op" & n & "PersonNo", CallType.Let, value)
+                SetStepValue(n, "PersonNo", value)
             End Set
         End Property
 
