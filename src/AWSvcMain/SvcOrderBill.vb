@@ -53,6 +53,7 @@ Namespace Global.AWSvcMain
         Public Property WholePartType As Integer
         Public Property OMSLSOrderID As Integer
         Public Property OrderCustomerID As Integer
+        Public Property OrderOperateID As Integer
         Public Property OrderShipperID As Integer
         Public Property OrderPortID As Integer
         Public Property OrderStockID As Integer
