@@ -71,8 +71,11 @@ Public Class SVCAddinvoiceChoice
         sndData.KeyID = 5000
         sndData.Method = "InvoiceSearch"
         sndData.ClientNo = G_objService.LG_GetParaStr(101)
+        sndData.DataContent = JsonConvert.SerializeObject(New With {.mdmCode = MDMcode})
         If objInt.EDIExecMethod(sndData, rtnData) = False Then
         End If
+        ' The platform's answer is read into the list (GetAnalysisJson); a failed call lists nothing.
+        Return rtnData.OK AndAlso GetAnalysisJson(rtnData.Data, data, "")
     End Function
     '解析Json
     Protected Function GetAnalysisJson(ByVal strEDI As String, ByRef data As DataTable, ByRef ErrorMessage As String) As Boolean
@@ -86,7 +89,7 @@ Public Class SVCAddinvoiceChoice
                 Return False
             End If
             Dim success As Boolean = True
-            Dim bl As New AWSvcMain.SvcCBWholeBill
+            Dim bl As New AWFMSMain.SvcCBWholeBill
             Dim invodata As New DataTable
             ' Columns are filled by position 0 to 6 below, so their order must match the captions
             ' in strCaption. Reordering one without the other shifts values under the wrong

@@ -8,7 +8,7 @@ Imports AWSysBase.SysUtils
 Imports AWWebSvrCtl.CustomControls
 Imports Tatium.AWSvcMainBase
 Imports AWSysBase
-Imports NPOI.SS.Formula.Functions
+Imports Functions = NPOI.SS.Formula.Functions
 Imports NPOI.HSSF.UserModel
 Imports NPOI.SS.UserModel
 Imports AWSysPrint.SvcPrintBase

@@ -2,7 +2,7 @@
 Option Strict Off
 Option Explicit On
 Imports system.IO
-Imports System.Data.OleDb
+Imports System.Data.Odbc
 Imports System.Web.UI
 Imports System.Web.UI.Page
 
@@ -57,19 +57,19 @@ Public Class SvcIPDFPicView
         Dim strSQL As String = "Select * from CRMPic where  " & strWhere & "   and (PicFileName like '%.gif' or PicFileName like '%.pdf'  or PicFileName like '%.bmp' or PicFileName like '%.jpeg' or PicFileName like '%.psd'or PicFileName like '%.jpg' or PicFileName like '%.png')"
 
 
-        Dim oConn As New OleDb.OleDbConnection(G_objService.Sys_ConnString(0))
+        Dim oConn As New Odbc.OdbcConnection(G_objService.Sys_ConnString(0))
         Try
             oConn.Open()
         Catch ex As Exception
         End Try
 
-        Dim oCmd As New OleDb.OleDbCommand
+        Dim oCmd As New Odbc.OdbcCommand
         oCmd.Connection = oConn
         oCmd.CommandType = CommandType.Text
         oCmd.CommandText = strSQL
         oCmd.Parameters.AddWithValue("?", If(strMainkey, ""))
 
-        Dim odbAdpTable As New OleDb.OleDbDataAdapter
+        Dim odbAdpTable As New Odbc.OdbcDataAdapter
         odbAdpTable.SelectCommand = oCmd
         Dim ds As New DataSet()
 
@@ -105,7 +105,8 @@ Public Class SvcIPDFPicView
     Public Function GetPosition(ByVal path As String) As String
         path = Replace(path, "\", "/")
         Dim newpath As String
-        newpath = "http://files.example:1500/UploadFiels/Site/CRM" & path
+        ' The address of the uploaded pictures is a setting (system value 10209), as on the other picture pages.
+        newpath = G_objService.DB_GetSystemValue(10209) & path
         Return newpath
     End Function
 

@@ -23,6 +23,21 @@ Public Class SvcInvoiceFefuse
 
         End If
     End Sub
+
+    ''' <summary>Sends the invoice (MainKey) back with the reason given, when 退回 is chosen.</summary>
+    Private Sub BtnSave_ServerClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles BtnSave.ServerClick
+        oInvo.SetService(G_objService)
+        If ctRefFlag.Value <> 1 Then
+            m_strErrorMsg = "请选择退回！"
+            lOK = 0
+        ElseIf oInvo.RefuseInvo(m_lKeyID, txtRefNote.Value) Then
+            m_strErrorMsg = "发票已退回！"
+            lOK = 1
+        Else
+            m_strErrorMsg = oInvo.ErrorMessage
+            lOK = 0
+        End If
+    End Sub
 #End Region
 
 End Class

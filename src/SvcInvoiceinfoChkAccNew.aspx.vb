@@ -461,7 +461,7 @@ Public Class SvcInvoiceinfoChkAccNew
     End Sub
     ''更新推送相关服务明细
     Public Function MakeInvoiceServiceDetail(ByVal lMyInvoiceID As Integer) As Boolean
-        Dim oInvoiceSD As New AWFMSMainBase.SvcInvoiceServiceDetail
+        Dim oInvoiceSD As New AWSvcMain.SvcInvoiceServiceDetail
         oInvoiceSD.SetService(G_objService)
         oInvoiceSD.ClearData(False)
         oInvoiceSD.InvoiceID = lMyInvoiceID

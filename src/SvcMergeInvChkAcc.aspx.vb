@@ -1,4 +1,4 @@
-Imports Fennoza.AWFinMain
+Imports Tatium.AWFinMain
 ''' <summary>
 ''' Page_Load runs on every request, the save postback included, so the statement IDs, names and
 ''' flags below are rebuilt before BtnSave_ServerClick reads them.

@@ -1,4 +1,5 @@
 Imports AWSvcMain
+Imports AWSysBase
 
 Public Class SvcOrderLstPic
     Inherits AWWebSvrCtl.SysPageBase

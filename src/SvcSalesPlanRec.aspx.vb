@@ -18,6 +18,49 @@ Partial Public Class SvcSalesPlanRec
 
     Private designerPlaceholderDeclaration As System.Object
 
+    ''' <summary>A plan opens on its key (MainKey); a new one starts on this month, valid, made by the login.</summary>
+    Private Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+        osales.SetService(G_objService)
+        lMainkey = m_lKeyID
+        If Not IsPostBack Then
+            If lMainkey > 0 AndAlso osales.LoadFromDB(lMainkey) Then
+                ShowFrObj()
+            Else
+                ctSalesPlanYear.Value = Today.Year
+                ctSalesPlanMonth.Value = Today.Month
+                ctvalidflag.Value = 1
+                mtSalesPlanMakingPersonNo.Value = G_objService.LG_GetParaStr(101)
+                dtSalesPlanMakingDate.Value = Now
+            End If
+            mtSalesPlanMakingPersonNo.Locked = True
+            dtSalesPlanMakingDate.Locked = True
+            mtSalesPlanLastPersonNo.Locked = True
+            dtSalesPlanLastDate.Locked = True
+        End If
+    End Sub
+
+    ''' <summary>Saves the plan (the maker on a new one, the last change on each) and opens it again on its key.</summary>
+    Private Function DoSave() As Boolean
+        If lMainkey > 0 Then
+            If Not osales.LoadFromDB(lMainkey) Then
+                m_strErrorMsg = osales.ErrorMessage
+                Return False
+            End If
+        Else
+            osales.SalesPlanMakingPersonNo = G_objService.LG_GetParaStr(101)
+            osales.SalesPlanMakingDate = Now
+        End If
+        SaveToObj()
+        osales.SalesPlanLastPersonNo = G_objService.LG_GetParaStr(101)
+        osales.SalesPlanLastDate = Now
+        If Not osales.SaveToDB() Then
+            m_strErrorMsg = osales.ErrorMessage
+            Return False
+        End If
+        PageAfterSaveInit(osales.SalesPlanID)
+        Return True
+    End Function
+
     '定义指针变量
 
     Public osales As New AWFMSMain.SvcSalesPlan

@@ -17,14 +17,15 @@ Public Class SvcShowFile
         Picyl = CInt(G_objService.SB_MyVal(Request("PIC")))
         Dim rst As ADODB.Recordset = G_objService.DB_ExecSelectSQL("select PicPath from SvcOrderPic where OrderPicID=" & lPicID, False)
         If rst.EOF = False Then
-            strFilePath = "E:\UpLoadFiels\VALBELIA\" & rst.Fields("PicPath").Value.ToString
+            ' The upload folder (system value 10210), where SysAllUploadSvr keeps the files.
+            strFilePath = G_objService.DB_GetSystemValue(10210) & rst.Fields("PicPath").Value.ToString.Replace("\", IO.Path.DirectorySeparatorChar)
         End If
 
         If strFilePath IsNot Nothing AndAlso strFilePath.Trim.Length > 0 Then
             G_objService.Sys_WriteDebug("strFilePath", strFilePath)
             If System.IO.File.Exists(strFilePath) Then
                 If Picyl = 1 Then
-                    strFilePath = "http:\\203.0.113.10\" & strFilePath.Substring(3, strFilePath.Length - 3)
+                    strFilePath = ResolveUrl("~/" & strFilePath.Substring(Request.PhysicalApplicationPath.Length))
                     G_objService.Sys_WriteDebug("strFilePath", strFilePath)
                     Me.Response.Write("<script>window.location.href='" & strFilePath.Replace("\", "/") & "';</script>")
                 Else
@@ -83,7 +84,6 @@ Public Class SvcShowFile
         Dim book As Excel.Workbook = Nothing
         Try
             app = New Excel.Application()
-            strPath = System.AppDomain.CurrentDomain.SetupInformation.ApplicationBase.ToString & "SvcPreShow\File\01.xlsx"
             app.Visible = False
             app.DisplayAlerts = False
             book = app.Workbooks.Open(strPath)

@@ -16,5 +16,10 @@ Namespace Global.AWFMSMain
             AddPart("OrderCustomID", Obj_Custom)
             AddPart("OrderStockID", Obj_Stock)
         End Sub
+
+        ''' <summary>Stages of a bill's fees; the invoice pages check their rights at Input (0, no object type: every right).</summary>
+        Public Enum AWStatusConst
+            Input = 0
+        End Enum
     End Class
 End Namespace

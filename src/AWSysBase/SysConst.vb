@@ -113,6 +113,8 @@ Namespace Global.AWSysBase
             [ReadOnly] = 1
             eSysSaveOK = 1
             SYS_OBJSTATUS_SAVED = 1
+            New_Record = 0
+            InputWrite = 0
         End Enum
 
         ''' <summary>
@@ -121,6 +123,25 @@ Namespace Global.AWSysBase
         Public Enum PrvFormOperatorConstants
             sysPrvShow = 0
             DeleteVisible = 0
+            Prv_Select = 1
+            PrvForm_FirstDoData = 1
+            PrvFormOpOnlySelf = 2
+        End Enum
+
+        ''' <summary>Object types of PageChkPrvObject: 1000002 the order bill.</summary>
+        Public Enum PrvObjectConstants
+            PrvObjOrderBill = 1000002
+        End Enum
+
+        ''' <summary>Operations a right allows, as flags of a list's buttons (CtlListView.DoNewUpdate): 2 update/delete, as the picture lists take it away.</summary>
+        Public Enum PrvOperatorConstants
+            PrvOpAddNew = 2
+        End Enum
+
+        ''' <summary>Flags of a list's buttons (CtlListView.DoNewUpdate): 2 update/delete (as the picture lists take it away), 512 view only.</summary>
+        Public Enum PageButtonConst
+            FC_ADDNEW = 2
+            FC_VIEW = 512
         End Enum
 
         ''' <summary>Numbers of the login parameters (SysServer.LG_GetParaStr).</summary>

@@ -136,7 +136,7 @@ Namespace Global.AWWebSvrCtl.CustomControls
         Public Sub AddBtn(ByVal strName As String, ByVal strCaption As String, ByVal strFunction As String, Optional ByVal bSelect As Boolean = False, Optional ByVal lWidth As Integer = 0, Optional ByVal bLock As Boolean = False)
             Dim oBtns As ArrayList = If(TryCast(ViewState("Btns"), ArrayList), New ArrayList)
             For Each a As String() In oBtns
-                If a(0) = strName Then Return
+                If a(0) = strName AndAlso a(2) = strFunction Then Return
             Next
             oBtns.Add(New String() {strName, strCaption, strFunction, CStr(lWidth)})
             ViewState("Btns") = oBtns

@@ -8,6 +8,9 @@ Namespace Global.Tatium.SysInterface
         Public Property MainKey As String = ""
         Public Property FlowNo As String = ""
         Public Property Note As String = ""
+        ''' <summary>The number of the interface the call goes to, and the client (login) that makes it.</summary>
+        Public Property KeyID As Integer
+        Public Property ClientNo As String = ""
 
         Public Sub SetService(ByVal oService As AWSysBase.SysServer)
             m_objService = oService

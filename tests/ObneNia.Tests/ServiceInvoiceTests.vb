@@ -1,0 +1,250 @@
+' The service invoice pages (an invoice of fees, its two reviews and sending back, the statement
+' pages, the job invoice), the sales plan, the attachment lists and the file preview, driven
+' through the running site.
+Public Class ServiceInvoiceTests
+    Private Shared ReadOnly Rnd As New Random()
+
+    ''' <summary>A customer of its own (MTObject) for one test.</summary>
+    Private Shared Function NewCustomer() As String
+        Dim strNo = "SI" & Rnd.Next(1000000, 9999999)
+        PageDriver.Scalar("insert into MTObject (ObjectNo, ObjectNameC) values (@p0, @p1)", strNo, "客户" & strNo)
+        Return strNo
+    End Function
+
+    ''' <summary>A receivable fee on no invoice: its account and fee line; gives the fee line's key.</summary>
+    Private Shared Function NewFee(strCust As String, dAmount As Decimal, lTaxRate As Integer, Optional lHBill As Integer = 0, Optional lCDType As Integer = 1) As Integer
+        Return CInt(PageDriver.Scalar("with a as (insert into SvcAccount (FeeObjectNo, CreditDebitType, CurrencyType, TotalFeeAmount, TaxRateType, InvoID, HBillID, AccountType, InnerFeeType)" &
+            " values (@p0, @p3, 0, @p1, @p2, -1, @p4, 0, 0) returning AccountID) insert into SvcOrderFee (AccountID) select AccountID from a returning OrderFeeID", strCust, dAmount, lTaxRate, lCDType, lHBill))
+    End Function
+
+    ''' <summary>A finished receivable statement of the customer holding the fees' accounts; gives its key.</summary>
+    Private Shared Function NewStatement(strCust As String, ParamArray aFees() As Integer) As Integer
+        Dim lChk = CInt(PageDriver.Scalar("insert into SvcCheckNote (CheckNoteFlowCode, CheckObjectNo, ChkCdtDbtType, FinishFlag, ISTMSFlag, ISWMSFlag, ISFMSFlag, CheckNote)" &
+            " values ('DZ' || floor(random()*1e8)::bigint, @p0, 1, 1, 1, 0, 0, 'stmt') returning CheckNoteID", strCust))
+        For Each lFee In aFees
+            PageDriver.Scalar("insert into SvcCheckNoteDetail (CheckNoteID, AccountID) select @p0, AccountID from SvcOrderFee where OrderFeeID=@p1", lChk, lFee)
+        Next
+        Return lChk
+    End Function
+
+    Private Shared Function InvoiceOf(lFee As Integer) As Integer
+        Return CInt(PageDriver.Scalar("select coalesce(a.InvoID,-1) from SvcAccount a join SvcOrderFee f on f.AccountID=a.AccountID where f.OrderFeeID=@p0", lFee))
+    End Function
+
+    Private Shared Function Invoice(lInvo As Integer, strCols As String) As String
+        Return CStr(PageDriver.Scalar("select concat_ws('|', " & strCols & ") from SvcInvoice where InvoiceID=@p0", lInvo))
+    End Function
+
+    <Fact>
+    Public Sub SvcInvoiceinfoPutsTheFeesOnOneInvoiceOnlyOnce()
+        Dim strCust = NewCustomer()
+        Dim f1 = NewFee(strCust, 100.5D, 1060), f2 = NewFee(strCust, 200D, 1060), f3 = NewFee(strCust, 7D, 1060, 0, 0)
+        Dim d = PageDriver.Login()
+        d.Open("SvcInvoiceinfo.aspx?CreditDebitType=1&FeeIDs=" & f1 & "," & f2 & "," & f3)
+        Assert.Equal(strCust, d.Value("mtoverobject"))
+        Assert.Equal("客户" & strCust, d.Value("txtobjectname"))
+        d.Post("BtnSave", PageDriver.Fields("ctTaxRate", "1060", "txtInvoiceNote", "开票备注"))
+        Assert.Contains("生成成功", d.Html)
+        Dim lInvo = InvoiceOf(f1)
+        Assert.True(lInvo > 0)
+        Assert.Equal({lInvo, lInvo}, {InvoiceOf(f2), InvoiceOf(f3)})
+        ' a receivable invoice: the payable fee subtracts
+        Assert.Equal(strCust & "|1060|293.5000|1|开票备注|1", Invoice(lInvo, "OverObject, TaxRate, TotalFeeAmount, ApplyFlag, InvoiceNote, CreditDebitType"))
+        Assert.Matches("^FP\d{8}$", Invoice(lInvo, "InvoiceCode"))
+        Assert.Equal(Invoice(lInvo, "InvoiceCode"), CStr(PageDriver.Scalar("select a.InvoiceCode from SvcAccount a join SvcOrderFee f on f.AccountID=a.AccountID where f.OrderFeeID=@p0", f2)))
+        d.Open("SvcInvoiceinfo.aspx?CreditDebitType=1&FeeIDs=" & f1)
+        d.Post("BtnSave")
+        Assert.Contains("有费用已开票", d.Html)
+        Assert.Equal(1L, CLng(PageDriver.Scalar("select count(*) from SvcInvoice where OverObject=@p0", strCust)))
+    End Sub
+
+    <Fact>
+    Public Sub AnInvoicePassesTheFirstThenTheSecondReviewAndIsSentBack()
+        Dim strCust = NewCustomer()
+        Dim f1 = NewFee(strCust, 50D, 1060)
+        Dim d = PageDriver.Login()
+        d.Open("SvcInvoiceinfo.aspx?CreditDebitType=1&FeeIDs=" & f1)
+        d.Post("BtnSave")
+        Dim lInvo = InvoiceOf(f1)
+        d.Open("SvcInvoSecondSH.aspx?MainKey=" & lInvo)
+        d.Post("BtnSave", PageDriver.Fields("ctSecondSHFlag", "1"))
+        Assert.Contains("发票未初审，不能复审", d.Html)
+        d.Open("SvcInvoFirstSH.aspx?MainKey=" & lInvo)
+        d.Post("BtnSave", PageDriver.Fields("ctFirstSHFlag", "1"))
+        Assert.Equal("1|0|admin", Invoice(lInvo, "FirstSHFlag, coalesce(SecondSHFlag,0), LatestPersonNo"))
+        d.Open("SvcInvoSecondSH.aspx?MainKey=" & lInvo)
+        d.Post("BtnSave", PageDriver.Fields("ctSecondSHFlag", "1"))
+        Assert.Equal("1|1", Invoice(lInvo, "FirstSHFlag, SecondSHFlag"))
+        d.Open("SvcInvoFirstSH.aspx?MainKey=" & lInvo)
+        Assert.Equal("1", d.Value("ctFirstSHFlag"))
+        d.Post("BtnSave", PageDriver.Fields("ctFirstSHFlag", "0"))
+        Assert.Contains("发票已复审，不能取消初审", d.Html)
+        d.Open("SvcInvoiceFefuse.aspx?MainKey=" & lInvo)
+        d.Post("BtnSave", PageDriver.Fields("ctRefFlag", "0", "txtRefNote", "x"))
+        Assert.Contains("请选择退回", d.Html)
+        d.Post("BtnSave", PageDriver.Fields("ctRefFlag", "1", "txtRefNote", "抬头有误"))
+        Assert.Contains("发票已退回", d.Html)
+        Assert.Equal("1|抬头有误|0|0|0", Invoice(lInvo, "RefFlag, RefNote, FirstSHFlag, SecondSHFlag, ApplyFlag"))
+        d.Open("SvcInvoSecondSH.aspx?MainKey=" & lInvo)
+        Assert.Equal("1", d.Value("ctRefFlag"))
+        Assert.Equal("抬头有误", d.Value("txtRefNote"))
+        ' the first review refuses too, and passing it again clears the refusal
+        d.Open("SvcInvoFirstSH.aspx?MainKey=" & lInvo)
+        d.Post("BtnSave", PageDriver.Fields("ctRefFlag", "0", "ctFirstSHFlag", "1"))
+        Assert.Equal("0|1", Invoice(lInvo, "RefFlag, FirstSHFlag"))
+        Assert.Contains("发票不存在", d.Open("SvcInvoFirstSH.aspx?MainKey=-5"))
+    End Sub
+    <Fact>
+    Public Sub TheStatementPagesInvoiceAStatementByTaxRateWholeOrMerged()
+        Dim strCust = NewCustomer()
+        Dim f1 = NewFee(strCust, 10D, 1060), f2 = NewFee(strCust, 20D, 1060), f3 = NewFee(strCust, 40D, 1090)
+        Dim lChk = NewStatement(strCust, f1, f2, f3)
+        Dim strCode = CStr(PageDriver.Scalar("select CheckNoteFlowCode from SvcCheckNote where CheckNoteID=@p0", lChk))
+        Dim d = PageDriver.Login()
+        d.Open("SvcBreakRateInvChkAcc.aspx?CreditDebitType=1&ChkID=" & lChk)
+        Assert.Equal(strCust, d.Value("mtAccountObjectNo"))
+        d.Post("BtnSave", PageDriver.Fields("ctTaxRate", "1130"))
+        Assert.Contains("无此税率的费用", d.Html)
+        d.Post("BtnSave", PageDriver.Fields("ctTaxRate", "1090"))
+        Dim lInvo = InvoiceOf(f3)
+        Assert.True(lInvo > 0)
+        Assert.Equal({-1, -1}, {InvoiceOf(f1), InvoiceOf(f2)})
+        Assert.Equal("1090|40.0000|" & strCode & "|1|1", Invoice(lInvo, "TaxRate, TotalFeeAmount, ChkNoteFlowCode, ISTMSFlag, ApplyFlag"))
+        ' the whole statement: what is left of it
+        d.Open("SvcInvoiceinfoChkAcc.aspx?CreditDebitType=1&ChkID=" & lChk)
+        d.Post("BtnSave", PageDriver.Fields("ctTaxRate", "1060"))
+        Dim lInvo2 = InvoiceOf(f1)
+        Assert.True(lInvo2 > 0 AndAlso lInvo2 <> lInvo)
+        Assert.Equal(lInvo2, InvoiceOf(f2))
+        Assert.Equal("30.0000|" & strCode & "|1", Invoice(lInvo2, "TotalFeeAmount, ChkNoteFlowCode, ApplyFlag"))
+        d.Open("SvcInvoiceinfoChkAcc.aspx?CreditDebitType=1&ChkID=" & lChk)
+        d.Post("BtnSave")
+        Assert.Contains("没有可开票的费用", d.Html)
+        ' two statements of one customer merged on one invoice; of two customers refused
+        Dim g1 = NewFee(strCust, 5D, 1060), g2 = NewFee(strCust, 6D, 1090)
+        Dim c1 = NewStatement(strCust, g1), c2 = NewStatement(strCust, g2)
+        d.Open("SvcMergeInvChkAcc.aspx?CreditDebitType=1&ChkID=" & c1 & "," & c2)
+        d.Post("BtnSave")
+        Assert.Contains("新增成功", d.Html)
+        Dim lInvo3 = InvoiceOf(g1)
+        Assert.Equal(lInvo3, InvoiceOf(g2))
+        Assert.Equal("11.0000|1", Invoice(lInvo3, "TotalFeeAmount, ISTMSFlag"))
+        Dim c3 = NewStatement(NewCustomer(), NewFee(strCust, 1D, 1060))
+        Assert.Contains("选择对账客户不一致", d.Open("SvcMergeInvChkAcc.aspx?ChkID=" & c1 & "," & c3))
+    End Sub
+
+    <Fact>
+    Public Sub SvcInvoiceinfoChkAccNewMakesAnAdvanceInvoiceOrOnePerTaxRate()
+        Dim strCust = NewCustomer()
+        Dim f1 = NewFee(strCust, 10D, 1060), f2 = NewFee(strCust, 40D, 1090)
+        Dim lChk = NewStatement(strCust, f1, f2)
+        Dim d = PageDriver.Login()
+        d.Open("SvcInvoiceinfoChkAccNew.aspx?CreditDebitType=1&ChkID=" & lChk)
+        Assert.Equal(strCust, d.Value("mtoverobject"))
+        d.Post("BtnSave", PageDriver.Fields("ctInvoiceSpecies", "2"))
+        Assert.Contains("生成成功", d.Html)
+        Dim l1 = InvoiceOf(f1), l2 = InvoiceOf(f2)
+        Assert.True(l1 > 0 AndAlso l2 > 0 AndAlso l1 <> l2)
+        Assert.Equal("1060|10.0000|2", Invoice(l1, "TaxRate, TotalFeeAmount, InvoiceSpecies"))
+        Assert.Equal("1090|40.0000", Invoice(l2, "TaxRate, TotalFeeAmount"))
+        Assert.Contains("未查询到可以开票的费用信息", d.Open("SvcInvoiceinfoChkAccNew.aspx?CreditDebitType=1&ChkID=" & lChk))
+        ' not one per rate: receivables over payables make an advance invoice
+        Dim g1 = NewFee(strCust, 30D, 1060), g2 = NewFee(strCust, 8D, 1060, 0, 0)
+        Dim lChk2 = NewStatement(strCust, g1, g2)
+        d.Open("SvcInvoiceinfoChkAccNew.aspx?CreditDebitType=1&ChkID=" & lChk2)
+        Assert.Equal("2", d.Value("ctInvoiceSpecies"))
+        d.Post("BtnSave", PageDriver.Fields("ctInvoiceSpecies", "0"))
+        Assert.Contains("发起预票成功", d.Html)
+        Dim l3 = InvoiceOf(g1)
+        Assert.Equal(l3, InvoiceOf(g2))
+        Assert.Equal("22.0000", Invoice(l3, "TotalFeeAmount"))
+        Assert.Matches("^YP\d{8}$", Invoice(l3, "InvoiceCode"))
+    End Sub
+    <Fact>
+    Public Sub SvcJobInvoRecInvoicesTheBillsOpenFeesInTheLinesTyped()
+        Dim strCust = NewCustomer()
+        Dim h = CInt(PageDriver.Scalar("insert into SvcHBill (BLCode) values ('JOB') returning HBillID"))
+        Dim f1 = NewFee(strCust, 100D, 1060, h), f2 = NewFee(strCust, 50.25D, 1060, h), f3 = NewFee(strCust, 9D, 1060, h, 0)
+        Dim d = PageDriver.Login()
+        d.Open("Svc_JobInvoRec.aspx?CurrencyType=0&MainKeys=" & h)
+        Assert.Equal(strCust, d.Value("mtoverobject"))
+        Assert.Equal(150.25D, CDec(d.Value("CtlGridEdit1$0_5")))
+        d.Post("BtnSave", PageDriver.Fields("CtlGridEdit1$0_5", "100"))
+        Assert.Contains("不符", d.Html)
+        Assert.Equal(-1, InvoiceOf(f1))
+        d.Post("BtnSave", PageDriver.Fields("CtlGridEdit1$0_1", "运费", "CtlGridEdit1$0_5", "100", "CtlGridEdit1$1_1", "杂费", "CtlGridEdit1$1_5", "50.254", "ctTaxRate", "1090"))
+        Assert.Contains("生成成功", d.Html)
+        Dim lInvo = InvoiceOf(f1)
+        Assert.Equal({lInvo, -1}, {InvoiceOf(f2), InvoiceOf(f3)})
+        Assert.Equal("150.2500|1090|" & h, Invoice(lInvo, "TotalFeeAmount, TaxRate, HBillID"))
+        Assert.Equal("运费:100.0000,杂费:50.2500", CStr(PageDriver.Scalar("select string_agg(FeeNote || ':' || FeeAmount, ',' order by InvoiceFeeID) from SvcInvoiceFee where InvoiceID=@p0", lInvo)))
+    End Sub
+
+    <Fact>
+    Public Sub SvcSalesPlanRecSavesAPlanAndOpensItAgain()
+        Dim d = PageDriver.Login()
+        d.Open("SvcSalesPlanRec.aspx")
+        Assert.Equal(Today.Month.ToString(), d.Value("ctSalesPlanMonth"))
+        Dim strCenter = "C" & Rnd.Next(100000, 999999)
+        d.Post("BtnSave", PageDriver.Fields("ctSalesPlanYear", "2027", "ctSalesPlanMonth", "3", "mtSalesPlansessionNo", strCenter, "nmSalesPlanAmount", "12000.5", "nmSalesPlanMarginAcount", "3000"))
+        Dim k = CInt(PageDriver.Scalar("select SalesPlanID from SvcSalesPlan where SalesPlansessionNo=@p0", strCenter))
+        Assert.Contains("MainKey=" & k, d.Url)
+        Assert.Equal("12000.5", d.Value("nmSalesPlanAmount"))
+        Assert.Equal("3", d.Value("ctSalesPlanMonth"))
+        Assert.Equal("admin", d.Value("mtSalesPlanMakingPersonNo"))
+        d.Post("BtnSave", PageDriver.Fields("nmSalesPlanAmount", "9000", "ctvalidflag", "0"))
+        Assert.Equal("2027|3|9000.0000|3000.0000|0|admin|admin", CStr(PageDriver.Scalar("select concat_ws('|', SalesPlanYear, SalesPlanMonth, SalesPlanAmount, SalesPlanMarginAcount, validflag, SalesPlanMakingPersonNo, SalesPlanLastPersonNo) from SvcSalesPlan where SalesPlanID=@p0", k)))
+    End Sub
+    ''' <summary>Uploads a file as UploadGrp does (the upload page's handler); gives the key of the file kept.</summary>
+    Private Shared Function Upload(strQuery As String, strName As String, aBytes As Byte()) As Integer
+        Dim m As New MultipartFormDataContent()
+        m.Add(New ByteArrayContent(aBytes), "UpFile", strName)
+        Using c As New HttpClient()
+            Assert.Contains("<IsOK>1</IsOK>", c.PostAsync(If(Environment.GetEnvironmentVariable("OBNENIA_URL"), "http://127.0.0.1:8080/") & "SysAllUploadSvr.aspx?" & strQuery, m).Result.Content.ReadAsStringAsync().Result)
+        End Using
+        Return CInt(PageDriver.Scalar("select max(OrderPicID) from SvcOrderPic where PicFileName=@p0", strName))
+    End Function
+
+    <Fact>
+    Public Sub TheAttachmentListsShowTheFilesOfTheirRecordWithTheUploadScripts()
+        Dim k = Rnd.Next(100000000, 999999999)
+        Dim strName = "a" & k & ".txt"
+        Upload("OrderBillID=" & k & "&HBillID=" & k & "&InnerType=0&PicDocumentNo=001&PicShowType=7&FromType=0", strName, Text.Encoding.UTF8.GetBytes("x"))
+        Upload("OrderBillID=" & (k + 1) & "&PicDocumentNo=001", "b" & k & ".txt", Text.Encoding.UTF8.GetBytes("y"))
+        Dim d = PageDriver.Login()
+        For Each strPage In {"SvcOrderLstPic.aspx?FromType=0&OBLID=" & k, "MTSubListAttach.aspx?FromType=1&HBLID=" & k}
+            d.Open(strPage)
+            Assert.Contains("<td>" & strName & "</td>", d.Html)
+            Assert.DoesNotContain("b" & k & ".txt", d.Html)
+            Assert.Contains("<script type=""text/javascript"" src=""SvcOrderLstPic.js"">", d.Html)
+            For Each strFun In {"UploadGrp()", "ShowPic()", "DownPicFile(0)", "DownPicFile(1)"}
+                Assert.Contains("onclick=""" & strFun & """", d.Html)
+            Next
+        Next
+        Assert.Contains("HBLID: " & k, d.Html)
+        Dim strScript = d.Download("SvcOrderLstPic.js")
+        Assert.Contains("SysAllUploadCliNew.aspx?", Text.Encoding.UTF8.GetString(strScript))
+    End Sub
+
+    <Fact>
+    Public Sub SvcShowFileShowsAnUploadedWorkbookAsHtmlAndLinksTheFile()
+        Dim oBook As New NPOI.XSSF.UserModel.XSSFWorkbook()
+        Dim lNo = Rnd.Next(100000, 999999)
+        Dim strText = "对账" & lNo
+        oBook.CreateSheet("月度").CreateRow(0).CreateCell(0).SetCellValue(strText)
+        Dim oStream As New IO.MemoryStream()
+        oBook.Write(oStream)
+        Dim aBytes = oStream.ToArray()
+        Dim lPic = Upload("OrderBillID=1", "book" & lNo & ".xlsx", aBytes)
+        Dim d = PageDriver.Login()
+        d.Open("SvcPreShow/SvcShowFile.aspx?MainKey=" & lPic)
+        Assert.Matches("/SvcPreShow/admin/[^/]*book" & lNo & "\.html$", d.Url)
+        Assert.Contains("<td", d.Html)
+        Assert.Contains(strText, d.Html)
+        Dim m = Regex.Match(d.Open("SvcPreShow/SvcShowFile.aspx?PIC=1&MainKey=" & lPic), "location.href='([^']*)'")
+        Assert.Equal(aBytes, d.Download(m.Groups(1).Value))
+        Dim lGone = Upload("OrderBillID=1", "gone" & lNo & ".xlsx", aBytes)
+        PageDriver.Scalar("update SvcOrderPic set PicPath='none.xlsx' where OrderPicID=@p0", lGone)
+        Assert.Contains("未发现当前文件", d.Open("SvcPreShow/SvcShowFile.aspx?MainKey=" & lGone))
+    End Sub
+End Class
