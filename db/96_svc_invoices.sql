@@ -84,7 +84,7 @@ ALTER TABLE SvcCheckNoteDetail ADD COLUMN IF NOT EXISTS AccountID integer;
 
 -- Invoice codes (SvcInvoice.FlowNo, GFlowNo, YFlowNo): FP / GP / YP + yyMM + 4 digits, again each month.
 INSERT INTO SysFlowNo (FlowNoIndex, Description, ConstHead1, FlowNoLength, IntervalType, DateFormatType, FlowIndex1, FlowIndex2, FlowIndex3) VALUES
-    (96001, '发票流水号', 'FP', 4, 2, 3, 0, 3, 4),
+    (18601, '发票批次号', 'FP', 4, 2, 3, 0, 3, 4),
     (96002, '对账单发票流水号', 'GP', 4, 2, 3, 0, 3, 4),
     (96003, '预发票流水号', 'YP', 4, 2, 3, 0, 3, 4)
 ON CONFLICT DO NOTHING;

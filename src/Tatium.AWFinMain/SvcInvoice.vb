@@ -66,19 +66,19 @@ Namespace Global.Tatium.AWFinMain
         Public Property RefFlag As Integer
         Public Property RefNote As String
 
-        ''' <summary>Flow-number rules of the invoice codes: FlowNo, GFlowNo (a regular invoice of a statement), YFlowNo (an advance invoice).</summary>
-        Public Const FlowNoInvoice As Integer = 96001, FlowNoInvoiceG As Integer = 96002, FlowNoInvoiceY As Integer = 96003
-
+        ''' <summary>A new batch number of invoices (flow-number rule 18601).</summary>
         Public Function FlowNo() As String
-            Return m_objService.FL_GenerateFlowNo(FlowNoInvoice, "")
+            Return m_objService.FL_GenerateFlowNo(18601, "")
         End Function
 
+        ''' <summary>The number of a regular invoice of a statement (flow-number rule 96002).</summary>
         Public Function GFlowNo() As String
-            Return m_objService.FL_GenerateFlowNo(FlowNoInvoiceG, "")
+            Return m_objService.FL_GenerateFlowNo(96002, "")
         End Function
 
+        ''' <summary>The number of an advance invoice (flow-number rule 96003).</summary>
         Public Function YFlowNo() As String
-            Return m_objService.FL_GenerateFlowNo(FlowNoInvoiceY, "")
+            Return m_objService.FL_GenerateFlowNo(96003, "")
         End Function
 
         ''' <summary>The Chinese name of business object strObjectNo ("" when there is none).</summary>
