@@ -195,6 +195,17 @@ Public Class ServiceInvoiceTests
         d.Post("BtnSave", PageDriver.Fields("nmSalesPlanAmount", "9000", "ctvalidflag", "0"))
         Assert.Equal("2027|3|9000.0000|3000.0000|0|admin|admin", CStr(PageDriver.Scalar("select concat_ws('|', SalesPlanYear, SalesPlanMonth, SalesPlanAmount, SalesPlanMarginAcount, validflag, SalesPlanMakingPersonNo, SalesPlanLastPersonNo) from SvcSalesPlan where SalesPlanID=@p0", k)))
     End Sub
+    <Fact>
+    Public Sub SvcIPDFPicViewShowsThePicturesAndPdfsKeptUnderAFileKey()
+        Dim strKey = "P" & Rnd.Next(100000, 999999)
+        PageDriver.Scalar("insert into CRMPic (OrderPicID, PicFileName, PicPath) values (@p0, 'a.jpg', '\crm\a.jpg'), (@p0, 'b.pdf', '\crm\b.pdf'), (@p0, 'c.txt', '\crm\c.txt'), ('other', 'd.jpg', '\crm\d.jpg')", strKey)
+        Dim strHtml = PageDriver.Login().Open("SvcIPDFPicView.aspx?Mainkey=" & strKey)
+        Assert.Contains("src='/UpLoadFile//crm/a.jpg'", strHtml.Replace("""", "'"))
+        Assert.Contains("/UpLoadFile//crm/b.pdf", strHtml)
+        Assert.DoesNotContain("c.txt", strHtml)
+        Assert.DoesNotContain("d.jpg", strHtml)
+    End Sub
+
     ''' <summary>Uploads a file as UploadGrp does (the upload page's handler); gives the key of the file kept.</summary>
     Private Shared Function Upload(strQuery As String, strName As String, aBytes As Byte()) As Integer
         Dim m As New MultipartFormDataContent()
