@@ -116,6 +116,15 @@ Namespace Global.AWSysBase
             SYS_OBJSTATUS_SAVED = 1
             New_Record = 0
             InputWrite = 0
+            ObjAddNew = 0
+            NEW_VALUE = 0
+            AWUS_ADD = 0
+            EDIT_LookAdd = 0
+            OBJ_NEW = 0
+            SysObjStatus_Initial = 0
+            OBJ_LOADING = 1
+            SysObjStatus_Modify = 1
+            SysObjStatusModify = 1
         End Enum
 
         ''' <summary>
