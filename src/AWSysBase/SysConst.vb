@@ -114,6 +114,8 @@ Namespace Global.AWSysBase
             [ReadOnly] = 1
             eSysSaveOK = 1
             SYS_OBJSTATUS_SAVED = 1
+            New_Record = 0
+            InputWrite = 0
             ObjAddNew = 0
             NEW_VALUE = 0
             AWUS_ADD = 0
@@ -134,6 +136,93 @@ Namespace Global.AWSysBase
             SysObjStatus_SaveForEdit = 1
             LG_EditStatus = 1
             LG_NewStatus = 0
+            ToInit = 0
+            IsLoad = 1
+            SOS_NEW = 0
+            ObjReadOnly = 1
+            ossModify = 1
+            STATUS_NOTCONSTRUCTION = 0
+            STATUS_CONSTRUCTED = 1
+            iBTN_DISPLAY_CHECKING = 1
+            iBUTTON_FROMDISPLAY = 1
+        End Enum
+
+        ''' <summary>A saved record's form status (VS_ObjStatus) as some pages name it.</summary>
+        Public Const ObjReadOnly As Integer = 1
+
+        ''' <summary>Login parameters (SysServer.LG_GetParaStr) by name.</summary>
+        Public Enum ParaStr
+            ServerLoginPersonNo = 101
+            ServerCompanyNo = 110
+            ServerSectionNo = 111
+            ServerDepartNo = 112
+            ServerSmallDepartNo = 115
+        End Enum
+
+        Public Enum SvcReturnTypeConstants
+            No = 101
+        End Enum
+
+        Public Class ConstValue
+            Inherits Global.AWSysBase.ConstValue
+        End Class
+
+        ''' <summary>Statuses of an order (SvcOrderBill.StatusOrderBillType).</summary>
+        Public Enum StatusOrderBillType
+            Init = 0
+            Accepted = 5
+        End Enum
+
+        ''' <summary>The order statuses the milestones of an order (SvcOrderNode) stand for.</summary>
+        Public Enum SvcOrderStatusTypeConstants
+            ostBillCreated = 0
+            ostLoadRequest = 5
+            ostCSCCreate = 30
+            ostSctiConfirm = 50
+            ostARCargoGet = 50
+            ostUnLoadSure = 80
+            ostMainPointMiles = 100
+            ostConsigneeConfirm = 200
+        End Enum
+
+        ''' <summary>Order statuses: up to OptFinished (loaded on a car) its cargo items may change.</summary>
+        Public Enum SysOrderBillTypeConstants
+            OptFinished = 30
+        End Enum
+
+        ''' <summary>Statuses of a car bill (TrkCarBill.CarBillStatus).</summary>
+        Public Enum TMSCarBillStatus
+            NewBill = 1
+            Dispatched = 5
+            Loaded = 30
+            OnTheWay = 50
+            Exception = 80
+            Arrived = 100
+            Signed = 200
+            ReceiptBack = 215
+        End Enum
+
+        Public Enum SysFieldKey
+            f7004008 = 7004008
+            f7004009 = 7004009
+        End Enum
+
+        ''' <summary>Input-check rules (SysInputChk) of pages.</summary>
+        Public Enum SysFuncRightPara
+            UserPara6 = 40006
+        End Enum
+
+        ''' <summary>Kinds of order (SvcOrderBill.OBLInnerType).</summary>
+        Public Enum OrderQuoteBillType
+            ORDER = 182
+        End Enum
+
+        Public Enum SysClassWholePartTypeConstants
+            FULLSHIPING = 1101
+        End Enum
+
+        Public Enum SysAirSeaTypeticketConstants
+            LAND_TRANSPORT = 40
         End Enum
 
         ''' <summary>
@@ -142,6 +231,25 @@ Namespace Global.AWSysBase
         Public Enum PrvFormOperatorConstants
             sysPrvShow = 0
             DeleteVisible = 0
+            Prv_Select = 1
+            PrvForm_FirstDoData = 1
+            PrvFormOpOnlySelf = 2
+        End Enum
+
+        ''' <summary>Object types of PageChkPrvObject: 1000002 the order bill.</summary>
+        Public Enum PrvObjectConstants
+            PrvObjOrderBill = 1000002
+        End Enum
+
+        ''' <summary>Operations a right allows, as flags of a list's buttons (CtlListView.DoNewUpdate): 2 update/delete, as the picture lists take it away.</summary>
+        Public Enum PrvOperatorConstants
+            PrvOpAddNew = 2
+        End Enum
+
+        ''' <summary>Flags of a list's buttons (CtlListView.DoNewUpdate): 2 update/delete (as the picture lists take it away), 512 view only.</summary>
+        Public Enum PageButtonConst
+            FC_ADDNEW = 2
+            FC_VIEW = 512
         End Enum
 
         ''' <summary>Numbers of the login parameters (SysServer.LG_GetParaStr).</summary>
@@ -313,6 +421,15 @@ Namespace Global.AWSysBase
     End Class
 
     ''' <summary>Tab sets of the pages (CtlTabExt.FormPageIndex, SysFormPage.FormPageIndex).</summary>
+    ''' <summary>Values of yes/no constants and of the fee lock of an order (SvcOrderBill.LockFeeFlag).</summary>
+    Public Class ConstValue
+        Public Const ConstValueTrue As Integer = 1
+        Public Enum LockFeeFlagFlag
+            UnLocked = 0
+            IsLocked = 1
+        End Enum
+    End Class
+
     Public Enum SysFormIndexConstants
         MT_WORKER_GROUP = 95001
     End Enum
