@@ -208,6 +208,79 @@ Partial Public Class FMSHBLChangeRec
     End Sub
 #End Region
 
+#Region "页面与按钮"
+    Private oHBL As New SvcCBPartBill
+    Private oOBL As New SvcOrderBill
+
+    ''' <summary>MainKey is the house bill; a closed one (MBLCloseFlag 1) is shown locked but for BtnAllowOrder.</summary>
+    Private Sub Page_Load(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Load
+        lMyPrimaryKey = G_objService.SB_MyVal(Request("MainKey"))
+        oHBL.SetService(G_objService)
+        oOBL.SetService(G_objService)
+        If Not IsPostBack Then
+            If LoadBill() Then
+                ShowData(oHBL, oOBL)
+                If oHBL.Obj_HBill.MBLCloseFlag = 1 Then
+                    PageLockForm()
+                    PageUnLockCtrl(BtnAllowOrder)
+                End If
+            End If
+        End If
+    End Sub
+
+    ''' <summary>The house bill and its order; False (with the message shown) when the bill does not load.</summary>
+    Private Function LoadBill() As Boolean
+        If Not oHBL.LoadFromDB(lMyPrimaryKey) Then
+            m_strErrorMsg = "Load Data Error!" & oHBL.ErrorMessage
+            Return False
+        End If
+        If oHBL.Obj_HBill.OrderBillID > 0 Then oOBL.LoadFromDB(oHBL.Obj_HBill.OrderBillID)
+        Return True
+    End Function
+
+    ''' <summary>Saves the changes typed into the house bill and its parts; a closed bill must be allowed first.</summary>
+    Private Sub BtnSave_ServerClick(ByVal sender As Object, ByVal e As EventArgs) Handles BtnSave.ServerClick
+        If Not LoadBill() Then Exit Sub
+        If oHBL.Obj_HBill.MBLCloseFlag = 1 Then
+            m_strErrorMsg = "该分单已锁单，请先允许改单!"
+            Exit Sub
+        End If
+        SaveData(oHBL, oOBL)
+        If oHBL.SaveToDB() Then
+            lOK = 1
+            ShowData(oHBL, oOBL)
+        Else
+            m_strErrorMsg = "Save Data Error!" & oHBL.ErrorMessage
+        End If
+    End Sub
+
+    ''' <summary>Allows the job to be changed: the closed house bill (MBLCloseFlag 1) is opened again.</summary>
+    Private Sub BtnAllowOrder_ServerClick(ByVal sender As Object, ByVal e As EventArgs) Handles BtnAllowOrder.ServerClick
+        If Not LoadBill() Then Exit Sub
+        oHBL.Obj_HBill.MBLCloseFlag = 0
+        SaveNode()
+    End Sub
+
+    ''' <summary>Makes a returned job live again: its return flag (ReturnFlag) goes back to 0.</summary>
+    Private Sub BtnLiveOrder_ServerClick(ByVal sender As Object, ByVal e As EventArgs) Handles BtnLiveOrder.ServerClick
+        If Not LoadBill() Then Exit Sub
+        oHBL.Obj_HBill.ReturnFlag = 0
+        SaveNode()
+    End Sub
+
+    ''' <summary>Saves a change of the bill's status as its latest change and opens the bill again.</summary>
+    Private Sub SaveNode()
+        oHBL.Obj_HBill.LatestPersonNo = G_objService.LG_GetParaStr(101)
+        oHBL.Obj_HBill.LatestDate = Now()
+        If oHBL.Obj_HBill.SaveToDB() Then
+            lOK = 1
+            PageAfterSaveInit(lMyPrimaryKey)
+        Else
+            m_strErrorMsg = "Save Data Error!" & oHBL.Obj_HBill.ErrorMessage
+        End If
+    End Sub
+#End Region
+
     Private Sub BtnHD_ServerClick(sender As Object, e As EventArgs) Handles BtnHD.ServerClick
 
     End Sub

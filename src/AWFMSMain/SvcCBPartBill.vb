@@ -15,6 +15,9 @@ Namespace Global.AWFMSMain
             AddPart("OrderPortID", Obj_Port)
             AddPart("OrderCustomID", Obj_Custom)
             AddPart("OrderStockID", Obj_Stock)
+            AddPart("OrderQuantityID", Obj_Quantity)
         End Sub
+
+        Public ReadOnly Property Obj_Quantity As New AWFMSMainBase.SvcOrderQuantity
     End Class
 End Namespace

@@ -30,5 +30,124 @@ Namespace Global.AWFMSMain
         Public Property CustomRelPerNo As String
         Public Property CustomRelDate As Date
         Public Property CustomsNote As String
+
+        Public Property OrderQuantityID As Integer
+        Public Property OrderSubQtyID As Integer
+        Public Property CusBLCode As String = ""
+        Public Property HOPNo As String = ""
+        Public Property Mode As Integer
+        Public Property VessleName As String = ""
+        Public Property Voyage As String = ""
+        Public Property CarrierName As String = ""
+        Public Property CarrierNo As String = ""
+        Public Property MBLCode As String = ""
+        Public Property WMCount As Decimal
+        Public Property ATADate As Date
+        Public Property ChangeDocDate As Date
+        Public Property ReservationDate As Date
+        Public Property ArrivalNoticeDate As Date
+        Public Property BookingDate As Date
+        Public Property ShipperNo As String = ""
+        Public Property ShipperName As String = ""
+        Public Property CustomerName As String = ""
+        Public Property CustomerNo As String = ""
+        Public Property DSVPIC As String = ""
+        Public Property FCLFlag As Integer
+        Public Property AgentName As String = ""
+        Public Property AgentNo As String = ""
+        Public Property ReservationPersonName As String = ""
+        Public Property HBillNote As String = ""
+        Public Property HBLOverDate As Date
+        Public Property OPSessionNo As String = ""
+        Public Property OPDepNo As String = ""
+        Public Property PreQty As Decimal
+        Public Property PreWT As Decimal
+        Public Property PreVol As Decimal
+        Public Property EMail As String = ""
+        Public Property TradeModeType As Integer
+        Public Property CargoType As Integer
+        Public Property JobOperator As String = ""
+        Public Property FullNameShipperName As String = ""
+        Public Property FullNameShipperNo As String = ""
+        Public Property Channel As Integer
+        Public Property JOBOperDate As Date
+        Public Property SupplyType As Integer
+        Public Property OrderDangerID As Integer
+        Public Property AllContainerChar As String = ""
+        Public Property HBLConChar As String = ""
+        ' The steps of the job: each a flag, when and by whom.
+        Public Property StatusHBillType As Integer
+        Public Property MatchFlag As Integer
+        Public Property MatchDate As Date
+        Public Property MatchPersonNo As String = ""
+        Public Property ReservationFlag As Integer
+        Public Property ReservationPersonNo As String = ""
+        Public Property ChangeDocFlag As Integer
+        Public Property ChangeDocPersonNo As String = ""
+        Public Property AppKPFlag As Integer
+        Public Property AppKPDate As Date
+        Public Property AppKPName As String = ""
+        Public Property KPFlag As Integer
+        Public Property KPDate As Date
+        Public Property KPPersonNo As String = ""
+        Public Property ChkAccFlag As Integer
+        Public Property ChkAccDate As Date
+        Public Property ChkAccPersonNo As String = ""
+        Public Property OPFeeFlag As Integer
+        Public Property ReturnFlag As Integer
+        Public Property ReturnDate As Date
+        Public Property ReturnPersonNo As String = ""
+        Public Property FinFlag As Integer
+        Public Property FinDate As Date
+        Public Property FinPerNo As String = ""
+        Public Property PlanFlag As Integer
+        Public Property ChFlag As Integer
+        Public Property ChDate As Date
+        Public Property ChPerNo As String = ""
+        Public Property IOType As Integer
+        Public Property IODate As Date
+        Public Property IOPerNo As String = ""
+        Public Property OverFlag As Integer
+        Public Property OverDate As Date
+        Public Property OverPerNo As String = ""
+        Public Property CashFlag As Integer
+        Public Property CashDate As Date
+        Public Property MBLCloseFlag As Integer
+        Public Property MBLCloseDate As Date
+        Public Property MBLClosePerNo As String = ""
+        Public Property LockFeeFlag As Integer
+        Public Property LockFeeDate As Date
+        Public Property LockFeePersonNo As String = ""
+
+        ''' <summary>Draws the sheet of house bill lHBillID (ChFlag 1): when (dChDate) and by whom.</summary>
+        Public Function OpDrawSheet(ByVal lHBillID As Integer, ByVal dChDate As Date) As Boolean
+            If Not LoadFromDB(lHBillID) Then Return False
+            ChFlag = 1
+            ChDate = dChDate
+            ChPerNo = m_objService.LG_GetParaStr(101)
+            Return SaveToDB()
+        End Function
+
+        ''' <summary>Draws the sheets of the house bills of order lOrderBillID not drawn yet, now.</summary>
+        Public Function OpDrawSheet(ByVal lOrderBillID As Integer) As Boolean
+            ErrorMessage = ""
+            For Each oRow As DataRow In m_objService.DB_CmdTable("Select HBillID From SvcHBill Where OrderBillID=? And Coalesce(ChFlag,0)=0", lOrderBillID).Rows
+                If Not OpDrawSheet(CInt(oRow(0)), Now) Then Return False
+            Next
+            Return True
+        End Function
+
+        ''' <summary>
+        ''' The status of house bill lHBillID (StatusHBillType): the furthest step its flags have reached, 1 planned,
+        ''' 2 sheet drawn, 3 customs released, 4 in the warehouse, 5 done, 6 passed by finance (0 none); then its
+        ''' order's status (SvcOrderBill.StatusOrderBillType), the least of its house bills'.
+        ''' </summary>
+        Public Sub ReFashHBLStatus(ByVal oService As AWSysBase.SysServer, ByVal lHBillID As Integer)
+            oService.DB_CmdTable("Update SvcHBill Set StatusHBillType=Case When Coalesce(FinFlag,0)=1 Then 6 When Coalesce(OverFlag,0)=1 Then 5 " &
+                "When Coalesce(IOType,0)=1 Then 4 When Coalesce(CustomRelFlag,0)=1 Then 3 When Coalesce(ChFlag,0)=1 Then 2 When Coalesce(PlanFlag,0)=1 Then 1 Else 0 End " &
+                "Where HBillID=?", lHBillID)
+            oService.DB_CmdTable("Update SvcOrderBill Set StatusOrderBillType=(Select Min(Coalesce(StatusHBillType,0)) From SvcHBill h Where h.OrderBillID=SvcOrderBill.OrderBillID) " &
+                "Where OrderBillID=(Select OrderBillID From SvcHBill Where HBillID=?)", lHBillID)
+        End Sub
     End Class
 End Namespace

@@ -44,5 +44,9 @@ Namespace Global.AWFMSMain
         Public Property InspectionNote As String
         Public Property ElectronRelNews As String
         Public Property CustomRequire As String
+
+        Public Property CustomRateFlag As Integer
+        Public Property CustomRatePayFlag As Integer
+        Public Property CusChkFlag As Integer
     End Class
 End Namespace

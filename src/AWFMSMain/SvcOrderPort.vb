@@ -10,5 +10,11 @@ Namespace Global.AWFMSMain
         Public Property OrderPortID As Integer
         Public Property LoadingPortNo As String
         Public Property DeliveryPortNo As String
+
+        Public Property LoadingPortName As String = ""
+        Public Property DeliveryPortName As String = ""
+        Public Property MiddlePortNo As String = ""
+        Public Property MiddlePort1No As String = ""
+        Public Property MiddlePort2No As String = ""
     End Class
 End Namespace

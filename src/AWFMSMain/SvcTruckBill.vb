@@ -42,5 +42,49 @@ Namespace Global.AWFMSMain
             End If
             Return SaveToDB()
         End Function
+
+        Public Property HBillID As Integer
+        Public Property OrderBillID As Integer
+        Public Property TrkOpType As Integer
+        Public Property TruckWholeType As Integer
+        Public Property TruckCarType As Integer
+        Public Property LatestPersonNo As String = ""
+        Public Property LatestDate As Date
+        Public Property DisPersonNo As String = ""
+        Public Property DisDate As Date
+        Public Property OverFlag As Integer
+        Public Property TrkTel As String = ""
+        Public Property TrkLinkMan As String = ""
+        Public Property TrkOPNo As String = ""
+        Public Property SendBegDate As Date
+        Public Property LoadBegDate As Date
+        Public Property TrkSendName As String = ""
+        Public Property WMSNote As String = ""
+        Public Property TrkResultDoc As String = ""
+        Public Property TrkResultDate As Date
+        Public Property TruckNote As String = ""
+        Public Property BadQty As Decimal
+        Public Property LoadingAddress As String = ""
+        Public Property SendingAddress As String = ""
+        Public Property GettingAddress As String = ""
+        Public Property ReturnAddress As String = ""
+        Public Property LinkTel2 As String = ""
+        Public Property LinkFax2 As String = ""
+        Public Property LinkMail2 As String = ""
+        Public Property LinkManNo3 As String = ""
+        Public Property LinkTel3 As String = ""
+        Public Property LinkFax3 As String = ""
+        Public Property LinkMail3 As String = ""
+        Public Property SendCompanyNo As String = ""
+        Public Property LoadCompanyNo As String = ""
+        Public Property ReturnCompanyNo As String = ""
+        Public Property RetCompanyNo As String = ""
+        Public Property TruckCompanyNo As String = ""
+        Public Property UnloadingType As Integer
+
+        ''' <summary>The next trucking order code of the flow-number rule.</summary>
+        Public Function MakeTruckCode() As String
+            Return m_objService.FL_GenerateFlowNo(FlowNoIndex)
+        End Function
     End Class
 End Namespace

@@ -9,5 +9,11 @@ Namespace Global.AWFMSMainBase
 
         Public Property OrderQuantityID As Integer
         Public Property CargoType As Integer
+
+        Public Property QuantityCount As Decimal
+        Public Property WeightCount As Decimal
+        Public Property VolumnCount As Decimal
+        Public Property PackageNo As String = ""
+        Public Property Package As String = ""
     End Class
 End Namespace

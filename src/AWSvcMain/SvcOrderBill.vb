@@ -13,5 +13,89 @@ Namespace Global.AWSvcMain
         Public Property ImExType As Integer
         Public Property SalesNo As String
         Public Property OrderBillCode As String
+
+        Public Property OrderPortID As Integer
+        Public Property OrderShipperID As Integer
+        Public Property OrderSubQtyID As Integer
+        Public Property StatusOrderBillType As Integer
+        ''' <summary>The row version: each save raises it (see SaveToDB).</summary>
+        Public Property EditTimeStamp As Integer
+        Public Property DRCode As String = ""
+        Public Property AirCarrierCode As String = ""
+        Public Property VessleNo As String = ""
+        Public Property VessleName As String = ""
+        Public Property WearHouseNo As String = ""
+        Public Property WholePartType As Integer
+        Public Property DepartmentNo As String = ""
+        Public Property MakingPersonNo As String = ""
+        Public Property MakingDate As Date
+        Public Property LatestPersonNo As String = ""
+        Public Property LatestDate As Date
+        Public Property CarrierNo As String = ""
+        Public Property OpNo As String = ""
+        Public Property FCLFlag As Integer
+        Public Property MstPayModeType As Integer
+        Public Property PreQty As Decimal
+        Public Property PreWT As Decimal
+        Public Property PreVol As Decimal
+        Public Property PreFeeWeightCount As Decimal
+        Public Property PreFlag As Integer
+        Public Property BookingAgentNo As String = ""
+        Public Property CusLinkManNo As String = ""
+        Public Property CusAgentTel As String = ""
+        Public Property CusAgentQQ As String = ""
+        Public Property CusAgentMail As String = ""
+        Public Property OPAgentNo As String = ""
+        Public Property OPLinkManNo As String = ""
+        Public Property OPAgentTel As String = ""
+        Public Property OPAgentQQ As String = ""
+        Public Property OPAgentMail As String = ""
+        Public Property AgentNo As String = ""
+        Public Property OBLFeeNote As String = ""
+        Public Property MBLNote As String = ""
+        Public Property ShippingDate As Date
+        Public Property ArriveDate As Date
+        Public Property ATDDate As Date
+        Public Property ATADate As Date
+        Public Property SingleType As Integer
+        Public Property TurnoffNo As String = ""
+        Public Property TransModeType As Integer
+        Public Property IOType As Integer
+        Public Property MBLCloseFlag As Integer
+        Public Property LockFeeFlag As Integer
+        Public Property OBLInnerType As Integer
+        Public Property AllContainerChar As String = ""
+
+        ''' <summary>Saves the order with its row version (EditTimeStamp) raised by one.</summary>
+        Public Overrides Function SaveToDB() As Boolean
+            EditTimeStamp += 1
+            If MyBase.SaveToDB() Then Return True
+            EditTimeStamp -= 1
+            Return False
+        End Function
+
+        ''' <summary>1 when the forecast quantity, weight and volume agree with the sums of the forecasts of the
+        ''' order's house bills, else 0.</summary>
+        Public Function ChkPreFlag(ByVal lOrderBillID As Integer, ByVal dPreQty As Decimal, ByVal dPreWT As Decimal, ByVal dPreVol As Decimal) As Integer
+            Dim oRows As DataTable = m_objService.DB_CmdTable("Select Coalesce(Sum(PreQty),0), Coalesce(Sum(PreWT),0), Coalesce(Sum(PreVol),0) From SvcHBill Where OrderBillID=?", lOrderBillID)
+            Dim oRow As DataRow = oRows.Rows(0)
+            Return If(CDec(oRow(0)) = dPreQty AndAlso CDec(oRow(1)) = dPreWT AndAlso CDec(oRow(2)) = dPreVol, 1, 0)
+        End Function
+
+        ''' <summary>False (with ErrorMessage) when another order of the same kind (air or sea) than lOrderBillID has
+        ''' the master bill number strDRCode; an empty number is never a repeat.</summary>
+        Public Function ISRepeat(ByVal lAirSeaType As Integer, ByVal strDRCode As String, ByVal lOrderBillID As Integer) As Boolean
+            ErrorMessage = ""
+            If Trim(strDRCode & "").Length = 0 Then Return True
+            If m_objService.DB_CmdTable("Select OrderBillID From SvcOrderBill Where AirSeaType=? And DRCode=? And OrderBillID<>?", lAirSeaType, Trim(strDRCode), lOrderBillID).Rows.Count = 0 Then Return True
+            ErrorMessage = "主单号 " & strDRCode & " 已存在!"
+            Return False
+        End Function
+
+        ''' <summary>Writes a line of order lOrderBillID's change log (SvcOrderBillLog): what changed, who, when.</summary>
+        Public Shared Sub OrderbillLog(ByVal oService As AWSysBase.SysServer, ByVal lOrderBillID As Integer, ByVal strNote As String)
+            oService.DB_CmdTable("Insert Into SvcOrderBillLog (OrderBillID, LogNote, LogPersonNo, LogDate) Values (?,?,?,?)",
+                                 lOrderBillID, strNote & "", oService.LG_GetParaStr(101), Now)
+        End Sub
     End Class
 End Namespace

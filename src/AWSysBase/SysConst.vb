@@ -113,6 +113,21 @@ Namespace Global.AWSysBase
             [ReadOnly] = 1
             eSysSaveOK = 1
             SYS_OBJSTATUS_SAVED = 1
+            O_ModifyStatus = 1
+            OStatusEdit = 1
+            EditStatus = 1
+            SysObjStatusLock = 1
+            ssReadOnly = 1
+            objLocked = 1
+            SysObjStatus_Audited = 1
+            OBJECT_PROCESSED = 1
+            sysObjStatusAdd = 0
+            Add = 0
+            myAdd = 0
+            ObjAdd = 0
+            ssCreating = 0
+            objNew = 0
+            SB_STATUS_INIT = 0
         End Enum
 
         ''' <summary>

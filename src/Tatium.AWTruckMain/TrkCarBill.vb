@@ -45,5 +45,18 @@ Namespace Global.Tatium.AWTruckMain
             If oRows.Rows.Count = 0 OrElse IsDBNull(oRows.Rows(0)(0)) Then Return ""
             Return CStr(oRows.Rows(0)(0))
         End Function
+
+        Public Property CarType As Integer
+        Public Property OpNo As String = ""
+        Public Property OPDate As Date
+        Public Property OPNote As String = ""
+
+        ''' <summary>Flow-number rule of dispatch car bill numbers (CarBillFlowNo).</summary>
+        Public Const FlowNoIndex As Integer = 8703
+
+        ''' <summary>The next dispatch car bill number.</summary>
+        Public Function MakeTrkCode() As String
+            Return m_objService.FL_GenerateFlowNo(FlowNoIndex)
+        End Function
     End Class
 End Namespace

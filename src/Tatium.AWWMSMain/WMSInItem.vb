@@ -55,5 +55,47 @@ Namespace Global.Tatium.AWWMSMain
             If Not SaveToDB() Then Return 0
             Return InItemID
         End Function
+
+        Public Property HBillID As Integer
+        Public Property HBillCode As String = ""
+        Public Property InItemCode As String = ""
+        Public Property InItemWt As Decimal
+        Public Property InItemVol As Decimal
+        Public Property LocationNo As String = ""
+        Public Property PackageNo As String = ""
+        Public Property PackageNote As String = ""
+        Public Property BadQtyCount As Decimal
+        Public Property BadQtyNote As String = ""
+        Public Property WarehouseSize As String = ""
+        Public Property WHDescNote As String = ""
+        Public Property SuckerDate As Date
+
+        ''' <summary>The house bill whose job number (SvcHBill.MasterCode) is strHBillCode, -1 when there is none.</summary>
+        Public Function SetItemHBLID(ByVal strHBillCode As String) As Integer
+            If Trim(strHBillCode & "").Length = 0 Then Return -1
+            Dim oRows As DataTable = m_objService.DB_CmdTable("Select HBillID From SvcHBill Where MasterCode=? Order By HBillID", Trim(strHBillCode))
+            If oRows.Rows.Count = 0 Then Return -1
+            Return CInt(oRows.Rows(0)(0))
+        End Function
+
+        ''' <summary>
+        ''' After a goods line of receipt lInMainID changed: house bill lHBillID's goods in the warehouse (its
+        ''' quantity part OrderSubQtyID, made when missing) become the sums of its lines, and the receipt takes the
+        ''' house bill's order. Nothing for a house bill below 1.
+        ''' </summary>
+        Public Function UpdateInfo(ByVal lHBillID As Integer, ByVal lInMainID As Integer) As Boolean
+            If lHBillID < 1 Then Return False
+            Dim oHBL As DataTable = m_objService.DB_CmdTable("Select Coalesce(OrderSubQtyID,0), Coalesce(OrderBillID,0) From SvcHBill Where HBillID=?", lHBillID)
+            If oHBL.Rows.Count = 0 Then Return False
+            Dim lSubQtyID As Integer = CInt(oHBL.Rows(0)(0))
+            If lSubQtyID <= 0 Then
+                lSubQtyID = CInt(m_objService.DB_CmdTable("Insert Into SvcOrderQuantity (QuantityCount) Values (0) Returning OrderQuantityID").Rows(0)(0))
+                m_objService.DB_CmdTable("Update SvcHBill Set OrderSubQtyID=? Where HBillID=?", lSubQtyID, lHBillID)
+            End If
+            m_objService.DB_CmdTable("Update SvcOrderQuantity Set QuantityCount=s.q, WeightCount=s.w, VolumnCount=s.v From (Select Coalesce(Sum(InItemQty),0) q, " &
+                "Coalesce(Sum(InItemWt),0) w, Coalesce(Sum(InItemVol),0) v From WMSInItem Where HBillID=?) s Where OrderQuantityID=?", lHBillID, lSubQtyID)
+            m_objService.DB_CmdTable("Update WMSInMain Set OrderBillID=? Where InMainID=?", CInt(oHBL.Rows(0)(1)), lInMainID)
+            Return True
+        End Function
     End Class
 End Namespace

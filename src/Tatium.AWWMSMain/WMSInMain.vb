@@ -19,5 +19,34 @@ Namespace Global.Tatium.AWWMSMain
         Public Property CustomerTel As String = ""
         Public Property CustomerCode As String = ""
         Public Property TransportCode As String = ""
+
+        Public Property OrderBillID As Integer
+        Public Property OBLCode As String = ""
+        Public Property WMSInnerType As Integer
+        Public Property InOutFlag As Integer
+        Public Property DepartmentNo As String = ""
+        Public Property WareHouseNo As String = ""
+        Public Property MakingPersonNo As String = ""
+        Public Property MakingDate As Date
+        Public Property LatestPersonNo As String = ""
+        Public Property LatestDate As Date
+        Public Property AirSeaType As Integer
+        Public Property ImExType As Integer
+        Public Property FCLLCLFalg As Integer
+        Public Property InMainType As Integer
+        Public Property ManifestDate As Date
+        Public Property ATADate As Date
+        Public Property TotalQty As Decimal
+        Public Property TotalWt As Decimal
+        Public Property TotalVol As Decimal
+        Public Property Mark As String = ""
+        Public Property InMainNote As String = ""
+
+        ''' <summary>The first goods line of receipt lInMainID, 0 when it has none.</summary>
+        Public Function GetInItemID(ByVal lInMainID As Integer) As Integer
+            Dim oRows As DataTable = m_objService.DB_CmdTable("Select Min(InItemID) From WMSInItem Where InMainID=?", lInMainID)
+            If oRows.Rows.Count = 0 OrElse IsDBNull(oRows.Rows(0)(0)) Then Return 0
+            Return CInt(oRows.Rows(0)(0))
+        End Function
     End Class
 End Namespace
