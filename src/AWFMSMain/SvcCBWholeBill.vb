@@ -17,7 +17,7 @@ Namespace Global.AWFMSMain
         Public ReadOnly Property Obj_Port As New SvcOrderPort
         Public ReadOnly Property Obj_Shipper As New SvcOrderShipper
         ''' <summary>What of the order has come into the warehouse so far.</summary>
-        Public ReadOnly Property Obj_SubQty As New AWFMSMainBase.SvcOrderQuantity
+        Public ReadOnly Property Obj_SubQty As New SvcOrderSubQty
 
         ''' <summary>True when order lOrderBillID may be edited: it exists and its fees are not locked (LockFeeFlag).</summary>
         Public Function UnLock(ByVal lOrderBillID As Integer) As Boolean
