@@ -99,6 +99,7 @@ Public Partial Class FMSJOBStatusType
 
 
         If oHBL.LoadFromDB(lMainKey) Then
+            finlg = oHBL.FinFlag
             oHBL.ObjStatus = AWSysBase.SysConst.SysObjStatusConstants.O_ModifyStatus
 
             ' Posted control values are copied into oHBL before the checks below, so the checks

@@ -88,6 +88,7 @@ Public Class FMSJOBStatusTypeImHJ
         ' Reloading first means only the five flags taken from the form overwrite the stored
         ' values.
         If oHBL.LoadFromDB(lMainKey) Then
+            finlg = oHBL.FinFlag
 
             oHBL.ObjStatus = SysConst.SysObjStatusConstants.EditStatus
             ' This must run before the checks below, which read the submitted FinFlag from the

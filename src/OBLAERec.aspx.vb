@@ -288,10 +288,10 @@ Public Class FMSMBLAERec
                 ' The ViewState values were stored by the last ShowFrObj. For a copied bill they
                 ' are empty, because the vessel fields were cleared before display.
                 If ViewState("VessleNo") <> oOBL.Obj_OrderBill.VessleNo Then
-                    AWFMSMain.SvcOrderBill.OrderbillLog(G_objService, lMainKey, "航名从" & ViewState("VessleNo") & "改为" & oOBL.Obj_OrderBill.VessleNo)
+                    AWSvcMain.SvcOrderBill.OrderbillLog(G_objService, oOBL.Obj_OrderBill.OrderBillID, "航名从" & ViewState("VessleNo") & "改为" & oOBL.Obj_OrderBill.VessleNo)
                 End If
                 If ViewState("VessleName") <> oOBL.Obj_OrderBill.VessleName Then
-                    AWFMSMain.SvcOrderBill.OrderbillLog(G_objService, lMainKey, "航次从" & ViewState("VessleName") & "改为" & oOBL.Obj_OrderBill.VessleName)
+                    AWSvcMain.SvcOrderBill.OrderbillLog(G_objService, oOBL.Obj_OrderBill.OrderBillID, "航次从" & ViewState("VessleName") & "改为" & oOBL.Obj_OrderBill.VessleName)
                 End If
                 PageAfterSaveInit(oOBL.Obj_OrderBill.OrderBillID, "", 0)
 
