@@ -71,7 +71,7 @@ Public Class FMSPakingList
                         oCon.ConWt = oCon.GetConWT(oCon.ContainerTypeNo)
                         oCon.SOCFlag = 1
                         If oOBL.LoadFromDB(lOBLID) Then
-                            If CType(oOBL.Obj_OrderBill, AWFMSMainBase.SvcOrderBill).OBLInnerType = 100 Then
+                            If CType(oOBL.Obj_OrderBill, AWSvcMain.SvcOrderBill).OBLInnerType = 100 Then
                                 oCon.SaveToDB()
                             Else
                                 oCon.SaveToDB()
@@ -89,7 +89,7 @@ Public Class FMSPakingList
                     oCon.ConWt = oCon.GetConWT(oCon.ContainerTypeNo)
                     oCon.SOCFlag = 1
                     If oOBL.LoadFromDB(lOBLID) Then
-                        If CType(oOBL.Obj_OrderBill, AWFMSMainBase.SvcOrderBill).OBLInnerType = 100 Then
+                        If CType(oOBL.Obj_OrderBill, AWSvcMain.SvcOrderBill).OBLInnerType = 100 Then
                             oCon.SaveToDB()
                         Else
                             oCon.SaveToDB()

@@ -69,7 +69,7 @@ Public Class FMSPakingRec
                         ' Weight is the type's standard weight, not a grid value.
                         oCon.ConWt = oCon.GetConWT(oCon.ContainerTypeNo)
                         If oOBL.LoadFromDB(lOBLID) Then
-                            If CType(oOBL.Obj_OrderBill, AWFMSMainBase.SvcOrderBill).OBLInnerType = 100 Then
+                            If CType(oOBL.Obj_OrderBill, AWSvcMain.SvcOrderBill).OBLInnerType = 100 Then
                                 oCon.SaveToDB()
                             Else
                                 oCon.SaveToDB()
@@ -88,7 +88,7 @@ Public Class FMSPakingRec
                     oCon.SealCode = G_objService.SB_MyTrim(CtlGridEdit1.CellData(lRowIdx, CtlGridEdit1.CvtColNameToIdx("SealCode")))
                     oCon.ConWt = oCon.GetConWT(oCon.ContainerTypeNo)
                     If oOBL.LoadFromDB(lOBLID) Then
-                        If CType(oOBL.Obj_OrderBill, AWFMSMainBase.SvcOrderBill).OBLInnerType = 100 Then
+                        If CType(oOBL.Obj_OrderBill, AWSvcMain.SvcOrderBill).OBLInnerType = 100 Then
                             oCon.SaveToDB()
                         Else
                             oCon.SaveToDB()

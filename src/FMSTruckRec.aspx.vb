@@ -10,7 +10,7 @@ Public Class FMSTruckRec
     Inherits AWWebSvrCtl.SysPageBase
 
     '整车排车对象
-    Public oTrkCB As New AWFMSMain.TrkCarBill
+    Public oTrkCB As New Tatium.AWTruckMain.TrkCarBill
     Public oTruckBill As New SvcTruckBill
     Public lMainKey As Integer
 
