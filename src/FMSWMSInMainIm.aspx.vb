@@ -46,8 +46,8 @@ Public Class FMSWMSInMainIm
 
     Private designerPlaceholderDeclaration As System.Object
 
-    Public oInMain As New AWFMSMain.WMSInMain
-    Public oInItem As New AWFMSMain.WMSInItem
+    Public oInMain As New Tatium.AWWMSMain.WMSInMain
+    Public oInItem As New Tatium.AWWMSMain.WMSInItem
     Public OBL As New AWFMSMain.SvcCBPartBill
     Public oms As New AWFMSMain.OMSLSOrder
     Public lInItemID As Integer

@@ -47,8 +47,8 @@ Public Class FMSWMSInmainRec
 
 #End Region
 
-    Public oInMain As New AWFMSMain.WMSInMain
-    Public oInItem As New AWFMSMain.WMSInItem
+    Public oInMain As New Tatium.AWWMSMain.WMSInMain
+    Public oInItem As New Tatium.AWWMSMain.WMSInItem
     Public lHBLID As Integer
     Public lSelType As Integer
 

@@ -177,6 +177,97 @@ Public Class FreightOrderTests
         Assert.Equal("王五", d.Value("txtDriverName1"))
     End Sub
     <Fact>
+    Public Sub LogisticsBookingRecNumbersABookingShowsItsContainersAndLocksItOnceAJobIsClosed()
+        Dim d = PageDriver.Login()
+        Dim n = Code("SR")
+        d.Open("LogisticsBookingRec.aspx")
+        Assert.Equal("18", d.Value("ctOMSTransModeType"))
+        d.Post("BtnSave", PageDriver.Fields("txtShiprevotionNo", n, "mtCustomerNo", "C001", "isTruck", "on", "nmQtyCount", "30", "txtBookingNote", "急"))
+        Assert.Contains("Save Successfully!", d.Html)
+        Dim k = CInt(Q("select OMSLSOrderID from OMSLSOrder where ShiprevotionNo=@p0 and isTruck=1 and isStock=0 and QtyCount=30 and HOPNo='admin' and OMSTransModeType=18", n))
+        Assert.Matches("^LS\d{4}\d{4}$", CStr(Q("select LSOrderCode from OMSLSOrder where OMSLSOrderID=@p0", k)))
+        Dim h = CInt(Q("insert into SvcHBill (OMSLSOrderID, MBLCloseFlag) values (@p0, 0) returning HBillID", k))
+        Q("insert into SvcConBill (HBillID, ContainerTypeNo) values (@p0, '40HQ'), (@p0, '40HQ')", h)
+        d.Open("LogisticsBookingRec.aspx?MainKey=" & k)
+        Assert.Equal("40HQX2", d.Value("txtAllContainerChar"))
+        Assert.Equal("急", d.Value("txtBookingNote"))
+        Assert.Matches("name=""isTruck""[^>]*checked", d.Html)
+        d.Post("BtnSave", PageDriver.Fields("txtBookingNote", "不急"))
+        Assert.Equal("admin", CStr(Q("select LatestPersonNo from OMSLSOrder where OMSLSOrderID=@p0 and BookingNote='不急' and isTruck=1", k)))
+        Q("update SvcHBill set MBLCloseFlag=1 where HBillID=@p0", h)
+        Assert.Matches("name=""txtBookingNote""[^>]*(readonly|disabled)", d.Open("LogisticsBookingRec.aspx?MainKey=" & k))
+    End Sub
+
+    <Fact>
+    Public Sub FMSSupplylinkRecKeepsOnePOAndMakesItsBookingOnOMSBokingRec()
+        Dim d = PageDriver.Login()
+        Dim po = Code("PO")
+        d.Open("FMSSupplylinkRec.aspx")
+        d.Post("BtnSave", PageDriver.Fields("txtPOSONO", po, "mtCustomerNo", "C002", "txtTel", "021-1", "nmTolPakQty", "12", "nmTolWeight", "340"))
+        Dim k = CInt(Q("select OMSOrderID from OMSCusOrder where POSONO=@p0 and ContractCode=@p0 and SupplyType=1", po))
+        Assert.Contains("MainKey=" & k, d.Url)
+        d.Post("BtnLoadOMS")
+        Dim b = CInt(Q("select OMSLSOrderID from OMSLSOrder where POSONo=@p0 and CustomerNo='C002' and QtyCount=12 and WeightCount=340", po))
+        Assert.Contains("CargoFMS/OMSBokingRec.aspx?MainKey=" & b & "'", d.Html)
+        d.Post("BtnLoadOMS")
+        Assert.Equal(1L, CLng(Q("select count(*) from OMSLSOrder where POSONo=@p0", po)))
+        d.Open("CargoFMS/OMSBokingRec.aspx?MainKey=" & b)
+        Assert.Equal(po, d.Value("txtPOSONo"))
+        d.Post("BtnSave", PageDriver.Fields("txtTel", "021-2", "ctFCLFlag", "1"))
+        Assert.Equal(1, CInt(Q("select FCLFlag from OMSLSOrder where OMSLSOrderID=@p0 and Tel='021-2' and POSONo=@p1", b, po)))
+        d.Open("FMSSupplylinkRec.aspx")
+        d.Post("BtnSave", PageDriver.Fields("txtPOSONO", po))
+        Assert.Contains("已存在", d.Html)
+        Assert.Equal(1L, CLng(Q("select count(*) from OMSCusOrder where POSONO=@p0", po)))
+    End Sub
+
+    <Fact>
+    Public Sub OMSBokingRecNumbersANewBookingAndEditsIt()
+        Dim d = PageDriver.Login()
+        Dim n = Code("SR")
+        d.Open("CargoFMS/OMSBokingRec.aspx")
+        Assert.Equal("3", d.Value("ctAirSeaType"))
+        d.Post("BtnSave", PageDriver.Fields("txtShiprevotionNo", n, "txtOPNote", "OK"))
+        Dim k = CInt(Q("select OMSLSOrderID from OMSLSOrder where ShiprevotionNo=@p0 and OPNote='OK' and AirSeaType=3 and LSOrderCode like 'LS%'", n))
+        Assert.Contains("OMSBokingRec.aspx?MainKey=" & k, d.Html)
+        d.Open("CargoFMS/OMSBokingRec.aspx?MainKey=" & k)
+        d.Post("BtnSave", PageDriver.Fields("txtOPNote", "改"))
+        Assert.Equal("改", CStr(Q("select OPNote from OMSLSOrder where OMSLSOrderID=@p0 and ShiprevotionNo=@p1", k, n)))
+        d.Open("CargoFMS/OMSBokingRec.aspx?MainKey=" & k)
+        Assert.Equal(n, d.Value("txtShiprevotionNo"))
+    End Sub
+
+    <Fact>
+    Public Sub FMSLSCargoQuickAddsTheGoodsLinesOfABookingAndSumsIt()
+        Dim d = PageDriver.Login()
+        Dim k = CInt(Q("insert into OMSLSOrder (POSONo) values ('') returning OMSLSOrderID"))
+        d.Open("FMSLSCargoQuick.aspx?OMSLSID=" & k)
+        d.Post("BtnSave", PageDriver.Fields("CtlGridEdit1$0_1", "PO-X", "CtlGridEdit1$0_3", "电机", "CtlGridEdit1$0_7", "5", "CtlGridEdit1$0_8", "10", "CtlGridEdit1$0_9", "50", "CtlGridEdit1$0_11", "2",
+                                            "CtlGridEdit1$1_1", "PO-Y", "CtlGridEdit1$1_7", "3", "CtlGridEdit1$1_11", "1.5", "CtlGridEdit1$2_1", "PO-Z"))
+        Assert.Equal(8D, CDec(Q("select QtyCount from OMSLSOrder where OMSLSOrderID=@p0 and VolCount=3.5", k)))
+        Assert.Equal("PO-X,PO-Y", CStr(Q("select POSONo from OMSLSOrder where OMSLSOrderID=@p0", k)))
+        Assert.Equal(5D, CDec(Q("select NoTransQty from OMSLSOrderItem where OMSLSOrderID=@p0 and CargoName='电机' and Amount=50 and CurrencyType=1", k)))
+    End Sub
+
+    <Fact>
+    Public Sub OMSLogiOrderRecSavesABookingReportAndRefusesToOverwriteAChangedOne()
+        Dim d = PageDriver.Login()
+        Dim po = Code("PO")
+        d.Open("OMSLogiOrderRec.aspx")
+        d.Post("BtnSave", PageDriver.Fields("txtPONO", po, "mtPOL", "CNSHA", "nmGW", "1200", "ctImExType", "1", "dtRETD", "2026-06-01"))
+        Dim k = CInt(Q("select ReportID from SvcReport where PONO=@p0 and POL='CNSHA' and GW=1200 and ImExType=0 and TimeType=1", po))
+        Assert.Contains("OMSLogiOrderRec.aspx?MainKey=" & k, d.Html)
+        d.Open("OMSLogiOrderRec.aspx?MainKey=" & k)
+        Assert.Equal("2026-06-01", d.Value("dtRETD"))
+        d.Post("BtnSave", PageDriver.Fields("nmGW", "1300"))
+        Assert.Equal(1300D, CDec(Q("select GW from SvcReport where ReportID=@p0 and TimeType=2", k)))
+        d.Open("OMSLogiOrderRec.aspx?MainKey=" & k)
+        Q("update SvcReport set TimeType=TimeType+1 where ReportID=@p0", k)
+        d.Post("BtnSave", PageDriver.Fields("nmGW", "1400"))
+        Assert.Contains("此提单已被修改", d.Html)
+        Assert.Equal(1300D, CDec(Q("select GW from SvcReport where ReportID=@p0", k)))
+    End Sub
+    <Fact>
     Public Sub OBLAERecSavesAnAirExportMasterBillWithItsPartsAndRefusesARepeatedOrStaleOne()
         Dim d = PageDriver.Login()
         Dim dr = (Rnd.Next(1000000, 9999999) * 10).ToString()
@@ -254,5 +345,54 @@ Public Class FreightOrderTests
         Assert.Matches("name=""mtChPerNo""[^>]*value=""E7""|value=""E7""[^>]*name=""mtChPerNo""", d.Html)
         Assert.Matches("name=""mtStockOutPerNo""[^>]*value=""W1""|value=""W1""[^>]*name=""mtStockOutPerNo""", d.Html)
         Assert.Matches("<option value=""1"" selected=""selected"">是</option>", Regex.Match(d.Html, "name=""ctCustomRateFlag"".*?</select>", RegexOptions.Singleline).Value)
+    End Sub
+
+    <Fact>
+    Public Sub FMSWMSInMainImReceivesAnImportJobWhichJOBStatusTypeImThenShowsInTheWarehouse()
+        Dim d = PageDriver.Login()
+        Dim j = Code("JOB")
+        Dim o = CInt(Q("insert into SvcOrderBill (OrderBillCode) values ('OB') returning OrderBillID"))
+        Dim h = CInt(Q("insert into SvcHBill (MasterCode, OrderBillID, AirSeaType, ImExType, PreQty, PreWT, PreVol, IOType) values (@p0, @p1, 0, 1, 20, 900, 4, 0) returning HBillID", j, o))
+        d.Open("FMSWMSInMainIm.aspx?HBillID=" & h & "&IOType=1")
+        Assert.Equal(j, d.Value("txtHBillCode"))
+        Assert.Equal("20", d.Value("nmInItemQty"))
+        d.Post("BtnSave", PageDriver.Fields("nmInItemQty", "18", "mtWareHouseNo", "WH1", "txtLocationNo", "A-01"))
+        Dim m = CInt(Q("select InMainID from WMSInMain where WareHouseNo='WH1' and InOutFlag=1 and OrderBillID=@p0", o))
+        Assert.Matches("^RK\d{4}\d{4}$", CStr(Q("select InMainFlowNo from WMSInMain where InMainID=@p0", m)))
+        Dim i = CInt(Q("select InItemID from WMSInItem where InMainID=@p0 and HBillID=@p1 and HBillCode=@p2 and InItemQty=18 and LocationNo='A-01'", m, h, j))
+        Assert.Equal(18D, CDec(Q("select q.QuantityCount from SvcHBill h join SvcOrderQuantity q on q.OrderQuantityID=h.OrderSubQtyID where h.HBillID=@p0 and h.IOType=1", h)))
+        d.Open("FMSWMSInMainIm.aspx?MainKey=" & m & "&HBillID=" & h & "&IOType=1&ItemID=" & i)
+        Assert.Equal("A-01", d.Value("txtLocationNo"))
+        d.Open("JOBStatusTypeIm.aspx?MainKey=" & h)
+        Assert.Equal("1", d.Value("ctIOType"))
+        d.Post("BtnSave", PageDriver.Fields("ctChFlag", "1"))
+        Assert.Equal(4, CInt(Q("select StatusHBillType from SvcHBill where HBillID=@p0 and ChFlag=1", h)))
+    End Sub
+
+    <Fact>
+    Public Sub FMSWMSInmainRecListsTheJobsOfAMasterBillLeftToReceiveAndReceivesThem()
+        Dim d = PageDriver.Login()
+        Dim dr = Code("")
+        Dim o = CInt(Q("insert into SvcOrderBill (AirCarrierCode, DRCode, AirSeaType, DeleteFlag) values ('CA', @p0, 1, 0) returning OrderBillID", dr))
+        Dim jobs = {Code("JOB"), Code("JOB")}
+        For Each j In jobs
+            Dim qy = CInt(Q("insert into SvcOrderQuantity (PackageNo) values ('CTN') returning OrderQuantityID"))
+            Dim sq = CInt(Q("insert into SvcOrderQuantity (QuantityCount, WeightCount, VolumnCount) values (4, 100, 1) returning OrderQuantityID"))
+            Dim st = CInt(Q("insert into SvcOrderStock (StockOutFlag) values (0) returning OrderStockID"))
+            Q("insert into SvcHBill (MasterCode, BLCode, OrderBillID, OrderQuantityID, OrderSubQtyID, OrderStockID, PreQty, PreWT, PreVol, DeleteFlag) values (@p0, 'HB', @p1, @p2, @p3, @p4, 10, 300, 2, 0)", j, o, qy, sq, st)
+        Next
+        d.Open("FMSWMSInmainRec.aspx?MainKey=0&SelType=1&MBLCode=CA" & dr)
+        Assert.Equal("CA" & dr, d.Value("txtOBLCode"))
+        Assert.Equal(jobs.OrderBy(Function(x) x), {d.Value("CtlGridEdit1$0_1"), d.Value("CtlGridEdit1$1_1")}.OrderBy(Function(x) x))
+        Assert.Equal(6D, Decimal.Parse(d.Value("CtlGridEdit1$0_4")))
+        d.Post("BtnSave", PageDriver.Fields("mtWareHouseNo", "WH2"))
+        Dim m = CInt(Q("select InMainID from WMSInMain where OBLCode=@p0 and WareHouseNo='WH2'", "CA" & dr))
+        Assert.Contains("?MainKey=" & m, d.Html)
+        Assert.Equal(2L, CLng(Q("select count(*) from WMSInItem i join SvcHBill h on h.HBillID=i.HBillID where i.InMainID=@p0 and i.InItemQty=6 and i.PackageNo='CTN'", m)))
+        Assert.Equal(6D, CDec(Q("select q.QuantityCount from SvcHBill h join SvcOrderQuantity q on q.OrderQuantityID=h.OrderSubQtyID where h.MasterCode=@p0", jobs(1))))
+        d.Open("FMSWMSInmainRec.aspx?MainKey=" & m)
+        Dim shown = Enumerable.Range(0, 9).Select(Function(r) d.Value("CtlGridEdit1$" & r & "_1")).ToList()
+        Assert.All(jobs, Sub(j) Assert.Contains(j, shown))
+        Assert.DoesNotContain("name=""BtnSel""", d.Html)
     End Sub
 End Class
