@@ -281,7 +281,12 @@ Partial Public Class FMSHBLChangeRec
     End Sub
 #End Region
 
+    ''' <summary>The documents of the job are exchanged (换单): its ChangeDoc step is done now, by the login.</summary>
     Private Sub BtnHD_ServerClick(sender As Object, e As EventArgs) Handles BtnHD.ServerClick
-
+        If Not LoadBill() Then Exit Sub
+        oHBL.Obj_HBill.ChangeDocFlag = 1
+        oHBL.Obj_HBill.ChangeDocDate = Now()
+        oHBL.Obj_HBill.ChangeDocPersonNo = G_objService.LG_GetParaStr(101)
+        SaveNode()
     End Sub
 End Class

@@ -31,6 +31,9 @@ Public Class FreightOrderTests
         Assert.Equal(0, CInt(Q("select ReturnFlag from SvcHBill where HBillID=@p0", h)))
         Assert.Equal("0", d.Value("ctReturnFlag"))
         Assert.Equal("COSCO", d.Value("txtVessleName"))
+        d.Post("BtnHD")
+        Assert.Equal(1, CInt(Q("select ChangeDocFlag from SvcHBill where HBillID=@p0 and ChangeDocPersonNo='admin' and ChangeDocDate > now() - interval '1 day'", h)))
+        Assert.Equal("1", d.Value("ctChangeDocFlag"))
     End Sub
     <Fact>
     Public Sub FMSJOBStatusTypeSetsAJobsStepsOnlyOnItsOrderAndWithConfirmedPayables()
