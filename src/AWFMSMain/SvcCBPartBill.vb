@@ -15,11 +15,13 @@ Namespace Global.AWFMSMain
             AddPart("OrderPortID", Obj_Port)
             AddPart("OrderCustomID", Obj_Custom)
             AddPart("OrderStockID", Obj_Stock)
+            AddPart("OrderQuantityID", Obj_Quantity)
         End Sub
 
         ''' <summary>Stages of a bill's fees; the invoice pages check their rights at Input (0, no object type: every right).</summary>
         Public Enum AWStatusConst
             Input = 0
         End Enum
+        Public ReadOnly Property Obj_Quantity As New AWFMSMainBase.SvcOrderQuantity
     End Class
 End Namespace

@@ -13,5 +13,8 @@ Namespace Global.AWFMSMainBase
         Public Property WeightCount As Decimal
         Public Property VolumnCount As Decimal
         Public Property NewWtCount As Decimal
+
+        Public Property PackageNo As String = ""
+        Public Property Package As String = ""
     End Class
 End Namespace
