@@ -21,5 +21,9 @@ Namespace Global.AWFMSMain
         Public Property ConsigneeTel As String = ""
         Public Property ConsigneeTax As String = ""
         Public Property Notifier2 As String = ""
+        Public Property NotifierNo As String = ""
+        Public Property Notifier As String = ""
+        Public Property Mark As String = ""
+        Public Property CargoName As String = ""
     End Class
 End Namespace
