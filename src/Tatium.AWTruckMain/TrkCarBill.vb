@@ -39,6 +39,48 @@ Namespace Global.Tatium.AWTruckMain
         Public Property MakingPersonNo As String = ""
         Public Property MakingDate As Date
         Public Property LocDestNo As String = ""
+        ''' <summary>The car bill's own order (its fees' order, OBLInnerType 800); 0 when it has none.</summary>
+        Public Property OrderBillID As Integer
+        Public Property CarBillSiteNo As String = ""
+        Public Property CarBillInnerType As Integer
+        Public Property CarAirSeaType As Integer
+        Public Property CarOverFlag As Integer
+        Public Property CarOverDate As Date
+        Public Property CarOverPersonNo As String = ""
+        Public Property CarBillBarCode As String = ""
+        Public Property CarBillLinerNo As String = ""
+        Public Property CarBillLinerType As Integer
+        Public Property TruckContact As String = ""
+        Public Property TruckTel As String = ""
+        Public Property TruckEmail As String = ""
+        Public Property CarBodyCode As String = ""
+        Public Property CarSealCode As String = ""
+        Public Property DriverNo As String = ""
+        Public Property SubDriverNo As String = ""
+        Public Property EscortNo As String = ""
+        Public Property CarPreOutStkDate As Date
+        Public Property GPSLocation As String = ""
+        Public Property CarPreArrDate As Date
+        Public Property CarActArrDate As Date
+        Public Property TimeLimitCount As Decimal
+        Public Property CarTotalQty As Decimal
+        Public Property CarTotalWT As Decimal
+        Public Property CarTotalVol As Decimal
+        Public Property CarTotalPkg As Decimal
+        Public Property StowageFlag As Integer
+        Public Property StowagePersonNo As String = ""
+        Public Property StowageDate As Date
+        Public Property UseHourCount As Decimal
+        Public Property CostFeeGrpNo As String = ""
+        Public Property ReceiptType As Integer
+        Public Property CarRoadType As Integer
+        ''' <summary>The appointment with the factory (EDIReserve): made (1) or not, when, by whom, its code and how many.</summary>
+        Public Property ReserveFlag As Integer
+        Public Property ReserveDate As Date
+        Public Property ReservePersonNo As String = ""
+        Public Property ReserveNote As String = ""
+        Public Property ReserveCode As String = ""
+        Public Property ReserveNum As Integer
 
         ''' <summary>The name (MTSite.SiteNameC) of site strSiteNo; "" when there is none.</summary>
         Public Function SubSiteNamec(ByVal strSiteNo As String) As String

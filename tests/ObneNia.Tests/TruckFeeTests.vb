@@ -31,31 +31,6 @@ Public Class TruckFeeTests
     End Sub
 
     <Fact>
-    Public Sub FinvoucherRecPaysACarriersTruckFeesWrittenOffOnItAndPostsThem()
-        Dim strCarrier As String = Code("CR")
-        Dim a1 As Integer = NewId("insert into SvcAccount (FeeObjectNo, CreditDebitType, CurrencyType, ExchangeRate, TotalFeeAmount, OverFeeAmount, InnerType, Costcenter) values (@p0, 0, 0, 1, 60, 0, 100, 'PC14') returning AccountID", strCarrier)
-        Dim a2 As Integer = NewId("insert into SvcAccount (FeeObjectNo, CreditDebitType, CurrencyType, ExchangeRate, TotalFeeAmount, OverFeeAmount, InnerType, Costcenter) values (@p0, 0, 0, 1, 40, 0, 100, 'PC14') returning AccountID", strCarrier)
-        Dim d = PageDriver.Login()
-        d.Open("TMS/TMSFinvoucherRec.aspx")
-        Assert.Equal("1", d.Value("ctVoucherType"))
-        d.Post("BtnSave", PageDriver.Fields("mtVoucherObjNo", strCarrier, "ctVCdtDbtType", "0", "txtVInitFeeAmount", "100", "ctVInitCurrType", "0", "dtVoucherDate", "2026-11-20"))
-        Dim v As Integer = NewId("select VoucherID from FinVoucher where VoucherObjNo=@p0", strCarrier)
-        Assert.Matches("^PZ\d{8}$", CStr(PageDriver.Scalar("select VoucherCode from FinVoucher where VoucherID=@p0", v)))
-        d.Open("TMSAccOver.aspx?VoucherID=" & v & "&AccountIDs=" & a1 & "," & a2)
-        Assert.Equal("100", d.Value("nmOverFeeAmount"))
-        d.Post("BtnSave")
-        Assert.Equal("60|1,40|1", CStr(PageDriver.Scalar("select string_agg(OverFeeAmount::float8||'|'||OverFlag, ',' order by AccountID) from SvcAccount where AccountID in (@p0, @p1)", a1, a2)))
-        d.Open("TMS/TMSFinvoucherRec.aspx?MainKey=" & v)
-        d.Post("BtnSave")
-        d.Open("TMS/TMSFinvoucherRec.aspx?MainKey=" & v)
-        Assert.Equal("100|100|0|100", d.Value("nmVPayMakeAmount") & "|" & d.Value("nmVPayMakeCreditAmount") & "|" & d.Value("nmDifference") & "|" & d.Value("nmVOverFeeAmount"))
-        d.Post("BtnOK")
-        Assert.Equal("1|1", CStr(PageDriver.Scalar("select VConfirmFlag||'|'||VoucherStatus from FinVoucher where VoucherID=@p0", v)))
-        d.Open("TMS/TMSFinvoucherRec.aspx?MainKey=" & v)
-        Assert.Contains("readonly", Regex.Match(d.Html, "<input[^>]*name=""txtVoucherCode""[^>]*>").Value)
-    End Sub
-
-    <Fact>
     Public Sub FeeVoucherRecNumbersANewReceiptVoucherAndSavesItOverOnReopening()
         Dim strObj As String = Code("CU")
         Dim d = PageDriver.Login()
@@ -68,5 +43,154 @@ Public Class TruckFeeTests
         Assert.Equal("250", d.Value("txtVInitFeeAmount"))
         d.Post("BtnSave", PageDriver.Fields("txtVInitFeeAmount", "260", "txtVoucherNote", "运费"))
         Assert.Equal("260|运费|4|1", CStr(PageDriver.Scalar("select VInitFeeAmount::float8||'|'||VoucherNote||'|'||VoucherType||'|'||count(*) over () from FinVoucher where VoucherObjNo=@p0", strObj)))
+    End Sub
+
+    ''' <summary>A truck order of customer strCustomer (carrier strCarrier) with one cargo item of 10 pieces and dWT kg in stock; returns the order and its stock item.</summary>
+    Private Shared Function NewStockedOrder(ByVal strCustomer As String, ByVal strCarrier As String, ByVal dWT As Decimal) As Integer()
+        PageDriver.Scalar("insert into MTObject (ObjectNo, ObjectNameC) values (@p0, @p0||'公司'), (@p1, @p1||'物流') on conflict do nothing", strCustomer, strCarrier)
+        Dim c As Integer = NewId("insert into SvcOrderCustomer (CustomerNo, SubCustomerNo, FixCarrierNo, FixShippingDate, FixArriveDate) values (@p0, @p0, @p1, '2026-12-01', '2026-12-03') returning OrderCustomerID", strCustomer, strCarrier)
+        Dim o As Integer = NewId("insert into SvcOrderBill (OBLInnerType, OrderCustomerID, MakingDate, StatusOrderBillType, VANType) values (182, @p0, now(), 5, 0) returning OrderBillID", c)
+        Dim ci As Integer = NewId("insert into TrkCargoItem (OrderBillID, CargoItemQty, CargoItemWT, CargoItemVol) values (@p0, 10, @p1, 2) returning TrkCargoItemID", o, dWT)
+        Dim st As Integer = NewId("insert into TrkStock (OrderBillID, StockSiteNo) values (@p0, 'S14') returning TrkStockID", o)
+        Dim si As Integer = NewId("insert into TrkStockItem (TrkStockID, TrkCargoItemID, StockItemInQty, StockItemInWT, StockItemInVol, StockItemOutQty, StockItemOutWT, StockItemOutVol) values (@p0, @p1, 10, @p2, 2, 0, 0, 0) returning TrkStockItemID", st, ci, dWT)
+        Return {o, si}
+    End Function
+
+    <Fact>
+    Public Sub CarBillRecCarriesTheTestsOrdersAndItsFeesGoOnAVoucherAnInvoiceAndTheTruckLists()
+        Dim strCustomer As String = Code("CU"), strCarrier As String = Code("CR")
+        Dim a1 = NewStockedOrder(strCustomer, strCarrier, 300), a2 = NewStockedOrder(strCustomer, strCarrier, 200)
+        Dim d = PageDriver.Login()
+        d.Open("TMS/TMSCarBillRec.aspx?cartype=0&lKeyID=" & a1(1) & "," & a2(1) & "&dQty=10,10")
+        Assert.Equal(strCarrier, d.Value("mtTruckCarrierNo"))
+        d.Post("BtnSave", PageDriver.Fields("txtCarCode", "沪A" & strCarrier, "txtDriverMobile", "13800000014", "nmDistanceStd", "120"))
+        Dim b As Integer = CInt(Regex.Match(d.Url, "MainKey=(\d+)").Groups(1).Value)
+        Assert.Equal("沪A" & strCarrier, d.Value("txtCarCode"))
+        Assert.Equal("120", d.Value("nmDistanceStd"))
+        Assert.Equal(String.Format("{0}:300,{1}:200", a1(0), a2(0)), CStr(PageDriver.Scalar("select string_agg(OrderBillID||':'||TransBillWT::float8, ',' order by OrderBillID) from TrkTransBill where TrkCarBillID=@p0", b)))
+        d.Post("BtnSave", PageDriver.Fields("txtCarSealCode", "SEAL14"))
+        Assert.Equal("SEAL14|" & strCarrier & "|1", CStr(PageDriver.Scalar("select CarSealCode||'|'||TruckCarrierNo||'|'||StowageFlag from TrkCarBill where TrkCarBillID=@p0", b)))
+
+        ' The car bill's own order (kind 800) holds the fees of the car as a whole; no page makes it, so the test gives the car one.
+        Dim o800 As Integer = NewId("insert into SvcOrderBill (OBLInnerType, MakingDate) values (800, now()) returning OrderBillID")
+        PageDriver.Scalar("update TrkCarBill set OrderBillID=@p0 where TrkCarBillID=@p1", o800, b)
+        d.Open("TMS/TMSFeeRec.aspx?CarBillID=" & b & "&CreditDebitType=0&AccountType=0")
+        Assert.Contains("运单费用页面", d.Html)
+        d.Post("BtnSave", PageDriver.Fields("mtFeeObjectNo", strCarrier, "mtFeeTypeNo", "TF1", "nmUnitPrice", "0.3", "nmUnit", "500", "nmTotalFeeAmount", "150", "ctCurrencyType", "0", "ctAccountType", "4"))
+        Dim f1 As Integer = CInt(Regex.Match(d.Url, "MainKey=(\d+)").Groups(1).Value)
+        Assert.Equal("150", d.Value("nmTotalFeeAmount"))
+        Assert.Equal(String.Format("{0}|{1}|0|100|{2}", o800, b, strCarrier), CStr(PageDriver.Scalar("select a.OrderBillID||'|'||f.TrkCarBillID||'|'||a.CreditDebitType||'|'||a.InnerType||'|'||a.FeeObjectNo from SvcAccount a join SvcOrderFee f on f.AccountID=a.AccountID where a.AccountID=@p0", f1)))
+
+        Dim g As String = Code("G")
+        PageDriver.Scalar("insert into MTFeeGroup (FeeGroupNo, FeeGroupNameC, FeeGroupType, CustomerNo, ClassNo) values (@p0, '运输成本', 3, '', 'T1')", g)
+        PageDriver.Scalar("insert into TsInputFee (FeeGroupNo, FeeTypeNo, DefObjectNo, CreditDebitType, AccountType, CurrencyType, UnitPrice, UnitType, MinFee) values (@p0, 'TF2', @p1, 0, 0, 0, 80, 0, 0), (@p0, 'TF3', @p1, 0, 0, 0, 50, 0, 70)", g, strCarrier)
+        d.Open("TMS/TMS_HBLFeeQuickGroup.aspx?CarBillID=" & b & "&CreditDebitType=0&otype=2")
+        d.Post("", PageDriver.Fields("mtFeeGroupNo", g))
+        Assert.Equal("TF2|80|TF3|70|", d.Value("CtlGridEdit1$0_2") & "|" & d.Value("CtlGridEdit1$0_12") & "|" & d.Value("CtlGridEdit1$1_2") & "|" & d.Value("CtlGridEdit1$1_12") & "|" & d.Value("CtlGridEdit1$2_2"))
+        d.Post("BtnSave", PageDriver.Fields("CtlGridEdit1$0_10", "80", "CtlGridEdit1$1_10", "70"))
+        Assert.Equal(String.Format("TF2:80:{0}:{1},TF3:70:{0}:{1}", o800, b), CStr(PageDriver.Scalar("select string_agg(a.FeeTypeNo||':'||a.TotalFeeAmount::float8||':'||a.OrderBillID||':'||f.TrkCarBillID, ',' order by a.FeeTypeNo) from SvcAccount a join SvcOrderFee f on f.AccountID=a.AccountID where f.TrkCarBillID=@p0 and a.FeeTypeNo in ('TF2','TF3') and a.FeeObjectNo=@p1 and a.CreditDebitType=0", b, strCarrier)))
+
+        d.Open("TMS/TMSCarFeeRec.aspx?CarBillID=" & b)
+        Assert.Equal("500", d.Value("nmUnit"))
+        d.Post("BtnSave", PageDriver.Fields("mtFeeTypeNo", "TF4", "nmTotalFeeAmount", "100", "ctCurrencyType", "0"))
+
+        ' A fee collected for the customer (AccountType 4) is copied to him as a receivable once finance has confirmed it.
+        d.Open("TMS/TMSCopyFeeRec.aspx?OrderFeeID=" & f1 & "&OrderBillID=" & a1(0) & "&CreditDebitType=1&AccountType=4")
+        Assert.Contains("该费用不符合代收代付和费用确认的逻辑", d.Html)
+        PageDriver.Scalar("update SvcAccount set ConfirmFlag=1 where AccountID=@p0", f1)
+        d.Open("TMS/TMSCopyFeeRec.aspx?OrderFeeID=" & f1 & "&OrderBillID=" & a1(0) & "&CreditDebitType=1&AccountType=4")
+        Assert.Equal(strCustomer, d.Value("mtFeeObjectNo"))
+        Assert.Equal("150", d.Value("nmTotalFeeAmount"))
+        d.Post("BtnSave")
+        Assert.Contains("保存成功", d.Html)
+        Dim f2 As Integer = NewId("select AccountID from SvcAccount where OrderBillID=@p0 and CreditDebitType=1 and FeeObjectNo=@p1", a1(0), strCustomer)
+        Assert.Equal("150|4|TF1|100", CStr(PageDriver.Scalar("select a.TotalFeeAmount::float8||'|'||a.AccountType||'|'||f.FeeTypeNo||'|'||a.InnerType from SvcAccount a join SvcOrderFee f on f.AccountID=a.AccountID where a.AccountID=@p0", f2)))
+
+        ' The carrier is paid what the car cost: a payment voucher writes its five fees off.
+        Dim strAccs As String = CStr(PageDriver.Scalar("select string_agg(a.AccountID::text, ',' order by a.AccountID) from SvcAccount a join SvcOrderFee f on f.AccountID=a.AccountID where f.TrkCarBillID=@p0 and a.CreditDebitType=0", b))
+        d.Open("TMS/TMSFinvoucherRec.aspx")
+        d.Post("BtnSave", PageDriver.Fields("mtVoucherObjNo", strCarrier, "ctVCdtDbtType", "0", "txtVInitFeeAmount", "400", "ctVInitCurrType", "0", "dtVoucherDate", "2026-12-05"))
+        Dim v As Integer = NewId("select VoucherID from FinVoucher where VoucherObjNo=@p0", strCarrier)
+        d.Open("TMSAccOver.aspx?VoucherID=" & v & "&AccountIDs=" & strAccs)
+        Assert.Equal("400", d.Value("nmOverFeeAmount"))
+        d.Post("BtnSave")
+        d.Open("TMS/TMSFinvoucherRec.aspx?MainKey=" & v)
+        d.Post("BtnSave")
+        d.Open("TMS/TMSFinvoucherRec.aspx?MainKey=" & v)
+        Assert.Equal("400|400|400", d.Value("nmVPayMakeAmount") & "|" & d.Value("nmVPayMakeCreditAmount") & "|" & d.Value("nmVOverFeeAmount"))
+        Assert.Equal("0|0", CStr(PageDriver.Scalar("select sum(TotalFeeAmount-OverFeeAmount)::float8||'|'||sum(1-OverFlag) from SvcAccount where AccountID in (" & strAccs & ")")))
+        d.Post("BtnOK")
+        Assert.Equal("1|1", CStr(PageDriver.Scalar("select VConfirmFlag||'|'||VoucherStatus from FinVoucher where VoucherID=@p0", v)))
+        d.Open("TMS/TMSFinvoucherRec.aspx?MainKey=" & v)
+        Assert.Contains("readonly", Regex.Match(d.Html, "<input[^>]*name=""txtVoucherCode""[^>]*>").Value)
+
+        ' The customer is invoiced the copied fee; the invoice reads back with its amount and takes its number.
+        PageDriver.Scalar("insert into SvcInvoice (InvoiceCode) values ('')")  ' TMSOpAccount takes invoice 1 for none
+        d.Open("SvcInvoiceinfo.aspx?CreditDebitType=1&FeeIDs=" & f2)
+        d.Post("BtnSave")
+        Dim k As Integer = NewId("select InvoID from SvcAccount where AccountID=@p0", f2)
+        d.Open("TMS/TMSInvoiceRec.aspx?MainKey=" & k)
+        Assert.Equal("150|" & strCustomer, d.Value("nmTotalFeeAmount") & "|" & d.Value("mtAccountObjectNo"))
+        d.Post("BtnSave", PageDriver.Fields("txtAccountCode", "FP" & strCustomer))
+        d.Open("TMS/TMSInvoiceRec.aspx?MainKey=" & k)
+        Assert.Equal("FP" & strCustomer, d.Value("txtAccountCode"))
+
+        ' The truck profit list counts the orders' fees: the car's shared cost and the customer's income.
+        d.Open("TMS/TMSFeeFinanceProfit.aspx?AttSQL=" & Uri.EscapeDataString(" And SvcOrderCustomer.CustomerNo='" & strCustomer & "'"))
+        d.Post()
+        Dim strRow As String = Regex.Replace(Regex.Match(d.Html, "<tr[^>]*>(?:(?!</tr>).)*" & strCustomer & ".*?</tr>", RegexOptions.Singleline).Value, "<[^>]+>", "|")
+        Assert.Matches("\|100(\.0+)?\|.*\|150(\.0+)?\|.*\|50(\.0+)?\|", strRow)
+
+        ' A fee of the car's own order opens the car bill, an invoiced fee its invoice.
+        d.Open("TMS/TMSOpAccount.aspx?Type=2&AccountID=" & f1)
+        Assert.EndsWith("TMS/TMSCarBillRec.aspx?MainKey=" & b, d.Url)
+        Assert.Equal("SEAL14", d.Value("txtCarSealCode"))
+        d.Open("TMS/TMSOpAccount.aspx?Type=4&AccountID=" & f2)
+        Assert.EndsWith("TMS/TMSInvoiceRec.aspx?MainKey=" & k, d.Url)
+        Assert.Equal("FP" & strCustomer, d.Value("txtAccountCode"))
+    End Sub
+
+    <Fact>
+    Public Sub SpecialFeeRecBooksACarsSpecialFeeButNoCostOnASignedOrder()
+        Dim strCarrier As String = Code("CR")
+        Dim b As Integer = NewId("insert into TrkCarBill (TruckCarrierNo) values (@p0) returning TrkCarBillID", strCarrier)
+        Dim d = PageDriver.Login()
+        d.Open("TMS/TMSSpecialFeeRec.aspx?CarBillID=" & b & "&CreditDebitType=0&AccountType=0")
+        Assert.Contains("运单特殊费用页面", d.Html)
+        Assert.Equal("036|SGL|1", d.Value("mtCostcenter") & "|" & d.Value("mtDepartmentNo") & "|" & d.Value("ctFinItemProjectType"))
+        d.Post("BtnSave", PageDriver.Fields("mtFeeObjectNo", strCarrier, "mtFeeTypeNo", "TF9", "nmTotalFeeAmount", "35", "ctCurrencyType", "0"))
+        Assert.Contains("Save Data successfully", d.Html)
+        Assert.Equal(String.Format("35|{0}|{0}|0|036|1", b), CStr(PageDriver.Scalar("select a.TotalFeeAmount::float8||'|'||a.CarBillID||'|'||f.TrkCarBillID||'|'||coalesce(a.OrderBillID,0)||'|'||a.Costcenter||'|'||a.FinItemProjectType from SvcAccount a join SvcOrderFee f on f.AccountID=a.AccountID where a.FeeObjectNo=@p0", strCarrier)))
+        Dim o As Integer = NewId("insert into SvcOrderBill (OBLInnerType, StatusOrderBillType) values (182, 200) returning OrderBillID")
+        d.Open("TMS/TMSSpecialFeeRec.aspx?OrdetBillID=" & o & "&CreditDebitType=1&AccountType=0")
+        Assert.Contains("订单已签收,无法添加成本费用", d.Html)
+        Assert.Contains("disabled", Regex.Match(d.Html, "<input[^>]*id=""BtnSave""[^>]*>").Value)
+    End Sub
+
+    <Fact>
+    Public Sub ConBillFeeRecBooksAFeeOnAConsolidatedBillOfTheOrder()
+        Dim strCustomer As String = Code("CU")
+        Dim o As Integer = NewId("insert into SvcOrderBill (OBLInnerType) values (182) returning OrderBillID")
+        Dim d = PageDriver.Login()
+        d.Open("TMS/TMSConBillFeeRec.aspx?OrderBillID=" & o & "&ConBillID=77&CreditDebitType=1")
+        Assert.Equal("1", d.Value("ctCreditDebitType"))
+        d.Post("BtnSave", PageDriver.Fields("mtFeeObjectNo", strCustomer, "mtFeeTypeNo", "TF5", "nmUnitPrice", "12", "nmUnit", "5", "nmTotalFeeAmount", "60", "ctCurrencyType", "0", "txtOrderFeeNote", "拼车费"))
+        Dim k As Integer = CInt(Regex.Match(d.Url, "MainKey=(\d+)").Groups(1).Value)
+        Assert.Equal("60", d.Value("nmTotalFeeAmount"))
+        Assert.Equal("拼车费", d.Value("txtOrderFeeNote"))
+        Assert.Equal(String.Format("{0}|77|60|1|100", o), CStr(PageDriver.Scalar("select a.OrderBillID||'|'||f.ConBillID||'|'||a.TotalFeeAmount::float8||'|'||a.CreditDebitType||'|'||a.InnerType from SvcAccount a join SvcOrderFee f on f.AccountID=a.AccountID where a.AccountID=@p0", k)))
+    End Sub
+
+    <Fact>
+    Public Sub CarBillCityRecSavesANewCityCarBillAndSavesItOverOnReopening()
+        Dim strCar As String = Code("沪B")
+        Dim d = PageDriver.Login()
+        d.Open("TMS/TMSCarBillCityRec.aspx")
+        d.Post("BtnSave", PageDriver.Fields("txtCarCode", strCar, "ctCarBillType", "1", "nmCarTotalWT", "800", "dtCarPreDepartDate", "2026-12-08 09:30"))
+        Dim b As Integer = CInt(Regex.Match(d.Url, "MainKey=(\d+)").Groups(1).Value)
+        Assert.Equal("800", d.Value("nmCarTotalWT"))
+        Assert.Contains("运单费用", d.Html)
+        d.Post("BtnSave", PageDriver.Fields("txtDriverMobile", "13900000014"))
+        Assert.Equal(strCar & "|1|800|13900000014|2026-12-08 09:30|admin", CStr(PageDriver.Scalar("select CarCode||'|'||CarBillType||'|'||CarTotalWT::float8||'|'||DriverMobile||'|'||to_char(CarPreDepartDate,'YYYY-MM-DD HH24:MI')||'|'||MakingPersonNo from TrkCarBill where TrkCarBillID=@p0", b)))
     End Sub
 End Class
