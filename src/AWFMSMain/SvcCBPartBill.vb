@@ -1,5 +1,6 @@
 Namespace Global.AWFMSMain
-    ''' <summary>A house bill with its parts: the bill (Obj_HBill), its customer (Obj_Customer), ports (Obj_Port) and customs (Obj_Custom) and warehouse (Obj_Stock).</summary>
+    ''' <summary>A house bill with its parts: the bill (Obj_HBill), its customer (Obj_Customer), ports (Obj_Port) and customs (Obj_Custom), warehouse (Obj_Stock),
+    ''' quantity (Obj_Quantity), shipper (Obj_Shipper), cargo name (Obj_CargoName) and voyage (Obj_Vslvoyage).</summary>
     Public Class SvcCBPartBill
         Inherits SvcCompositeBill
 
@@ -8,6 +9,10 @@ Namespace Global.AWFMSMain
         Public ReadOnly Property Obj_Port As New SvcOrderPort
         Public ReadOnly Property Obj_Custom As New SvcOrderCustom
         Public ReadOnly Property Obj_Stock As New SvcOrderStock
+        Public ReadOnly Property Obj_Quantity As New AWFMSMainBase.SvcOrderQuantity
+        Public ReadOnly Property Obj_Shipper As New SvcOrderShipper
+        Public ReadOnly Property Obj_CargoName As New SvcOrderCargoName
+        Public ReadOnly Property Obj_Vslvoyage As New SvcOrderVslvoyage
 
         Public Sub New()
             SetMain(Obj_HBill)
@@ -15,6 +20,10 @@ Namespace Global.AWFMSMain
             AddPart("OrderPortID", Obj_Port)
             AddPart("OrderCustomID", Obj_Custom)
             AddPart("OrderStockID", Obj_Stock)
+            AddPart("OrderQuantityID", Obj_Quantity)
+            AddPart("OrderShipperID", Obj_Shipper)
+            AddPart("OrderCargoNameID", Obj_CargoName)
+            AddPart("OrderVslvoyageID", Obj_Vslvoyage)
         End Sub
     End Class
 End Namespace

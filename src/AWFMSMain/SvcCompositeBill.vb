@@ -7,6 +7,8 @@ Namespace Global.AWFMSMain
         Protected m_objService As AWSysBase.SysServer
         Private m_oMain As AWSysBase.SysBusinessObject
         Private ReadOnly m_aParts As New List(Of KeyValuePair(Of String, AWSysBase.SysBusinessObject))
+        ' the key field of a part named otherwise on the part than on the main (OrderSubQtyID -> OrderQuantityID)
+        Private ReadOnly m_oPartKeys As New Dictionary(Of AWSysBase.SysBusinessObject, String)
 
         Public Property ErrorMessage As String = ""
         Public Property ObjStatus As Integer
@@ -17,8 +19,9 @@ Namespace Global.AWFMSMain
         End Sub
 
         ''' <summary>A part whose key the main record holds in its property strKeyOnMain.</summary>
-        Protected Sub AddPart(ByVal strKeyOnMain As String, ByVal oPart As AWSysBase.SysBusinessObject)
+        Protected Sub AddPart(ByVal strKeyOnMain As String, ByVal oPart As AWSysBase.SysBusinessObject, Optional ByVal strKeyOnPart As String = Nothing)
             m_aParts.Add(New KeyValuePair(Of String, AWSysBase.SysBusinessObject)(strKeyOnMain, oPart))
+            If strKeyOnPart IsNot Nothing Then m_oPartKeys(oPart) = strKeyOnPart
         End Sub
 
         Public Sub SetService(ByVal oService As AWSysBase.SysServer)
@@ -55,13 +58,13 @@ Namespace Global.AWFMSMain
             Return True
         End Function
 
-        Public Function SaveToDB() As Boolean
+        Public Overridable Function SaveToDB() As Boolean
             For Each oPart In m_aParts
                 If Not oPart.Value.SaveToDB() Then
                     ErrorMessage = oPart.Value.ErrorMessage
                     Return False
                 End If
-                CallByName(m_oMain, oPart.Key, CallType.Let, CallByName(oPart.Value, oPart.Key, CallType.Get))
+                CallByName(m_oMain, oPart.Key, CallType.Let, CallByName(oPart.Value, If(m_oPartKeys.ContainsKey(oPart.Value), m_oPartKeys(oPart.Value), oPart.Key), CallType.Get))
             Next
             If Not m_oMain.SaveToDB() Then
                 ErrorMessage = m_oMain.ErrorMessage

@@ -30,5 +30,13 @@ Namespace Global.AWFMSMain
         Public Property CustomRelPerNo As String
         Public Property CustomRelDate As Date
         Public Property CustomsNote As String
+        Public Property BLSalesNo As String = ""
+        Public Property HDepNo As String = ""
+        Public Property MBLCode As String = ""
+        Public Property ReferenceCode As String = ""
+        Public Property OrderShipperID As Integer
+        Public Property OrderQuantityID As Integer
+        Public Property OrderCargoNameID As Integer
+        Public Property OrderVslvoyageID As Integer
     End Class
 End Namespace

@@ -44,5 +44,7 @@ Namespace Global.AWFMSMain
         Public Property InspectionNote As String
         Public Property ElectronRelNews As String
         Public Property CustomRequire As String
+        Public Property DocGetContactor As String = ""
+        Public Property OverPortDate As Date
     End Class
 End Namespace

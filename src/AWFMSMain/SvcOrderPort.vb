@@ -10,5 +10,7 @@ Namespace Global.AWFMSMain
         Public Property OrderPortID As Integer
         Public Property LoadingPortNo As String
         Public Property DeliveryPortNo As String
+        Public Property PortRegionNo As String = ""
+        Public Property PreCarriage As String = ""
     End Class
 End Namespace

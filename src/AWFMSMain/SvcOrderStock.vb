@@ -11,5 +11,10 @@ Namespace Global.AWFMSMain
         Public Property StockOutFlag As Integer
         Public Property StockOutDate As Date
         Public Property StockOutPerNo As String
+        Public Property StockCompanyNo As String = ""
+        Public Property StockCode As String = ""
+        Public Property StkGetType As Integer
+        Public Property StockDate As Date
+        Public Property StockCutDate As Date
     End Class
 End Namespace

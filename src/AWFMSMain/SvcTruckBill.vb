@@ -42,5 +42,27 @@ Namespace Global.AWFMSMain
             End If
             Return SaveToDB()
         End Function
+
+        Public Property OrderBillID As Integer
+        Public Property HBillID As Integer
+        Public Property DistantCount As Decimal
+        Public Property TruckCode As String = ""
+        Public Property SendCompanyNo As String = ""
+        Public Property ClassNo As String = ""
+        Public Property RetCompanyNo As String = ""
+        Public Property TruckCarType As Integer
+        Public Property TruckBillType As Integer
+        Public Property TruckCompanyNo As String = ""
+        Public Property TrkResultDate As Date
+        Public Property GettingAddress As String = ""
+        Public Property GetContactor As String = ""
+        Public Property GetTel As String = ""
+        Public Property GetBegDate As Date
+        Public Property SendingAddress As String = ""
+        Public Property SendContactor As String = ""
+        Public Property SendTel As String = ""
+        Public Property SendBegDate As Date
+        Public Property TruckNote As String = ""
+        Public Property ProcessNote As String = ""
     End Class
 End Namespace

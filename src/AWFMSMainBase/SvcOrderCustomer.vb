@@ -12,5 +12,10 @@ Namespace Global.AWFMSMainBase
         Public Property Contactor As String
         Public Property Tel As String
         Public Property Fax As String
+        Public Property ContactorNo As String = ""
+        Public Property CustomerCode As String = ""
+        Public Property SubCustomerNo As String = ""
+        Public Property InvoHead As String = ""
+        Public Property Address As String = ""
     End Class
 End Namespace

@@ -9,5 +9,12 @@ Namespace Global.AWFMSMainBase
 
         Public Property OrderQuantityID As Integer
         Public Property CargoType As Integer
+        Public Property QuantityCount As Decimal
+        Public Property WeightCount As Decimal
+        Public Property VolumnCount As Decimal
+        Public Property NewWtCount As Decimal
+        Public Property FeeWeightCount As Decimal
+        Public Property Package As String = ""
+        Public Property CargoNameC As String = ""
     End Class
 End Namespace

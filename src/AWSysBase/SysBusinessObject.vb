@@ -107,6 +107,11 @@ Namespace Global.AWSysBase
             End Try
         End Function
 
+        ''' <summary>SaveToDB as pages call it with a save flag or two (SaveToDB(-1), SaveToDB(1, -1)): the same save.</summary>
+        Public Function SaveToDB(ByVal lFlag As Integer, Optional ByVal lFlag2 As Integer = -1) As Boolean
+            Return SaveToDB()
+        End Function
+
         ''' <summary>
         ''' Back to a new object's values (those a new object of the class starts with); bKeepKey
         ''' keeps the key and the status, so the object still saves over its row.

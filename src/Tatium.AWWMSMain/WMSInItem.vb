@@ -29,6 +29,16 @@ Namespace Global.Tatium.AWWMSMain
         Public Property InItemNote As String = ""
         Public Property ProductionDate As Date
         Public Property InItemColor As String = ""
+        Public Property InItemCargoName As String = ""
+        Public Property InItemCode As String = ""
+        Public Property InItemAllocateQty As Decimal
+        Public Property InItemVolumn As Decimal
+        Public Property InItemTolVol As Decimal
+        Public Property LocationNote As String = ""
+        Public Property PackageName As String = ""
+        Public Property OverDate As Date
+        Public Property OverPersonNo As String = ""
+        Public Property ExpiryDate As Date
 
         ''' <summary>
         ''' Splits dSepQty pieces of line lItemID off into a new line of the same receipt (a copy of

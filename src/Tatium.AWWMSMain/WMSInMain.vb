@@ -19,5 +19,60 @@ Namespace Global.Tatium.AWWMSMain
         Public Property CustomerTel As String = ""
         Public Property CustomerCode As String = ""
         Public Property TransportCode As String = ""
+        Public Property InMainStatus As Integer
+        Public Property InMainType As Integer
+        Public Property InMainTime As String = ""
+        Public Property InMainNote As String = ""
+        Public Property InMainQty As Decimal
+        Public Property InMainPkgQty As Decimal
+        Public Property InMainWT As Decimal
+        Public Property InMainVol As Decimal
+        Public Property InMainOutQty As Decimal
+        Public Property InMainFeeWT As Decimal
+        Public Property InMainPalletCount As Integer
+        Public Property CommitFlag As Integer
+        Public Property CommitDate As Date
+        Public Property CommitPersonNo As String = ""
+        Public Property ConfirmFlag As Integer
+        Public Property ConfirmDate As Date
+        Public Property ConfirmPersonNo As String = ""
+        Public Property StatusDate As Date
+        Public Property StatusPersonNo As String = ""
+        Public Property OBLCode As String = ""
+        Public Property InContractCode As String = ""
+        Public Property InMainPOCode As String = ""
+        Public Property InvoiceCode As String = ""
+        Public Property InFeeGrpNo As String = ""
+        Public Property FeeStartDate As Date
+        Public Property InCostGrpNo As String = ""
+        Public Property InFeePayType As Integer
+        Public Property InMainCarType As Integer
+        Public Property InMainCarNum As String = ""
+        Public Property InMainDriverName As String = ""
+        Public Property InMainDriverTel As String = ""
+        Public Property WareHouseNo As String = ""
+        Public Property OrderBillID As Integer
+        Public Property WMSInnerType As Integer
+        Public Property VenderNo As String = ""
+        Public Property VenderName As String = ""
+        Public Property VenderContactor As String = ""
+        Public Property VenderContactorName As String = ""
+        Public Property VenderTel As String = ""
+        Public Property VenderFax As String = ""
+        Public Property VenderEmail As String = ""
+        Public Property CustomerFax As String = ""
+        Public Property CustomerEmail As String = ""
+        Public Property BuyAgentNo As String = ""
+        Public Property BuyAgentName As String = ""
+        Public Property BuyAgentContactor As String = ""
+        Public Property BuyAgentContactorName As String = ""
+        Public Property BuyAgentTel As String = ""
+        Public Property BuyAgentFax As String = ""
+        Public Property BuyAgentEmail As String = ""
+        Public Property TruckCompanyName As String = ""
+        Public Property DepartmentNo As String = ""
+        Public Property MakingDate As Date
+        Public Property MakingPersonNo As String = ""
+
     End Class
 End Namespace

@@ -34,6 +34,8 @@ Namespace Global.Tatium.AWWMSMain
         Public Property OutPreItemDesc As String = ""
         Public Property OutPreItemNote As String = ""
         Public Property PackageName As String = ""
+        Public Property OutPreItemVolumn As Decimal
+        Public Property OutPreItemTolVol As Decimal
 
         ''' <summary>Totals line lItemID: its pieces are packages times pieces a package where both are
         ''' given, and its amount is pieces times the unit price.</summary>

@@ -13,5 +13,13 @@ Namespace Global.Tatium.AWWMSMain
         Public Property PalletBarCode As String = ""
         Public Property PalletPcsQty As Decimal
         Public Property OutPcsQty As Decimal
+        Public Property InMainID As Integer
+        Public Property UseCount As Integer
+        Public Property AddType As Integer
+        Public Property PalletCargoNos As String = ""
+        Public Property PalletCargoNames As String = ""
+        Public Property PltFreezeFlag As Integer
+        Public Property MakingDate As Date
+        Public Property MakingPersonNo As String = ""
     End Class
 End Namespace

@@ -1,0 +1,17 @@
+Namespace Global.AWFMSMain
+    ''' <summary>The shipper and consignee of an order (table SvcOrderShipper, key OrderShipperID).</summary>
+    Public Class SvcOrderShipper
+        Inherits AWSysBase.SysBusinessObject
+
+        Public Sub New()
+            MyBase.New("SvcOrderShipper", "OrderShipperID")
+        End Sub
+
+        Public Property OrderShipperID As Integer
+        Public Property ShipperNo As String = ""
+        Public Property Shipper As String = ""
+        Public Property ConsigneeNo As String = ""
+        Public Property Consignee As String = ""
+        Public Property AsignType As Integer
+    End Class
+End Namespace
