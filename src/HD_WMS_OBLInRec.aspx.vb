@@ -6,7 +6,7 @@ Public Class HD_WMS_OBLInRec
     Inherits SysPageBase
     Public strUID As String = ""
     Public lLoginType As Integer = 0
-    Public oOBL As New AWSvcMain.SvcCBWholeBill
+    Public oOBL As New AWFMSMain.SvcCBWholeBill
     Private Sub Page_Init(sender As Object, e As EventArgs) Handles Me.Init
         Me.m_bCheckLogin = False
     End Sub

@@ -153,7 +153,7 @@ Public Class WMSFeeInputGrp
     ''' </summary>
     Private Sub SaveFeeToDB()
         '将 CTlGridEdit 的数据保存到DB
-        Dim xi As Integer, oFee As New AWSvcMain.SvcOrderFee
+        Dim xi As Integer, oFee As New AWFMSMainBase.SvcOrderFee
         oFee.SetService(G_objService)
 
         For xi = 0 To CtlGridEdit1.Rows - 1
@@ -203,7 +203,7 @@ Public Class WMSFeeInputGrp
     ''' Copies each link ID from the query string only when it is positive. Zero, missing or
     ''' negative values leave the field as ClearData set it.
     ''' </summary>
-    Private Sub SubSetAllID(oFee As AWSvcMain.SvcOrderFee)
+    Private Sub SubSetAllID(oFee As AWFMSMainBase.SvcOrderFee)
         If G_objService.SB_MyVal(Request("HBillID")) > 0 Then oFee.HBillID = G_objService.SB_MyVal(Request("HBillID"))                                '大账关联到计费对象的ID
         If G_objService.SB_MyVal(Request("ConBillID")) > 0 Then oFee.ConBillID = G_objService.SB_MyVal(Request("ConBillID"))
         If G_objService.SB_MyVal(Request("FinInterfaceID")) > 0 Then oFee.FinInterfaceID = G_objService.SB_MyVal(Request("FinInterfaceID"))

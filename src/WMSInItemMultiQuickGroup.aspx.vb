@@ -163,10 +163,10 @@ Partial Public Class WMSInItemMultiQuickGroup
     End Function
 
     Private Sub BtnSave_ServerClick(sender As Object, e As EventArgs) Handles BtnSave.ServerClick
-        Dim oPallet As New Fennoza.AWWMSMain.WMSPallet
-        Dim oPalletDtl As New Fennoza.AWWMSMain.WMSPalletDtl
-        Dim oInItem As New Fennoza.AWWMSMain.WMSInItem
-        Dim oMTMaterial As New Fennoza.AWWMSMain.MTMaterial
+        Dim oPallet As New Tatium.AWWMSMain.WMSPallet
+        Dim oPalletDtl As New Tatium.AWWMSMain.WMSPalletDtl
+        Dim oInItem As New Tatium.AWWMSMain.WMSInItem
+        Dim oMTMaterial As New Tatium.AWWMSMain.MTMaterial
         oPallet.SetService(G_objService)
         oPalletDtl.SetService(G_objService)
         oInItem.SetService(G_objService)

@@ -24,7 +24,7 @@ Partial Public Class WMSInItemQuickGroup
     Public lOK As Integer = 0
     Public strAttSQL As String = ""
 
-    Dim oMakeFee As New AWSvcMain.FunMakeFee
+    Dim oMakeFee As New Fennoza.AWFinMain.FunMakeFee
  
     Private Sub Page_Init(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Init
         '

@@ -5,7 +5,7 @@
 Public Class WMSInPreMainRecNew
     Inherits AWWebSvrCtl.SysPageBase
 
-    Public oInPreMain As New Fennoza.AWWMSMain.WMSInPreMain
+    Public oInPreMain As New Tatium.AWWMSMain.WMSInPreMain
     ''' <summary>
     ''' This is not kept between requests. Page_Load sets it on every request, including the save
     ''' postback, and BtnSave_ServerClick relies on that because Load runs before the click handler.
@@ -28,7 +28,7 @@ Public Class WMSInPreMainRecNew
             strSql = strSql & " Where OrderBillID=" & lOrderBillID
             G_objService.DB_ExecUpdateSQL(strSql)
 
-            Dim oOrderBill As New AWSvcMain.SvcCBWholeBill
+            Dim oOrderBill As New AWFMSMain.SvcCBWholeBill
             oOrderBill.SetService(G_objService)
             If oOrderBill.LoadFromDB(lOrderBillID) Then
                 Me.txtCustomerCode.Value = oOrderBill.Obj_Customer.CustomerCode
@@ -142,7 +142,7 @@ Public Class WMSInPreMainRecNew
             Call SaveEditGrid(aryGrid)
             If oInPreMain.SaveToDB Then
                 Dim intRow As Integer
-                Dim oDetail As Fennoza.AWWMSMain.WMSInPreItem
+                Dim oDetail As Tatium.AWWMSMain.WMSInPreItem
                 For intRow = 0 To aryGrid.Count - 1
                     oDetail = aryGrid(intRow)
                     ' A new item gets the header ID here because that ID only exists after the
@@ -219,7 +219,7 @@ Public Class WMSInPreMainRecNew
         Dim intRow As Integer
         Dim lKey As Integer
         Dim i As Integer = -1
-        Dim oInPreMainItem As Fennoza.AWWMSMain.WMSInPreItem
+        Dim oInPreMainItem As Tatium.AWWMSMain.WMSInPreItem
 
         Dim objDom As New System.Xml.XmlDocument
         Dim objRoot As System.Xml.XmlElement
@@ -233,7 +233,7 @@ Public Class WMSInPreMainRecNew
         objNdList = objRoot.SelectNodes("row")
         For intRow = 0 To objNdList.Count - 1
             objNode = objNdList.Item(intRow)
-            oInPreMainItem = New Fennoza.AWWMSMain.WMSInPreItem
+            oInPreMainItem = New Tatium.AWWMSMain.WMSInPreItem
             oInPreMainItem.SetService(G_objService)
             lKey = G_objService.SB_MyVal(SubGetXMLValueByIdx(objNode, 0))
             ' A positive key loads the existing item. If that item belongs to a different header,
@@ -242,7 +242,7 @@ Public Class WMSInPreMainRecNew
             If lKey > 0 Then
                 oInPreMainItem.LoadFromDB(lKey)
                 If oInPreMainItem.InPreMainID <> oInPreMain.InPreMainID Then
-                    oInPreMainItem = New Fennoza.AWWMSMain.WMSInPreItem
+                    oInPreMainItem = New Tatium.AWWMSMain.WMSInPreItem
                     oInPreMainItem.SetService(G_objService)
                     lKey = 0
                 End If

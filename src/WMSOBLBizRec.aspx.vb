@@ -12,8 +12,8 @@ Imports AWSvcMain.SVCMainAidBase
 Public Class WMSOBLBizRec
     Inherits AWWebSvrCtl.SysPageBase
 
-    Public oHBL As New AWSvcMain.SvcCBPartBill
-    Public oOBL As New AWSvcMain.SvcCBWholeBill
+    Public oHBL As New AWFMSMain.SvcCBPartBill
+    Public oOBL As New AWFMSMain.SvcCBWholeBill
     Public lHBLID, lOrderBillID As Integer
     Public lMainKey As String
     Public lOBLInnerType As Integer

@@ -1,6 +1,6 @@
 Imports System.Web.UI.WebControls
 Imports core
-Imports AWSvcMain
+Imports AWFMSMain
 ''' <summary>
 ''' Entry page for one inbound receipt bill. It loads the bill named by the MainKey query value, or
 ''' fills defaults when there is none, and saves the controls back through oOBL.

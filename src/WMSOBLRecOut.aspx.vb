@@ -1,3 +1,4 @@
+Imports AWSvcMain.SVCMainAidBase
 ''' <summary>
 ''' Page for creating or editing one outbound order held in an SvcCBWholeBill. The order is loaded
 ''' on the first request and saved from the button.
@@ -6,7 +7,7 @@ Public Class WMSOBLRecOut
     Inherits AWWebSvrCtl.SysPageBase
     '运输单头
     ' 运算显示用 OBL对象
-    Public oOBL As New AWSvcMain.SvcCBWholeBill
+    Public oOBL As New AWFMSMain.SvcCBWholeBill
     Public lOrderBillID As Integer
     Public lMainKey As String, strDepartmentNo As String
     Public lOpType As Integer

@@ -26,7 +26,7 @@ Public Class WMSOBLRecPrc
     Protected WithEvents CtlTabExt1 As Global.AWWebSvrCtl.CustomControls.CtlTabExt
     Protected WithEvents BtnSave As Global.System.Web.UI.HtmlControls.HtmlInputButton
 
-    Public oOBL As New AWSvcMain.SvcCBWholeBill
+    Public oOBL As New AWFMSMain.SvcCBWholeBill
     Public lOrderBillID As Integer
     Public lMainKey As String
     Public strDepartmentNo As String

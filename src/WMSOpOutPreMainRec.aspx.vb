@@ -41,16 +41,16 @@ Public Class WMSOpOutPreMainRec
 		strSQL = strSQL & " where WMSOutPreMain.OutPreMainID=WMSOutPreItem.OutPreMainID  and MTMaterial.MaterialNo=WMSOutPreItem.OutPreItemCargoNo And WMSOutPreItem.OutPreItemCargoNo *= CargoNo.MaterialNo "
 		strSQL = strSQL & " and WMSOutPreItem.OutPreMainID='" & lOutPreMainID & "' "
 		Dim MyTable As New DataTable
-		Dim myConnection As New System.Data.OleDb.OleDbConnection(G_objService.Sys_ConnString(0))
+		Dim myConnection As New System.Data.Odbc.OdbcConnection(G_objService.Sys_ConnString(0))
 		Try
 			myConnection.Open()
 		Catch myException As Exception
 		End Try
-		Dim myCommand As New System.Data.OleDb.OleDbCommand
+		Dim myCommand As New System.Data.Odbc.OdbcCommand
 		myCommand.Connection = myConnection
 		myCommand.CommandType = CommandType.Text
 		myCommand.CommandText = strSQL
-		Dim adapter As New System.Data.OleDb.OleDbDataAdapter
+		Dim adapter As New System.Data.Odbc.OdbcDataAdapter
 		adapter.SelectCommand = myCommand
 		Dim myDataSet As New DataSet
 		adapter.Fill(myDataSet, "PicPath")

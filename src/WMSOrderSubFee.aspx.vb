@@ -6,7 +6,7 @@ Public Class WMSOrderSubFee
     ''' A new page instance is built for every request, so this object starts empty each time. It
     ''' holds data only after LoadFromDB or the defaulting code below.
     ''' </summary>
-    Dim oFee As New AWSvcMain.SvcOrderFee
+    Dim oFee As New AWFMSMainBase.SvcOrderFee
     Public lOK As Integer = 0
 
     Private Sub Page_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
@@ -177,7 +177,7 @@ Public Class WMSOrderSubFee
     ''' Each ID is set only when the request value is greater than zero. A missing or zero parameter
     ''' leaves the field as it was.
     ''' </summary>
-    Private Sub SubSetAllID(oFee As AWSvcMain.SvcOrderFee)
+    Private Sub SubSetAllID(oFee As AWFMSMainBase.SvcOrderFee)
         '通过传入参数设置主单主键ID
         If G_objService.SB_MyVal(Request("OrderBillID")) > 0 Then oFee.OrderBillID = G_objService.SB_MyVal(Request("OrderBillID"))
         If G_objService.SB_MyVal(Request("HBillID")) > 0 Then oFee.HBillID = G_objService.SB_MyVal(Request("HBillID"))
@@ -203,7 +203,7 @@ Public Class WMSOrderSubFee
 
     End Sub
 
-    Private Sub SubSetDefValue(oFee As AWSvcMain.SvcOrderFee)
+    Private Sub SubSetDefValue(oFee As AWFMSMainBase.SvcOrderFee)
         Dim oRs As ADODB.Recordset
         Dim strSql As String
 

@@ -4,7 +4,7 @@ Imports AWWMSMain
 Partial Public Class WMSOutPreMainConRec
     Inherits AWWebSvrCtl.SysPageBase
 
-    Public oOutPreMain As Fennoza.AWWMSMain.WMSOutPreMain = New Fennoza.AWWMSMain.WMSOutPreMain
+    Public oOutPreMain As Tatium.AWWMSMain.WMSOutPreMain = New Tatium.AWWMSMain.WMSOutPreMain
 
     Public lOutPreMainID As Integer
 

@@ -2,7 +2,7 @@ Imports Fennoza.AWSysScript.SysDBModule
 Public Class WMSSubTruckBillRec
     Inherits AWWebSvrCtl.SysPageBase
 
-    Dim oSvcTruckBill As New AWSvcMain.SvcTruckBill
+    Dim oSvcTruckBill As New AWFMSMain.SvcTruckBill
     Dim lOBLID As Integer
     Public lOK As Integer
     Protected Sub Page_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load

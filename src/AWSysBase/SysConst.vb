@@ -113,6 +113,12 @@ Namespace Global.AWSysBase
             [ReadOnly] = 1
             eSysSaveOK = 1
             SYS_OBJSTATUS_SAVED = 1
+            VS_OBJ_LOAD_FROM_DB = 1
+            SysConst_VS_Exist = 1
+            sysObjStatusReady = 1
+            SA_ACT_LOCK = 1
+            Exist = 1
+            SysObjStatus_NewRec = 0
         End Enum
 
         ''' <summary>

@@ -135,6 +135,10 @@ Namespace Global.AWWebSvrCtl
             SetLock(oCtl, False)
         End Sub
 
+        Public Sub UnLockControl(ByVal oCtl As Object)
+            SetLock(oCtl, False)
+        End Sub
+
         Private Sub SetLockAll(ByVal oParent As Control, ByVal bLock As Boolean)
             For Each oCtl As Control In oParent.Controls
                 If TypeOf oCtl Is ICtlLock OrElse TypeOf oCtl Is HtmlInputButton OrElse TypeOf oCtl Is HtmlButton OrElse TypeOf oCtl Is Button Then

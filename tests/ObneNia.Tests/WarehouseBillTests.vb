@@ -1,0 +1,192 @@
+' Warehouse receipts and issues, warehouse bills and their fees, the stock analysis (group WMS-B).
+Public Class WarehouseBillTests
+    Private Shared ReadOnly Rnd As New Random()
+    Private Shared Function K(ByVal s As String) As String
+        Return s & Rnd.Next(100000, 999999)
+    End Function
+    Private Shared Function Id(ByVal sql As String, ParamArray args() As Object) As Integer
+        Return CInt(PageDriver.Scalar(sql, args))
+    End Function
+    Private Shared Function Str(ByVal sql As String, ParamArray args() As Object) As String
+        Return CStr(If(PageDriver.Scalar(sql, args), ""))
+    End Function
+    Private Shared Function KeyOf(ByVal d As PageDriver) As Integer
+        Return CInt(Regex.Match(d.Url, "MainKey=(\d+)").Groups(1).Value)
+    End Function
+
+    ''' <summary>Goods, a warehouse and a customer of the test's own: (material, warehouse, customer).</summary>
+    Private Shared Function MakeGoods() As String()
+        Dim g = K("G"), w = K("W"), c = K("C")
+        PageDriver.Scalar("insert into MTMaterial (MaterialNo, MaterialNameC) values (@p0, @p1)", g, "货" & g)
+        PageDriver.Scalar("insert into MTWareHouse (WareHouseNo, WareHouseNameC) values (@p0, @p1)", w, "仓" & w)
+        PageDriver.Scalar("insert into MTObject (ObjectNo, ObjectNameC) values (@p0, @p1)", c, "客" & c)
+        Return {g, w, c}
+    End Function
+
+    <Fact>
+    Public Sub ReceiptIsSavedReopenedAndLockedOnceConfirmed()
+        Dim a = MakeGoods(), code = K("IN"), d = PageDriver.Login()
+        d.Open("WMSInMainRec.aspx")
+        Assert.Equal("admin", d.Value("mtInPersonNo"))
+        d.Post("BtnSave", PageDriver.Fields("mtInCustomerNo", a(2), "mtWareHouseNo", a(1), "txtInMainCode", code, "nmInMainQty", "12", "ctConfirmFlag", "0"))
+        Dim m = KeyOf(d)
+        Assert.Equal(m, Id("select InMainID from WMSInMain where InMainCode=@p0 and InCustomerNo=@p1 and WareHouseNo=@p2 and InMainQty=12", code, a(2), a(1)))
+        Assert.Equal(a(1), d.Value("mtWareHouseNo"))
+        Assert.DoesNotContain("disabled", d.Html)
+        d.Post("BtnSave", PageDriver.Fields("ctConfirmFlag", "1"))
+        d.Open("WMSInMainRec.aspx?MainKey=" & m)
+        Assert.Equal(code, d.Value("txtInMainCode"))
+        Assert.Contains("disabled", d.Html)
+    End Sub
+
+    <Fact>
+    Public Sub ReceiptWhoseCodeChangesLosesItsLines()
+        Dim a = MakeGoods(), code = K("IN"), d = PageDriver.Login()
+        d.Open("WMSInMainRec.aspx")
+        d.Post("BtnSave", PageDriver.Fields("mtInCustomerNo", a(2), "mtWareHouseNo", a(1), "txtInMainCode", code))
+        Dim m = KeyOf(d)
+        PageDriver.Scalar("insert into WMSInItem (InMainID, InItemCargoNo, InItemQty) values (@p0, @p1, 5)", m, a(0))
+        d.Post("BtnSave", PageDriver.Fields("txtInMainNote", "same code"))
+        Assert.Equal(1, Id("select count(*) from WMSInItem where InMainID=@p0 and InItemCargoNo=@p1", m, a(0)))
+        d.Post("BtnSave", PageDriver.Fields("txtInMainCode", code & "X"))
+        Assert.Equal(0, Id("select count(*) from WMSInItem where InMainID=@p0 and InItemCargoNo=@p1", m, a(0)))
+    End Sub
+    <Fact>
+    Public Sub IssueIsPreparedAllocatedConfirmedAndIssued()
+        Dim a = MakeGoods(), code = K("PO"), d = PageDriver.Login()
+        Dim m = Id("insert into WMSInMain (InCustomerNo, WareHouseNo, ConfirmFlag) values (@p0, @p1, 1) returning InMainID", a(2), a(1))
+        Dim i = Id("insert into WMSInItem (InMainID, InItemCargoNo, InItemQty, InQtyPerPackage, ConfirmFlag) values (@p0, @p1, 10, 3, 1) returning InItemID", m, a(0))
+        d.Open("WMSOutPreMainRec.aspx?OrderType=1")
+        Assert.StartsWith("CK", d.Value("txtOutPreMainOrder"))
+        d.Post("BtnSave", PageDriver.Fields("mtPreOutCustomerNo", a(2), "mtOutWareHouseNo", a(1), "txtOutPreMainCode", code))
+        Dim p = KeyOf(d)
+        Assert.Equal(p, Id("select OutPreMainID from WMSOutPreMain where OutPreMainCode=@p0 and PreOutCustomerNo=@p1 and OutPreMainType=1 and WMSInnerType=10", code, a(2)))
+        d.Open($"WMSPoPartAdd.aspx?InItemID={i}&OutPreMainID={p}")
+        Assert.Equal("10", d.Value("nmPCS"))
+        d.Post("BtnSave", PageDriver.Fields("nmPCS", "11"))
+        Assert.Equal(0, Id("select count(*) from WMSOutPreItem where OutPreMainID=@p0", p))
+        d.Post("BtnSave", PageDriver.Fields("nmPCS", "4"))
+        Assert.Equal(2, Id("select OutPrePackageQty from WMSOutPreItem where OutPreMainID=@p0 and OutPreItemCargoNo=@p1 and OutPreItemQty=4", p, a(0)))
+        d.Open("WMSOutPreMainConRec.aspx?MainKey=" & p)
+        Assert.Equal(code, d.Value("txtOutPreMainCode"))
+        d.Post("BtnSave", PageDriver.Fields("ctPreConfirmFlag", "1"))
+        Assert.Equal(1, Id("select PreConfirmFlag from WMSOutPreMain where OutPreMainID=@p0", p))
+        d.Open("WMSOutMainRec.aspx?OrderType=1")
+        d.Post("BtnSave", PageDriver.Fields("mtPreOutCustomerNo", a(2), "mtOutWareHouseNo", a(1), "txtOutMainCode", code, "ctPreConfirmFlag", "1"))
+        Dim o = KeyOf(d)
+        Assert.Equal(o, Id("select OutMainID from WMSOutMain where OutMainCode=@p0 and OutCustomerNo=@p1 and WareHouseNo=@p2 and ConfirmFlag=1", code, a(2), a(1)))
+        Assert.Equal(code, d.Value("txtOutMainCode"))
+        Assert.Contains("disabled", d.Html)
+        ' the pre-issue an issue was made of is no longer edited
+        Assert.DoesNotContain("disabled", d.Open("WMSOutPreMainRec.aspx?MainKey=" & p))
+        PageDriver.Scalar("update WMSOutPreMain set OutMainID=@p0 where OutPreMainID=@p1", o, p)
+        Assert.Contains("disabled", d.Open("WMSOutPreMainRec.aspx?MainKey=" & p))
+    End Sub
+
+    <Fact>
+    Public Sub ScannedPreIssueShowsItsGoods()
+        Dim a = MakeGoods(), bar = K("B").Substring(0, 7), d As New PageDriver()
+        Dim p = Id("insert into WMSOutPreMain (OutPreBarCode, PreOutCustomerNo, OutPreMainCode) values (@p0, @p1, 'SC1') returning OutPreMainID", bar, a(2))
+        PageDriver.Scalar("insert into WMSOutPreItem (OutPreMainID, OutPreItemCargoNo, OutPreItemQty) values (@p0, @p1, 6)", p, a(0))
+        d.Open("WMSOpOutPreMainRec.aspx")
+        Assert.DoesNotContain("货" & a(0), d.Html)
+        d.Post("", PageDriver.Fields("txtBarCode", bar))
+        Assert.Equal(a(2), d.Value("mtPreOutCustomerNo"))
+        Assert.Contains("货" & a(0), d.Html)
+    End Sub
+    <Fact>
+    Public Sub WarehouseBillInOutAndProcessPagesReadBackTheirBillAndMakeItsTruckingOrder()
+        Dim a = MakeGoods(), d = PageDriver.Login()
+        For Each pg In {"WMSOBLRecIn:200", "WMSOBLRecOut:250", "WMSOBLRecPrc:260"}
+            Dim note = K("N"), f = pg.Split(":"c)
+            d.Open(f(0) & ".aspx")
+            d.Post("BtnSave", PageDriver.Fields("mtCustomerNo", a(2), "mtStockCompanyNo", a(1), "txtMBLNote", note))
+            Dim o = KeyOf(d)
+            Assert.Equal(o, Id("select b.OrderBillID from SvcOrderBill b join SvcOrderCustomer c on c.OrderCustomerID=b.OrderCustomerID " &
+                "join SvcOrderStock s on s.OrderStockID=b.OrderStockID where b.MBLNote=@p0 and b.OBLInnerType=@p1 and c.CustomerNo=@p2 and s.StockCompanyNo=@p3",
+                note, CInt(f(1)), a(2), a(1)))
+            Assert.StartsWith("BL", Str("select OrderBillCode from SvcOrderBill where OrderBillID=@p0", o))
+            Assert.StartsWith("TK", Str("select TruckBillCode from SvcTruckBill where OrderBillID=@p0 and TrkCustomerNo=@p1", o, a(2)))
+            d.Open(f(0) & ".aspx?MainKey=" & o)
+            Assert.Equal(note, d.Value("txtMBLNote"))
+            Assert.Equal(a(1), d.Value("mtStockCompanyNo"))
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub WarehouseInBillKeepsItsTruckAndShowsOnTheHandheld()
+        Dim a = MakeGoods(), drv = K("D"), d = PageDriver.Login()
+        d.Open("WMSOBLRecIn.aspx")
+        d.Post("BtnSave", PageDriver.Fields("mtCustomerNo", a(2), "mtStockCompanyNo", a(1), "txtTruckDriverName", drv, "nmNewWtCount", "5"))
+        Dim o = KeyOf(d)
+        d.Open("WMSOBLRecIn.aspx?MainKey=" & o)
+        Assert.Equal(drv, d.Value("txtTruckDriverName"))
+        Assert.Equal("5", d.Value("nmNewWtCount"))
+        ' a cut-off before the stock date is refused
+        d.Post("BtnSave", PageDriver.Fields("dtStockDate", "2030-01-02", "dtStockCutDate", "2030-01-01", "txtTruckDriverName", "X"))
+        Assert.Equal(drv, Str("select t.TruckDriverName from SvcOrderBill b join SvcOrderTruck t on t.OrderTruckID=b.OrderTruckID where b.OrderBillID=@p0", o))
+        Dim h As New PageDriver()
+        h.Open("HD_WMS_OBLInRec.aspx?MainKey=" & o)
+        Assert.Equal(a(1), h.Value("mtWareHouseNo"))
+        Assert.Equal(a(2), h.Value("mtCustomerNo"))
+    End Sub
+
+    <Fact>
+    Public Sub TruckingOrderOfABillShowsTheBillsQuantitiesUntilItHasItsOwn()
+        Dim a = MakeGoods(), d = PageDriver.Login()
+        d.Open("WMSOBLRecPrc.aspx")
+        d.Post("BtnSave", PageDriver.Fields("mtCustomerNo", a(2), "mtStockCompanyNo", a(1)))
+        Dim o = KeyOf(d)
+        PageDriver.Scalar("update SvcOrderQuantity set QuantityCount=7 where OrderQuantityID=(select OrderQuantityID from SvcOrderBill where OrderBillID=@p0)", o)
+        Dim t = Id("select TruckBillID from SvcTruckBill where OrderBillID=@p0", o)
+        d.Open($"WMSSubTruckBillRec.aspx?MainKey={t}&OrderBillID={o}")
+        Assert.Equal("7", d.Value("nmTrkQtyCount"))
+        d.Post("BtnSave", PageDriver.Fields("nmTrkQtyCount", "3", "txtTruckCode", "沪A1"))
+        Assert.Equal(3, Id("select TrkQtyCount from SvcTruckBill where TruckBillID=@p0 and TruckCode='沪A1'", t))
+        d.Open($"WMSSubTruckBillRec.aspx?MainKey={t}&OrderBillID={o}")
+        Assert.Equal("3", d.Value("nmTrkQtyCount"))
+    End Sub
+    <Fact>
+    Public Sub WarehouseBusinessBillIsSavedWithItsHouseBillAndReopened()
+        Dim a = MakeGoods(), bl = K("HB"), d = PageDriver.Login()
+        d.Open("WMSOBLBizRec.aspx")
+        Assert.Equal("admin", d.Value("mtMakingPersonNo"))
+        d.Post("BtnSave", PageDriver.Fields("mtCustomerNo", a(2), "mtStockCompanyNo", a(1), "txtBLCode", bl, "txtCargoName", "货" & a(0), "nmQuantityCount", "5"))
+        Dim o = KeyOf(d)
+        Dim h = Id("select HBillID from SvcHBill where BLCode=@p0 and OrderBillID=@p1", bl, o)
+        Assert.Equal(h, Id("select HBillID from SvcOrderBill where OrderBillID=@p0", o))
+        d.Open("WMSOBLBizRec.aspx?MainKey=" & o)
+        Assert.Equal(bl, d.Value("txtBLCode"))
+        Assert.Equal("货" & a(0), d.Value("txtCargoName"))
+        Assert.Equal("5", d.Value("nmQuantityCount"))
+        Assert.Equal(a(2), d.Value("mtCustomerNo"))
+    End Sub
+
+    <Fact>
+    Public Sub OrderFeeTakesTheOrdersCustomerIsSavedAndLockedWithTheOrdersFees()
+        Dim a = MakeGoods(), d = PageDriver.Login()
+        d.Open("WMSOBLRecIn.aspx")
+        d.Post("BtnSave", PageDriver.Fields("mtCustomerNo", a(2), "mtStockCompanyNo", a(1)))
+        Dim o = KeyOf(d), note = K("F")
+        d.Open($"WMSOrderSubFee.aspx?OrderBillID={o}&CDType=1&AccType=0")
+        Assert.Equal(a(2), d.Value("mtFeeObjectNo"))
+        Assert.Equal("1", d.Value("ctCreditDebitType"))
+        d.Post("BtnSave", PageDriver.Fields("mtFeeTypeNo", "CC", "nmUnit", "2", "nmUnitPrice", "3.5", "nmFeeAmount", "7", "txtFeeNote", note))
+        Dim f = Id("select OrderFeeID from SvcOrderFee where OrderBillID=@p0 and FeeObjectNo=@p1 and FeeTypeNo='CC' and FeeAmount=7 and CreditDebitType=1 and FeeNote=@p2", o, a(2), note)
+        d.Open("WMSOrderSubFee.aspx?MainKey=" & f)
+        Assert.Equal("7", d.Value("nmFeeAmount"))
+        Assert.DoesNotContain("disabled", d.Html)
+        PageDriver.Scalar("update SvcOrderBill set LockFeeFlag=1 where OrderBillID=@p0", o)
+        Assert.Contains("disabled", d.Open("WMSOrderSubFee.aspx?MainKey=" & f))
+    End Sub
+
+    <Fact>
+    Public Sub MaterialUsedOnAJobIsSavedForRowsWithMaterialAndCount()
+        Dim a = MakeGoods(), job = Rnd.Next(100000, 999999), d = PageDriver.Login()
+        d.Open($"WMSQuickMaterial.aspx?InnerType=2&MainID={job}&InItemID=9")
+        d.Post("BtnSave", PageDriver.Fields("CtlGridEdit1$0_1", a(0), "CtlGridEdit1$0_3", "2", "CtlGridEdit1$0_4", "3", "CtlGridEdit1$0_5", "6",
+                                           "CtlGridEdit1$1_1", a(0), "CtlGridEdit1$1_3", "0", "CtlGridEdit1$2_3", "4"))
+        Assert.Equal(1, Id("select count(*) from WMSUseMaterial where MTMainID=@p0", job))
+        Assert.Equal(1, Id("select count(*) from WMSUseMaterial where MTMainID=@p0 and MTInnerType=2 and MTSubID=9 and MaterialNo=@p1 and UseCount=2 and UseFee=6 and MakingPersonNo='admin'", job, a(0)))
+    End Sub
+End Class
