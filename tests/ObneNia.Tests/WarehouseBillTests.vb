@@ -23,6 +23,26 @@ Public Class WarehouseBillTests
         Return {g, w, c}
     End Function
 
+    ''' <summary>The cells of the list row that holds strText.</summary>
+    Private Shared Function RowOf(ByVal html As String, ByVal strText As String) As List(Of String)
+        For Each m As Match In Regex.Matches(html, "<tr>(.*?)</tr>", RegexOptions.Singleline)
+            Dim cells = Regex.Matches(m.Groups(1).Value, "<td[^>]*>(.*?)</td>", RegexOptions.Singleline).Cast(Of Match)().Select(Function(c) WebUtility.HtmlDecode(c.Groups(1).Value)).ToList()
+            If cells.Contains(strText) Then Return cells
+        Next
+        Return New List(Of String)
+    End Function
+
+    ''' <summary>A workbook's first sheet, row by row.</summary>
+    Private Shared Function Sheet(ByVal bytes As Byte()) As List(Of String)
+        Dim wb As New NPOI.HSSF.UserModel.HSSFWorkbook(New IO.MemoryStream(bytes))
+        Dim sh = wb.GetSheetAt(0), rows As New List(Of String)
+        For r = 0 To sh.LastRowNum
+            Dim row = sh.GetRow(r)
+            rows.Add(If(row Is Nothing, "", String.Join("|", row.Cells.Select(Function(c) c.ToString()))))
+        Next
+        Return rows
+    End Function
+
     <Fact>
     Public Sub ReceiptIsSavedReopenedAndLockedOnceConfirmed()
         Dim a = MakeGoods(), code = K("IN"), d = PageDriver.Login()
@@ -188,5 +208,63 @@ Public Class WarehouseBillTests
                                            "CtlGridEdit1$1_1", a(0), "CtlGridEdit1$1_3", "0", "CtlGridEdit1$2_3", "4"))
         Assert.Equal(1, Id("select count(*) from WMSUseMaterial where MTMainID=@p0", job))
         Assert.Equal(1, Id("select count(*) from WMSUseMaterial where MTMainID=@p0 and MTInnerType=2 and MTSubID=9 and MaterialNo=@p1 and UseCount=2 and UseFee=6 and MakingPersonNo='admin'", job, a(0)))
+    End Sub
+    <Fact>
+    Public Sub StockAnalysesShowEachDaysInOutAndStockOfConfirmedBills()
+        Dim a = MakeGoods(), d = PageDriver.Login()
+        d.Open("WMSInMainRec.aspx")
+        d.Post("BtnSave", PageDriver.Fields("mtInCustomerNo", a(2), "mtWareHouseNo", a(1), "dtInMainDate", "2031-03-02", "ctConfirmFlag", "1"))
+        Dim m = KeyOf(d)
+        Dim i = Id("insert into WMSInItem (InMainID, InItemCargoNo, InItemQty, InPackageQty) values (@p0, @p1, 10, 2) returning InItemID", m, a(0))
+        Dim old = Id("insert into WMSInMain (InCustomerNo, WareHouseNo, InMainDate, ConfirmFlag) values (@p0, @p1, '2031-02-20', 1) returning InMainID", a(2), a(1))
+        PageDriver.Scalar("insert into WMSInItem (InMainID, InItemCargoNo, InItemQty) values (@p0, @p1, 5)", old, a(0))
+        Dim pd = Id("insert into WMSPalletDtl (PalletID, InItemID, PalletInCount) values (0, @p0, 10) returning PalletDtlID", i)
+        For Each c In {"1", "0"}
+            d.Open("WMSOutMainRec.aspx")
+            d.Post("BtnSave", PageDriver.Fields("mtPreOutCustomerNo", a(2), "mtOutWareHouseNo", a(1), "dtOutMainDate", "2031-03-03", "ctPreConfirmFlag", c))
+            PageDriver.Scalar("insert into WMSOutItem (OutMainID, PalletDtlID, OutItemCargoNo, OutItemQty) values (@p0, @p1, @p2, @p3)", KeyOf(d), pd, a(0), If(c = "1", 4, 100))
+        Next
+        d.Open("WMSAnalysisHisMat.aspx?QtyType=0")
+        d.Post("", PageDriver.Fields("dtDateFrom", "2031-03-01", "dtDateTo", "2031-03-04", "mtCustomerNo", a(2), "ctInItemStatus", "-1"))
+        ' goods, name, customer, warehouse, in, out, average in, out, stock, stock before; then in, out, stock a day
+        Assert.Equal({a(0), "货" & a(0), a(2), a(1), "10", "4", "2.5", "1", "10.5", "5", "0", "0", "5", "10", "0", "15", "0", "4", "11", "0", "0", "11"}, RowOf(d.Html, a(0)).ToArray())
+        Assert.Contains("2031-03-02", d.Html)
+        d.Open("WMSAnalysisHisMat.aspx?QtyType=3")
+        d.Post("", PageDriver.Fields("dtDateFrom", "2031-03-01", "dtDateTo", "2031-03-02", "mtCustomerNo", a(2), "ctInItemStatus", "-1"))
+        Assert.Equal("2", RowOf(d.Html, a(0))(4))
+        d.Open("WMSAnalysisHisInItem.aspx")
+        d.Post("", PageDriver.Fields("dtDateFrom", "2031-03-03", "dtDateTo", "2031-03-03", "mtCustomerNo", a(2)))
+        Assert.Equal({CStr(i), "", "2031-03-02", a(0), "货" & a(0), a(2), a(1), "10", "0", "4", "6"}, RowOf(d.Html, CStr(i)).ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub CheckSheetsOfAPreIssueHoldItsGoods()
+        Dim a = MakeGoods(), flow = K("F")
+        Dim p = Id("insert into WMSOutPreMain (OutPreMainFlowNo, PreOutCustomerNo) values (@p0, @p1) returning OutPreMainID", flow, a(2))
+        PageDriver.Scalar("insert into WMSOutPreItem (OutPreMainID, OutPreItemCargoNo, OutPreItemQty, OutPrePackageQty, OutPreItemMatch1No) values (@p0, @p1, 6, 2, 'LOT1')", p, a(0))
+        Dim d = PageDriver.Login()
+        Assert.Contains($"{flow}|{a(0)}|货{a(0)}|||6|2|0", Sheet(d.Download($"WMSExcelCheckNote.aspx?MainKey={p}&EDIType=11")))
+        Assert.Contains($"{a(0)}|货{a(0)}|LOT1||6|2", Sheet(d.Download($"WMSExcelCheckNote.aspx?MainKey={p}&EDIType=13")))
+        Assert.Contains($"{flow}|{a(2)}||{a(0)}|6", Sheet(d.Download($"WMSExcelCheckNote.aspx?MainKey={p}&EDIType=10")))
+        Assert.Contains($"{a(0)}|货{a(0)}|6||", Sheet(d.Download($"WMSExcelCheckNote.aspx?MainKey={p}&EDIType=1")))
+    End Sub
+
+    <Fact>
+    Public Sub StatementExportsHoldItsFeesAndItsStorageFees()
+        Dim a = MakeGoods(), code = K("ST")
+        Dim m = Id("insert into WMSInMain (InMainCode, InMainDate) values (@p0, '2031-04-05') returning InMainID", code)
+        Dim n = Id("insert into SvcCheckNote (CheckNoteCode) values (@p0) returning CheckNoteID", code)
+        For Each f In {New Object() {"CCF", m, 30}, New Object() {"DOC", 0, 8}}
+            Dim acc = Id("insert into SvcAccount (FeeObjectNo, FeeTypeNo, CreditDebitType, CurrencyType, UnitPrice, Unit, TotalFeeAmount) values (@p0, @p1, 1, 0, 3, 10, @p2) returning AccountID", a(2), f(0), f(2))
+            PageDriver.Scalar("insert into SvcOrderFee (AccountID, InMainID, FeeTypeNo, FeeAmount) values (@p0, @p1, @p2, @p3)", acc, f(1), f(0), f(2))
+            PageDriver.Scalar("insert into SvcCheckNoteDetail (CheckNoteID, AccountID) values (@p0, @p1)", n, acc)
+        Next
+        Dim d = PageDriver.Login()
+        Dim all = Sheet(d.Download("WMSExcelDownInvo.aspx?MainKey=" & n))
+        Assert.Equal(3, all.Count)
+        Assert.Contains($"{code}|{a(2)}|CCF|1|0|3|10|30", all)
+        Assert.Contains($"|{a(2)}|DOC|1|0|3|10|8", all)
+        Dim stock = Sheet(d.Download($"WMSExcelDownInvo.aspx?MainKey={n}&EDIType=10"))
+        Assert.Equal({"单号|日期|费用名称|单价|数量|金额", $"{code}|2031-04-05|CCF|3|10|30"}, stock.ToArray())
     End Sub
 End Class
