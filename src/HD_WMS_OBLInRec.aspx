@@ -17,5 +17,6 @@
         <div>SubOrderBillCode: <cc1:CtlText ID="txtSubOrderBillCode" runat="server" /></div>
         <cc1:CtlTabExt ID="CtlTabExt1" runat="server" />
     </form>
+    <script type="text/javascript">var strUID = '<%= HttpUtility.JavaScriptStringEncode(strUID) %>', lLoginType = <%= lLoginType %>;</script>
 </body>
 </html>
