@@ -120,6 +120,15 @@ Namespace Global.AWSysBase
             SA_ACT_LOCK = 1
             Exist = 1
             SysObjStatus_NewRec = 0
+            ObjAddNew = 0
+            NEW_VALUE = 0
+            AWUS_ADD = 0
+            EDIT_LookAdd = 0
+            OBJ_NEW = 0
+            SysObjStatus_Initial = 0
+            OBJ_LOADING = 1
+            SysObjStatus_Modify = 1
+            SysObjStatusModify = 1
         End Enum
 
         ''' <summary>
