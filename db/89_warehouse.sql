@@ -481,7 +481,8 @@ ON CONFLICT DO NOTHING;
 
 -- Contacts of a business object (the contact picks of the warehouse bill pages filter by ObjectNo).
 INSERT INTO SysMaintainType (MaintainType, MaintainName, TableName, KeyField, NameField, ChildKeyLength) VALUES
-    (9520, '联系人', 'MTContact', 'ContactNo', 'ContactNameC', 3)
+    (9520, '联系人', 'MTContact', 'ContactNo', 'ContactNameC', 3),
+    (9521, '库位', 'MTLocation', 'LocationNo', 'LocationNameC', 3)
 ON CONFLICT DO NOTHING;
 
 -- Lists and grids: 16100 material used on a job (WMSQuickMaterial), 16101 the rest of a received line
@@ -647,3 +648,27 @@ ALTER TABLE WMSInPreItem ADD COLUMN IF NOT EXISTS InPreItemMatch2No varchar(200)
 ALTER TABLE WMSInPreItem ADD COLUMN IF NOT EXISTS InPreItemMatch3No varchar(200);
 ALTER TABLE WMSInPreItem ADD COLUMN IF NOT EXISTS InPreItemMatch4No varchar(200);
 ALTER TABLE WMSInPreItem ADD COLUMN IF NOT EXISTS InPreItemMatch5No varchar(200);
+
+-- 16104 the fee lines a fee group makes for a document (WMSFeeInputGrp).
+INSERT INTO SysFormList (FormListIndex, FormListName, ListSQL, KeyField, RecURL, OrderSQL) VALUES
+    (16104, '仓库费用录入', 'Select OrderFeeID, FeeObjectNo, FeeTypeNo, UnitPrice, Unit, FeeAmount, CurrencyType, CreditDebitType, AccountType, FeePayType, UnitType, TaxAmount, ClassNo, FeeNote From SvcOrderFee Where 1=1', 'OrderFeeID', '', 'OrderFeeID')
+ON CONFLICT DO NOTHING;
+INSERT INTO SysDBField (DBFieldIndex, TableName, FieldName, DataType, ConstTypeID) VALUES
+    (16100018, 'SvcOrderFee', 'FeeObjectNo', 2, 0), (16100019, 'SvcOrderFee', 'FeeTypeNo', 2, 0), (16100020, 'SvcOrderFee', 'UnitPrice', 3, 0),
+    (16100021, 'SvcOrderFee', 'Unit', 3, 0), (16100022, 'SvcOrderFee', 'FeeAmount', 3, 0), (16100023, 'SvcOrderFee', 'CurrencyType', 5, 0),
+    (16100024, 'SvcOrderFee', 'CreditDebitType', 5, 0), (16100025, 'SvcOrderFee', 'AccountType', 5, 0), (16100026, 'SvcOrderFee', 'FeePayType', 5, 0),
+    (16100027, 'SvcOrderFee', 'UnitType', 5, 0), (16100028, 'SvcOrderFee', 'TaxAmount', 3, 0), (16100029, 'SvcOrderFee', 'ClassNo', 2, 0),
+    (16100030, 'SvcOrderFee', 'FeeNote', 2, 0)
+ON CONFLICT DO NOTHING;
+INSERT INTO SysListDetail (FormListIndex, DBFieldIndex, OrderIndex, Width, SQLOperator, DefaultSet) VALUES
+    (16104, 16100018, 1, 1200, 0, ''), (16104, 16100019, 2, 1200, 0, ''), (16104, 16100020, 3, 900, 0, ''), (16104, 16100021, 4, 900, 0, ''),
+    (16104, 16100022, 5, 1000, 0, ''), (16104, 16100023, 6, 700, 0, ''), (16104, 16100024, 7, 700, 0, ''), (16104, 16100025, 8, 700, 0, ''),
+    (16104, 16100026, 9, 700, 0, ''), (16104, 16100027, 10, 700, 0, ''), (16104, 16100028, 11, 800, 0, ''), (16104, 16100029, 12, 800, 0, ''),
+    (16104, 16100030, 13, 2000, 0, '')
+ON CONFLICT DO NOTHING;
+INSERT INTO SysCaption (CaptionIndex, Caption0, Caption1) VALUES
+    (16100018, '结算对象', 'Charged to'), (16100019, '费用名称', 'Fee'), (16100020, '单价', 'Unit price'), (16100021, '数量', 'Quantity'),
+    (16100022, '金额', 'Amount'), (16100023, '币种', 'Currency'), (16100024, '收付', 'Side'), (16100025, '收付款', 'Receipt or payment'),
+    (16100026, '付款方式', 'Paid'), (16100027, '计费单位', 'Charged by'), (16100028, '税额', 'Tax'), (16100029, '业务类型', 'Class'),
+    (16100030, '备注', 'Note')
+ON CONFLICT DO NOTHING;

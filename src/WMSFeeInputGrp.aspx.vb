@@ -1,6 +1,6 @@
 Imports ADODB
 Imports AWSysBase
-Imports Fennoza.AWWMSMain
+Imports Fennoza.AWFinMain
 Imports AWSvcMain
 Imports System.Web.UI.HtmlControls
 

@@ -1,7 +1,7 @@
 Option Explicit On 
 
 Imports AWWebSvrCtl.SysPageBase
-Imports AWSvcMain
+Imports Fennoza.AWFinMain
 Partial Public Class WMSInItemMultiQuickGroup
     Inherits AWWebSvrCtl.SysPageBase
     ''' <summary>

@@ -14,7 +14,7 @@
     <form id="Form1" runat="server">
         <div>FeeObjectNo: <cc1:CtlMT ID="mtFeeObjectNo" runat="server" MTType="7" /></div>
         <div>MakingPersonNo: <cc1:CtlMT ID="mtMakingPersonNo" runat="server" MTType="1" /></div>
-        <div>FeeTypeNo: <cc1:CtlMT ID="mtFeeTypeNo" runat="server" /></div>
+        <div>FeeTypeNo: <cc1:CtlMT ID="mtFeeTypeNo" runat="server" MTType="8600" /></div>
         <div>CreditDebitType: <cc1:CtlConst ID="ctCreditDebitType" runat="server" ConstType="9000700" /></div>
         <div>CurrencyType: <cc1:CtlConst ID="ctCurrencyType" runat="server" ConstType="61" /></div>
         <div>MakingDate: <cc1:CtlDate ID="dtMakingDate" runat="server" /></div>

@@ -259,6 +259,27 @@ Namespace Global.AWSysBase
             PAY_PREPAID = 0
         End Enum
 
+        ''' <summary>The kind of document a fee page works on (its FromType): an order, a receipt, an issue, its review or pre-issue.</summary>
+        Public Enum SvcTabShareTypeConstants
+            Svc_OrderBill = 1
+            Svc_ShareIn = 2
+            Svc_ShareOut = 3
+            Svc_ShareOutReview = 4
+            Svc_ShareOutPre = 5
+        End Enum
+
+        ''' <summary>Receipt or payment of a fee (SvcOrderFee.AccountType, constant type 9002512).</summary>
+        Public Enum SvcAccountTypeConstants
+            Svc_Receipt = 0
+            Svc_Payment = 1
+        End Enum
+
+        ''' <summary>The side of a fee (CreditDebitType, constant type 9000700): 1 receivable, 0 payable.</summary>
+        Public Enum SvcCreditDebitConstants
+            Svc_CDCredit = 0
+            Svc_CDDebit = 1
+        End Enum
+
     End Class
 
     ''' <summary>Tab sets of the pages (CtlTabExt.FormPageIndex, SysFormPage.FormPageIndex).</summary>

@@ -267,4 +267,67 @@ Public Class WarehouseBillTests
         Dim stock = Sheet(d.Download($"WMSExcelDownInvo.aspx?MainKey={n}&EDIType=10"))
         Assert.Equal({"单号|日期|费用名称|单价|数量|金额", $"{code}|2031-04-05|CCF|3|10|30"}, stock.ToArray())
     End Sub
+    <Fact>
+    Public Sub ReceivedLineIsPutOnPalletsUntilAllIsPutAndTheStockShowsWhereItLies()
+        Dim a = MakeGoods(), d = PageDriver.Login()
+        Dim m = Id("insert into WMSInMain (InCustomerNo, WareHouseNo, ConfirmFlag) values (@p0, @p1, 1) returning InMainID", a(2), a(1))
+        Dim i = Id("insert into WMSInItem (InMainID, InItemCargoNo, InItemMatch1No, InItemStyleNo, InItemCodeNo, InItemQty, InQtyPerPackage, ConfirmFlag) values (@p0, @p1, '', '', '', 10, 3, 1) returning InItemID", m, a(0))
+        d.Open("WMSInItemQuickGroup.aspx?InItemID=" & i)
+        Assert.Equal("10", d.Value("CtlGridEdit1$0_4"))
+        d.Post("BtnSave", PageDriver.Fields("CtlGridEdit1$0_4", "4", "CtlGridEdit1$0_6", "LA" & a(0)))
+        Assert.Equal(2, Id("select d.PackageQty from WMSPalletDtl d join WMSPallet p on p.PalletID=d.PalletID where d.InItemID=@p0 and d.PalletInCount=4 and p.LocationNo=@p1 and p.InMainID=@p2", i, "LA" & a(0), m))
+        Assert.Equal("6", d.Value("CtlGridEdit1$0_4"))
+        Assert.Null(PageDriver.Scalar("select OverPersonNo from WMSInItem where InItemID=@p0 and OverPersonNo<>''", i))
+        ' more than is left is cut to what is left
+        d.Post("BtnSave", PageDriver.Fields("CtlGridEdit1$0_4", "20", "CtlGridEdit1$0_6", "LB" & a(0)))
+        Assert.Equal(6, Id("select d.PalletInCount from WMSPalletDtl d join WMSPallet p on p.PalletID=d.PalletID where d.InItemID=@p0 and p.LocationNo=@p1", i, "LB" & a(0)))
+        Assert.Equal("admin", Str("select OverPersonNo from WMSInItem where InItemID=@p0", i))
+        Assert.Contains("LB" & a(0), d.Html)
+        Dim pm = Id("insert into WMSOutPreMain (WareHouseNo, PreOutCustomerNo) values (@p0, @p1) returning OutPreMainID", a(1), a(2))
+        Dim pi = Id("insert into WMSOutPreItem (OutPreMainID, OutPreItemCargoNo, OutPreItemMatch1No, OutPreItemStyleNo, OutPreItemCodeNo) values (@p0, @p1, '', '', '') returning OutPreItemID", pm, a(0))
+        d.Open("WMSOutLocationLst.aspx?OutPreItemID=" & pi)
+        Assert.Contains("LA" & a(0), d.Html)
+        Assert.Contains("LB" & a(0), d.Html)
+    End Sub
+
+    <Fact>
+    Public Sub ReceivedLinesArePutEachOnAPalletAtTheLocationWithTheirExpiry()
+        Dim a = MakeGoods(), loc = K("L"), d = PageDriver.Login()
+        PageDriver.Scalar("update MTMaterial set KeepDay=30 where MaterialNo=@p0", a(0))
+        Dim m = Id("insert into WMSInMain (InCustomerNo, WareHouseNo, ConfirmFlag) values (@p0, @p1, 1) returning InMainID", a(2), a(1))
+        Dim i1 = Id("insert into WMSInItem (InMainID, InItemCargoNo, InItemQty, InQtyPerPackage) values (@p0, @p1, 8, 4) returning InItemID", m, a(0))
+        Dim i2 = Id("insert into WMSInItem (InMainID, InItemCargoNo, InItemQty, InQtyPerPackage) values (@p0, @p1, 5, 5) returning InItemID", m, a(0))
+        d.Open($"WMSInItemMultiQuickGroup.aspx?InItemIDs={i1},{i2},x")
+        Assert.Equal("2", d.Value("CtlGridEdit1$0_8"))
+        d.Post("BtnSave", PageDriver.Fields("CtlGridEdit1$0_5", "2031-05-01"))
+        Assert.Equal(0, Id("select count(*) from WMSPalletDtl where InItemID in (@p0, @p1)", i1, i2))
+        d.Post("BtnSave", PageDriver.Fields("mtLocationNo", loc, "CtlGridEdit1$0_5", "2031-05-01"))
+        Assert.Equal(2, Id("select count(distinct p.PalletID) from WMSPalletDtl d join WMSPallet p on p.PalletID=d.PalletID where d.InItemID in (@p0, @p1) and p.LocationNo=@p2", i1, i2, loc))
+        Assert.Equal("2031-05-31", Str("select to_char(ExpiryDate, 'YYYY-MM-DD') from WMSInItem where InItemID=@p0 and OverPersonNo='admin'", i1))
+        Assert.Contains("id=""bOK"" value=""1""", d.Html)
+    End Sub
+
+    <Fact>
+    Public Sub FeeGroupFeesOfAReceiptAreSavedAndBilledOnTheirOrder()
+        Dim a = MakeGoods(), grp = K("FG"), d = PageDriver.Login()
+        d.Open("WMSOBLRecIn.aspx")
+        d.Post("BtnSave", PageDriver.Fields("mtCustomerNo", a(2), "mtStockCompanyNo", a(1)))
+        Dim o = KeyOf(d)
+        Dim m = Id("insert into WMSInMain (InCustomerNo, WareHouseNo, OrderBillID) values (@p0, @p1, @p2) returning InMainID", a(2), a(1), o)
+        PageDriver.Scalar("insert into MTFeeGroup (FeeGroupNo, FeeGroupNameC, CustomerNo) values (@p0, @p0, @p1)", grp, a(2))
+        PageDriver.Scalar("insert into TsInputFee (FeeGroupNo, FeeTypeNo, CreditDebitType, AccountType, UnitPrice, UnitType, CurrencyType) values (@p0, 'CCF', 1, 0, 12.5, 0, 0)", grp)
+        d.Open("WMSFeeInputGrp.aspx?FromType=2&InMainID=" & m)
+        d.Post("", PageDriver.Fields("mtFeeGroupNo", grp))
+        Assert.Equal(a(2), d.Value("CtlGridEdit1$0_1"))
+        Assert.Equal("12.5", d.Value("CtlGridEdit1$0_5"))
+        d.Post("BtnSave", PageDriver.Fields("CtlGridEdit1$0_4", "2", "CtlGridEdit1$0_5", "25"))
+        Dim f = Id("select OrderFeeID from SvcOrderFee where InMainID=@p0 and OrderBillID=@p1 and FeeObjectNo=@p2 and FeeTypeNo='CCF' and FeeAmount=25 and coalesce(AccountID,0)=0", m, o, a(2))
+        Assert.DoesNotContain("disabled", d.Open("WMSOrderSubFee.aspx?MainKey=" & f))
+        ' entered on the order, the fees are billed: each gets its account line
+        d.Open($"WMSFeeInputGrp.aspx?FromType=1&OrderBillID={o}")
+        d.Post("", PageDriver.Fields("mtFeeGroupNo", grp))
+        d.Post("BtnSave")
+        Assert.Equal(2, Id("select count(*) from SvcOrderFee f join SvcAccount c on c.AccountID=f.AccountID where f.OrderBillID=@p0 and c.FeeObjectNo=@p1 and c.TotalFeeAmount=f.FeeAmount and c.CreditDebitType=1", o, a(2)))
+        Assert.Contains("disabled", d.Open("WMSOrderSubFee.aspx?MainKey=" & f))
+    End Sub
 End Class
