@@ -672,3 +672,22 @@ INSERT INTO SysCaption (CaptionIndex, Caption0, Caption1) VALUES
     (16100026, '付款方式', 'Paid'), (16100027, '计费单位', 'Charged by'), (16100028, '税额', 'Tax'), (16100029, '业务类型', 'Class'),
     (16100030, '备注', 'Note')
 ON CONFLICT DO NOTHING;
+
+-- Tabs of the warehouse pages (CtlTabExt.FormPageIndex; {0} = the page's record): 10020 receipt,
+-- 10110 pre-issue, 10111 its confirmation, 10120 issue, 10000 / 10100 / 10239 the warehouse in, out and
+-- process bills, 3900 the warehouse business bill.
+INSERT INTO SysFormPage (FormPageItemID, FormPageIndex, OrderIdx, Caption, TabURL) VALUES
+    (161001, 10020, 1, '费用', 'WMSFeeInputGrp.aspx?FromType=2&InMainID={0}'),
+    (161002, 10020, 2, '耗材', 'WMSQuickMaterial.aspx?InnerType=1&MainID={0}'),
+    (161003, 10110, 1, '费用', 'WMSFeeInputGrp.aspx?FromType=5&OutPreMainID={0}'),
+    (161004, 10111, 1, '费用', 'WMSFeeInputGrp.aspx?FromType=5&OutPreMainID={0}'),
+    (161005, 10120, 1, '费用', 'WMSFeeInputGrp.aspx?FromType=3&OutMainID={0}'),
+    (161006, 10120, 2, '耗材', 'WMSQuickMaterial.aspx?InnerType=2&MainID={0}'),
+    (161007, 10000, 1, '费用', 'WMSFeeInputGrp.aspx?FromType=1&OrderBillID={0}'),
+    (161008, 10000, 2, '代送单', 'WMSSubTruckBillRec.aspx?OrderBillID={0}'),
+    (161009, 10100, 1, '费用', 'WMSFeeInputGrp.aspx?FromType=1&OrderBillID={0}'),
+    (161010, 10100, 2, '代送单', 'WMSSubTruckBillRec.aspx?OrderBillID={0}'),
+    (161011, 10239, 1, '费用', 'WMSFeeInputGrp.aspx?FromType=1&OrderBillID={0}'),
+    (161012, 10239, 2, '代送单', 'WMSSubTruckBillRec.aspx?OrderBillID={0}'),
+    (161013, 3900, 1, '费用', 'WMSFeeInputGrp.aspx?FromType=1&OrderBillID={1}')
+ON CONFLICT DO NOTHING;
