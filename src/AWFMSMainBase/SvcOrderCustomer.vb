@@ -22,5 +22,7 @@ Namespace Global.AWFMSMainBase
         Public Property FixShippingDate As Date
         Public Property FixArriveDate As Date
         Public Property DebitCount As Decimal
+        Public Property InvoHead As String = ""
+        Public Property Address As String = ""
     End Class
 End Namespace

@@ -131,6 +131,12 @@ Namespace Global.AWSysBase
             ssCreating = 0
             objNew = 0
             SB_STATUS_INIT = 0
+            VS_OBJ_LOAD_FROM_DB = 1
+            SysConst_VS_Exist = 1
+            sysObjStatusReady = 1
+            SA_ACT_LOCK = 1
+            Exist = 1
+            SysObjStatus_NewRec = 0
             ObjAddNew = 0
             NEW_VALUE = 0
             AWUS_ADD = 0
@@ -374,6 +380,27 @@ Namespace Global.AWSysBase
         ''' <summary>How a warehouse bill is paid (constant type 9002405).</summary>
         Public Enum PayModeConst
             PAY_PREPAID = 0
+        End Enum
+
+        ''' <summary>The kind of document a fee page works on (its FromType): an order, a receipt, an issue, its review or pre-issue.</summary>
+        Public Enum SvcTabShareTypeConstants
+            Svc_OrderBill = 1
+            Svc_ShareIn = 2
+            Svc_ShareOut = 3
+            Svc_ShareOutReview = 4
+            Svc_ShareOutPre = 5
+        End Enum
+
+        ''' <summary>Receipt or payment of a fee (SvcOrderFee.AccountType, constant type 9002512).</summary>
+        Public Enum SvcAccountTypeConstants
+            Svc_Receipt = 0
+            Svc_Payment = 1
+        End Enum
+
+        ''' <summary>The side of a fee (CreditDebitType, constant type 9000700): 1 receivable, 0 payable.</summary>
+        Public Enum SvcCreditDebitConstants
+            Svc_CDCredit = 0
+            Svc_CDDebit = 1
         End Enum
 
     End Class
