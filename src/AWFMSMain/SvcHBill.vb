@@ -149,6 +149,12 @@ Namespace Global.AWFMSMain
             oService.DB_CmdTable("Update SvcOrderBill Set StatusOrderBillType=(Select Min(Coalesce(StatusHBillType,0)) From SvcHBill h Where h.OrderBillID=SvcOrderBill.OrderBillID) " &
                 "Where OrderBillID=(Select OrderBillID From SvcHBill Where HBillID=?)", lHBillID)
         End Sub
+        Public Property BLSalesNo As String = ""
+        Public Property HDepNo As String = ""
+        Public Property ReferenceCode As String = ""
+        Public Property OrderShipperID As Integer
+        Public Property OrderCargoNameID As Integer
+        Public Property OrderVslvoyageID As Integer
         Public Property DepartmentNo As String
         Public Property DeleteFlag As Integer
 

@@ -48,5 +48,7 @@ Namespace Global.AWFMSMain
         Public Property CustomRateFlag As Integer
         Public Property CustomRatePayFlag As Integer
         Public Property CusChkFlag As Integer
+        Public Property DocGetContactor As String = ""
+        Public Property OverPortDate As Date
     End Class
 End Namespace

@@ -24,5 +24,7 @@ Namespace Global.AWFMSMain
         Public Property MiddlePortNo As String = ""
         Public Property MiddlePort1No As String = ""
         Public Property MiddlePort2No As String = ""
+        Public Property PortRegionNo As String = ""
+        Public Property PreCarriage As String = ""
     End Class
 End Namespace

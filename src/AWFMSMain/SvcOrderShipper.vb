@@ -25,5 +25,6 @@ Namespace Global.AWFMSMain
         Public Property Notifier As String = ""
         Public Property Mark As String = ""
         Public Property CargoName As String = ""
+        Public Property AsignType As Integer
     End Class
 End Namespace

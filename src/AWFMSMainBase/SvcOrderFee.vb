@@ -52,5 +52,9 @@ Namespace Global.AWFMSMainBase
         Public Property MakingPersonNo As String
         Public Property LatestDate As Date
         Public Property LatestPersonNo As String
+        Public Property ExchangeRate As Decimal
+        Public Property InitCurrType As Integer
+        Public Property PrintFeeName As String
+        Public Property PrintAmount As Decimal
     End Class
 End Namespace

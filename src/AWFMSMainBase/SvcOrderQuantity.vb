@@ -16,5 +16,7 @@ Namespace Global.AWFMSMainBase
 
         Public Property PackageNo As String = ""
         Public Property Package As String = ""
+        Public Property FeeWeightCount As Decimal
+        Public Property CargoNameC As String = ""
     End Class
 End Namespace

@@ -131,6 +131,12 @@ Namespace Global.AWSysBase
             ssCreating = 0
             objNew = 0
             SB_STATUS_INIT = 0
+            VS_OBJ_LOAD_FROM_DB = 1
+            SysConst_VS_Exist = 1
+            sysObjStatusReady = 1
+            SA_ACT_LOCK = 1
+            Exist = 1
+            SysObjStatus_NewRec = 0
             ObjAddNew = 0
             NEW_VALUE = 0
             AWUS_ADD = 0
@@ -387,22 +393,32 @@ Namespace Global.AWSysBase
             PAY_PREPAID = 0
         End Enum
 
-        ''' <summary>What a fee page works on (its FromType): 0 nothing given, 1 an order, 2 a car bill.</summary>
+        ''' <summary>The kind of document a fee page works on (its FromType): an order, a receipt, an issue, its review or pre-issue; ShareType_None nothing given, TabShare_Truckcar_Bill a car bill.</summary>
         Public Enum SvcTabShareTypeConstants
             ShareType_None = 0
+            Svc_OrderBill = 1
             TabShare_Order_Bill = 1
-            TabShare_Truckcar_Bill = 2
+            Svc_ShareIn = 2
+            Svc_ShareOut = 3
+            Svc_ShareOutReview = 4
+            Svc_ShareOutPre = 5
+            TabShare_Truckcar_Bill = 6
         End Enum
 
-        ''' <summary>Kinds of fee account (SvcAccount.AccountType, constant type 9008600): a receivable's or a payable's normal fee is 0.</summary>
+        ''' <summary>Receipt or payment of a fee (SvcOrderFee.AccountType, constant type 9002512): an income is a receipt, an outcome a payment.</summary>
         Public Enum SvcAccountTypeConstants
+            Svc_Receipt = 0
             Account_Income = 0
-            Account_Outcome = 0
+            Svc_Payment = 1
+            Account_Outcome = 1
         End Enum
 
-        ''' <summary>Sides of a fee (CreditDebitType, constant type 9000700): 1 receivable (income), 0 payable.</summary>
+        ''' <summary>The side of a fee (CreditDebitType, constant type 9000700): 1 receivable, 0 payable. The truck fee
+        ''' grids name the receivable side Credit_Balance (it makes an income).</summary>
         Public Enum SvcCreditDebitConstants
+            Svc_CDCredit = 0
             Debit_Balance = 0
+            Svc_CDDebit = 1
             Credit_Balance = 1
         End Enum
 
