@@ -193,4 +193,41 @@ Public Class TruckFeeTests
         d.Post("BtnSave", PageDriver.Fields("txtDriverMobile", "13900000014"))
         Assert.Equal(strCar & "|1|800|13900000014|2026-12-08 09:30|admin", CStr(PageDriver.Scalar("select CarCode||'|'||CarBillType||'|'||CarTotalWT::float8||'|'||DriverMobile||'|'||to_char(CarPreDepartDate,'YYYY-MM-DD HH24:MI')||'|'||MakingPersonNo from TrkCarBill where TrkCarBillID=@p0", b)))
     End Sub
+
+    <Fact>
+    Public Sub FeeInputGrpEntersAFeeGroupOnAnOrderAndBillsItButNeedsADocument()
+        Dim strCustomer As String = Code("CU"), g As String = Code("G")
+        Dim a = NewStockedOrder(strCustomer, Code("CR"), 100)
+        PageDriver.Scalar("insert into MTFeeGroup (FeeGroupNo, FeeGroupNameC, FeeGroupType, CustomerNo, ClassNo) values (@p0, '运输收入', 3, @p1, 'T2')", g, strCustomer)
+        PageDriver.Scalar("insert into TsInputFee (FeeGroupNo, FeeTypeNo, CreditDebitType, AccountType, CurrencyType, UnitPrice, UnitType, MinFee) values (@p0, 'TF6', 1, 0, 0, 90, 0, 0), (@p0, 'TF7', 1, 0, 0, 0, 0, 0)", g)
+        Dim d = PageDriver.Login()
+        d.Open("TMS/TMSFeeInputGrp.aspx?FromType=6")
+        Assert.Contains("参数ID不能为空", d.Html)
+        d.Open("TMS/TMSFeeInputGrp.aspx?FromType=1&OrderBillID=" & a(0))
+        d.Post("", PageDriver.Fields("mtFeeGroupNo", g))
+        Assert.Equal(strCustomer & "|TF6|90|T2|TF7|0", d.Value("CtlGridEdit1$0_1") & "|" & d.Value("CtlGridEdit1$0_2") & "|" & d.Value("CtlGridEdit1$0_8") & "|" & d.Value("CtlGridEdit1$0_12") & "|" & d.Value("CtlGridEdit1$1_2") & "|" & d.Value("CtlGridEdit1$1_8"))
+        d.Post("BtnSave", PageDriver.Fields("CtlGridEdit1$0_7", "2", "CtlGridEdit1$0_8", "180"))
+        Assert.Equal(strCustomer & ":TF6:180:1:T2", CStr(PageDriver.Scalar("select string_agg(a.FeeObjectNo||':'||a.FeeTypeNo||':'||a.TotalFeeAmount::float8||':'||a.CreditDebitType||':'||f.ClassNo, ',') from SvcOrderFee f join SvcAccount a on a.AccountID=f.AccountID where f.OrderBillID=@p0", a(0))))
+        Assert.Equal(1L, CLng(PageDriver.Scalar("select count(*) from SvcOrderFee where OrderBillID=@p0", a(0))))
+    End Sub
+
+    <Fact>
+    Public Sub OrderSubFeeAddsAFeeLineToAnOrderAndItsCarAndLocksABilledOne()
+        Dim strCustomer As String = Code("CU")
+        Dim a = NewStockedOrder(strCustomer, Code("CR"), 100)
+        Dim b As Integer = NewId("insert into TrkCarBill (CarBillStatus) values (5) returning TrkCarBillID")
+        Dim d = PageDriver.Login()
+        d.Open("TMS/TMSOrderSubFee.aspx?OrderBillID=" & a(0) & "&TrkCarBillID=" & b & "&CDType=1&AccType=0")
+        Assert.Equal(strCustomer & "|1", d.Value("mtFeeObjectNo") & "|" & d.Value("ctCreditDebitType"))
+        d.Post("BtnSave", PageDriver.Fields("mtFeeTypeNo", "TF8", "nmUnitPrice", "15", "nmUnit", "4", "nmFeeAmount", "60", "nmExchangeRate", "1", "txtPrintFeeName", "装卸费"))
+        Dim f As Integer = NewId("select OrderFeeID from SvcOrderFee where OrderBillID=@p0", a(0))
+        Assert.Equal(String.Format("{0}|60|TF8|装卸费|{1}|admin", b, strCustomer), CStr(PageDriver.Scalar("select TrkCarBillID||'|'||FeeAmount::float8||'|'||FeeTypeNo||'|'||PrintFeeName||'|'||FeeObjectNo||'|'||MakingPersonNo from SvcOrderFee where OrderFeeID=@p0", f)))
+        d.Open("TMS/TMSOrderSubFee.aspx?MainKey=" & f)
+        Assert.Equal("60", d.Value("nmFeeAmount"))
+        d.Post("BtnSave", PageDriver.Fields("nmUnit", "5", "nmFeeAmount", "75"))
+        Assert.Equal(75D, CDec(PageDriver.Scalar("select FeeAmount from SvcOrderFee where OrderFeeID=@p0", f)))
+        PageDriver.Scalar("update SvcOrderFee set AccountID=1 where OrderFeeID=@p0", f)
+        d.Open("TMS/TMSOrderSubFee.aspx?MainKey=" & f)
+        Assert.Contains("readonly", Regex.Match(d.Html, "<input[^>]*name=""nmFeeAmount""[^>]*>").Value)
+    End Sub
 End Class
