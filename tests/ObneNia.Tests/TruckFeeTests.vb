@@ -105,6 +105,8 @@ Public Class TruckFeeTests
         Assert.Contains("保存成功", d.Html)
         Dim f2 As Integer = NewId("select AccountID from SvcAccount where OrderBillID=@p0 and CreditDebitType=1 and FeeObjectNo=@p1", a1(0), strCustomer)
         Assert.Equal("150|4|TF1|100", CStr(PageDriver.Scalar("select a.TotalFeeAmount::float8||'|'||a.AccountType||'|'||f.FeeTypeNo||'|'||a.InnerType from SvcAccount a join SvcOrderFee f on f.AccountID=a.AccountID where a.AccountID=@p0", f2)))
+        d.Open("TMS/TMSFeeRec.aspx?MainKey=" & f2)
+        Assert.Equal("150|" & strCustomer & "|1", d.Value("nmTotalFeeAmount") & "|" & d.Value("mtFeeObjectNo") & "|" & d.Value("ctCreditDebitType"))
 
         ' The carrier is paid what the car cost: a payment voucher writes its five fees off.
         Dim strAccs As String = CStr(PageDriver.Scalar("select string_agg(a.AccountID::text, ',' order by a.AccountID) from SvcAccount a join SvcOrderFee f on f.AccountID=a.AccountID where f.TrkCarBillID=@p0 and a.CreditDebitType=0", b))
@@ -229,5 +231,18 @@ Public Class TruckFeeTests
         PageDriver.Scalar("update SvcOrderFee set AccountID=1 where OrderFeeID=@p0", f)
         d.Open("TMS/TMSOrderSubFee.aspx?MainKey=" & f)
         Assert.Contains("readonly", Regex.Match(d.Html, "<input[^>]*name=""nmFeeAmount""[^>]*>").Value)
+    End Sub
+
+    <Fact>
+    Public Sub CarBillRecCancelsTheCarsAppointmentOnlyWhileItHasOne()
+        Dim b As Integer = NewId("insert into TrkCarBill (CarBillStatus, CarTypeNo, ReserveFlag, ReserveDate, ReserveCode, ReserveNum) values (5, '0', 1, '2026-12-10 08:00', 'YY14', 1) returning TrkCarBillID")
+        Dim d = PageDriver.Login()
+        d.Open("TMS/TMSCarBillRec.aspx?MainKey=" & b)
+        Assert.Equal("YY14", d.Value("txtReserveCode"))
+        d.Post("BtnCanReserve")
+        Assert.Contains("取消预约成功", d.Html)
+        Assert.Equal("0||0|1", CStr(PageDriver.Scalar("select ReserveFlag||'|'||ReserveCode||'|'||ReserveNum||'|'||(ReserveDate is null)::int from TrkCarBill where TrkCarBillID=@p0", b)))
+        d.Post("BtnCanReserve")
+        Assert.Contains("运单未预约", d.Html)
     End Sub
 End Class
