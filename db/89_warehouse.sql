@@ -691,3 +691,31 @@ INSERT INTO SysFormPage (FormPageItemID, FormPageIndex, OrderIdx, Caption, TabUR
     (161012, 10239, 2, '代送单', 'WMSSubTruckBillRec.aspx?OrderBillID={0}'),
     (161013, 3900, 1, '费用', 'WMSFeeInputGrp.aspx?FromType=1&OrderBillID={1}')
 ON CONFLICT DO NOTHING;
+
+-- 16105 an order's announced goods still to come in, a new pre-receipt's lines (WMSInPreMainRecNew);
+-- its input checks (45030).
+INSERT INTO SysFormList (FormListIndex, FormListName, ListSQL, KeyField, RecURL, OrderSQL) VALUES
+    (16105, '预入库货物', 'Select WMSInPreItem.InPreItemID, InPreItemCargoNo, InPreItemCargoName, InPreItemQty - InPreItemPlanQty As UnInQty, InPrePackageQty, InPreQtyPerPackage, InPreItemPri, InPreItemAmount, InPreItemWeight, InPreItemTolWt, InPreItemVolumn, InPreItemTolVol, InPreItemNote From WMSInPreItem Where 1=1', 'InPreItemID', '', 'WMSInPreItem.InPreItemID')
+ON CONFLICT DO NOTHING;
+INSERT INTO SysDBField (DBFieldIndex, TableName, FieldName, DataType, ConstTypeID) VALUES
+    (16100031, 'WMSInPreItem', 'InPreItemCargoNo', 2, 0), (16100032, 'WMSInPreItem', 'InPreItemCargoName', 2, 0), (16100033, 'WMSInPreItem', 'UnInQty', 3, 0),
+    (16100034, 'WMSInPreItem', 'InPrePackageQty', 3, 0), (16100035, 'WMSInPreItem', 'InPreQtyPerPackage', 3, 0), (16100036, 'WMSInPreItem', 'InPreItemPri', 3, 0),
+    (16100037, 'WMSInPreItem', 'InPreItemAmount', 3, 0), (16100038, 'WMSInPreItem', 'InPreItemWeight', 3, 0), (16100039, 'WMSInPreItem', 'InPreItemTolWt', 3, 0),
+    (16100040, 'WMSInPreItem', 'InPreItemVolumn', 3, 0), (16100041, 'WMSInPreItem', 'InPreItemTolVol', 3, 0), (16100042, 'WMSInPreItem', 'InPreItemNote', 2, 0)
+ON CONFLICT DO NOTHING;
+INSERT INTO SysListDetail (FormListIndex, DBFieldIndex, OrderIndex, Width, SQLOperator, DefaultSet) VALUES
+    (16105, 16100031, 1, 1200, 0, ''), (16105, 16100032, 2, 1800, 0, ''), (16105, 16100033, 3, 800, 0, ''), (16105, 16100034, 4, 800, 0, ''),
+    (16105, 16100035, 5, 800, 0, ''), (16105, 16100036, 6, 800, 0, ''), (16105, 16100037, 7, 900, 0, ''), (16105, 16100038, 8, 800, 0, ''),
+    (16105, 16100039, 9, 900, 0, ''), (16105, 16100040, 10, 800, 0, ''), (16105, 16100041, 11, 900, 0, ''), (16105, 16100042, 12, 2000, 0, '')
+ON CONFLICT DO NOTHING;
+INSERT INTO SysCaption (CaptionIndex, Caption0, Caption1) VALUES
+    (16100031, '货物编号', 'Goods'), (16100032, '货物名称', 'Goods name'), (16100033, '未入库件数', 'Pieces to come'), (16100034, '箱数', 'Packages'),
+    (16100035, '每箱件数', 'Pieces a package'), (16100036, '单价', 'Unit price'), (16100037, '金额', 'Amount'), (16100038, '单件重量', 'Weight a piece'),
+    (16100039, '总重量', 'Total weight'), (16100040, '单件体积', 'Volume a piece'), (16100041, '总体积', 'Total volume'), (16100042, '备注', 'Note')
+ON CONFLICT DO NOTHING;
+INSERT INTO SysInputChk (InputChkIdx, CtlName, ChkType, ChkNote, OrderIdx)
+SELECT v.* FROM (VALUES
+    (45030, 'mtInPreCustomerNo', 1, '客户不能为空', 1),
+    (45030, 'mtWareHouseNo', 1, '仓库不能为空', 2)
+) AS v(InputChkIdx, CtlName, ChkType, ChkNote, OrderIdx)
+WHERE NOT EXISTS (SELECT 1 FROM SysInputChk c WHERE c.InputChkIdx = v.InputChkIdx AND c.CtlName = v.CtlName);

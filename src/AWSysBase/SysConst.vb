@@ -363,6 +363,8 @@ Namespace Global.AWSysBase
             LG_CURRENT_SECTIONNO = 111
             UserName = 101
             StompMask = 116
+            SysPara_SysUserNo = 101
+            SysPara_SysUserDept = 100
         End Enum
 
         ''' <summary>Login values (SysServer.LG_GetParaStr indexes).</summary>
@@ -444,5 +446,10 @@ Namespace Global.AWSysBase
     Public Enum FormPageIdxConst
         WMSInMainRec = 140000
         InStkInMainRec = 140001
+    End Enum
+
+    ''' <summary>Object classes of the records; a page may use one as its input checks (SysInputChk.InputChkIdx).</summary>
+    Public Enum SysObjClassConstants
+        SysObjClass_CRMContacts = 45030
     End Enum
 End Namespace

@@ -330,4 +330,23 @@ Public Class WarehouseBillTests
         Assert.Equal(2, Id("select count(*) from SvcOrderFee f join SvcAccount c on c.AccountID=f.AccountID where f.OrderBillID=@p0 and c.FeeObjectNo=@p1 and c.TotalFeeAmount=f.FeeAmount and c.CreditDebitType=1", o, a(2)))
         Assert.Contains("disabled", d.Open("WMSOrderSubFee.aspx?MainKey=" & f))
     End Sub
+    <Fact>
+    Public Sub PreReceiptIsMadeOfWhatAnOrderHasStillToBringIn()
+        Dim a = MakeGoods(), code = K("PR"), d = PageDriver.Login()
+        d.Open("WMSOBLRecIn.aspx")
+        d.Post("BtnSave", PageDriver.Fields("mtCustomerNo", a(2), "mtStockCompanyNo", a(1)))
+        Dim o = KeyOf(d)
+        PageDriver.Scalar("insert into WMSInPreItem (OrderBillID, InPreItemCargoNo, InPreItemQty, InPreItemWeight, InPreItemPri) values (@p0, @p1, 10, 2, 3)", o, a(0))
+        Dim m = Id("insert into WMSInMain (OrderBillID, InCustomerNo) values (@p0, @p1) returning InMainID", o, a(2))
+        PageDriver.Scalar("insert into WMSInItem (InMainID, InItemCargoNo, InItemQty) values (@p0, @p1, 4)", m, a(0))
+        d.Open("WMSInPreMainRecNew.aspx?OrderBillID=" & o)
+        Assert.Equal(a(2), d.Value("mtInPreCustomerNo"))
+        Assert.Equal(a(1), d.Value("mtWareHouseNo"))
+        Assert.Equal(6D, CDec(d.Value("CtlGridEdit1$0_3")))
+        Assert.Equal(12D, CDec(d.Value("CtlGridEdit1$0_9")))
+        d.Post("BtnSave", PageDriver.Fields("txtInPreMainCode", code))
+        Dim p = Id("select InPreMainID from WMSInPreMain where InPreMainCode=@p0 and OrderBillID=@p1 and InPreCustomerNo=@p2 and WareHouseNo=@p3", code, o, a(2), a(1))
+        Assert.Equal("货" & a(0), Str("select InPreItemCargoName from WMSInPreItem where InPreMainID=@p0 and InPreItemCargoNo=@p1 and InPreItemQty=6 and InPreItemTolWt=12 and InPreItemAmount=18", p, a(0)))
+        Assert.Equal(4, Id("select InPreItemPlanQty from WMSInPreItem where OrderBillID=@p0 and InPreMainID=0", o))
+    End Sub
 End Class
