@@ -50,3 +50,14 @@ ALTER TABLE SvcOrderBill ADD COLUMN IF NOT EXISTS ShippingDate timestamp, ADD CO
 ALTER TABLE SvcTruckBill ADD COLUMN IF NOT EXISTS OrderBillID integer, ADD COLUMN IF NOT EXISTS DeliveryCityNo varchar(200),
     ADD COLUMN IF NOT EXISTS DeliveryAreaNo varchar(200), ADD COLUMN IF NOT EXISTS DeliveryDestination varchar(200),
     ADD COLUMN IF NOT EXISTS TransferResult integer, ADD COLUMN IF NOT EXISTS TrkResultDate timestamp, ADD COLUMN IF NOT EXISTS TrkResultNote varchar(200);
+
+-- modShape: a chart (shape) over a list, its rows summed by a key column (SysFormList.GetXMLShape); PrvFormIdx is the
+-- rights form whose condition G_GetAyalysisPrvSQL gives for it.
+CREATE TABLE IF NOT EXISTS SysShpForm (
+    ShapeFormIndex integer PRIMARY KEY,
+    ShapeFormName varchar(100) NOT NULL DEFAULT '',
+    PrvFormIdx integer NOT NULL DEFAULT 0,
+    FormListIndex integer NOT NULL DEFAULT 0,
+    KeyField varchar(60) NOT NULL DEFAULT '',
+    ValueField varchar(60) NOT NULL DEFAULT ''
+);

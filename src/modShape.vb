@@ -1,7 +1,7 @@
 Imports AWSysBase
 
 Module modShape
-    Public Function G_GetShapeXML(ByVal G_objService As SysServer, ByRef oXML As Xml.XmlDocument, ByVal lShpIdx As Integer, ByVal bDetail As Boolean, ByVal strAttSQL As String) As Boolean
+    Public Function G_GetShapeXML(ByVal G_objService As SysServer, ByRef oXML As System.Xml.XmlDocument, ByVal lShpIdx As Integer, ByVal bDetail As Boolean, ByVal strAttSQL As String) As Boolean
         On Error GoTo L0
 
         Dim obj As New SysFormList
