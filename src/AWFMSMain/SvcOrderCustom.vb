@@ -44,5 +44,11 @@ Namespace Global.AWFMSMain
         Public Property InspectionNote As String
         Public Property ElectronRelNews As String
         Public Property CustomRequire As String
+
+        Public Property CustomRateFlag As Integer
+        Public Property CustomRatePayFlag As Integer
+        Public Property CusChkFlag As Integer
+        Public Property DocGetContactor As String = ""
+        Public Property OverPortDate As Date
     End Class
 End Namespace

@@ -18,5 +18,13 @@ Namespace Global.AWFMSMain
         Public Property DestAreaNo As String = ""
         Public Property CargoSource As String = ""
         Public Property Destination As String = ""
+
+        Public Property LoadingPortName As String = ""
+        Public Property DeliveryPortName As String = ""
+        Public Property MiddlePortNo As String = ""
+        Public Property MiddlePort1No As String = ""
+        Public Property MiddlePort2No As String = ""
+        Public Property PortRegionNo As String = ""
+        Public Property PreCarriage As String = ""
     End Class
 End Namespace

@@ -14,5 +14,8 @@ Namespace Global.AWFMSMain
         Public Property StockCompanyNo As String = ""
         Public Property StockDate As Date
         Public Property StockNote As String = ""
+        Public Property StockCode As String = ""
+        Public Property StkGetType As Integer
+        Public Property StockCutDate As Date
     End Class
 End Namespace

@@ -13,5 +13,10 @@ Namespace Global.AWFMSMainBase
         Public Property WeightCount As Decimal
         Public Property VolumnCount As Decimal
         Public Property NewWtCount As Decimal
+
+        Public Property PackageNo As String = ""
+        Public Property Package As String = ""
+        Public Property FeeWeightCount As Decimal
+        Public Property CargoNameC As String = ""
     End Class
 End Namespace

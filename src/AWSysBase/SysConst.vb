@@ -114,6 +114,29 @@ Namespace Global.AWSysBase
             [ReadOnly] = 1
             eSysSaveOK = 1
             SYS_OBJSTATUS_SAVED = 1
+            New_Record = 0
+            InputWrite = 0
+            O_ModifyStatus = 1
+            OStatusEdit = 1
+            EditStatus = 1
+            SysObjStatusLock = 1
+            ssReadOnly = 1
+            objLocked = 1
+            SysObjStatus_Audited = 1
+            OBJECT_PROCESSED = 1
+            sysObjStatusAdd = 0
+            Add = 0
+            myAdd = 0
+            ObjAdd = 0
+            ssCreating = 0
+            objNew = 0
+            SB_STATUS_INIT = 0
+            VS_OBJ_LOAD_FROM_DB = 1
+            SysConst_VS_Exist = 1
+            sysObjStatusReady = 1
+            SA_ACT_LOCK = 1
+            Exist = 1
+            SysObjStatus_NewRec = 0
             ObjAddNew = 0
             NEW_VALUE = 0
             AWUS_ADD = 0
@@ -218,6 +241,25 @@ Namespace Global.AWSysBase
         Public Enum PrvFormOperatorConstants
             sysPrvShow = 0
             DeleteVisible = 0
+            Prv_Select = 1
+            PrvForm_FirstDoData = 1
+            PrvFormOpOnlySelf = 2
+        End Enum
+
+        ''' <summary>Object types of PageChkPrvObject: 1000002 the order bill.</summary>
+        Public Enum PrvObjectConstants
+            PrvObjOrderBill = 1000002
+        End Enum
+
+        ''' <summary>Operations a right allows, as flags of a list's buttons (CtlListView.DoNewUpdate): 2 update/delete, as the picture lists take it away.</summary>
+        Public Enum PrvOperatorConstants
+            PrvOpAddNew = 2
+        End Enum
+
+        ''' <summary>Flags of a list's buttons (CtlListView.DoNewUpdate): 2 update/delete (as the picture lists take it away), 512 view only.</summary>
+        Public Enum PageButtonConst
+            FC_ADDNEW = 2
+            FC_VIEW = 512
         End Enum
 
         ''' <summary>Numbers of the login parameters (SysServer.LG_GetParaStr).</summary>
@@ -338,6 +380,27 @@ Namespace Global.AWSysBase
         ''' <summary>How a warehouse bill is paid (constant type 9002405).</summary>
         Public Enum PayModeConst
             PAY_PREPAID = 0
+        End Enum
+
+        ''' <summary>The kind of document a fee page works on (its FromType): an order, a receipt, an issue, its review or pre-issue.</summary>
+        Public Enum SvcTabShareTypeConstants
+            Svc_OrderBill = 1
+            Svc_ShareIn = 2
+            Svc_ShareOut = 3
+            Svc_ShareOutReview = 4
+            Svc_ShareOutPre = 5
+        End Enum
+
+        ''' <summary>Receipt or payment of a fee (SvcOrderFee.AccountType, constant type 9002512).</summary>
+        Public Enum SvcAccountTypeConstants
+            Svc_Receipt = 0
+            Svc_Payment = 1
+        End Enum
+
+        ''' <summary>The side of a fee (CreditDebitType, constant type 9000700): 1 receivable, 0 payable.</summary>
+        Public Enum SvcCreditDebitConstants
+            Svc_CDCredit = 0
+            Svc_CDDebit = 1
         End Enum
 
     End Class
