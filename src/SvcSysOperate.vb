@@ -3,6 +3,7 @@ Imports AWSysBase.SysConst
 Imports Fennoza.AWConManage
 Imports AWWebSvrCtl
 Imports AWSvcMain
+Imports AWFMSMain
 
 Partial Public Class SvcSysOperate
     Inherits AWWebSvrCtl.SysPageBase

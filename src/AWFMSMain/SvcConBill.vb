@@ -69,5 +69,33 @@ Namespace Global.AWFMSMain
                                      "From SvcConDetail Where ConBillID=?) d Where ConBillID=?", lConBillID, lConBillID)
             Return True
         End Function
+
+        ' The vanning of SvcSysOperate (VanHBLAll, VanHBLPart, VanDeleteConDtl).
+        ''' <summary>
+        ''' Packs order lOrderBillID into container lConBillID: all it has left to pack (bAll), else
+        ''' dVolume and dWeight of it into van lConVanID. Refused when the container is unknown or
+        ''' nothing is packed.
+        ''' </summary>
+        Public Function VanAddHBill(ByVal lConBillID As Integer, ByVal bAll As Boolean, ByVal lOrderBillID As Integer, ByVal lConVanID As Integer,
+                                    ByVal dVolume As Decimal, ByVal dWeight As Decimal) As Boolean
+            ErrorMessage = ""
+            If Not LoadFromDB(lConBillID) Then Return False
+            Dim dQty As Decimal = 0
+            If bAll Then GetTMSTodoPWV(lOrderBillID, dQty, dWeight, dVolume)
+            If dQty <= 0 AndAlso dWeight <= 0 AndAlso dVolume <= 0 Then
+                ErrorMessage = "没有可装箱的货物!"
+                Return False
+            End If
+            m_objService.DB_CmdTable("Insert Into SvcConDetail (ConBillID, OrderBillID, ConVanID, ConQty, ConWt, ConVol) Values (?,?,?,?,?,?)",
+                                     lConBillID, lOrderBillID, lConVanID, dQty, dWeight, dVolume)
+            MakeTotals(lConBillID)
+            Return True
+        End Function
+
+        ''' <summary>The totals of container lConBillID become the sums of its details.</summary>
+        Public Sub MakeTotals(ByVal lConBillID As Integer)
+            m_objService.DB_CmdTable("Update SvcConBill Set TotalQty=Coalesce(d.q,0), TotalWt=Coalesce(d.w,0), TotalVol=Coalesce(d.v,0) From (Select Sum(ConQty) q, Sum(ConWt) w, Sum(ConVol) v " &
+                                     "From SvcConDetail Where ConBillID=?) d Where ConBillID=?", lConBillID, lConBillID)
+        End Sub
     End Class
 End Namespace
