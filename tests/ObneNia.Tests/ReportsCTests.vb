@@ -111,7 +111,7 @@ Public Class ReportsCTests
         PageDriver.Scalar("insert into CRMPic (CRMBaseNo, PicFileName, PicPath, PicFromType) values (@p0, 'a.jpg', 'crm\a.jpg', 3), (@p0, 'b.pdf', 'crm\b.pdf', 1), (@p0, 'c.png', 'crm\c.png', 1)", k)
         Dim h = PageDriver.Login().Open("SvcInMainLstPicViewNew.aspx?PicType=1&Mainkey=" & k)
         Assert.Contains("src='/UpLoadFileApp/crm/a.jpg'", h)   ' taken by phone: folder 10214
-        Assert.Contains("src='/UpLoadFile/crm/c.png'", h)
+        Assert.Contains("src='/UpLoadFiles/crm/c.png'", h)
         Assert.DoesNotContain("b.pdf", h)
     End Sub
 End Class

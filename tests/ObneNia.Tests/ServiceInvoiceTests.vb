@@ -200,8 +200,8 @@ Public Class ServiceInvoiceTests
         Dim strKey = "P" & Rnd.Next(100000, 999999)
         PageDriver.Scalar("insert into CRMPic (OrderPicID, PicFileName, PicPath) values (@p0, 'a.jpg', '\crm\a.jpg'), (@p0, 'b.pdf', '\crm\b.pdf'), (@p0, 'c.txt', '\crm\c.txt'), ('other', 'd.jpg', '\crm\d.jpg')", strKey)
         Dim strHtml = PageDriver.Login().Open("SvcIPDFPicView.aspx?Mainkey=" & strKey)
-        Assert.Contains("src='/UpLoadFile//crm/a.jpg'", strHtml.Replace("""", "'"))
-        Assert.Contains("/UpLoadFile//crm/b.pdf", strHtml)
+        Assert.Contains("src='/UpLoadFiles//crm/a.jpg'", strHtml.Replace("""", "'"))
+        Assert.Contains("/UpLoadFiles//crm/b.pdf", strHtml)
         Assert.DoesNotContain("c.txt", strHtml)
         Assert.DoesNotContain("d.jpg", strHtml)
     End Sub

@@ -171,7 +171,7 @@ Public Class TruckTests
         PageDriver.Scalar("insert into SvcOrderPic(OrderBillID,PicFileName,PicPath,DateTypeNo) values (@p0,'p1.jpg','x\p1.jpg','DT9'),(@p0,'p2.txt','p2.txt','DT9')", o)
         Dim d = PageDriver.Login()
         d.Open("TMS/TMSPicOrderShow.aspx?OBLID=" & o)
-        Assert.Contains("/UpLoadFile/x/p1.jpg", d.Html)
+        Assert.Contains("/UpLoadFiles/x/p1.jpg", d.Html)
         Assert.DoesNotContain("p2.txt", d.Html)
         d.Open("TMS/TMSPicOrderShow.aspx?FromType=7&DateTypeNo=DT9")
         Assert.Contains("p1.jpg", d.Html)
