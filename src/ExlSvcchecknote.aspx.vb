@@ -26,7 +26,7 @@ Public Class ExlSvcchecknote
         Dim oWork = New NPOI.HSSF.UserModel.HSSFWorkbook(oFileStream)
         lCheckNote = CInt(G_objService.SB_MyVal(Request("CheckNoteID")))
 
-        Dim objSvcCheckNote As New Fennoza.AWFinMain.SvcCheckNote()
+        Dim objSvcCheckNote As New Tatium.AWFinMain.SvcCheckNote()
         objSvcCheckNote.SetService(G_objService)
         Dim sCheckNoteFlowCode As String = ""
         ' When the statement is not found, sCheckNoteFlowCode stays empty and the file name below
@@ -142,7 +142,7 @@ Public Class ExlSvcchecknote
         ' total cells.
         style14.DataFormat = NPOI.HSSF.UserModel.HSSFDataFormat.GetBuiltinFormat("0.00")
         '对账单
-        Dim objSvcCheckNote As New Fennoza.AWFinMain.SvcCheckNote()
+        Dim objSvcCheckNote As New Tatium.AWFinMain.SvcCheckNote()
         objSvcCheckNote.SetService(G_objService)
         ' A failed load writes the alert text but does not stop the method. Everything below runs
         ' on whatever values the object holds.
@@ -350,7 +350,7 @@ Public Class ExlSvcchecknote
 
         ' One employee object is loaded twice. If the reviewer lookup fails, cell 4 is not created
         ' at all, so the preparer's name is never carried over into it.
-        Dim mtemplployee = New Fennoza.AWSysPrevlige.MTEmployee
+        Dim mtemplployee = New Tatium.AWSysPrevlige.MTEmployee
         mtemplployee.SetService(G_objService)
         If mtemplployee.LoadFromDB(objSvcCheckNote.MakingPersonNo) Then
             cell21 = Nothing
@@ -482,7 +482,7 @@ Public Class ExlSvcchecknote
         Dim style14 As NPOI.SS.UserModel.ICellStyle = oWork.CreateCellStyle()
         style14.DataFormat = NPOI.HSSF.UserModel.HSSFDataFormat.GetBuiltinFormat("0.00")
         '对账单
-        Dim objSvcCheckNote As New Fennoza.AWFinMain.SvcCheckNote()
+        Dim objSvcCheckNote As New Tatium.AWFinMain.SvcCheckNote()
         objSvcCheckNote.SetService(G_objService)
         If (objSvcCheckNote.LoadFromDB(lcheckNoteID) = False) Then
             Response.Write("<script>alert('未找到对账单！');</script>")
@@ -688,7 +688,7 @@ Public Class ExlSvcchecknote
         cell21 = iRow.CreateCell(0)
         cell21.SetCellValue("制单人")
 
-        Dim mtemplployee = New Fennoza.AWSysPrevlige.MTEmployee
+        Dim mtemplployee = New Tatium.AWSysPrevlige.MTEmployee
         mtemplployee.SetService(G_objService)
         If mtemplployee.LoadFromDB(objSvcCheckNote.MakingPersonNo) Then
             cell21 = Nothing
@@ -814,7 +814,7 @@ Public Class ExlSvcchecknote
         Dim style14 As NPOI.SS.UserModel.ICellStyle = oWork.CreateCellStyle()
         style14.DataFormat = NPOI.HSSF.UserModel.HSSFDataFormat.GetBuiltinFormat("0.00")
         '对账单
-        Dim objSvcCheckNote As New Fennoza.AWFinMain.SvcCheckNote()
+        Dim objSvcCheckNote As New Tatium.AWFinMain.SvcCheckNote()
         objSvcCheckNote.SetService(G_objService)
         If (objSvcCheckNote.LoadFromDB(lcheckNoteID) = False) Then
             Response.Write("<script>alert('未找到对账单！');</script>")
@@ -981,7 +981,7 @@ Public Class ExlSvcchecknote
         cell21 = iRow.CreateCell(0)
         cell21.SetCellValue("制单人")
 
-        Dim mtemplployee = New Fennoza.AWSysPrevlige.MTEmployee
+        Dim mtemplployee = New Tatium.AWSysPrevlige.MTEmployee
         mtemplployee.SetService(G_objService)
         If mtemplployee.LoadFromDB(objSvcCheckNote.MakingPersonNo) Then
             cell21 = Nothing

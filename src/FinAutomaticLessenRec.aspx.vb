@@ -4,7 +4,7 @@ Imports AWWebSvrCtl.CustomControls
 Imports AWWebSvrCtl
 Imports AWSysBase
 
-Imports Tatium.AWFinance
+Imports Fennoza.AWFinMain
 Imports Tatium.AWFinMain
 Partial Class FinAutomaticLessenRec
     Inherits SysPageBase

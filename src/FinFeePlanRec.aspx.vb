@@ -30,6 +30,38 @@ Partial Public Class FinFeePlanRec
     End Sub
 
 
+    ''' <summary>A plan opens on its key (MainKey); a new one starts on this month, valid, made by the login now.</summary>
+    Private Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+        FPlan.SetService(G_objService)
+        lMainkey = m_lKeyID
+        If Not IsPostBack Then
+            If lMainkey > 0 AndAlso FPlan.LoadFromDB(lMainkey) Then
+                ShowFrObj()
+            Else
+                ctFeePlanYear.Value = Today.Year
+                ctFeePlanMonth.Value = Today.Month
+                ctvalidflag.Value = 1
+                mtMakingPersonNo.Value = G_objService.LG_GetParaStr(101)
+                dtMakingDate.Value = Now
+            End If
+        End If
+    End Sub
+
+    ''' <summary>Saves the plan as the form shows it and opens it again on its key.</summary>
+    Private Function DoSave() As Boolean
+        If lMainkey > 0 AndAlso Not FPlan.LoadFromDB(lMainkey) Then
+            m_strErrorMsg = FPlan.ErrorMessage
+            Return False
+        End If
+        SaveToObj()
+        If Not FPlan.SaveToDB() Then
+            m_strErrorMsg = "Save Data Error!" & FPlan.ErrorMessage
+            Return False
+        End If
+        PageAfterSaveInit(FPlan.FeePlanID)
+        Return True
+    End Function
+
     Private Sub BtnSave_ServerClick(sender As Object, e As EventArgs) Handles BtnSave.ServerClick
 
         Call DoSave()                                                                                  '保存到数据库中去 

@@ -8,6 +8,7 @@ Imports System.Web.UI.WebControls
 Imports System.Drawing.imaging
 Imports System.Text
 Imports Newtonsoft.Json
+Imports Newtonsoft.Json.Linq
 Imports System.Drawing.Text
 Imports System.Runtime.Serialization.Formatters.Binary
 Imports System.Security.Cryptography
@@ -171,6 +172,72 @@ Partial Public Class RoweditingtestNew
         DoSave()
 
     End Sub
+
+    ''' <summary>
+    ''' Saves the edited rows (entities: a JSON array of lines as loadinjson gives them) to voucher VoucherID (see
+    ''' SaveRows); the parties, sections, cost centers, persons and currencies may be given by code or name (GetNo).
+    ''' </summary>
+    Private Function DoSave() As Boolean
+        Return SaveRows(Me, VOucherID, test, "voucherfeeid", finvoucherfee,
+            Sub(o As FinVoucherFee, fGet As Func(Of String, String))
+                o.FeeNote = fGet("FeeNote")
+                o.FinFeeTypeNo = fGet("FinFeeTypeNo")
+                o.FeeTypeName = fGet("FeeTypeName")
+                o.CurrencyType = CInt(Val(GetNo(fGet("CurrencyType"), 7)))
+                o.CreditDebitType = CInt(Val(fGet("CreditDebitType")))
+                o.FeeAmount = CDec(Val(fGet("feeamount")))
+                o.VouExchRate = CDec(Val(fGet("VouExchRate")))
+                o.VouDebitFee = CDec(Val(fGet("voudebitfee")))
+                o.VouCreditFee = CDec(Val(fGet("VouCreditFee")))
+                o.VouObjectNo = GetNo(fGet("VouObjectNo"), 1)
+                o.VouSessionNo = GetNo(fGet("VouSessionNo"), 3)
+                o.VouCostCenterNo = GetNo(fGet("VouCostCenterNo"), 4)
+                o.VouUserNo = GetNo(fGet("VouUserNo"), 5)
+                o.FinItemProjectType = CInt(Val(fGet("FinItemProjectType")))
+            End Sub)
+    End Function
+
+    ''' <summary>
+    ''' Saves the rows of a voucher grid (strRows: a JSON array) to voucher lVoucherID: a row whose strKeyField holds
+    ''' a line of the voucher changes that line, one without adds a line; fFill sets a line from its row (fGet reads
+    ''' a field by name) and its local amount is the amount at its rate. Each subject must get the helper accounts
+    ''' it asks for (FinVoucherFee.ChangeLoad); a voucher written off or confirmed takes nothing. The voucher's debit
+    ''' and credit totals follow; the page says what came of it.
+    ''' </summary>
+    Friend Shared Function SaveRows(ByVal oPage As AWWebSvrCtl.SysPageBase, ByVal lVoucherID As Integer, ByVal strRows As String, ByVal strKeyField As String,
+                                    ByVal oLine As FinVoucherFee, ByVal fFill As Action(Of FinVoucherFee, Func(Of String, String))) As Boolean
+        Dim oService As AWSysBase.SysServer = oPage.G_objService
+        Dim oVoucher As New FinVoucher
+        oVoucher.SetService(oService)
+        oLine.SetService(oService)
+        Dim strMsg As String = ""
+        If Not oVoucher.ISChange(lVoucherID) Then strMsg = oVoucher.ErrorMessage
+        Dim aRows As JArray = If(strMsg = "", JArray.Parse(If(strRows = "", "[]", strRows)), New JArray)
+        For Each oRow As JObject In aRows
+            Dim fGet = Function(strName As String) If(oRow.GetValue(strName, StringComparison.OrdinalIgnoreCase), "").ToString().Trim()
+            If Val(fGet(strKeyField)) > 0 Then
+                If Not oLine.LoadFromDB(CLng(Val(fGet(strKeyField)))) OrElse oLine.VoucherID <> lVoucherID Then strMsg = "分录" & fGet(strKeyField) & "不在该凭证中！" : Exit For
+            Else
+                oLine.ClearData()
+                oLine.VoucherID = lVoucherID
+                oLine.MakingPersonNo = oService.LG_GetParaStr(101)
+                oLine.MakingDate = Now
+            End If
+            fFill(oLine, fGet)
+            oLine.VouFeeAmount = oLine.FeeAmount * oLine.VouExchRate
+            oLine.LatestPersonNo = oService.LG_GetParaStr(101)
+            oLine.LatestDate = Now
+            If Not FinVoucherFee.ChangeLoad(oService, oLine.FinFeeTypeNo, oLine.VouDepartmentNo, oLine.VouSessionNo, oLine.VouUserNo, oLine.VouCostCenterNo, oLine.VouObjectNo, oLine.FinItemProjectType, strMsg) Then Exit For
+            If Not oLine.SaveToDB() Then strMsg = "Save Data Error!" & oLine.ErrorMessage : Exit For
+        Next
+        If aRows.Count > 0 Then oVoucher.SetVoucherCreditDebitAmount(lVoucherID)
+        If strMsg <> "" Then
+            oPage.Response.Write("<script>alert('" & HttpUtility.JavaScriptStringEncode(strMsg) & "');</script>")
+            Return False
+        End If
+        oPage.Response.Write("<script>alert('Save Successfully!');window.location.href=window.location.href;</script>")
+        Return True
+    End Function
     ''' <summary>
     ''' Returns the first code matching strkey on either code or name. ltype picks the table: 1
     ''' object, 2 department, 3 section, 4 profit center, 5 employee, 7 currency list 61. An empty

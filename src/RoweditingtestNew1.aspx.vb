@@ -1,5 +1,5 @@
 Imports AWSysBase
-Imports Tatium.AWFinMain
+Imports Fennoza.AWFinMain
 Imports System
 Imports Microsoft.VisualBasic.ControlChars
 Imports Microsoft.VisualBasic.RegularExpressions
@@ -164,6 +164,33 @@ Partial Public Class RoweditingtestNew1
         DoSave()
 
     End Sub
+
+    ''' <summary>
+    ''' Saves the edited rows (entities: a JSON array of lines as loadinjson's rows give them) to voucher VoucherID
+    ''' (see RoweditingtestNew.SaveRows): an amount in the debit column (jiefangyuanbijine) makes a debit line, one in
+    ''' the credit column a credit line; the currency, helper accounts and project come by name (GetNo).
+    ''' </summary>
+    Private Function DoSave() As Boolean
+        Return RoweditingtestNew.SaveRows(Me, VOucherID, test, "id", finvoucherfee,
+            Sub(o As FinVoucherFee, fGet As Func(Of String, String))
+                o.FeeNote = fGet("zhaiyao")
+                o.FinFeeTypeNo = fGet("kemubianhao")
+                o.FeeTypeName = fGet("kemumingcheng")
+                o.CurrencyType = CInt(Val(GetNo(fGet("bizhong"), 7)))
+                o.CreditDebitType = If(fGet("jiefangyuanbijine") <> "", 0, 1)
+                o.FeeAmount = CDec(Val(If(o.CreditDebitType = 0, fGet("jiefangyuanbijine"), fGet("daifangyuanbijine"))))
+                o.VouExchRate = CDec(Val(fGet("huilv")))
+                o.VouDebitFee = CDec(Val(fGet("credit")))
+                o.VouCreditFee = CDec(Val(fGet("debit")))
+                o.VouObjectNo = GetNo(fGet("wanglaifuzhu"), 1)
+                o.VouDepartmentNo = GetNo(fGet("fengongsifuzhu"), 2)
+                o.VouSessionNo = GetNo(fGet("bumenfuzhu"), 3)
+                o.VouCostCenterNo = GetNo(fGet("lirunzhongxinfuzhu"), 4)
+                o.VouUserNo = GetNo(fGet("renyuanfuzhu"), 5)
+                Dim dtProject As DataTable = G_objService.DB_CmdTable("select ConstValue from SysConst where ListIdx = 7100213 and Language0 = ?", fGet("xiangmufuzhu"))
+                o.FinItemProjectType = If(dtProject.Rows.Count > 0, CInt(dtProject.Rows(0)(0)), 0)
+            End Sub)
+    End Function
 
     Public Function GetNo(ByVal strkey As String, ByVal ltype As Integer) As String
         Dim dt As DataTable

@@ -123,6 +123,8 @@ Namespace Global.AWSysBase
             OBJ_LOADING = 1
             SysObjStatus_Modify = 1
             SysObjStatusModify = 1
+            SM_ObjStatusDataNew = 0
+            SM_ObjStatusDataOld = 1
         End Enum
 
         ''' <summary>
@@ -190,6 +192,7 @@ Namespace Global.AWSysBase
             AWCM_MT_WAREHOUSE = 503
             MTFeeGroup_TYPE = 700
             MTClass_FeeGroup = 700
+            CostCenter = 402
         End Enum
 
         ''' <summary>Constant lists read by CO_ConvertToString (SysConst.ConstTypeID).</summary>
