@@ -10,5 +10,21 @@ Namespace Global.AWFMSMain
         Public Property OrderPortID As Integer
         Public Property LoadingPortNo As String
         Public Property DeliveryPortNo As String
+        Public Property LoadProvinceNo As String = ""
+        Public Property LoadCityNo As String = ""
+        Public Property LoadAreaNo As String = ""
+        Public Property DestProvinceNo As String = ""
+        Public Property DestCityNo As String = ""
+        Public Property DestAreaNo As String = ""
+        Public Property CargoSource As String = ""
+        Public Property Destination As String = ""
+
+        Public Property LoadingPortName As String = ""
+        Public Property DeliveryPortName As String = ""
+        Public Property MiddlePortNo As String = ""
+        Public Property MiddlePort1No As String = ""
+        Public Property MiddlePort2No As String = ""
+        Public Property PortRegionNo As String = ""
+        Public Property PreCarriage As String = ""
     End Class
 End Namespace

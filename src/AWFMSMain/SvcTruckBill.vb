@@ -34,6 +34,13 @@ Namespace Global.AWFMSMain
         Public Property TrkWeightCount As Decimal
         Public Property LinkManNo1 As String
         Public Property LinkTel1 As String
+        Public Property OrderBillID As Integer
+        Public Property DeliveryCityNo As String
+        Public Property DeliveryAreaNo As String
+        Public Property DeliveryDestination As String
+        Public Property TransferResult As Integer
+        Public Property TrkResultDate As Date
+        Public Property TrkResultNote As String
 
         ' SvcTruckBillRec: the rest of the order's form
         Public Property TruckCompanyNo As String
@@ -87,15 +94,9 @@ Namespace Global.AWFMSMain
         Public Property LoadingAreaNo As String
         Public Property LoadingDestination As String
         Public Property DeliveryProvinceNo As String
-        Public Property DeliveryCityNo As String
-        Public Property DeliveryAreaNo As String
-        Public Property DeliveryDestination As String
         Public Property TruckBillType As Integer
-        Public Property TransferResult As Integer
         Public Property TrkResultPerSon As String
-        Public Property TrkResultDate As Date
         Public Property FeeWeightCount As Decimal
-        Public Property TrkResultNote As String
 
         ''' <summary>Saves the trucking order; one that has no code yet is given the next one of its flow-number rule.</summary>
         Public Function SaveToDBTMS() As Boolean
@@ -103,6 +104,36 @@ Namespace Global.AWFMSMain
                 TruckBillCode = m_objService.FL_GenerateFlowNo(FlowNoIndex)
             End If
             Return SaveToDB()
+        End Function
+
+        Public Property HBillID As Integer
+        Public Property TrkOpType As Integer
+        Public Property TruckWholeType As Integer
+        Public Property LatestPersonNo As String = ""
+        Public Property LatestDate As Date
+        Public Property DisPersonNo As String = ""
+        Public Property DisDate As Date
+        Public Property OverFlag As Integer
+        Public Property TrkTel As String = ""
+        Public Property TrkLinkMan As String = ""
+        Public Property TrkOPNo As String = ""
+        Public Property TrkSendName As String = ""
+        Public Property WMSNote As String = ""
+        Public Property TrkResultDoc As String = ""
+        Public Property BadQty As Decimal
+        Public Property LinkTel2 As String = ""
+        Public Property LinkFax2 As String = ""
+        Public Property LinkMail2 As String = ""
+        Public Property LinkManNo3 As String = ""
+        Public Property LinkTel3 As String = ""
+        Public Property LinkFax3 As String = ""
+        Public Property LinkMail3 As String = ""
+        Public Property ReturnCompanyNo As String = ""
+        Public Property UnloadingType As Integer
+
+        ''' <summary>The next trucking order code of the flow-number rule.</summary>
+        Public Function MakeTruckCode() As String
+            Return m_objService.FL_GenerateFlowNo(FlowNoIndex)
         End Function
     End Class
 End Namespace

@@ -114,6 +114,29 @@ Namespace Global.AWSysBase
             [ReadOnly] = 1
             eSysSaveOK = 1
             SYS_OBJSTATUS_SAVED = 1
+            New_Record = 0
+            InputWrite = 0
+            O_ModifyStatus = 1
+            OStatusEdit = 1
+            EditStatus = 1
+            SysObjStatusLock = 1
+            ssReadOnly = 1
+            objLocked = 1
+            SysObjStatus_Audited = 1
+            OBJECT_PROCESSED = 1
+            sysObjStatusAdd = 0
+            Add = 0
+            myAdd = 0
+            ObjAdd = 0
+            ssCreating = 0
+            objNew = 0
+            SB_STATUS_INIT = 0
+            VS_OBJ_LOAD_FROM_DB = 1
+            SysConst_VS_Exist = 1
+            sysObjStatusReady = 1
+            SA_ACT_LOCK = 1
+            Exist = 1
+            SysObjStatus_NewRec = 0
             ObjAddNew = 0
             NEW_VALUE = 0
             AWUS_ADD = 0
@@ -123,8 +146,95 @@ Namespace Global.AWSysBase
             OBJ_LOADING = 1
             SysObjStatus_Modify = 1
             SysObjStatusModify = 1
+            ToInit = 0
+            IsLoad = 1
+            SOS_NEW = 0
+            ObjReadOnly = 1
+            ossModify = 1
+            STATUS_NOTCONSTRUCTION = 0
+            STATUS_CONSTRUCTED = 1
+            iBTN_DISPLAY_CHECKING = 1
+            iBUTTON_FROMDISPLAY = 1
             SM_ObjStatusDataNew = 0
             SM_ObjStatusDataOld = 1
+        End Enum
+
+        ''' <summary>A saved record's form status (VS_ObjStatus) as some pages name it.</summary>
+        Public Const ObjReadOnly As Integer = 1
+
+        ''' <summary>Login parameters (SysServer.LG_GetParaStr) by name.</summary>
+        Public Enum ParaStr
+            ServerLoginPersonNo = 101
+            ServerCompanyNo = 110
+            ServerSectionNo = 111
+            ServerDepartNo = 112
+            ServerSmallDepartNo = 115
+        End Enum
+
+        Public Enum SvcReturnTypeConstants
+            No = 101
+        End Enum
+
+        Public Class ConstValue
+            Inherits Global.AWSysBase.ConstValue
+        End Class
+
+        ''' <summary>Statuses of an order (SvcOrderBill.StatusOrderBillType).</summary>
+        Public Enum StatusOrderBillType
+            Init = 0
+            Accepted = 5
+        End Enum
+
+        ''' <summary>The order statuses the milestones of an order (SvcOrderNode) stand for.</summary>
+        Public Enum SvcOrderStatusTypeConstants
+            ostBillCreated = 0
+            ostLoadRequest = 5
+            ostCSCCreate = 30
+            ostSctiConfirm = 50
+            ostARCargoGet = 50
+            ostUnLoadSure = 80
+            ostMainPointMiles = 100
+            ostConsigneeConfirm = 200
+        End Enum
+
+        ''' <summary>Order statuses: up to OptFinished (loaded on a car) its cargo items may change.</summary>
+        Public Enum SysOrderBillTypeConstants
+            OptFinished = 30
+        End Enum
+
+        ''' <summary>Statuses of a car bill (TrkCarBill.CarBillStatus).</summary>
+        Public Enum TMSCarBillStatus
+            NewBill = 1
+            Dispatched = 5
+            Loaded = 30
+            OnTheWay = 50
+            Exception = 80
+            Arrived = 100
+            Signed = 200
+            ReceiptBack = 215
+        End Enum
+
+        Public Enum SysFieldKey
+            f7004008 = 7004008
+            f7004009 = 7004009
+        End Enum
+
+        ''' <summary>Input-check rules (SysInputChk) of pages.</summary>
+        Public Enum SysFuncRightPara
+            UserPara6 = 40006
+        End Enum
+
+        ''' <summary>Kinds of order (SvcOrderBill.OBLInnerType).</summary>
+        Public Enum OrderQuoteBillType
+            ORDER = 182
+        End Enum
+
+        Public Enum SysClassWholePartTypeConstants
+            FULLSHIPING = 1101
+        End Enum
+
+        Public Enum SysAirSeaTypeticketConstants
+            LAND_TRANSPORT = 40
         End Enum
 
         ''' <summary>
@@ -133,6 +243,25 @@ Namespace Global.AWSysBase
         Public Enum PrvFormOperatorConstants
             sysPrvShow = 0
             DeleteVisible = 0
+            Prv_Select = 1
+            PrvForm_FirstDoData = 1
+            PrvFormOpOnlySelf = 2
+        End Enum
+
+        ''' <summary>Object types of PageChkPrvObject: 1000002 the order bill.</summary>
+        Public Enum PrvObjectConstants
+            PrvObjOrderBill = 1000002
+        End Enum
+
+        ''' <summary>Operations a right allows, as flags of a list's buttons (CtlListView.DoNewUpdate): 2 update/delete, as the picture lists take it away.</summary>
+        Public Enum PrvOperatorConstants
+            PrvOpAddNew = 2
+        End Enum
+
+        ''' <summary>Flags of a list's buttons (CtlListView.DoNewUpdate): 2 update/delete (as the picture lists take it away), 512 view only.</summary>
+        Public Enum PageButtonConst
+            FC_ADDNEW = 2
+            FC_VIEW = 512
         End Enum
 
         ''' <summary>Numbers of the login parameters (SysServer.LG_GetParaStr).</summary>
@@ -256,9 +385,39 @@ Namespace Global.AWSysBase
             PAY_PREPAID = 0
         End Enum
 
+        ''' <summary>The kind of document a fee page works on (its FromType): an order, a receipt, an issue, its review or pre-issue.</summary>
+        Public Enum SvcTabShareTypeConstants
+            Svc_OrderBill = 1
+            Svc_ShareIn = 2
+            Svc_ShareOut = 3
+            Svc_ShareOutReview = 4
+            Svc_ShareOutPre = 5
+        End Enum
+
+        ''' <summary>Receipt or payment of a fee (SvcOrderFee.AccountType, constant type 9002512).</summary>
+        Public Enum SvcAccountTypeConstants
+            Svc_Receipt = 0
+            Svc_Payment = 1
+        End Enum
+
+        ''' <summary>The side of a fee (CreditDebitType, constant type 9000700): 1 receivable, 0 payable.</summary>
+        Public Enum SvcCreditDebitConstants
+            Svc_CDCredit = 0
+            Svc_CDDebit = 1
+        End Enum
+
     End Class
 
     ''' <summary>Tab sets of the pages (CtlTabExt.FormPageIndex, SysFormPage.FormPageIndex).</summary>
+    ''' <summary>Values of yes/no constants and of the fee lock of an order (SvcOrderBill.LockFeeFlag).</summary>
+    Public Class ConstValue
+        Public Const ConstValueTrue As Integer = 1
+        Public Enum LockFeeFlagFlag
+            UnLocked = 0
+            IsLocked = 1
+        End Enum
+    End Class
+
     Public Enum SysFormIndexConstants
         MT_WORKER_GROUP = 95001
     End Enum
