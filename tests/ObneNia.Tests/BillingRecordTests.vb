@@ -133,4 +133,145 @@ Public Class BillingRecordTests
         Assert.Contains("凭证已销账或已确认", d.Html)
         Assert.Equal("美元收入", CStr(PageDriver.Scalar("select FeeNote from FinVoucherFee where VoucherFeeID=@p0", k)))
     End Sub
+
+    ''' <summary>A fee account of party strObj (lSide 1 receivable, 0 payable), made on dMade, on invoice lInvoiceID (0: none); returns its key.</summary>
+    Private Shared Function NewAccount(ByVal strObj As String, ByVal lSide As Integer, ByVal dAmount As Decimal, ByVal dMade As Date, Optional ByVal lInvoiceID As Integer = 0, Optional ByVal lCurr As Integer = 0, Optional ByVal dRate As Decimal = 1D) As Integer
+        Return CInt(PageDriver.Scalar("insert into SvcAccount (FeeObjectNo, CreditDebitType, TotalFeeAmount, OverFeeAmount, CurrencyType, ExchangeRate, InvoID, MakingDate, HBillID) values (@p0, @p1, @p2, 0, @p5, @p6, @p3, @p4, -1) returning AccountID", strObj, lSide, dAmount, lInvoiceID, dMade, lCurr, dRate))
+    End Function
+
+    ''' <summary>A statement of party strObj holding accounts aAccounts; returns its key.</summary>
+    Private Shared Function NewStatement(ByVal strObj As String, ByVal lFinish As Integer, ParamArray aAccounts() As Integer) As Integer
+        Dim c As Integer = CInt(PageDriver.Scalar("insert into SvcCheckNote (CheckNoteFlowCode, CheckObjectNo, ChkCdtDbtType, ChkCurrType, FinishFlag, DeleteFlag, ISTMSFlag, MakingDate, MakingPersonNo) values (@p0, @p1, 1, 0, @p2, 0, 1, now(), 'admin') returning CheckNoteID", "DZ" & Uniq(), strObj, lFinish))
+        For Each a In aAccounts
+            PageDriver.Scalar("insert into SvcCheckNoteDetail (CheckNoteID, AccountID) values (@p0, @p1)", c, a)
+        Next
+        Return c
+    End Function
+
+    <Fact>
+    Public Sub BMSChkAccountRecMakesAStatementThatTotalsItsFeesAndIsFinished()
+        Dim n As String = Uniq()
+        PageDriver.Scalar("insert into MTObject (ObjectNo, ObjectNameC, ValidFlag) values (@p0, '对账客户', 1)", "CK" & n)
+        Dim d = PageDriver.Login()
+        d.Open("BMSChkAccountRec.aspx?MatchIndex=1")
+        Assert.Equal("admin", d.Value("mtMakingPersonNo"))
+        d.Post("BtnSave", PageDriver.Fields("mtChkObject", "CK" & n, "ISTMSFlag", "on", "txtCheckNote", "三月运费", "ctChkCurrType", "0"))
+        Dim k As Integer = ScriptKey(d)
+        Assert.Matches("^DA\d{8}\|CK" & n & "\|1\|3\|1\|0\|admin$", CStr(PageDriver.Scalar("select CheckNoteFlowCode||'|'||CheckObjectNo||'|'||ChkCdtDbtType||'|'||InnerType||'|'||ISTMSFlag||'|'||ISFMSFlag||'|'||MakingPersonNo from SvcCheckNote where CheckNoteID=@p0", k)))
+        ' the statement takes the fees: its side adds, the other subtracts, another currency counts at its rate
+        For Each a In {NewAccount("CK" & n, 1, 100D, Today), NewAccount("CK" & n, 0, 30D, Today), NewAccount("CK" & n, 1, 10D, Today, 0, 1, 7D)}
+            PageDriver.Scalar("insert into SvcCheckNoteDetail (CheckNoteID, AccountID) values (@p0, @p1)", k, a)
+        Next
+        d.Open("BMSChkAccountRec.aspx?MainKey=" & k & "&MatchIndex=1")
+        Assert.Equal("三月运费", d.Value("txtCheckNote"))
+        Assert.Equal("CK" & n, d.Value("mtChkObject"))
+        d.Post("BtnSave", PageDriver.Fields("txtCheckNote", "三月运费(含美元)"))
+        Assert.Equal("140|三月运费(含美元)|0", CStr(PageDriver.Scalar("select ChkTotalAmount::float8||'|'||CheckNote||'|'||coalesce(FinishFlag,0) from SvcCheckNote where CheckNoteID=@p0", k)))
+        d.Open("BMSChkAccountRec.aspx?MainKey=" & k & "&MatchIndex=1")
+        Assert.Equal("140", d.Value("nmChkTotalAmount"))
+        d.Post("BtnFishFlag")
+        Assert.Contains("更新完成状态成功", d.Html)
+        Assert.Equal(1, CInt(PageDriver.Scalar("select FinishFlag from SvcCheckNote where CheckNoteID=@p0", k)))
+        d.Open("BMSChkAccountRec.aspx?MainKey=" & k & "&MatchIndex=1")
+        Assert.Contains("name=""txtCheckNote"" id=""txtCheckNote"" readonly", d.Html)
+    End Sub
+
+    <Fact>
+    Public Sub FinAutomaticLessenRecWritesOffTheStatementsInvoicedFeesOldestFirst()
+        Dim n As String = Uniq()
+        PageDriver.Scalar("insert into MTObject (ObjectNo, ObjectNameC, ValidFlag) values (@p0, @p1, 1)", "AL" & n, "销账客户" & n)
+        Dim i As Integer = CInt(PageDriver.Scalar("insert into SvcInvoice (InvoiceCode, ObjectName, CreditDebitType, FirstSHFlag, ISTMSFlag, MakingDate) values (@p0, @p1, 1, 1, 1, now()) returning InvoiceID", "FP" & n, "销账客户" & n))
+        Dim a1 As Integer = NewAccount("AL" & n, 1, 100D, Today.AddDays(-2), i)
+        Dim a2 As Integer = NewAccount("AL" & n, 1, 80D, Today.AddDays(-1), i)
+        Dim a3 As Integer = NewAccount("AL" & n, 1, 500D, Today)
+        Dim c As Integer = NewStatement("AL" & n, 1, a2, a1, a3)
+        Dim d = PageDriver.Login()
+        d.Open("FinAutomaticLessenRec.aspx?ChecknoteIDs=" & c)
+        Assert.Equal("180", d.Value("nmkxfeeamout"))
+        Assert.Equal("680", d.Value("nmUnOverFeeAmount"))
+        d.Post("BtnSave", PageDriver.Fields("nmOverFeeAmount", "200"))
+        Assert.Contains("金额不能大于未销金额", d.Html)
+        d.Post("BtnSave", PageDriver.Fields("nmOverFeeAmount", "150"))
+        Assert.Contains("销账成功", d.Html)
+        Dim v As Integer = CInt(PageDriver.Scalar("select VoucherID from FinVoucherFee where AccountID=@p0", a1))
+        Assert.Equal("4|AL" & n & "|150|1", CStr(PageDriver.Scalar("select VoucherType||'|'||VoucherObjNo||'|'||VOverFeeAmount::float8||'|'||VCdtDbtType from FinVoucher where VoucherID=@p0", v)))
+        Assert.Equal(a1 & ":100;" & a2 & ":50", CStr(PageDriver.Scalar("select string_agg(AccountID||':'||FeeAmount::float8, ';' order by AccountID) from FinVoucherFee where VoucherID=@p0", v)))
+        Assert.Equal("100|1;50|0;0|0", CStr(PageDriver.Scalar("select string_agg(coalesce(OverFeeAmount,0)::float8||'|'||coalesce(OverFlag,0), ';' order by AccountID) from SvcAccount where AccountID in (@p0, @p1, @p2)", a1, a2, a3)))
+        ' what is left on the invoice is written off through it, on the party its title names
+        d.Open("FinAutomaticLessenRec.aspx?invoIDs=" & i)
+        Assert.Equal("30", d.Value("nmUnOverFeeAmount"))
+        d.Post("BtnSave", PageDriver.Fields("nmOverFeeAmount", "30"))
+        Assert.Equal("80|1", CStr(PageDriver.Scalar("select OverFeeAmount::float8||'|'||OverFlag from SvcAccount where AccountID=@p0", a2)))
+        Assert.Equal("AL" & n, CStr(PageDriver.Scalar("select v.VoucherObjNo from FinVoucher v join FinVoucherFee f on f.VoucherID=v.VoucherID where f.AccountID=@p0 and v.VoucherID<>@p1", a2, v)))
+        ' a statement not yet finished is not written off
+        d.Open("FinAutomaticLessenRec.aspx?ChecknoteIDs=" & NewStatement("AL" & n, 0, a3))
+        Assert.Contains("有未完成的对账单", d.Html)
+    End Sub
+
+    Private Shared Function Insert(ByVal strSQL As String, ParamArray args() As Object) As Integer
+        Return CInt(PageDriver.Scalar(strSQL, args))
+    End Function
+
+    <Fact>
+    Public Sub ExlSvcchecknoteExportsTheStatementsOrdersWithTheirFreightAndOtherFees()
+        Dim n As String = Uniq()
+        PageDriver.Scalar("insert into MTObject (ObjectNo, ObjectNameC, ValidFlag) values (@p0, '中泰客户', 1)", "EX" & n)
+        PageDriver.Scalar("insert into MTArea (AreaNo, AreaNameC) values (@p0, '上海'), (@p1, '苏州')", "A" & n, "B" & n)
+        PageDriver.Scalar("insert into MTMaterial (MaterialNo, MaterialNameC) values (@p0, '钢卷')", "M" & n)
+        PageDriver.Scalar("insert into MTFeeType (FeeTypeNo, FeeTypeNameC, OPSubjectCode) values (@p0, '运费', '*运输服务*运费'), (@p1, '代垫费', '*代理服务*代垫')", "YF" & n, "DD" & n)
+        Dim s1 As Integer = Insert("insert into TsObjAddress (AddressName) values ('上海仓') returning ObjAddressID")
+        Dim s2 As Integer = Insert("insert into TsObjAddress (AddressName) values ('苏州厂') returning ObjAddressID")
+        Dim o As Integer = Insert("insert into SvcOrderBill (OrderBillCode, SubOrderBillCode, OrderCustomerID, OrderPortID, OrderQuantityID, OrderShipperID) values (@p0, 'S1', @p1, @p2, @p3, @p4) returning OrderBillID", "OB" & n,
+            Insert("insert into SvcOrderCustomer (FixShippingDate) values ('2031-03-05') returning OrderCustomerID"),
+            Insert("insert into SvcOrderPort (LoadAreaNo, DestAreaNo) values (@p0, @p1) returning OrderPortID", "A" & n, "B" & n),
+            Insert("insert into SvcOrderQuantity (WeightCount) values (12.5) returning OrderQuantityID"),
+            Insert("insert into SvcOrderShipper (ShipperNo, ConsigneeNo, Consignee) values (@p0, @p1, '张三') returning OrderShipperID", s1, s2))
+        PageDriver.Scalar("insert into TrkTransBill (OrderBillID, TrkCarBillID) values (@p0, @p1)", o, Insert("insert into TrkCarBill (CarCode) values ('沪A1234') returning TrkCarBillID"))
+        PageDriver.Scalar("insert into TrkCargoItem (OrderBillID, TrkCargoNo, CargoItemStyleNo) values (@p0, @p1, 'ST1')", o, "M" & n)
+        Dim a1 As Integer = NewAccount("EX" & n, 1, 300D, Today)
+        Dim a2 As Integer = NewAccount("EX" & n, 1, 50D, Today)
+        PageDriver.Scalar("update SvcAccount set OrderBillID=@p0, FeeTypeNo=case when AccountID=@p1 then @p3 else @p4 end, AccountNote=case when AccountID=@p1 then '整车' else '过路费' end where AccountID in (@p1, @p2)", o, a1, a2, "YF" & n, "DD" & n)
+        Dim c As Integer = NewStatement("EX" & n, 1, a1, a2)
+        PageDriver.Scalar("update SvcCheckNote set CheckOverPersonNo='admin', CheckNote='三月' where CheckNoteID=@p0", c)
+        Dim d = PageDriver.Login()
+        Dim wb As New NPOI.HSSF.UserModel.HSSFWorkbook(New IO.MemoryStream(d.Download("ExlSvcchecknote.aspx?ltype=0&CheckNoteID=" & c)))
+        Dim sh = wb.GetSheetAt(0)
+        Dim fRow = Function(r As Integer) String.Join("|", Enumerable.Range(0, 16).Select(Function(i) If(sh.GetRow(r).GetCell(i) Is Nothing, "", sh.GetRow(r).GetCell(i).ToString())))
+        Assert.Equal("中泰客户", sh.GetRow(1).GetCell(13).StringCellValue)
+        Assert.Equal("三月", sh.GetRow(3).GetCell(13).StringCellValue)
+        Assert.Equal("OB" & n & "|S1|沪A1234|2031-03-05|上海|苏州|上海仓|苏州厂|张三|钢卷|ST1|12.50|300.00|50.00|350|整车/过路费", fRow(5))
+        Dim strAdmin As String = CStr(PageDriver.Scalar("select EmployeeNameC from MTEmployee where EmployeeNo='admin'"))
+        Assert.Equal("制单人|" & strAdmin & "||审核人|" & strAdmin & "|||||||运费合计|300.00|代垫费合计|50.00|", fRow(6))
+        Assert.Equal(350, sh.GetRow(7).GetCell(14).NumericCellValue)
+    End Sub
+
+    <Fact>
+    Public Sub FinProfitassetsliabilitiesExportsTheMonthsBalanceSheetAndProfitFromTheVouchers()
+        PageDriver.Scalar("insert into MTFinItem (FinItemNo, FinItemNameC, FatherNo, ValidFlag) values ('6001', '主营业务收入', '', 1), ('6602', '管理费用', '', 1) on conflict do nothing")
+        ' March of a year of its own: a sale of 1000 paid into the bank, 300 of office costs paid from it; February: 200 more sales
+        Dim y As Integer = Rnd.Next(2100, 2900)
+        Dim v1 As Integer = NewVoucher("1002", New Date(y, 3, 10))
+        Dim v2 As Integer = NewVoucher("1002", New Date(y, 2, 10))
+        For Each a In {New Object() {v1, "1002", 1000D, 0D}, New Object() {v1, "6001", 0D, 1000D}, New Object() {v1, "6602", 300D, 0D}, New Object() {v1, "1002", 0D, 300D},
+                       New Object() {v2, "1122", 200D, 0D}, New Object() {v2, "6001", 0D, 200D}}
+            PageDriver.Scalar("insert into FinVoucherFee (VoucherID, FinFeeTypeNo, VouDebitFee, VouCreditFee) values (@p0, @p1, @p2, @p3)", a)
+        Next
+        Dim d = PageDriver.Login()
+        Dim wb As New NPOI.HSSF.UserModel.HSSFWorkbook(New IO.MemoryStream(d.Download("FinProfitassetsliabilities.aspx?MatchSQL=" & y & "03")))
+        Dim ev As New NPOI.HSSF.UserModel.HSSFFormulaEvaluator(wb)
+        Dim fLine = Function(lSheet As Integer, strCaption As String)
+                        Dim r = Enumerable.Range(2, 30).Select(Function(i) wb.GetSheetAt(lSheet).GetRow(i)).First(Function(x) x.GetCell(0).StringCellValue = strCaption)
+                        Return {ev.Evaluate(r.GetCell(1)).NumberValue, ev.Evaluate(r.GetCell(2)).NumberValue}
+                    End Function
+        Assert.Equal({1000.0, 1200.0}, fLine(1, "营业收入"))
+        Assert.Equal({300.0, 300.0}, fLine(1, "管理费用"))
+        Assert.Equal({700.0, 900.0}, fLine(1, "净利润"))
+        ' the balance sheet: what the year brought in on top of what stood at its start
+        Dim fYear = Function(strCaption As String) fLine(0, strCaption)(1) - fLine(0, strCaption)(0)
+        Assert.Equal(700.0, fYear("货币资金"))
+        Assert.Equal(200.0, fYear("应收账款"))
+        Assert.Equal(900.0, fYear("资产合计"))
+        Assert.Equal(900.0, fYear("未分配利润"))
+        Assert.Equal(900.0, fYear("负债和所有者权益总计"))
+    End Sub
 End Class
