@@ -1,5 +1,5 @@
 Imports Fennoza.AWFinMain
-Imports Fennoza.SysInterface
+Imports Tatium.SysInterface
 ''' <summary>
 ''' Checks an invoice, stamps the issuer names and sends it to the e-invoicing service. Every
 ''' outcome is an alert that also closes the window.
@@ -26,17 +26,17 @@ Public Class BMSBWInvoicePrint
 
     Protected Sub Page_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
-        Dim NewSvcInvoice As Fennoza.AWFinMain.SvcInvoice
+        Dim NewSvcInvoice As Tatium.AWFinMain.SvcInvoice
 
-        NewSvcInvoice = New Fennoza.AWFinMain.SvcInvoice()
+        NewSvcInvoice = New Tatium.AWFinMain.SvcInvoice()
 
         NewSvcInvoice.SetService(G_objService)
 
-        Dim objEDIAPI As New Fennoza.SysInterface.EDIInterface
+        Dim objEDIAPI As New Tatium.SysInterface.EDIInterface
         objEDIAPI.SetService(G_objService)
 
-        Dim vReceive As New Fennoza.SysInterface.EDIReceive
-        Dim vResult As New Fennoza.SysInterface.EDIResult
+        Dim vReceive As New Tatium.SysInterface.EDIReceive
+        Dim vResult As New Tatium.SysInterface.EDIResult
 
         ' These are read before the postback check, so they are also set on postbacks, though
         ' nothing else runs then.

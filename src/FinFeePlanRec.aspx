@@ -8,7 +8,7 @@
 </head>
 <body>
     <form id="Form1" runat="server">
-        <div><label>年度</label> <cc1:CtlConst ID="ctFeePlanYear" runat="server" ConstType="9095801" /> <label>月份</label> <cc1:CtlConst ID="ctFeePlanMonth" runat="server" ConstType="9095802" /></div>
+        <div><label>年度</label> <cc1:CtlConst ID="ctFeePlanYear" runat="server" ConstType="9096009" /> <label>月份</label> <cc1:CtlConst ID="ctFeePlanMonth" runat="server" ConstType="9096010" /></div>
         <div><label>科目</label> <cc1:CtlMT ID="mtFeeFinItemNo" runat="server" MTType="8601" /></div>
         <div><label>小组</label> <cc1:CtlMT ID="mtSessionNo" runat="server" MTType="401" /></div>
         <div><label>计划金额</label> <cc1:CtlNumber ID="nmFeePlanAmount" runat="server" /></div>

@@ -78,6 +78,8 @@ Namespace Global.Tatium.AWFinMain
         Public Property SecondSHFlag As Integer
         Public Property RefFlag As Integer
         Public Property RefNote As String
+        Public Property AnnexNum As String
+        Public Property SendType As Integer
 
         ''' <summary>A new batch number of invoices (flow-number rule 18601).</summary>
         Public Function FlowNo() As String

@@ -134,8 +134,8 @@ Public Class BillingRecordTests
         Assert.Equal("美元收入", CStr(PageDriver.Scalar("select FeeNote from FinVoucherFee where VoucherFeeID=@p0", k)))
     End Sub
 
-    ''' <summary>A fee account of party strObj (lSide 1 receivable, 0 payable), made on dMade, on invoice lInvoiceID (0: none); returns its key.</summary>
-    Private Shared Function NewAccount(ByVal strObj As String, ByVal lSide As Integer, ByVal dAmount As Decimal, ByVal dMade As Date, Optional ByVal lInvoiceID As Integer = 0, Optional ByVal lCurr As Integer = 0, Optional ByVal dRate As Decimal = 1D) As Integer
+    ''' <summary>A fee account of party strObj (lSide 1 receivable, 0 payable), made on dMade, on invoice lInvoiceID (-1: none); returns its key.</summary>
+    Private Shared Function NewAccount(ByVal strObj As String, ByVal lSide As Integer, ByVal dAmount As Decimal, ByVal dMade As Date, Optional ByVal lInvoiceID As Integer = -1, Optional ByVal lCurr As Integer = 0, Optional ByVal dRate As Decimal = 1D) As Integer
         Return CInt(PageDriver.Scalar("insert into SvcAccount (FeeObjectNo, CreditDebitType, TotalFeeAmount, OverFeeAmount, CurrencyType, ExchangeRate, InvoID, MakingDate, HBillID) values (@p0, @p1, @p2, 0, @p5, @p6, @p3, @p4, -1) returning AccountID", strObj, lSide, dAmount, lInvoiceID, dMade, lCurr, dRate))
     End Function
 
@@ -273,5 +273,92 @@ Public Class BillingRecordTests
         Assert.Equal(900.0, fYear("资产合计"))
         Assert.Equal(900.0, fYear("未分配利润"))
         Assert.Equal(900.0, fYear("负债和所有者权益总计"))
+    End Sub
+
+    <Fact>
+    Public Sub BMSInvoiceReclMakesAnInvoiceThatTakesTheTestsFeesAndPassesItsFirstReview()
+        Dim n As String = Uniq()
+        PageDriver.Scalar("insert into MTObject (ObjectNo, ObjectNameC, ValidFlag, TaxCode, EMail3, RMBBankName, RMBBankCode) values (@p0, @p1, 1, @p2, '上海路1号', '工商银行', '6222')", "IV" & n, "开票客户" & n, "TAX" & n)
+        Dim d = PageDriver.Login()
+        d.Open("BMSInvoiceRecl.aspx?MatchIndex=1")
+        Assert.Contains("<option value=""1"" selected=""selected"">应收</option>", d.Html)
+        d.Post("BtnSave", PageDriver.Fields("txtObjectName", "开票客户" & n, "ctTaxRate", "1060", "ctInvoiceType", "0", "ctCurrencyType", "0", "ISTMSFlag", "on", "txtInvoiceNote", "三月运费"))
+        Dim k As Integer = ScriptKey(d)
+        d.Open("BMSInvoiceRecl.aspx?MainKey=" & k & "&MatchIndex=1")
+        d.Post("BtnSave", PageDriver.Fields("mtAccountObjectNo", "IV" & n))
+        Assert.Matches("^FP\d{8}\|3\|1060\|IV" & n & "\|1\|admin\|三月运费$", CStr(PageDriver.Scalar("select InvoiceCode||'|'||InnerType||'|'||TaxRate||'|'||AccountObjectNo||'|'||ISTMSFlag||'|'||MakingPersonNo||'|'||InvoiceNote from SvcInvoice where InvoiceID=@p0", k)))
+        ' with the test's fee on it the party is fixed; the party's tax number shows until the invoice keeps its own
+        NewAccount("IV" & n, 1, 100D, Today, k)
+        d.Open("BMSInvoiceRecl.aspx?MainKey=" & k & "&MatchIndex=1")
+        Assert.Equal("TAX" & n, d.Value("txtTaxCode"))
+        Assert.Contains("name=""mtAccountObjectNo"" id=""mtAccountObjectNo"" readonly", d.Html)
+        d.Post("BtnSave", PageDriver.Fields("txtInvoiceNote", "三月运费及杂费"))
+        Assert.Equal("TAX" & n & "|工商银行|三月运费及杂费|0", CStr(PageDriver.Scalar("select TaxCode||'|'||RMBBankName||'|'||InvoiceNote||'|'||coalesce(FirstSHFlag,0) from SvcInvoice where InvoiceID=@p0", k)))
+        d.Open("BMSInvoiceRecl.aspx?MainKey=" & k & "&MatchIndex=1")
+        d.Post("Btnfrish")
+        Assert.Contains("更新审核状态成功", d.Html)
+        Assert.Equal(1, CInt(PageDriver.Scalar("select FirstSHFlag from SvcInvoice where InvoiceID=@p0", k)))
+        d.Open("BMSInvoiceRecl.aspx?MainKey=" & k & "&MatchIndex=1")
+        Assert.Contains("name=""txtInvoiceNote"" id=""txtInvoiceNote"" readonly", d.Html)
+    End Sub
+
+    <Fact>
+    Public Sub BMSBillVoucherRecBooksAnInvoicesFeesAsThreeLinesEachAndSavesTheEditedVoucher()
+        Dim n As String = Uniq()
+        PageDriver.Scalar("insert into CRMBase (CRMBaseNo, CRMBaseNameC, StandarCode) values (@p0, @p1, '1234/X')", "CB" & n, "凭证客户" & n)
+        PageDriver.Scalar("insert into MTFeeType (FeeTypeNo, FeeTypeNameC, OPSubjectCode, TaxAmount, ValidFlag, saleCode, saleProduct) values (@p0, '运费', @p1, 1060, 1, @p2, @p3)", "FT" & n, "*运输服务*运费" & n, "SC" & n, "SP" & n)
+        Dim i As Integer = Insert("insert into SvcInvoice (InvoiceCode, ObjectName, InvoiceDate, CurrencyType, AccountCode, AnnexNum) values (@p0, @p1, '2031-05-20', 0, '99123456789012345678', @p2) returning InvoiceID", "FP" & n, "凭证客户" & n, "FJ" & n)
+        PageDriver.Scalar("insert into SvcInvoiceFee (InvoiceID, PrintFeeName, FeeAmount, TaxAmount, Unit, MakingPersonNo) values (@p0, @p1, 106, 1060, 2, 'admin')", i, "*运输服务*运费" & n)
+        Dim d = PageDriver.Login()
+        d.Open("BMSBillVoucherRec.aspx?MainKey=" & i)
+        Dim strCode As String = d.Value("txtVoucherCode")
+        Assert.Matches("^FIV\d{9}$", strCode)
+        Assert.Equal("20310520", d.Value("dtVoucherDate"))
+        Dim strName As String = CStr(PageDriver.Scalar("select EmployeeNameC from MTEmployee where EmployeeNo='admin'")) & "销售运费" & n & "给凭证客户" & n
+        Assert.Equal("1|01|106|1234|D|123456789012345678|" & strName & ";2|50|-6|SC" & n & "||123456789012345678|" & strName & ";3|50|-100|6001010000||运费" & n & "|" & strName,
+                     CStr(PageDriver.Scalar("select string_agg(VoucherDetailID||'|'||SAPCode||'|'||VoucherAmount::float8||'|'||SAPNumber||'|'||Identification||'|'||Assignment||'|'||VoucherName, ';' order by VoucherDetailID) from FinInvoiceVoucherTB where InvoiceID=@p0 and VoucherCode=@p1 and DeleteFlag=0", i, strCode)))
+        Assert.Equal("2|TO|SP" & n & "|RMB|FJ" & n & "|1234", CStr(PageDriver.Scalar("select Quantity::float8||'|'||QuantityUnit||'|'||Product||'|'||Currency||'|'||Reference||'|'||CustomerCode from FinInvoiceVoucherTB where InvoiceID=@p0 and VoucherDetailID=3", i)))
+        Assert.Equal(1, CInt(PageDriver.Scalar("select VoucherFlag from SvcInvoice where InvoiceID=@p0", i)))
+        d.Post("BtnSave", PageDriver.Fields("txtReference", "REF" & n, "txtCostCenter", "CC8"))
+        Assert.Contains("保存成功", d.Html)
+        Assert.Equal("REF" & n & "|CC8|1", CStr(PageDriver.Scalar("select string_agg(distinct Reference||'|'||CostCenter||'|'||status, ',') from FinInvoiceVoucherTB where InvoiceID=@p0", i)))
+        ' opened again, the voucher is made afresh under a new code and the old lines are taken back
+        d.Open("BMSBillVoucherRec.aspx?MainKey=" & i)
+        Assert.Equal("3|3", CStr(PageDriver.Scalar("select count(*) filter (where DeleteFlag=1 and VoucherCode=@p1)||'|'||count(*) filter (where DeleteFlag=0 and VoucherCode>@p1) from FinInvoiceVoucherTB where InvoiceID=@p0", i, strCode)))
+    End Sub
+
+    <Fact>
+    Public Sub BMSBWInvoicePrintIssuesAReviewedFullyDigitalInvoiceOnlyFromAnInvoicingAccount()
+        PageDriver.Scalar("insert into MTEmployee (EmployeeNo, EmployeeNameC, Password, PreviligeID, ValidFlag) values ('HQ-ZT', '开票员', 'hqzt', 1, 1) on conflict do nothing")
+        Dim i As Integer = Insert("insert into SvcInvoice (InvoiceCode, BusinessSHFlag, FirstSHFlag, InvoiceSpecies, InvoiceServiceType) values (@p0, 0, 1, 2, 0) returning InvoiceID", "FP" & Uniq())
+        PageDriver.Scalar("insert into SvcInvoiceFee (InvoiceID, PrintFeeName, FeeAmount) values (@p0, '*运输服务*运费', 100)", i)
+        Dim d = PageDriver.Login("HQ-ZT", "hqzt")
+        d.Open("BMSBWInvoicePrint.aspx?MainKey=" & i)
+        Assert.Contains("发票数据业务未审核", d.Html)
+        PageDriver.Scalar("update SvcInvoice set BusinessSHFlag=1 where InvoiceID=@p0", i)
+        d.Open("BMSBWInvoicePrint.aspx?MainKey=" & i)
+        Assert.Contains("请新增运输明细", d.Html)
+        PageDriver.Scalar("insert into SvcInvoiceServiceDetail (InvoiceID) values (@p0)", i)
+        Assert.Contains("该账户不是开票账户", PageDriver.Login().Open("BMSBWInvoicePrint.aspx?MainKey=" & i))
+        Assert.Null(PageDriver.Scalar("select InvoiceIssuedPsnName from SvcInvoice where InvoiceID=@p0", i))
+        ' the platform (here the test) takes the issue call; the issuer names stand on the invoice
+        Dim lPort As Integer = Rnd.Next(20000, 30000)
+        Using oPlatform As New HttpListener()
+            oPlatform.Prefixes.Add("http://127.0.0.1:" & lPort & "/")
+            oPlatform.Start()
+            PageDriver.Scalar("update SysEDIOpMTType set MTSendURL=@p0 where EDIOpMethod='baiwang.output.invoice.issue'", "http://127.0.0.1:" & lPort & "/issue")
+            Dim tCall = oPlatform.GetContextAsync().ContinueWith(Function(t)
+                                                                      t.Result.Response.Close()
+                                                                      Return t.Result.Request.Url.AbsolutePath
+                                                                  End Function)
+            Try
+                Assert.Contains("开票成功", d.Open("BMSBWInvoicePrint.aspx?MainKey=" & i))
+                Assert.Equal("/issue", tCall.Result)
+            Finally
+                PageDriver.Scalar("update SysEDIOpMTType set MTSendURL='' where EDIOpMethod='baiwang.output.invoice.issue'")
+            End Try
+        End Using
+        Assert.Equal("张敏|张敏|刘建国", CStr(PageDriver.Scalar("select InvoiceIssuedPsnName||'|'||InvoiceCheckedPsnName||'|'||InvoiceCashPsnName from SvcInvoice where InvoiceID=@p0", i)))
+        Assert.Contains("开票失败，EDI操作类型5001没有发送地址", d.Open("BMSBWInvoicePrint.aspx?MainKey=" & i))
     End Sub
 End Class
