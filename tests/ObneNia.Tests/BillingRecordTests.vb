@@ -226,23 +226,31 @@ Public Class BillingRecordTests
             Insert("insert into SvcOrderPort (LoadAreaNo, DestAreaNo) values (@p0, @p1) returning OrderPortID", "A" & n, "B" & n),
             Insert("insert into SvcOrderQuantity (WeightCount) values (12.5) returning OrderQuantityID"),
             Insert("insert into SvcOrderShipper (ShipperNo, ConsigneeNo, Consignee) values (@p0, @p1, '张三') returning OrderShipperID", s1, s2))
-        PageDriver.Scalar("insert into TrkTransBill (OrderBillID, TrkCarBillID) values (@p0, @p1)", o, Insert("insert into TrkCarBill (CarCode) values ('沪A1234') returning TrkCarBillID"))
-        PageDriver.Scalar("insert into TrkCargoItem (OrderBillID, TrkCargoNo, CargoItemStyleNo) values (@p0, @p1, 'ST1')", o, "M" & n)
+        Dim t As Integer = Insert("insert into TrkCarBill (CarCode, CarSealCode, CarActArrDate) values ('沪A1234', 'F001', '2031-03-06') returning TrkCarBillID")
+        PageDriver.Scalar("insert into TrkTransBill (OrderBillID, TrkCarBillID) values (@p0, @p1)", o, t)
+        PageDriver.Scalar("insert into TrkCargoItem (OrderBillID, TrkCargoNo, CargoItemStyleNo) values (@p0, @p1, '88')", o, "M" & n)
         Dim a1 As Integer = NewAccount("EX" & n, 1, 300D, Today)
         Dim a2 As Integer = NewAccount("EX" & n, 1, 50D, Today)
         PageDriver.Scalar("update SvcAccount set OrderBillID=@p0, FeeTypeNo=case when AccountID=@p1 then @p3 else @p4 end, AccountNote=case when AccountID=@p1 then '整车' else '过路费' end where AccountID in (@p1, @p2)", o, a1, a2, "YF" & n, "DD" & n)
+        PageDriver.Scalar("update SvcAccount set Unit=case when AccountID=@p0 then 2 else 1 end, UnitPrice=100 where AccountID in (@p0, @p1)", a1, a2)
+        PageDriver.Scalar("insert into SvcOrderFee (OrderFeeID, AccountID, TrkCarBillID) values (@p0, @p0, @p2), (@p1, @p1, @p2)", a1, a2, t)
         Dim c As Integer = NewStatement("EX" & n, 1, a1, a2)
         PageDriver.Scalar("update SvcCheckNote set CheckOverPersonNo='admin', CheckNote='三月' where CheckNoteID=@p0", c)
         Dim d = PageDriver.Login()
-        Dim wb As New NPOI.HSSF.UserModel.HSSFWorkbook(New IO.MemoryStream(d.Download("ExlSvcchecknote.aspx?ltype=0&CheckNoteID=" & c)))
+        Dim wb = New NPOI.HSSF.UserModel.HSSFWorkbook(New IO.MemoryStream(d.Download("ExlSvcchecknote.aspx?ltype=0&CheckNoteID=" & c)))
         Dim sh = wb.GetSheetAt(0)
         Dim fRow = Function(r As Integer) String.Join("|", Enumerable.Range(0, 16).Select(Function(i) If(sh.GetRow(r).GetCell(i) Is Nothing, "", sh.GetRow(r).GetCell(i).ToString())))
         Assert.Equal("中泰客户", sh.GetRow(1).GetCell(13).StringCellValue)
         Assert.Equal("三月", sh.GetRow(3).GetCell(13).StringCellValue)
-        Assert.Equal("OB" & n & "|S1|沪A1234|2031-03-05|上海|苏州|上海仓|苏州厂|张三|钢卷|ST1|12.50|300.00|50.00|350|整车/过路费", fRow(5))
+        Assert.Equal("OB" & n & "|S1|沪A1234|2031-03-05|上海|苏州|上海仓|苏州厂|张三|钢卷|88|12.50|300.00|50.00|350|整车/过路费", fRow(5))
         Dim strAdmin As String = CStr(PageDriver.Scalar("select EmployeeNameC from MTEmployee where EmployeeNo='admin'"))
         Assert.Equal("制单人|" & strAdmin & "||审核人|" & strAdmin & "|||||||运费合计|300.00|代垫费合计|50.00|", fRow(6))
         Assert.Equal(350, sh.GetRow(7).GetCell(14).NumericCellValue)
+        ' the supply statement: a row per truck and unit price, with the units it carried
+        wb = New NPOI.HSSF.UserModel.HSSFWorkbook(New IO.MemoryStream(d.Download("ExlSvcchecknote.aspx?ltype=3&CheckNoteID=" & c)))
+        sh = wb.GetSheetAt(0)
+        Assert.Matches("^OB" & n & "\|\|沪A1234\|F001\|[^|]*2031[^|]*\|上海\|苏州\|上海仓\|苏州厂\|张三\|钢卷\|88\|3.00\|300.00\|50\|100.0000$", fRow(5))
+        Assert.Equal("制单人", sh.GetRow(6).GetCell(0).StringCellValue)
     End Sub
 
     <Fact>
