@@ -164,6 +164,8 @@ Namespace Global.AWSysBase
             STATUS_CONSTRUCTED = 1
             iBTN_DISPLAY_CHECKING = 1
             iBUTTON_FROMDISPLAY = 1
+            SM_ObjStatusDataNew = 0
+            SM_ObjStatusDataOld = 1
         End Enum
 
         ''' <summary>A saved record's form status (VS_ObjStatus) as some pages name it.</summary>
@@ -328,6 +330,7 @@ Namespace Global.AWSysBase
             AWCM_MT_WAREHOUSE = 503
             MTFeeGroup_TYPE = 700
             MTClass_FeeGroup = 700
+            CostCenter = 402
         End Enum
 
         ''' <summary>Constant lists read by CO_ConvertToString (SysConst.ConstTypeID).</summary>

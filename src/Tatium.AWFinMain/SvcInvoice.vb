@@ -78,6 +78,7 @@ Namespace Global.Tatium.AWFinMain
         Public Property SecondSHFlag As Integer
         Public Property RefFlag As Integer
         Public Property RefNote As String
+        Public Property AnnexNum As String
         ''' <summary>How the invoice was sent (0 not yet); a sent one is no longer edited.</summary>
         Public Property SendType As Integer
 
