@@ -1,5 +1,5 @@
 Namespace Global.AWFMSMain
-    ''' <summary>The shipper and consignee part of an order (table SvcOrderShipper, key OrderShipperID): where the goods are taken from and brought to, and who hands them over and takes them.</summary>
+    ''' <summary>The shipper and consignee of an order (table SvcOrderShipper, key OrderShipperID).</summary>
     Public Class SvcOrderShipper
         Inherits AWSysBase.SysBusinessObject
 
@@ -10,12 +10,13 @@ Namespace Global.AWFMSMain
         Public Property OrderShipperID As Integer
         Public Property ShipperNo As String = ""
         Public Property Shipper As String = ""
+        Public Property ConsigneeNo As String = ""
+        Public Property Consignee As String = ""
+        Public Property AsignType As Integer
         Public Property ShipperPersonNo As String = ""
         Public Property ActShipperNo As String = ""
         Public Property Shippertel As String = ""
         Public Property ShipperFax As String = ""
-        Public Property ConsigneeNo As String = ""
-        Public Property Consignee As String = ""
         Public Property ConsigneePerson As String = ""
         Public Property ActConsigneeNo As String = ""
         Public Property ConsigneeTel As String = ""

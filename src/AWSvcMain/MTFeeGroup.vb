@@ -38,6 +38,14 @@ Namespace Global.AWSvcMain
         Public Property MakingDate As Date
         Public Property Note As String
 
+        ''' <summary>Saves the group; a new one without a number takes the next free one (as the fee group pages number them).</summary>
+        Public Overrides Function SaveToDB() As Boolean
+            If ObjStatus = AWSysBase.SysConst.SysObjStatusConstants.sysStCreateNew AndAlso Trim(FeeGroupNo & "") = "" Then
+                FeeGroupNo = m_objService.SB_GetNextIndex("MTFeeGroup", "FeeGroupNo", "", "000001")
+            End If
+            Return MyBase.SaveToDB()
+        End Function
+
         ''' <summary>Reads the fee group whose number is strFeeGroupNo.</summary>
         Public Overloads Function LoadFromDB(ByVal strFeeGroupNo As String) As Boolean
             Return LoadFromDBKey(strFeeGroupNo)

@@ -61,48 +61,72 @@ Namespace Global.Tatium.AWTruckMain
 
         ''' <summary>
         ''' Makes the receivable fees of order lOrderBillID from its fee group (CusAgentNo) for dUnitWT
-        ''' tons (a negative dUnitWT: the order's own weight), charged to its customer unless a rule
-        ''' names another; they replace the order's receivable fees made before and not yet confirmed.
+        ''' tons (a negative dUnitWT: the order's own weight) and its pieces and volume, charged to its
+        ''' customer unless a rule names another; they replace the order's receivable fees made before
+        ''' and not yet confirmed.
         ''' </summary>
         Public Function GenerateOrderBillFee(ByVal lOrderBillID As Integer, ByVal dUnitWT As Decimal) As Boolean
             If Not LoadFromDB(lOrderBillID) Then Return False
             If dUnitWT < 0 Then dUnitWT = Obj_Quantity.WeightCount
-            ErrorMessage = MakeOrderFee(m_objService, lOrderBillID, 0, 1, Obj_OrderBill.CusAgentNo, dUnitWT, Obj_Customer.CustomerNo)
+            ErrorMessage = MakeOrderFee(m_objService, lOrderBillID, 0, 1, Obj_OrderBill.CusAgentNo, Obj_Quantity.QuantityCount, dUnitWT, Obj_Quantity.VolumnCount, Obj_Customer.CustomerNo)
             Return ErrorMessage.Length = 0
         End Function
 
         ''' <summary>
-        ''' The truck fees (SvcAccount InnerType 100 with its SvcOrderFee line) of order lOrderBillID,
-        ''' on car bill lTrkCarBillID (0: the order's own), receivable (lCreditDebit 1) or payable (0),
-        ''' from the rules of fee group strFeeGroupNo of that kind (TsInputFee): a rule applies when
-        ''' its quantity lies in its range (StkFromDayCount to StkToDayCount, 0 open), the quantity
-        ''' being dWT tons (UnitType 13), dWT × 1000 kg (UnitType 0) or 1 (UnitType 3); the fee is
-        ''' unit price × quantity, at least MinFee, charged to the rule's object or to strObjectNo.
-        ''' The fees of the same kind made before and not yet confirmed go. Returns the error, "" when none.
+        ''' The truck fees (FinFee, account InnerType 100) of order lOrderBillID on car bill
+        ''' lTrkCarBillID (0: the order's own), receivable (lCreditDebit 1) or payable (0), from the rules
+        ''' of that kind of fee group strFeeGroupNo (TsInputFee): the quantity a rule charges by is its
+        ''' unit's (constant type 9000702: 10 dQty pieces, 11 dVol m³, 12 dWT × 1000 kg, 13 dWT tons,
+        ''' else 1); a rule applies when the quantity lies in its range (StkFromDayCount to
+        ''' StkToDayCount, 0 open); the fee is unit price × quantity, at least MinFee, charged to the
+        ''' rule's party or strObjectNo. The fees of that kind made before and not yet confirmed go.
+        ''' Returns the error, "" when none.
         ''' </summary>
         Friend Shared Function MakeOrderFee(ByVal oService As AWSysBase.SysServer, ByVal lOrderBillID As Integer, ByVal lTrkCarBillID As Integer, ByVal lCreditDebit As Integer,
-                                            ByVal strFeeGroupNo As String, ByVal dWT As Decimal, ByVal strObjectNo As String) As String
+                                            ByVal strFeeGroupNo As String, ByVal dQty As Decimal, ByVal dWT As Decimal, ByVal dVol As Decimal, ByVal strObjectNo As String) As String
             If strFeeGroupNo.Trim().Length = 0 Then Return "没有费用模板，订单ID=" & lOrderBillID
             Try
                 Dim oRules As DataTable = oService.DB_CmdTable("Select FeeTypeNo, DefObjectNo, CurrencyType, UnitPrice, UnitType, MinFee, coalesce(StkFromDayCount,0), coalesce(StkToDayCount,0), DepartmentNo From TsInputFee Where FeeGroupNo=? And CreditDebitType=? Order By InputFeeID", strFeeGroupNo, lCreditDebit)
                 If oRules.Rows.Count = 0 Then Return "费用模板" & strFeeGroupNo & "没有费用"
-                oService.DB_CmdTable("Delete From SvcAccount Where AccountID In (Select f.AccountID From SvcOrderFee f Inner Join SvcAccount a On f.AccountID=a.AccountID Where f.OrderBillID=? And coalesce(f.TrkCarBillID,0)=? And a.CreditDebitType=? And a.InnerType=100 And coalesce(a.ConfirmFlag,0)=0)", lOrderBillID, lTrkCarBillID, lCreditDebit)
-                oService.DB_CmdTable("Delete From SvcOrderFee Where OrderBillID=? And coalesce(TrkCarBillID,0)=? And AccountID Not In (Select AccountID From SvcAccount)", lOrderBillID, lTrkCarBillID)
+                Dim strOld As String = "Select f.AccountID From SvcOrderFee f Inner Join SvcAccount a On f.AccountID=a.AccountID Where f.OrderBillID=? And coalesce(f.TrkCarBillID,0)=? And a.CreditDebitType=? And a.InnerType=100 And coalesce(a.ConfirmFlag,0)=0"
+                Dim oOld As DataTable = oService.DB_CmdTable(strOld, lOrderBillID, lTrkCarBillID, lCreditDebit)
+                For Each oRow As DataRow In oOld.Rows
+                    oService.DB_CmdTable("Delete From SvcOrderFee Where AccountID=?", CInt(oRow(0)))
+                    oService.DB_CmdTable("Delete From SvcAccount Where AccountID=?", CInt(oRow(0)))
+                Next
+                Dim oFee As New Fennoza.AWFinMain.FinFee
+                oFee.SetService(oService)
                 For Each oRule As DataRow In oRules.Rows
+                    Dim lUnitType As Integer = CInt(oService.SB_MyVal(oRule(4)))
                     Dim dUnit As Decimal
-                    Select Case CInt(oService.SB_MyVal(oRule(4)))
-                        Case 0 : dUnit = dWT * 1000
-                        Case 3 : dUnit = 1
-                        Case Else : dUnit = dWT
+                    Select Case lUnitType
+                        Case 10 : dUnit = dQty
+                        Case 11 : dUnit = dVol
+                        Case 12 : dUnit = dWT * 1000
+                        Case 13 : dUnit = dWT
+                        Case Else : dUnit = 1
                     End Select
                     Dim dFrom As Double = oService.SB_MyVal(oRule(6)), dTo As Double = oService.SB_MyVal(oRule(7))
                     If dUnit < dFrom OrElse (dTo > 0 AndAlso dUnit > dTo) Then Continue For
-                    Dim dPrice As Decimal = CDec(oService.SB_MyVal(oRule(3)))
-                    Dim dAmount As Decimal = Math.Max(Math.Round(dPrice * dUnit, 2), CDec(oService.SB_MyVal(oRule(5))))
-                    Dim strObject As String = If(oService.SB_MyTrim(oRule(1)).Length > 0, oService.SB_MyTrim(oRule(1)), strObjectNo)
-                    Dim lAccountID As Integer = CInt(oService.DB_CmdTable("Insert Into SvcAccount (OrderBillID, FeeTypeNo, FeeObjectNo, CreditDebitType, CurrencyType, ExchangeRate, UnitPrice, Unit, TotalFeeAmount, InnerType, ConfirmFlag, DepartmentNo, MakingDate, MakingPersonNo) Values (?, ?, ?, ?, ?, 1, ?, ?, ?, 100, 0, ?, ?, ?) Returning AccountID",
-                                                                          lOrderBillID, oService.SB_MyTrim(oRule(0)), strObject, lCreditDebit, CInt(oService.SB_MyVal(oRule(2))), dPrice, dUnit, dAmount, oService.SB_MyTrim(oRule(8)), Now, oService.LG_GetParaStr(101)).Rows(0)(0))
-                    oService.DB_CmdTable("Insert Into SvcOrderFee (AccountID, OrderBillID, TrkCarBillID) Values (?, ?, ?)", lAccountID, lOrderBillID, lTrkCarBillID)
+                    oFee.ClearData()
+                    With oFee.Obj_Acc
+                        .OrderBillID = lOrderBillID
+                        .FeeTypeNo = oService.SB_MyTrim(oRule(0))
+                        .FeeObjectNo = If(oService.SB_MyTrim(oRule(1)).Length > 0, oService.SB_MyTrim(oRule(1)), strObjectNo)
+                        .CreditDebitType = lCreditDebit
+                        .CurrencyType = CInt(oService.SB_MyVal(oRule(2)))
+                        .ExchangeRate = 1
+                        .UnitPrice = oService.SB_MyVal(oRule(3))
+                        .Unit = dUnit
+                        .UnitType = lUnitType
+                        .TotalFeeAmount = Math.Max(Math.Round(.UnitPrice * dUnit, 2), oService.SB_MyVal(oRule(5)))
+                        .InnerType = 100
+                        .DepartmentNo = oService.SB_MyTrim(oRule(8))
+                        .MakingDate = Now
+                        .MakingPersonNo = oService.LG_GetParaStr(101)
+                    End With
+                    oFee.Obj_Fee.TrkCarBillID = lTrkCarBillID
+                    If Not oFee.SaveToDB() Then Return oFee.ErrorMessage
                 Next
                 Return ""
             Catch ex As Exception

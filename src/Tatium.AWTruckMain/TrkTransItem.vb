@@ -46,7 +46,7 @@ Namespace Global.Tatium.AWTruckMain
 
         ''' <summary>
         ''' The fees of car bill lTrkCarBillID for the orders it carries, each on its net weight on the
-        ''' car (loaded less damaged and missing): lType 0 the payables of the car's cost fee group
+        ''' car (loaded less damaged and missing) and its loaded pieces and volume: lType 0 the payables of the car's cost fee group
         ''' (CostFeeGrpNo) to its carrier, 1 each order's receivables (TrkOrderBill.GenerateOrderBillFee).
         ''' False (and ErrorMessage) at the first order that fails.
         ''' </summary>
@@ -57,9 +57,9 @@ Namespace Global.Tatium.AWTruckMain
                 ErrorMessage = "找不到运单Key=" & lTrkCarBillID
                 Return False
             End If
-            For Each oRow As DataRow In m_objService.DB_CmdTable("Select OrderBillID, Sum(coalesce(TransBillWT,0)-coalesce(TansBillBadWT,0)-coalesce(TransBillSmallWT,0)) From TrkTransBill Where TrkCarBillID=? Group By OrderBillID Order By OrderBillID", lTrkCarBillID).Rows
+            For Each oRow As DataRow In m_objService.DB_CmdTable("Select OrderBillID, Sum(coalesce(TransBillWT,0)-coalesce(TansBillBadWT,0)-coalesce(TransBillSmallWT,0)), Sum(coalesce(TransBillQty,0)), Sum(coalesce(TransBillVol,0)) From TrkTransBill Where TrkCarBillID=? Group By OrderBillID Order By OrderBillID", lTrkCarBillID).Rows
                 If lType = 0 Then
-                    ErrorMessage = TrkOrderBill.MakeOrderFee(m_objService, CInt(oRow(0)), lTrkCarBillID, 0, CStr(oCar.Rows(0)(0)), CDec(m_objService.SB_MyVal(oRow(1))), CStr(oCar.Rows(0)(1)))
+                    ErrorMessage = TrkOrderBill.MakeOrderFee(m_objService, CInt(oRow(0)), lTrkCarBillID, 0, CStr(oCar.Rows(0)(0)), CDec(m_objService.SB_MyVal(oRow(2))), CDec(m_objService.SB_MyVal(oRow(1))), CDec(m_objService.SB_MyVal(oRow(3))), CStr(oCar.Rows(0)(1)))
                 Else
                     Dim oOrder As New TrkOrderBill
                     oOrder.SetService(m_objService)

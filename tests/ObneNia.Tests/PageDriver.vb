@@ -46,6 +46,21 @@ Public Class PageDriver
         Return Send(req)
     End Function
 
+    ''' <summary>Posts the current form as Post does, with a file chosen in input fileField (multipart).</summary>
+    Public Function PostFile(ByVal eventTarget As String, ByVal fileField As String, ByVal fileName As String, ByVal content As Byte(), Optional ByVal fields As IDictionary(Of String, String) = Nothing) As String
+        Dim form = Regex.Match(_html, "<form\b([^>]*)>(.*?)</form>", RegexOptions.Singleline Or RegexOptions.IgnoreCase)
+        Dim values = FormValues(form.Groups(2).Value, eventTarget)
+        values("__EVENTTARGET") = eventTarget
+        If fields IsNot Nothing Then
+            For Each f In fields : values(f.Key) = f.Value : Next
+        End If
+        Dim body As New MultipartFormDataContent()
+        For Each v In values : body.Add(New StringContent(v.Value), v.Key) : Next
+        body.Add(New ByteArrayContent(content), fileField, fileName)
+        Dim action = Attrs(form.Groups(1).Value).GetValueOrDefault("action", "")
+        Return Send(New HttpRequestMessage(HttpMethod.Post, New Uri(New Uri(_url), action)) With {.Content = body})
+    End Function
+
     Public ReadOnly Property Html As String
         Get
             Return _html

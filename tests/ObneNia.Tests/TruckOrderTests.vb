@@ -333,4 +333,45 @@ Public Class TruckOrderTests
         d.Post("", PageDriver.Fields("dtCarActArrDate", Date.Today.AddDays(3).ToString("yyyy-MM-dd")))
         Assert.Contains("预约时间不能超过3天", d.Html)
     End Sub
+
+    <Fact>
+    Public Sub TsMatWarnRuleImportMakesFeeGroupsAndRatesFromAWorkbookAndListsTheRowsItRefuses()
+        Dim g As String = Guid.NewGuid().ToString("N").Substring(0, 6)
+        PageDriver.Scalar("insert into MTObject(ObjectNo,ObjectNameC) values ('IC'||@p0,'导入客户'||@p0); insert into MTCity(CityNo,CityNameC) values ('IA'||@p0,'杭州'||@p0),('IB'||@p0,'宁波'||@p0); insert into MTFeeType(FeeTypeNo,FeeTypeNameC,InnerType) values ('IF'||@p0,'干线运费'||@p0,2)", g)
+        Dim aHead() As String = {"费用模板名称", "客户", "始发站点", "目的站点", "线路", "费用类型", "收付", "数量类型", "单价(主)", "范围从", "范围到", "订单类型"}
+        Dim aRows()() As String = {
+            New String() {"模板" & g, "导入客户" & g, "杭州" & g, "宁波" & g, "杭甬" & g, "干线运费" & g, "应收", "托单重量(吨)", "55", "0", "0", "1"},
+            New String() {"模板" & g, "", "杭州" & g, "宁波" & g, "杭甬" & g, "干线运费" & g, "应收", "托单重量(吨)", "60", "0", "0", "1"}}
+        Dim wb As New NPOI.XSSF.UserModel.XSSFWorkbook()
+        Dim ws = wb.CreateSheet("模板")
+        For r As Integer = 0 To aRows.Length
+            Dim oRow = ws.CreateRow(r)
+            For c As Integer = 0 To aHead.Length - 1
+                oRow.CreateCell(c).SetCellValue(If(r = 0, aHead(c), aRows(r - 1)(c)))
+            Next
+        Next
+        Dim ms As New IO.MemoryStream()
+        wb.Write(ms)
+        Dim d = PageDriver.Login()
+        d.Open("TMS/TMSTsMatWarnRule_Import.aspx")
+        d.PostFile("BtnSave", "SelectFile", "rates.xlsx", ms.ToArray())
+        Assert.Contains("请指定客户信息", d.Html)
+        Assert.DoesNotContain(">55<", d.Html)
+        Assert.Equal("IC" & g & "|1|3|杭甬" & g, Row("select g.CustomerNo||'|'||g.CreditDebitType||'|'||g.FeeGroupType||'|'||l.LinerNameC from MTFeeGroup g join MTLiner l on l.LinerNo=g.LinerNo where g.FeeGroupNameC=@p0", "模板" & g))
+        Assert.Equal("IF" & g & "|55|13|99999", Row("select f.FeeTypeNo||'|'||f.UnitPrice::float||'|'||f.UnitType||'|'||f.StkToDayCount::float from TsInputFee f join MTFeeGroup g on g.FeeGroupNo=f.FeeGroupNo where g.FeeGroupNameC=@p0", "模板" & g))
+    End Sub
+
+    <Fact>
+    Public Sub GetSignNumRunsTheSignedDeliverySyncOnlyWhenItsEDIMethodIsSetUp()
+        PageDriver.Scalar("update SysEDIOpMTType set ValidFlag=0 where EDIOpMethod='TMS.SignDeliverybill'")
+        Dim d = PageDriver.Login()
+        d.Open("TMS/TMSGetSignNum.aspx")
+        Assert.Equal(Date.Today.AddDays(-3).ToString("yyyy-MM-dd"), d.Value("dtstartDate"))
+        d.Post("BtnSave", PageDriver.Fields("dtendDate", "2026-06-30"))
+        Assert.Contains("同步入库单失败，EDI方法TMS.SignDeliverybill不存在或无效", d.Html)
+        PageDriver.Scalar("insert into SysEDIOpMTType(EDIOpTypeIdx,EDIOpTypeName,EDIOpMethod,MTInOutType,ValidFlag) values (88001,'签收单同步','TMS.SignDeliverybill',1,1)")
+        d.Post("BtnSave", PageDriver.Fields("dtendDate", "2026-06-30"))
+        Assert.Contains("同步入库单成功", d.Html)
+        Assert.Equal("1|1", Row("select InFlag||'|'||ResultFlag from SysEDIOpMain where EDIOpTypeIdx=88001 and MainKey='2026-06-30' order by EDIOpMainID desc limit 1"))
+    End Sub
 End Class
