@@ -90,6 +90,21 @@ Public Class TruckOrderTests
     End Sub
 
     <Fact>
+    Public Sub OrderRecAcceptsANewOrderOnceAndPushesOnlyThroughItsEDIMethod()
+        Dim o As Integer = NewOrder("C-ACC", New Date(2026, 3, 4), 1)
+        Dim d = PageDriver.Login()
+        d.Open("TMS/TMSOrderRec.aspx?MainKey=" & o)
+        d.Post("BtnCommit")
+        Assert.Contains("受理成功", d.Html)
+        Assert.Equal(5, CInt(PageDriver.Scalar("select StatusOrderBillType from SvcOrderBill where OrderBillID=@p0", o)))
+        d.Open("TMS/TMSOrderRec.aspx?MainKey=" & o)
+        d.Post("BtnCommit")
+        Assert.Contains("当前状态不为初始，不能修改为受理", d.Html)
+        d.Post("BtnOrderPush")
+        Assert.Contains("未推送至瑞澜：EDI方法TMS.OrderBill不存在或无效", d.Html)
+    End Sub
+
+    <Fact>
     Public Sub OrderBookSavesANewOrderAndItsEdits()
         Dim d = PageDriver.Login()
         d.Open("TMS/TmsOrderBook3.aspx")
@@ -193,17 +208,22 @@ Public Class TruckOrderTests
         Assert.Equal(16D, CDec(PageDriver.Scalar("select q.WeightCount from SvcOrderBill b join SvcOrderQuantity q on b.OrderSubQtyID=q.OrderQuantityID where b.OrderBillID=@p0", o)))
         Assert.Equal(1, CInt(PageDriver.Scalar("select OrderNode9Flag from SvcOrderNode where OrderBillID=@p0", o)))
 
+        d.Open("TMS/TMSTransItemSignQuantity.aspx?TrkCarBillID=" & a(0))
+        d.Post("BtnSave", PageDriver.Fields("CtlGridEdit1$0_11", "7", "CtlGridEdit1$0_12", "14"))
+        Assert.Contains("修改签收件数成功", d.Html)
+        Assert.Equal("7.0000|14.0000", Row("select CargoItemSignQty||'|'||CargoItemSignWT from TrkCargoItem where TrkCargoItemID=@p0", a(1)))
+
         PageDriver.Scalar("insert into MTEmployee(EmployeeNo,EmployeeNameC,Password,ValidFlag,PreviligeID) select 'HD01','签收员','hd',1,PreviligeID from MTEmployee where EmployeeNo='admin' on conflict do nothing")
         d.Open("TMS/TMSUpTruckSigendQuantity.aspx?TrkCarBillID=" & a(0))
         Assert.Contains("用户无权限", d.Html)
         Dim h = PageDriver.Login("HD01", "hd")
         h.Open("TMS/TMSUpTruckSigendQuantity.aspx?TrkCarBillID=" & a(0))
-        Assert.Equal("16", h.Value("CtlGridEdit1$0_12"))
-        h.Post("BtnSave", PageDriver.Fields("CtlGridEdit1$0_12", "5"))
+        Assert.Equal("14", h.Value("CtlGridEdit1$0_12"))
+        h.Post("BtnSave", PageDriver.Fields("CtlGridEdit1$0_12", "7"))
         Assert.Contains("签收吨数已超出", h.Html)
-        h.Post("BtnSave", PageDriver.Fields("CtlGridEdit1$0_11", "2", "CtlGridEdit1$0_12", "4", "dtOrderNode9Date", "2026-04-06 10:00"))
+        h.Post("BtnSave", PageDriver.Fields("CtlGridEdit1$0_11", "2", "CtlGridEdit1$0_12", "6", "dtOrderNode9Date", "2026-04-06 10:00"))
         Assert.Contains("运单签收成功", h.Html)
-        Assert.Equal("2.0000|4.0000", Row("select TransItemSignQty||'|'||TransItemSignWT from TrkTransItem where TrkTransItemID=@p0", a(2)))
+        Assert.Equal("2.0000|6.0000", Row("select TransItemSignQty||'|'||TransItemSignWT from TrkTransItem where TrkTransItemID=@p0", a(2)))
         Assert.Equal(New Date(2026, 4, 6, 10, 0, 0), CDate(PageDriver.Scalar("select CargoItemSignDate from TrkCargoItem where TrkCargoItemID=@p0", a(1))))
     End Sub
 
@@ -228,6 +248,13 @@ Public Class TruckOrderTests
         Assert.Equal("S" & g, Row("select LocLoadNo from TrkCarBill where TruckCarrierNo=@p0 and CarBillType=0", "CR-" & g))
         Assert.Equal("10.0000|20.0000|5.0000", Row("select StockItemOutQty||'|'||StockItemOutWT||'|'||StockItemOutVol from TrkStockItem where TrkStockItemID=@p0", si))
         Assert.Equal(2L, CLng(PageDriver.Scalar("select count(*) from SvcOrderNode n join TrkCarBill c on n.TrkCarBillID=c.TrkCarBillID where c.TruckCarrierNo=@p0 and n.OrderNode1Flag=1", "CR-" & g)))
+        Dim b1 As Integer = NewId("select min(TrkCarBillID) from TrkCarBill where TruckCarrierNo=@p0", "CR-" & g)
+        d.Open("TMS/TMSTransCompany.aspx?CarBillID=" & b1)
+        d.Post("BtnSave", PageDriver.Fields("mtTruckCarrierNo", "CR2-" & g))
+        Dim b3 As Integer = NewId("select TrkCarBillID from TrkCarBill where TruckCarrierNo=@p0", "CR2-" & g)
+        Assert.Equal("200|5", Row("select (select CarBillStatus from TrkCarBill where TrkCarBillID=@p0)||'|'||(select CarBillStatus from TrkCarBill where TrkCarBillID=@p1)", b1, b3))
+        Assert.Equal(o, NewId("select OrderBillID from TrkTransBill where TrkCarBillID=@p0", b3))
+        Assert.Contains("移动到下一个运单", Row("select OperateNote from SysAccLog where TrkCarBillID=@p0 and OrderBillID=@p1", b3, o))
         d.Open("TMS/TMSTransCompany.aspx?lKeyID=" & si & "&dQty=1")
         d.Post("BtnSave", PageDriver.Fields("mtTruckCarrierNo", "CR-" & g))
         Assert.Contains("配载失败", d.Html)
