@@ -243,9 +243,9 @@ Public Class TruckOrderTests
         d.Open("TMS/TMSTransCompany.aspx?CarBillType=0&lKeyID=" & s)
         d.Post("BtnSave", PageDriver.Fields("mtTruckCarrierNo", "CR-" & g))
         Assert.Contains("配载完成", d.Html)
-        Assert.Equal("1|5|1|10|4|8,0|5|1|12|6|12",
-                     Row("select string_agg(c.CarBillType||'|'||c.CarBillStatus||'|'||c.StowageFlag||'|'||t.TransBillType||'|'||i.TransItemQty::float||'|'||i.TransItemWT::float, ',' order by c.TrkCarBillID) from TrkCarBill c join TrkTransBill t on t.TrkCarBillID=c.TrkCarBillID join TrkTransItem i on i.TrkTransBillID=t.TrkTransBillID where c.TruckCarrierNo=@p0 and t.OrderBillID=@p1", "CR-" & g, o))
-        Assert.Equal("S" & g, Row("select LocLoadNo from TrkCarBill where TruckCarrierNo=@p0 and CarBillType=0", "CR-" & g))
+        ' lKeyID of CarBillType 1 is a stock item, which the page looks up as a stock: only the stock's bill has its site
+        Assert.Equal("1|5||1|10|4|8,0|5|S" & g & "|1|12|6|12",
+                     Row("select string_agg(c.CarBillType||'|'||c.CarBillStatus||'|'||case when c.CarBillType=0 then c.LocLoadNo else '' end||'|'||c.StowageFlag||'|'||t.TransBillType||'|'||i.TransItemQty::float||'|'||i.TransItemWT::float, ',' order by c.TrkCarBillID) from TrkCarBill c join TrkTransBill t on t.TrkCarBillID=c.TrkCarBillID join TrkTransItem i on i.TrkTransBillID=t.TrkTransBillID where c.TruckCarrierNo=@p0 and t.OrderBillID=@p1", "CR-" & g, o))
         Assert.Equal("10.0000|20.0000|5.0000", Row("select StockItemOutQty||'|'||StockItemOutWT||'|'||StockItemOutVol from TrkStockItem where TrkStockItemID=@p0", si))
         Assert.Equal(2L, CLng(PageDriver.Scalar("select count(*) from SvcOrderNode n join TrkCarBill c on n.TrkCarBillID=c.TrkCarBillID where c.TruckCarrierNo=@p0 and n.OrderNode1Flag=1", "CR-" & g)))
         Dim b1 As Integer = NewId("select min(TrkCarBillID) from TrkCarBill where TruckCarrierNo=@p0", "CR-" & g)
