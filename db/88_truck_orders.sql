@@ -339,3 +339,27 @@ ON CONFLICT DO NOTHING;
 ALTER TABLE MTFeeType ADD COLUMN IF NOT EXISTS InnerType integer;
 CREATE TABLE IF NOT EXISTS MTProject (ProjectNo varchar(50) PRIMARY KEY);
 ALTER TABLE MTProject ADD COLUMN IF NOT EXISTS ObjectNo varchar(200);
+
+-- 88005: the fee lines TMSOrderItemQuick enters for an order (a fee account and its order line, FinFee).
+INSERT INTO SysFormList (FormListIndex, FormListName, ListSQL, KeyField, RecURL, OrderSQL) VALUES
+    (88005, '订单快速录入费用', 'Select SvcOrderFee.OrderFeeID, SvcOrderFee.FeeObjectNo, SvcOrderFee.FeeTypeNo, SvcOrderFee.UnitPrice, SvcOrderFee.Unit, SvcOrderFee.FeeAmount From SvcOrderFee Where 1=1', 'OrderFeeID', '', 'OrderFeeID')
+ON CONFLICT DO NOTHING;
+INSERT INTO SysDBField (DBFieldIndex, TableName, FieldName, DataType, ConstTypeID, MaintainType) VALUES
+    (88005001, '', 'FeeObjectNo', 2, 0, 0), (88005002, '', 'FeeTypeNo', 2, 0, 0), (88005003, '', 'AccountType', 3, 0, 0), (88005004, '', 'DepartmentNo', 2, 0, 0),
+    (88005005, '', 'CreditDebitType', 3, 0, 0), (88005006, '', 'CurrencyType', 3, 0, 0), (88005007, '', 'UnitPrice', 3, 0, 0), (88005008, '', 'Unit', 3, 0, 0),
+    (88005009, '', 'TotalFeeAmount', 3, 0, 0), (88005010, '', 'TaxRateType', 3, 0, 0), (88005011, '', 'TotalTaxAmount', 3, 0, 0), (88005012, '', 'TaxAmount', 3, 0, 0),
+    (88005013, '', 'AccountPayType', 3, 0, 0), (88005014, '', 'ExchangeRate', 3, 0, 0), (88005015, '', 'UnitType', 3, 0, 0), (88005016, '', 'ClassNo', 2, 0, 0),
+    (88005017, '', 'FeePayType', 3, 0, 0), (88005018, '', 'ExternalAuthority', 3, 0, 0), (88005019, '', 'FeeNote', 2, 0, 0)
+ON CONFLICT DO NOTHING;
+INSERT INTO SysListDetail (FormListIndex, DBFieldIndex, OrderIndex, Width) VALUES
+    (88005, 88005001, 1, 1000), (88005, 88005002, 2, 1000), (88005, 88005003, 3, 1000), (88005, 88005004, 4, 1000), (88005, 88005005, 5, 1000), (88005, 88005006, 6, 1000),
+    (88005, 88005007, 7, 1000), (88005, 88005008, 8, 1000), (88005, 88005009, 9, 1000), (88005, 88005010, 10, 1000), (88005, 88005011, 11, 1000), (88005, 88005012, 12, 1000),
+    (88005, 88005013, 13, 1000), (88005, 88005014, 14, 1000), (88005, 88005015, 15, 1000), (88005, 88005016, 16, 1000), (88005, 88005017, 17, 1000), (88005, 88005018, 18, 1000),
+    (88005, 88005019, 19, 1000)
+ON CONFLICT DO NOTHING;
+INSERT INTO SysCaption (CaptionIndex, Caption0) VALUES
+    (88005001, '费用对象'), (88005002, '费用类型'), (88005003, '费用类别'), (88005004, '部门'), (88005005, '收付'), (88005006, '币种'),
+    (88005007, '单价'), (88005008, '数量'), (88005009, '金额'), (88005010, '税率'), (88005011, '含税金额'), (88005012, '税额'),
+    (88005013, '付款方式'), (88005014, '汇率'), (88005015, '计费单位'), (88005016, '公司'), (88005017, '付费方式'), (88005018, '对外'),
+    (88005019, '备注')
+ON CONFLICT DO NOTHING;

@@ -382,13 +382,14 @@ Namespace Global.AWSysBase
             PAY_PREPAID = 0
         End Enum
 
-        ''' <summary>The kind of document a fee page works on (its FromType): an order, a receipt, an issue, its review or pre-issue.</summary>
+        ''' <summary>The kind of document a fee page works on (its FromType): an order, a receipt, an issue, its review or pre-issue; Domestic a truck order.</summary>
         Public Enum SvcTabShareTypeConstants
             Svc_OrderBill = 1
             Svc_ShareIn = 2
             Svc_ShareOut = 3
             Svc_ShareOutReview = 4
             Svc_ShareOutPre = 5
+            Domestic = 10
         End Enum
 
         ''' <summary>Receipt or payment of a fee (SvcOrderFee.AccountType, constant type 9002512).</summary>

@@ -42,11 +42,15 @@ Namespace Global.Fennoza.AWFinMain
 
         ''' <summary>
         ''' The fees of group strFeeGroupNo for house bill lHBillID: quantities are the bill's pieces, volume,
-        ''' weight and chargeable weight, a rule without a party charges the bill's customer. lShareType and
-        ''' lFlag are the callers' kind of document and mode; the bill is what is priced.
+        ''' weight and chargeable weight, a rule without a party charges the bill's customer. lShareType
+        ''' Domestic (a truck order's fees): lHBillID is an order, priced by its quantity part (its
+        ''' chargeable weight NewWtCount); lFlag is the callers' mode.
         ''' </summary>
         Public Function LoadFromFMSFeeGroup(ByVal strFeeGroupNo As String, ByVal lShareType As Integer, ByVal lHBillID As Integer, ByVal lFlag As Integer) As Boolean
             Dim dt As DataTable = m_objService.DB_CmdTable("select coalesce(h.PreQty, 0), coalesce(h.PreVol, 0), coalesce(h.PreWT, 0), coalesce(h.PreFeeWeightCount, 0), coalesce(c.CustomerNo, '') from SvcHBill h left join SvcOrderCustomer c on c.OrderCustomerID = h.OrderCustomerID where h.HBillID = ?", lHBillID)
+            If lShareType = AWSysBase.SysConst.SvcTabShareTypeConstants.Domestic Then
+                dt = m_objService.DB_CmdTable("select coalesce(q.QuantityCount, 0), coalesce(q.VolumnCount, 0), coalesce(q.WeightCount, 0), coalesce(q.NewWtCount, 0), coalesce(c.CustomerNo, '') from SvcOrderBill b left join SvcOrderQuantity q on q.OrderQuantityID = b.OrderQuantityID left join SvcOrderCustomer c on c.OrderCustomerID = b.OrderCustomerID where b.OrderBillID = ?", lHBillID)
+            End If
             Dim oQty As New Dictionary(Of Integer, Decimal)
             Dim strCustomerNo As String = ""
             If dt.Rows.Count > 0 Then

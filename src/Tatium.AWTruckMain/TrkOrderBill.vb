@@ -76,8 +76,8 @@ Namespace Global.Tatium.AWTruckMain
         ''' The truck fees (FinFee, account InnerType 100) of order lOrderBillID on car bill
         ''' lTrkCarBillID (0: the order's own), receivable (lCreditDebit 1) or payable (0), from the rules
         ''' of that kind of fee group strFeeGroupNo (TsInputFee): the quantity a rule charges by is its
-        ''' unit's (constant type 9000702: 10 dQty pieces, 11 dVol m³, 12 dWT × 1000 kg, 13 dWT tons,
-        ''' else 1); a rule applies when the quantity lies in its range (StkFromDayCount to
+        ''' unit's (constant type 9000702, as FunMakeFee counts them: 10 dQty pieces, 11 dVol, 12 and 13
+        ''' the weight dWT, else 1); a rule applies when the quantity lies in its range (StkFromDayCount to
         ''' StkToDayCount, 0 open); the fee is unit price × quantity, at least MinFee, charged to the
         ''' rule's party or strObjectNo. The fees of that kind made before and not yet confirmed go.
         ''' Returns the error, "" when none.
@@ -102,8 +102,7 @@ Namespace Global.Tatium.AWTruckMain
                     Select Case lUnitType
                         Case 10 : dUnit = dQty
                         Case 11 : dUnit = dVol
-                        Case 12 : dUnit = dWT * 1000
-                        Case 13 : dUnit = dWT
+                        Case 12, 13 : dUnit = dWT
                         Case Else : dUnit = 1
                     End Select
                     Dim dFrom As Double = oService.SB_MyVal(oRule(6)), dTo As Double = oService.SB_MyVal(oRule(7))
