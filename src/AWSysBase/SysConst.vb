@@ -398,7 +398,7 @@ Namespace Global.AWSysBase
             PAY_PREPAID = 0
         End Enum
 
-        ''' <summary>The kind of document a fee page works on (its FromType): an order, a receipt, an issue, its review or pre-issue; ShareType_None nothing given, TabShare_Truckcar_Bill a car bill.</summary>
+        ''' <summary>The kind of document a fee page works on (its FromType): an order, a receipt, an issue, its review or pre-issue; ShareType_None nothing given, TabShare_Truckcar_Bill a car bill, Domestic a truck order.</summary>
         Public Enum SvcTabShareTypeConstants
             ShareType_None = 0
             Svc_OrderBill = 1
@@ -408,6 +408,7 @@ Namespace Global.AWSysBase
             Svc_ShareOutReview = 4
             Svc_ShareOutPre = 5
             TabShare_Truckcar_Bill = 6
+            Domestic = 10
         End Enum
 
         ''' <summary>Receipt or payment of a fee (SvcOrderFee.AccountType, constant type 9002512): an income is a receipt, an outcome a payment.</summary>

@@ -90,6 +90,21 @@ Public Class TruckOrderTests
     End Sub
 
     <Fact>
+    Public Sub OrderRecAcceptsANewOrderOnceAndPushesOnlyThroughItsEDIMethod()
+        Dim o As Integer = NewOrder("C-ACC", New Date(2026, 3, 4), 1)
+        Dim d = PageDriver.Login()
+        d.Open("TMS/TMSOrderRec.aspx?MainKey=" & o)
+        d.Post("BtnCommit")
+        Assert.Contains("受理成功", d.Html)
+        Assert.Equal(5, CInt(PageDriver.Scalar("select StatusOrderBillType from SvcOrderBill where OrderBillID=@p0", o)))
+        d.Open("TMS/TMSOrderRec.aspx?MainKey=" & o)
+        d.Post("BtnCommit")
+        Assert.Contains("当前状态不为初始，不能修改为受理", d.Html)
+        d.Post("BtnOrderPush")
+        Assert.Contains("未推送至瑞澜：EDI方法TMS.OrderBill不存在或无效", d.Html)
+    End Sub
+
+    <Fact>
     Public Sub OrderBookSavesANewOrderAndItsEdits()
         Dim d = PageDriver.Login()
         d.Open("TMS/TmsOrderBook3.aspx")
@@ -193,17 +208,22 @@ Public Class TruckOrderTests
         Assert.Equal(16D, CDec(PageDriver.Scalar("select q.WeightCount from SvcOrderBill b join SvcOrderQuantity q on b.OrderSubQtyID=q.OrderQuantityID where b.OrderBillID=@p0", o)))
         Assert.Equal(1, CInt(PageDriver.Scalar("select OrderNode9Flag from SvcOrderNode where OrderBillID=@p0", o)))
 
+        d.Open("TMS/TMSTransItemSignQuantity.aspx?TrkCarBillID=" & a(0))
+        d.Post("BtnSave", PageDriver.Fields("CtlGridEdit1$0_11", "7", "CtlGridEdit1$0_12", "14"))
+        Assert.Contains("修改签收件数成功", d.Html)
+        Assert.Equal("7.0000|14.0000", Row("select CargoItemSignQty||'|'||CargoItemSignWT from TrkCargoItem where TrkCargoItemID=@p0", a(1)))
+
         PageDriver.Scalar("insert into MTEmployee(EmployeeNo,EmployeeNameC,Password,ValidFlag,PreviligeID) select 'HD01','签收员','hd',1,PreviligeID from MTEmployee where EmployeeNo='admin' on conflict do nothing")
         d.Open("TMS/TMSUpTruckSigendQuantity.aspx?TrkCarBillID=" & a(0))
         Assert.Contains("用户无权限", d.Html)
         Dim h = PageDriver.Login("HD01", "hd")
         h.Open("TMS/TMSUpTruckSigendQuantity.aspx?TrkCarBillID=" & a(0))
-        Assert.Equal("16", h.Value("CtlGridEdit1$0_12"))
-        h.Post("BtnSave", PageDriver.Fields("CtlGridEdit1$0_12", "5"))
+        Assert.Equal("14", h.Value("CtlGridEdit1$0_12"))
+        h.Post("BtnSave", PageDriver.Fields("CtlGridEdit1$0_12", "7"))
         Assert.Contains("签收吨数已超出", h.Html)
-        h.Post("BtnSave", PageDriver.Fields("CtlGridEdit1$0_11", "2", "CtlGridEdit1$0_12", "4", "dtOrderNode9Date", "2026-04-06 10:00"))
+        h.Post("BtnSave", PageDriver.Fields("CtlGridEdit1$0_11", "2", "CtlGridEdit1$0_12", "6", "dtOrderNode9Date", "2026-04-06 10:00"))
         Assert.Contains("运单签收成功", h.Html)
-        Assert.Equal("2.0000|4.0000", Row("select TransItemSignQty||'|'||TransItemSignWT from TrkTransItem where TrkTransItemID=@p0", a(2)))
+        Assert.Equal("2.0000|6.0000", Row("select TransItemSignQty||'|'||TransItemSignWT from TrkTransItem where TrkTransItemID=@p0", a(2)))
         Assert.Equal(New Date(2026, 4, 6, 10, 0, 0), CDate(PageDriver.Scalar("select CargoItemSignDate from TrkCargoItem where TrkCargoItemID=@p0", a(1))))
     End Sub
 
@@ -228,6 +248,13 @@ Public Class TruckOrderTests
                      Row("select string_agg(c.CarBillType||'|'||c.CarBillStatus||'|'||case when c.CarBillType=0 then c.LocLoadNo else '' end||'|'||c.StowageFlag||'|'||t.TransBillType||'|'||i.TransItemQty::float||'|'||i.TransItemWT::float, ',' order by c.TrkCarBillID) from TrkCarBill c join TrkTransBill t on t.TrkCarBillID=c.TrkCarBillID join TrkTransItem i on i.TrkTransBillID=t.TrkTransBillID where c.TruckCarrierNo=@p0 and t.OrderBillID=@p1", "CR-" & g, o))
         Assert.Equal("10.0000|20.0000|5.0000", Row("select StockItemOutQty||'|'||StockItemOutWT||'|'||StockItemOutVol from TrkStockItem where TrkStockItemID=@p0", si))
         Assert.Equal(2L, CLng(PageDriver.Scalar("select count(*) from SvcOrderNode n join TrkCarBill c on n.TrkCarBillID=c.TrkCarBillID where c.TruckCarrierNo=@p0 and n.OrderNode1Flag=1", "CR-" & g)))
+        Dim b1 As Integer = NewId("select min(TrkCarBillID) from TrkCarBill where TruckCarrierNo=@p0", "CR-" & g)
+        d.Open("TMS/TMSTransCompany.aspx?CarBillID=" & b1)
+        d.Post("BtnSave", PageDriver.Fields("mtTruckCarrierNo", "CR2-" & g))
+        Dim b3 As Integer = NewId("select TrkCarBillID from TrkCarBill where TruckCarrierNo=@p0", "CR2-" & g)
+        Assert.Equal("200|5", Row("select (select CarBillStatus from TrkCarBill where TrkCarBillID=@p0)||'|'||(select CarBillStatus from TrkCarBill where TrkCarBillID=@p1)", b1, b3))
+        Assert.Equal(o, NewId("select OrderBillID from TrkTransBill where TrkCarBillID=@p0", b3))
+        Assert.Contains("移动到下一个运单", Row("select OperateNote from SysAccLog where TrkCarBillID=@p0 and OrderBillID=@p1", b3, o))
         d.Open("TMS/TMSTransCompany.aspx?lKeyID=" & si & "&dQty=1")
         d.Post("BtnSave", PageDriver.Fields("mtTruckCarrierNo", "CR-" & g))
         Assert.Contains("配载失败", d.Html)
@@ -332,5 +359,64 @@ Public Class TruckOrderTests
         Assert.Matches("<tr><td>S\d{4}</td><td>预约工厂" & g & "</td><td>一厂</td><td>08:00-10:00</td><td>10</td><td>5</td><td>3</td>", d.Html)
         d.Post("", PageDriver.Fields("dtCarActArrDate", Date.Today.AddDays(3).ToString("yyyy-MM-dd")))
         Assert.Contains("预约时间不能超过3天", d.Html)
+    End Sub
+
+    <Fact>
+    Public Sub TsMatWarnRuleImportMakesFeeGroupsAndRatesFromAWorkbookAndListsTheRowsItRefuses()
+        Dim g As String = Guid.NewGuid().ToString("N").Substring(0, 6)
+        PageDriver.Scalar("insert into MTObject(ObjectNo,ObjectNameC) values ('IC'||@p0,'导入客户'||@p0); insert into MTCity(CityNo,CityNameC) values ('IA'||@p0,'杭州'||@p0),('IB'||@p0,'宁波'||@p0); insert into MTFeeType(FeeTypeNo,FeeTypeNameC,InnerType) values ('IF'||@p0,'干线运费'||@p0,2)", g)
+        Dim aHead() As String = {"费用模板名称", "客户", "始发站点", "目的站点", "线路", "费用类型", "收付", "数量类型", "单价(主)", "范围从", "范围到", "订单类型"}
+        Dim aRows()() As String = {
+            New String() {"模板" & g, "导入客户" & g, "杭州" & g, "宁波" & g, "杭甬" & g, "干线运费" & g, "应收", "托单重量(吨)", "55", "0", "0", "1"},
+            New String() {"模板" & g, "", "杭州" & g, "宁波" & g, "杭甬" & g, "干线运费" & g, "应收", "托单重量(吨)", "60", "0", "0", "1"}}
+        Dim wb As New NPOI.XSSF.UserModel.XSSFWorkbook()
+        Dim ws = wb.CreateSheet("模板")
+        For r As Integer = 0 To aRows.Length
+            Dim oRow = ws.CreateRow(r)
+            For c As Integer = 0 To aHead.Length - 1
+                oRow.CreateCell(c).SetCellValue(If(r = 0, aHead(c), aRows(r - 1)(c)))
+            Next
+        Next
+        Dim ms As New IO.MemoryStream()
+        wb.Write(ms)
+        Dim d = PageDriver.Login()
+        d.Open("TMS/TMSTsMatWarnRule_Import.aspx")
+        d.PostFile("BtnSave", "SelectFile", "rates.xlsx", ms.ToArray())
+        Assert.Contains("请指定客户信息", d.Html)
+        Assert.DoesNotContain(">55<", d.Html)
+        Assert.Equal("IC" & g & "|1|3|杭甬" & g, Row("select g.CustomerNo||'|'||g.CreditDebitType||'|'||g.FeeGroupType||'|'||l.LinerNameC from MTFeeGroup g join MTLiner l on l.LinerNo=g.LinerNo where g.FeeGroupNameC=@p0", "模板" & g))
+        Assert.Equal("IF" & g & "|55|13|99999", Row("select f.FeeTypeNo||'|'||f.UnitPrice::float||'|'||f.UnitType||'|'||f.StkToDayCount::float from TsInputFee f join MTFeeGroup g on g.FeeGroupNo=f.FeeGroupNo where g.FeeGroupNameC=@p0", "模板" & g))
+    End Sub
+
+    <Fact>
+    Public Sub GetSignNumRunsTheSignedDeliverySyncOnlyWhenItsEDIMethodIsSetUp()
+        PageDriver.Scalar("update SysEDIOpMTType set ValidFlag=0 where EDIOpMethod='TMS.SignDeliverybill'")
+        Dim d = PageDriver.Login()
+        d.Open("TMS/TMSGetSignNum.aspx")
+        Assert.Equal(Date.Today.AddDays(-3).ToString("yyyy-MM-dd"), d.Value("dtstartDate"))
+        d.Post("BtnSave", PageDriver.Fields("dtendDate", "2026-06-30"))
+        Assert.Contains("同步入库单失败，EDI方法TMS.SignDeliverybill不存在或无效", d.Html)
+        PageDriver.Scalar("insert into SysEDIOpMTType(EDIOpTypeIdx,EDIOpTypeName,EDIOpMethod,MTInOutType,ValidFlag) values (88001,'签收单同步','TMS.SignDeliverybill',1,1)")
+        d.Post("BtnSave", PageDriver.Fields("dtendDate", "2026-06-30"))
+        Assert.Contains("同步入库单成功", d.Html)
+        Assert.Equal("1|1", Row("select InFlag||'|'||ResultFlag from SysEDIOpMain where EDIOpTypeIdx=88001 and MainKey='2026-06-30' order by EDIOpMainID desc limit 1"))
+    End Sub
+
+    <Fact>
+    Public Sub OrderItemQuickFillsTheFeesOfATemplateAndSavesTheRowsWithAnAmount()
+        Dim g As String = Guid.NewGuid().ToString("N").Substring(0, 6)
+        Dim o As Integer = NewOrder("C-QK", New Date(2026, 5, 6), 7)
+        PageDriver.Scalar("insert into MTCity(CityNo,CityNameC) values ('QA'||@p0,'甲'||@p0),('QB'||@p0,'乙'||@p0); insert into MTLiner(LinerNo,LinerNameC) values ('QL'||@p0,'甲'||@p0||'-乙'||@p0)", g)
+        PageDriver.Scalar("update SvcOrderPort set LoadCityNo='QA'||@p1, DestCityNo='QB'||@p1 where OrderPortID=(select OrderPortID from SvcOrderBill where OrderBillID=@p0)", o, g)
+        PageDriver.Scalar("insert into MTFeeGroup(FeeGroupNo,FeeGroupNameC,FeeGroupType,CustomerNo,LinerNo) values ('QG'||@p0,'甲乙运价',3,'C-QK','QL'||@p0); insert into TsInputFee(FeeGroupNo,FeeTypeNo,CreditDebitType,UnitPrice,UnitType) values ('QG'||@p0,'398',1,10,12)", g)
+        Dim d = PageDriver.Login()
+        d.Open("TMS/TMSOrderItemQuick.aspx?OrderBillID=" & o & "&CreditDebitType=1&otype=1")
+        Assert.Equal("C-QK", d.Value("CtlGridEdit1$9_1"))
+        d.Post("", PageDriver.Fields("mtFeeGroupNo", "QG" & g))
+        Assert.Equal("398", d.Value("CtlGridEdit1$0_2"))
+        Assert.Equal("7.0000", d.Value("CtlGridEdit1$0_8"))
+        d.Post("BtnSave", PageDriver.Fields("CtlGridEdit1$0_9", "70"))
+        Assert.Contains("Save Successfully!", d.Html)
+        Assert.Equal("398|C-QK|1|70|10", Row("select a.FeeTypeNo||'|'||a.FeeObjectNo||'|'||a.CreditDebitType||'|'||a.TotalFeeAmount::float||'|'||a.UnitPrice::float from SvcAccount a join SvcOrderFee f on f.AccountID=a.AccountID where f.OrderBillID=@p0", o))
     End Sub
 End Class
