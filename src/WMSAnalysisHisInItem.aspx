@@ -16,6 +16,8 @@
         <div>ItemStyleNo: <cc1:CtlText ID="txtItemStyleNo" runat="server" /></div>
         <div>ItemCodeNo: <cc1:CtlText ID="txtItemCodeNo" runat="server" /></div>
         <div>InItemMatch1No: <cc1:CtlText ID="txtInItemMatch1No" runat="server" /></div>
+        <div>InItemMatch2No: <cc1:CtlText ID="txtInItemMatch2No" runat="server" /></div>
+        <div>InItemMatch7No: <cc1:CtlText ID="txtInItemMatch7No" runat="server" /></div>
         <div>MaterialNameC: <cc1:CtlText ID="txtMaterialNameC" runat="server" /></div>
         <input type="submit" id="BtnQuery" value="查询" />
         <cc1:CtlListViewGrid ID="CtlListviewGrid1" runat="server" />
