@@ -5,6 +5,7 @@
 <head>
     <meta charset="utf-8" />
     <title>收款凭证</title>
+    <script type="text/javascript" src="FMSFee.js"></script>
 </head>
 <body>
     <form id="Form1" runat="server">

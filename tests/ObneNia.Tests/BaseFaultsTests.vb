@@ -110,6 +110,8 @@ Public Class BaseFaultsTests
             Next
         Next
         Assert.Contains("function ExtMsgAlert(title, text)", d.Open("MTObjectRec.aspx"))
+        Assert.Contains("src=""FMSFee.js""", d.Open("BMSFinvoucherRec.aspx"))
+        Assert.Contains("function GetExchRate(", d.Open("FMSFee.js"))
         For Each p In {"FMSYWZLMX.aspx", "FRMQuoteReportByRoute.aspx", "FMACWRecivable2.aspx"}
             Assert.Contains("type=""submit""", d.Open(p))
         Next
