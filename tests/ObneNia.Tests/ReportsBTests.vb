@@ -2,7 +2,7 @@
 Public Class ReportsBTests
     Private Shared ReadOnly Rnd As New Random()
 
-    ''' <summary>A sea export job of a new customer and section: its job code; its fees receivable 1000 (20 days) and 100 USD at 7 (100 days), payable 600 (45 days).</summary>
+    ''' <summary>A sea export job of a new customer and section: its job code; its fees receivable 1000 (20 days) and 100 USD at 7 (100 days) on an invoice of its own, payable 600 (45 days).</summary>
     Private Shared Function NewJob(ByRef hbill As Integer, Optional lockFlag As Integer = 1) As String
         Dim k = Rnd.Next(100000, 999999).ToString(), job = "RBJ" & k
         PageDriver.Scalar("insert into MTObject (ObjectNo, ObjectNameC, ValidFlag) values (@p0, @p1, 1)", "C" & k, "客户" & k)
@@ -11,8 +11,9 @@ Public Class ReportsBTests
         Dim ls = CInt(PageDriver.Scalar("insert into OMSLSOrder (FCLFlag) values (0) returning OMSLSOrderID"))
         hbill = CInt(PageDriver.Scalar("insert into SvcHBill (MasterCode, DeleteFlag, AirSeaType, ImExType, StatusHBillType, MBLCloseFlag, SectionNo, OPSessionNo, OrderCustomerID, OMSLSOrderID, PreQty, MakingDate) " &
             "values (@p0, 0, 0, 0, 10, @p1, @p2, @p2, @p3, @p4, 10, now()) returning HBillID", job, lockFlag, "S" & k, cust, ls))
+        Dim inv = CInt(PageDriver.Scalar("insert into SvcInvoice default values returning InvoiceID"))
         PageDriver.Scalar("insert into SvcAccount (HBillID, CreditDebitType, AccountType, InnerFeeType, OverFlag, ConfirmFlag, TotalFeeAmount, OverFeeAmount, ExchangeRate, InvoID, Receivable) values " &
-            "(@p0, 1, 0, 0, 0, 1, 1000, 0, 1, 0, 20), (@p0, 0, 0, 0, 0, 1, 600, 0, 1, 0, 45), (@p0, 1, 0, 0, 0, 1, 100, 0, 7, 5, 100)", hbill)
+            "(@p0, 1, 0, 0, 0, 1, 1000, 0, 1, 0, 20), (@p0, 0, 0, 0, 0, 1, 600, 0, 1, 0, 45), (@p0, 1, 0, 0, 0, 1, 100, 0, 7, @p1, 100)", hbill, inv)
         Return job
     End Function
 
