@@ -37,7 +37,8 @@ Public Class TruckOrderTests
         Assert.Contains("CargoItemWT: 8.5", CStr(PageDriver.Scalar("select OperateNote from SysAccLog where OrderBillID=@p0 and ObjectNo=@p1", o, CStr(c))))
     End Sub
 
-    ''' <summary>A truck order of customer strCustomer shipped on dtShip weighing dWT, with its customer, shipper, port and quantity parts.</summary>
+    ''' <summary>A truck order of customer strCustomer shipped on dtShip weighing dWT, with its customer, shipper, port and quantity parts.
+    ''' The customer code is six characters or more: MTObjectRec numbers a new business object after the shorter codes.</summary>
     Private Shared Function NewOrder(ByVal strCustomer As String, ByVal dtShip As Date, ByVal dWT As Decimal) As Integer
         PageDriver.Scalar("insert into MTObject(ObjectNo,ObjectNameC) values (@p0,@p0||'公司') on conflict do nothing", strCustomer)
         Dim c As Integer = NewId("insert into SvcOrderCustomer(CustomerNo) values (@p0) returning OrderCustomerID", strCustomer)
@@ -105,7 +106,7 @@ Public Class TruckOrderTests
 
     <Fact>
     Public Sub RecRegistrationRegistersTheReceiptOfAnOrderOnce()
-        Dim o As Integer = NewOrder("C-REG", New Date(2026, 3, 2), 1)
+        Dim o As Integer = NewOrder("C-REGS", New Date(2026, 3, 2), 1)
         Dim d = PageDriver.Login()
         d.Open("TMS/TMSOrderRecregistration.aspx?MainKey=" & o)
         Assert.Equal("admin", d.Value("mtWebMBLPersonNo"))
@@ -146,7 +147,7 @@ Public Class TruckOrderTests
 
     <Fact>
     Public Sub ArrivalAndUnloadPagesRecordDamagedMissingAndReturnedQuantities()
-        Dim o As Integer = NewOrder("C-ARR", New Date(2026, 4, 1), 20)
+        Dim o As Integer = NewOrder("C-ARRV", New Date(2026, 4, 1), 20)
         Dim a = NewCarLoad(o, 30)
         Dim d = PageDriver.Login()
         d.Open("TMS/TMSTruckSigendQuantity.aspx?TrkCarBillID=" & a(0))
@@ -211,7 +212,7 @@ Public Class TruckOrderTests
     Public Sub TransCompanyMakesACarBillAndLoadsTheStockOntoIt()
         Dim g As String = Guid.NewGuid().ToString("N").Substring(0, 6)
         PageDriver.Scalar("insert into MTCity(CityNo,CityNameC) values ('CT'||@p0,'嘉兴'||@p0||'市'); insert into MTSite(SiteNo,SiteNameC) values ('S'||@p0,'嘉兴'||@p0)", g)
-        Dim o As Integer = NewOrder("C-STW", New Date(2026, 4, 3), 20)
+        Dim o As Integer = NewOrder("C-STOW", New Date(2026, 4, 3), 20)
         PageDriver.Scalar("update SvcOrderPort set LoadCityNo='CT'||@p1 where OrderPortID=(select OrderPortID from SvcOrderBill where OrderBillID=@p0)", o, g)
         Dim c As Integer = NewId("insert into TrkCargoItem(OrderBillID,CargoItemQty,CargoItemWT,CargoItemVol) values (@p0,10,20,5) returning TrkCargoItemID", o)
         Dim s As Integer = NewId("insert into TrkStock(OrderBillID,StockSiteNo) values (@p0,'S'||@p1) returning TrkStockID", o, g)
@@ -237,7 +238,7 @@ Public Class TruckOrderTests
     <Fact>
     Public Sub LoadingOverMovesACarBillFromLoadingToCompletionWithItsFees()
         Dim g As String = Guid.NewGuid().ToString("N").Substring(0, 6)
-        Dim o As Integer = NewOrder("C-LO", New Date(2026, 5, 1), 20)
+        Dim o As Integer = NewOrder("C-LOAD", New Date(2026, 5, 1), 20)
         Dim a = NewCarLoad(o, 5)
         PageDriver.Scalar("update TrkTransBill set TransBillWT=20,TansBillBadWT=0,TransBillSmallWT=0 where TrkCarBillID=@p0; update TrkCarBill set CostFeeGrpNo='FP'||@p1,TruckCarrierNo='CR-LO' where TrkCarBillID=@p0", a(0), g)
         PageDriver.Scalar("update SvcOrderBill set CusAgentNo='FR'||@p1,OPNo='admin',OrderSubQtyID=(select OrderQuantityID from SvcOrderBill where OrderBillID=@p0) where OrderBillID=@p0", o, g)
@@ -260,7 +261,7 @@ Public Class TruckOrderTests
         d.Post("BtnSave")
         Assert.Contains("运单签收成功", d.Html)
         Assert.Equal("200|200", Row("select c.CarBillStatus||'|'||b.StatusOrderBillType from TrkCarBill c, SvcOrderBill b where c.TrkCarBillID=@p0 and b.OrderBillID=@p1", a(0), o))
-        Assert.Equal("0:384:CR-LO:600,1:398:C-LO:1000", Row("select string_agg(a.CreditDebitType||':'||a.FeeTypeNo||':'||a.FeeObjectNo||':'||a.TotalFeeAmount::float, ',' order by a.CreditDebitType) from SvcAccount a join SvcOrderFee f on f.AccountID=a.AccountID where f.OrderBillID=@p0 and a.InnerType=100", o))
+        Assert.Equal("0:384:CR-LO:600,1:398:C-LOAD:1000", Row("select string_agg(a.CreditDebitType||':'||a.FeeTypeNo||':'||a.FeeObjectNo||':'||a.TotalFeeAmount::float, ',' order by a.CreditDebitType) from SvcAccount a join SvcOrderFee f on f.AccountID=a.AccountID where f.OrderBillID=@p0 and a.InnerType=100", o))
         d.Open("TMS/TMSLoadingOver.aspx?NodeType=4&TrkCarBillID=" & a(0))
         d.Post("BtnSave")
         Assert.Contains("运单完成", d.Html)
@@ -293,16 +294,16 @@ Public Class TruckOrderTests
     <Fact>
     Public Sub OrderSpellConsolidatesOrdersAndMakesTheirFeesAgain()
         Dim g As String = Guid.NewGuid().ToString("N").Substring(0, 6)
-        Dim o1 As Integer = NewOrder("C-SP1", New Date(2026, 5, 4), 3)
-        Dim o2 As Integer = NewOrder("C-SP2", New Date(2026, 5, 4), 5)
+        Dim o1 As Integer = NewOrder("C-SPL1", New Date(2026, 5, 4), 3)
+        Dim o2 As Integer = NewOrder("C-SPL2", New Date(2026, 5, 4), 5)
         PageDriver.Scalar("update SvcOrderBill set CusAgentNo='FS'||@p2 where OrderBillID in (@p0,@p1); insert into TsInputFee(FeeGroupNo,FeeTypeNo,CreditDebitType,UnitPrice,UnitType,MinFee) values ('FS'||@p2,'398',1,10,13,40)", o1, o2, g)
         Dim d = PageDriver.Login()
         d.Open("TMS/TMSOrderSpell.aspx?MainKey=" & o1 & "," & o2)
         d.Post("BtnSave", PageDriver.Fields("txtOP2No", "PD-" & g))
         Assert.Contains("拼单成功 ！", d.Html)
         Assert.Equal(2L, CLng(PageDriver.Scalar("select count(*) from SvcOrderBill where OP2No=@p0", "PD-" & g)))
-        Assert.Equal("C-SP1:40,C-SP2:50", Row("select string_agg(a.FeeObjectNo||':'||a.TotalFeeAmount::float, ',' order by a.FeeObjectNo) from SvcAccount a where a.OrderBillID in (@p0,@p1) and a.InnerType=100", o1, o2))
-        Dim o3 As Integer = NewOrder("C-SP3", New Date(2026, 5, 4), 1)
+        Assert.Equal("C-SPL1:40,C-SPL2:50", Row("select string_agg(a.FeeObjectNo||':'||a.TotalFeeAmount::float, ',' order by a.FeeObjectNo) from SvcAccount a where a.OrderBillID in (@p0,@p1) and a.InnerType=100", o1, o2))
+        Dim o3 As Integer = NewOrder("C-SPL3", New Date(2026, 5, 4), 1)
         PageDriver.Scalar("update SvcOrderBill set OP2No='PD-OTHER' where OrderBillID=@p0", o3)
         d.Open("TMS/TMSOrderSpell.aspx?MainKey=" & o1 & "," & o3)
         d.Post("BtnSave", PageDriver.Fields("txtOP2No", "PD-" & g))
