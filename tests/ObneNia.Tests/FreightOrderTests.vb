@@ -61,7 +61,8 @@ Public Class FreightOrderTests
     <Fact>
     Public Sub FMSJOBStatusTypeImHJRefusesToTakeBackTheFinanceStepOfAJobClosedMeanwhile()
         Dim d = PageDriver.Login()
-        Dim h = CInt(Q("insert into SvcHBill (MasterCode, FinFlag, MBLCloseFlag, OrderBillID) values (@p0, 1, 0, 1) returning HBillID", Code("JOB")))
+        Dim o = CInt(Q("insert into SvcOrderBill (OrderBillCode) values ('OB') returning OrderBillID"))
+        Dim h = CInt(Q("insert into SvcHBill (MasterCode, FinFlag, MBLCloseFlag, OrderBillID) values (@p0, 1, 0, @p1) returning HBillID", Code("JOB"), o))
         d.Open("FMSJOBStatusTypeImHJ.aspx?MainKey=" & h)
         Q("update SvcHBill set MBLCloseFlag=1 where HBillID=@p0", h)
         d.Post("BtnSave", PageDriver.Fields("ctFinFlag", "0", "ctOverFlag", "1"))
