@@ -197,7 +197,7 @@ Public Class FreightFeeTests
 
     <Fact>
     Public Sub FMSFinvoucherRecPostsTheFeesItWritesOffAndTheBooksShowThem()
-        Dim y As Integer = Rnd.Next(1910, 2020)
+        Dim y As Integer = Rnd.Next(1910, 1965)   ' a year of its own: the books sum every voucher of the month, FMSGuanZhang's too (1965 on)
         Dim strObj As String = "V" & y & Rnd.Next(1000, 9999).ToString()
         Dim d = Clerk()
         Dim v As Integer = WrittenOffVoucher(d, strObj, y & "-10-15")
@@ -231,7 +231,7 @@ Public Class FreightFeeTests
 
     <Fact>
     Public Sub FMSGuanZhangClosesAMonthInOrderCarriesItsBalancesClosesItAgainAndOpensIt()
-        Dim y As Integer = Rnd.Next(1910, 2020)
+        Dim y As Integer = Rnd.Next(1965, 2020)   ' never the year of FMSFinvoucherRec's voucher (before 1965)
         Dim strOld As String = CStr(PageDriver.Scalar("select SetValue from SystemSet where SetIndex=10801"))
         Dim oOldDate As Object = PageDriver.Scalar("select SetValue from SystemSet where SetIndex=10800")
         Try
