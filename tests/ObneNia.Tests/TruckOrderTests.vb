@@ -92,7 +92,7 @@ Public Class TruckOrderTests
 
     <Fact>
     Public Sub OrderRecAcceptsANewOrderOnceAndPushesOnlyThroughItsEDIMethod()
-        Dim o As Integer = NewOrder("C-ACC", New Date(2026, 3, 4), 1)
+        Dim o As Integer = NewOrder("C-ACCEPT", New Date(2026, 3, 4), 1)
         Dim d = PageDriver.Login()
         d.Open("TMS/TMSOrderRec.aspx?MainKey=" & o)
         d.Post("BtnCommit")
@@ -406,18 +406,18 @@ Public Class TruckOrderTests
     <Fact>
     Public Sub OrderItemQuickFillsTheFeesOfATemplateAndSavesTheRowsWithAnAmount()
         Dim g As String = Guid.NewGuid().ToString("N").Substring(0, 6)
-        Dim o As Integer = NewOrder("C-QK", New Date(2026, 5, 6), 7)
+        Dim o As Integer = NewOrder("C-QUICK", New Date(2026, 5, 6), 7)
         PageDriver.Scalar("insert into MTCity(CityNo,CityNameC) values ('QA'||@p0,'甲'||@p0),('QB'||@p0,'乙'||@p0); insert into MTLiner(LinerNo,LinerNameC) values ('QL'||@p0,'甲'||@p0||'-乙'||@p0)", g)
         PageDriver.Scalar("update SvcOrderPort set LoadCityNo='QA'||@p1, DestCityNo='QB'||@p1 where OrderPortID=(select OrderPortID from SvcOrderBill where OrderBillID=@p0)", o, g)
-        PageDriver.Scalar("insert into MTFeeGroup(FeeGroupNo,FeeGroupNameC,FeeGroupType,CustomerNo,LinerNo) values ('QG'||@p0,'甲乙运价',3,'C-QK','QL'||@p0); insert into TsInputFee(FeeGroupNo,FeeTypeNo,CreditDebitType,UnitPrice,UnitType) values ('QG'||@p0,'398',1,10,12)", g)
+        PageDriver.Scalar("insert into MTFeeGroup(FeeGroupNo,FeeGroupNameC,FeeGroupType,CustomerNo,LinerNo) values ('QG'||@p0,'甲乙运价',3,'C-QUICK','QL'||@p0); insert into TsInputFee(FeeGroupNo,FeeTypeNo,CreditDebitType,UnitPrice,UnitType) values ('QG'||@p0,'398',1,10,12)", g)
         Dim d = PageDriver.Login()
         d.Open("TMS/TMSOrderItemQuick.aspx?OrderBillID=" & o & "&CreditDebitType=1&otype=1")
-        Assert.Equal("C-QK", d.Value("CtlGridEdit1$9_1"))
+        Assert.Equal("C-QUICK", d.Value("CtlGridEdit1$9_1"))
         d.Post("", PageDriver.Fields("mtFeeGroupNo", "QG" & g))
         Assert.Equal("398", d.Value("CtlGridEdit1$0_2"))
         Assert.Equal("7.0000", d.Value("CtlGridEdit1$0_8"))
         d.Post("BtnSave", PageDriver.Fields("CtlGridEdit1$0_9", "70"))
         Assert.Contains("Save Successfully!", d.Html)
-        Assert.Equal("398|C-QK|1|70|10", Row("select a.FeeTypeNo||'|'||a.FeeObjectNo||'|'||a.CreditDebitType||'|'||a.TotalFeeAmount::float||'|'||a.UnitPrice::float from SvcAccount a join SvcOrderFee f on f.AccountID=a.AccountID where f.OrderBillID=@p0", o))
+        Assert.Equal("398|C-QUICK|1|70|10", Row("select a.FeeTypeNo||'|'||a.FeeObjectNo||'|'||a.CreditDebitType||'|'||a.TotalFeeAmount::float||'|'||a.UnitPrice::float from SvcAccount a join SvcOrderFee f on f.AccountID=a.AccountID where f.OrderBillID=@p0", o))
     End Sub
 End Class
