@@ -87,8 +87,13 @@ Public Class TransportSmallTests
         Dim lOrder As Integer = CInt(PageDriver.Scalar("insert into SvcOrderBill (OBLInnerType, OrderBillCode) values (182, 'TO-OPACC') returning OrderBillID"))
         Dim lAcc As Integer = CInt(PageDriver.Scalar("insert into SvcAccount (OrderBillID, InvoID) values (@p0, 1) returning AccountID", lOrder))
         Dim d = PageDriver.Login()
-        d.Open("TMS/TMSOpAccount.aspx?Type=4&AccountID=" & lAcc)
-        Assert.Contains("跳转失败", d.Html)
+        Try
+            d.Open("TMS/TMSOpAccount.aspx?Type=4&AccountID=" & lAcc)
+            Assert.Contains("跳转失败", d.Html)
+        Finally
+            ' only this page takes invoice 1 for none; to the others it is the run's first invoice, another test's
+            PageDriver.Scalar("update SvcAccount set InvoID=-1 where AccountID=@p0", lAcc)
+        End Try
         d.Open("TMS/TMSOpAccount.aspx?Type=1&AccountID=" & lAcc)
         Assert.EndsWith("TMS/TMSOrderRec.aspx?MainKey=" & lOrder, d.Url)
         Assert.Equal("TO-OPACC", d.Value("txtOrderBillCode"))
