@@ -52,6 +52,15 @@ INSERT INTO SysListDetail (FormListIndex, DBFieldIndex, OrderIndex, Width, SQLOp
     (9202, 920201, 1, 1500, 0, ''), (9202, 920202, 2, 2000, 0, ''),
     (9203, 920201, 1, 1500, 0, '@CurrUser@'), (9203, 920202, 2, 2000, 1, '')
 ON CONFLICT DO NOTHING;
+-- The server code of MessageSendRec's list buttons (run by sysBRIVEVIOOperate through their InnerIdx; not shown as
+-- buttons of their own): add the employees Para2 to notice Para1 as recipients, or remove the recipients Para2.
+INSERT INTO SysFormListBtn (FormListIndex, InnerIdx, BtnName, ValidFlag, ServerBody) VALUES
+    (9202, 920201, 'BtnAdd', 0, 'For Each strNo As String In CStr(objPara(1)).Split(","c)
+    G_objService.DB_CmdTable("Insert Into MsgToPerson (MessageID, ToPersonNo, ReadFlag) Select ?, ?, 0 Where Not Exists (Select 1 From MsgToPerson Where MessageID=? And ToPersonNo=?)", CInt(Val(objPara(0))), strNo, CInt(Val(objPara(0))), strNo)
+Next'),
+    (9201, 920101, 'BtnRemove', 0, 'For Each strID As String In CStr(objPara(1)).Split(","c)
+    G_objService.DB_CmdTable("Delete From MsgToPerson Where MessageID=? And ToPersonID=?", CInt(Val(objPara(0))), CInt(Val(strID)))
+Next');
 INSERT INTO SysCaption (CaptionIndex, Caption0, Caption1) VALUES
     (920101, '接收人', 'Recipient'), (920102, '姓名', 'Name'),
     (920201, '员工编号', 'Employee'), (920202, '姓名', 'Name')

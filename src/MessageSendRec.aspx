@@ -5,6 +5,22 @@
 <head>
     <meta charset="utf-8" />
     <title>消息发送</title>
+    <script type="text/javascript">
+        // The list buttons add the ticked employees to the notice (MainKey) as recipients, or remove the ticked
+        // recipients, through their stored server code (SysFormListBtn 920201 / 920101, run by sysBRIVEVIOOperate).
+        function MsgRecvOp(inner, list) {
+            var keys = [], c = document.getElementsByName(list + '$chk');
+            for (var i = 0; i < c.length; i++) if (c[i].checked) keys.push(c[i].value);
+            if (keys.length == 0) { alert('请先选择！'); return; }
+            var m = /[?&]MainKey=(\d+)/i.exec(location.search), x = new XMLHttpRequest();
+            x.open('POST', 'sysBRIVEVIOOperate.aspx', false);
+            x.send('<MethodPara><OPType>' + inner + '</OPType><AjaxType>1</AjaxType><Para1 Value="' + (m ? m[1] : 0) + '"/><Para2 Value="' + keys.join(',') + '"/></MethodPara>');
+            if (x.responseText.indexOf('<IsOK>1</IsOK>') < 0) alert(x.responseText);
+            location.href = location.href;
+        }
+        function OnAdd() { MsgRecvOp(920201, 'CtlListView2'); }
+        function OnRemove() { MsgRecvOp(920101, 'CtlListView1'); }
+    </script>
 </head>
 <body>
     <form id="Form1" runat="server">
@@ -26,9 +42,9 @@
                 <input type="button" id="BtnSend" runat="server" value="发送" /></td></tr>
         </table>
         <h4>接收人</h4>
-        <cc1:CtlListView ID="CtlListView1" runat="server" FormIndex="9201" />
+        <cc1:CtlListView ID="CtlListView1" runat="server" FormIndex="9201" IsCheckBox="true" />
         <h4>员工</h4>
-        <cc1:CtlListView ID="CtlListView2" runat="server" FormIndex="9202" />
+        <cc1:CtlListView ID="CtlListView2" runat="server" FormIndex="9202" IsCheckBox="true" />
     </form>
 </body>
 </html>

@@ -194,9 +194,10 @@ Namespace Global.AWSysBase
 
         ''' <summary>
         ''' Runs strSQL with its ? placeholders bound to aArgs in order (a SysDBPara gives a value
-        ''' with its ADO type) and returns the rows it gives back (none for a plain update).
+        ''' with its ADO type) and returns the rows it gives back (none for a plain update). Public:
+        ''' the stored server code of list buttons (SysScript) takes its values as parameters too.
         ''' </summary>
-        Friend Function DB_CmdTable(ByVal strSQL As String, ByVal ParamArray aArgs() As Object) As DataTable
+        Public Function DB_CmdTable(ByVal strSQL As String, ByVal ParamArray aArgs() As Object) As DataTable
             Dim oConn As ADODB.Connection = DB_OpenConn()
             Try
                 Dim oCmd As New ADODB.Command

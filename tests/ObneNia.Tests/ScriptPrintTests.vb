@@ -4,7 +4,7 @@ Public Class ScriptPrintTests
     Private Shared ReadOnly Rnd As New Random()
 
     ''' <summary>Posts an Ajax request (MethodPara XML) to sysBRIVEVIOOperate and gives its answer.</summary>
-    Private Shared Function Ajax(ByVal strBody As String) As String
+    Friend Shared Function Ajax(ByVal strBody As String) As String
         Using oClient As New HttpClient()
             Dim strUrl As String = If(Environment.GetEnvironmentVariable("OBNENIA_URL"), "http://127.0.0.1:8080/") & "sysBRIVEVIOOperate.aspx"
             Return oClient.PostAsync(strUrl, New StringContent(strBody, Text.Encoding.UTF8, "text/xml")).Result.Content.ReadAsStringAsync().Result
