@@ -59,11 +59,6 @@ Namespace Global.AWSvcMain
         Public Property OrderStockID As Integer
         Public Property OrderSubQtyID As Integer
 
-        ''' <summary>SaveToDB in the form some pages call it (lFlag -1).</summary>
-        Public Overloads Function SaveToDB(ByVal lFlag As Integer) As Boolean
-            Return SaveToDB()
-        End Function
-
         ''' <summary>The row version: each save raises it (see SaveToDB).</summary>
         Public Property EditTimeStamp As Integer
         Public Property DRCode As String = ""
