@@ -7,6 +7,10 @@ function calculate() {
     if (FeeEl('nmFeeTax')) FeeEl('nmUnit').value = FeeNum('nmFeeTax') / 100;
     if (FeeEl('nmUnitPrice') && FeeEl('nmTotalFeeAmount')) FeeEl('nmTotalFeeAmount').value = Math.round(FeeNum('nmUnitPrice') * FeeNum('nmUnit') * 100) / 100;
 }
+// A typed amount gives the unit price over the quantity (kept where there is no quantity).
+function Calculation() {
+    if (FeeEl('nmUnitPrice') && FeeNum('nmUnit') != 0) FeeEl('nmUnitPrice').value = Math.round(FeeNum('nmTotalFeeAmount') / FeeNum('nmUnit') * 10000) / 10000;
+}
 function GetExchRate(row, colCurr, colRate) {
     var curr = arguments.length == 3 ? FeeCell(row, colCurr) : (FeeEl('ctCurrencyType') || FeeEl('ctVInitCurrType'));
     var rate = arguments.length == 3 ? FeeCell(row, colRate) : (FeeEl('nmExchangeRate') || FeeEl('nmUSDExchangRate'));
