@@ -473,11 +473,13 @@ Namespace Global.AWSysBase
         ''' <summary>
         ''' The script of input check lInputChkIdx (SysInputChk): a function SysChkFormInput() that
         ''' alerts and returns false at the first control that fails its check (ChkType 1 must be
-        ''' filled, 2 a number, 3 a date, 4 at most ChkPara characters), else returns true.
+        ''' filled, 2 a number, 3 a date, 4 at most ChkPara characters), else returns true. It starts on
+        ''' a line of its own: a page's block registered before it may end without a ';'.
         ''' </summary>
         Public Function CK_GetFormInputChk(ByVal lInputChkIdx As Integer) As String
             Dim oTable As DataTable = DB_CmdTable("Select * From SysInputChk Where InputChkIdx=? And ValidFlag=1 Order By OrderIdx, InputChkID", lInputChkIdx)
             Dim sb As New System.Text.StringBuilder
+            sb.AppendLine()
             sb.AppendLine("function SysChkCtl(s){return document.getElementById(s)||document.getElementsByName(s)[0];}")
             sb.AppendLine("function SysChkFormInput(){var o,v;")
             For Each oRow As DataRow In oTable.Rows
