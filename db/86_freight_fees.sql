@@ -169,10 +169,11 @@ SELECT v.* FROM (VALUES (5007, 'mtFeeObjectNo', 1, '请输入费用对象', 1), 
     (5016, 'mtFeeTypeNo', 1, '请输入费用类型', 1), (5020, 'mtVoucherObjNo', 1, '请输入往来单位', 1)) v (InputChkIdx, CtlName, ChkType, ChkNote, OrderIdx)
 WHERE NOT EXISTS (SELECT 1 FROM SysInputChk c WHERE c.InputChkIdx = v.InputChkIdx AND c.CtlName = v.CtlName);
 
--- Tabs: the fees entered on an invoice (70123, {0} InvoiceID) or a voucher (70200, {0} VoucherID).
+-- Tabs: the fees entered on an invoice (70123, {0} InvoiceID) or a voucher (70200, {0} VoucherID; shown from
+-- pages at the root and under TMS/, so its URL starts at the root).
 INSERT INTO SysFormPage (FormPageItemID, FormPageIndex, OrderIdx, Caption, TabURL) VALUES
     (701231, 70123, 1, '发票费用', 'FMSHBLFeeQuickGroup.aspx?InvoiceID={0}&otype=1'),
-    (702001, 70200, 1, '凭证费用', 'FMSHBLFeeQuickGroup.aspx?VoucherID={0}&otype=1')
+    (702001, 70200, 1, '凭证费用', '/FMSHBLFeeQuickGroup.aspx?VoucherID={0}&otype=1')
 ON CONFLICT DO NOTHING;
 
 -- Lists: 8601 / 8602 the receivable / payable fees of a job (FMSFeeRecCopy), 8603 the fee grid of
