@@ -20,7 +20,8 @@ Namespace Global.AWFMSMainBase
         Public Property TaxAmount As Decimal
         Public Property TotalTaxAmount As Decimal
         Public Property HBillID As Integer
-        Public Property InvoID As Integer
+        ''' <summary>The invoice the fee is on (SvcInvoice); -1 while it is on none.</summary>
+        Public Property InvoID As Integer = -1
         Public Property CarBillID As Integer
         Public Property FeeObjectNo As String
         Public Property AccountType As Integer

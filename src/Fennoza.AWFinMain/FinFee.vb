@@ -52,7 +52,7 @@ Namespace Global.Fennoza.AWFinMain
         Public Function SaveToDB() As Boolean
             ErrorMessage = ""
             If Obj_Acc.ObjStatus = AWSysBase.SysConst.SysObjStatusConstants.sysStCreateNew Then Obj_Acc.AccountID = 0
-            If Obj_Acc.InvoID = 0 Then Obj_Acc.InvoID = Obj_Fee.InvoiceID
+            If Obj_Acc.InvoID < 0 AndAlso Obj_Fee.InvoiceID > 0 Then Obj_Acc.InvoID = Obj_Fee.InvoiceID
             If Not Obj_Acc.SaveToDB() Then
                 ErrorMessage = Obj_Acc.ErrorMessage
                 Return False

@@ -122,7 +122,7 @@ Namespace Global.Tatium.AWFinMain
             Dim oTable As DataTable = oService.DB_CmdTable("Select SvcOrderFee.OrderFeeID From SvcCheckNoteDetail" &
                 " Inner Join SvcAccount On SvcCheckNoteDetail.AccountID=SvcAccount.AccountID" &
                 " Inner Join SvcOrderFee On SvcOrderFee.AccountID=SvcAccount.AccountID" &
-                " Where SvcCheckNoteDetail.CheckNoteID In (" & strIDs & ") And Coalesce(SvcAccount.InvoID,-1)<=0" &
+                " Where SvcCheckNoteDetail.CheckNoteID In (" & strIDs & ") And Coalesce(SvcAccount.InvoID,-1)<0" &
                 " And (?<0 Or SvcAccount.TaxRateType=?) Order By SvcOrderFee.OrderFeeID", lTaxRate, lTaxRate)
             Return String.Join(",", oTable.Rows.Cast(Of DataRow)().Select(Function(r) CStr(r(0))))
         End Function
@@ -163,7 +163,7 @@ Namespace Global.Tatium.AWFinMain
             Dim strIDs As String = IDList(strFeeIDs)
             If strIDs = "" Then ErrorMessage = "没有可开票的费用！" : Return False
             Dim oDone As DataTable = m_objService.DB_CmdTable("Update SvcAccount Set InvoID=?, InvoiceCode=(Select InvoiceCode From SvcInvoice Where InvoiceID=?)" &
-                " Where Coalesce(InvoID,-1)<=0 And AccountID In (Select AccountID From SvcOrderFee Where OrderFeeID In (" & strIDs & ")) Returning AccountID", lInvoiceID, lInvoiceID)
+                " Where Coalesce(InvoID,-1)<0 And AccountID In (Select AccountID From SvcOrderFee Where OrderFeeID In (" & strIDs & ")) Returning AccountID", lInvoiceID, lInvoiceID)
             If oDone.Rows.Count = 0 Then ErrorMessage = "费用已开票或不存在！" : Return False
             Dim oSum As DataTable = m_objService.DB_CmdTable("Update SvcInvoice Set TotalFeeAmount=(Select Coalesce(Sum(Case When Coalesce(CreditDebitType,0)=? Then TotalFeeAmount Else -TotalFeeAmount End),0)" &
                 " From SvcAccount Where InvoID=?) Where InvoiceID=? Returning TotalFeeAmount", lCDType, lInvoiceID, lInvoiceID)

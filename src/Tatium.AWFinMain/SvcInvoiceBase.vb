@@ -22,7 +22,7 @@ Namespace Global.Tatium.AWFinMain
             lInvoID = -1
             Dim strIDs As String = SvcInvoice.IDList(oChkIDs)
             If strIDs = "" Then ErrorMessage = "没有对账单！" : Return False
-            Dim oRow As DataRow = m_objService.DB_CmdTable("Select Count(*), Count(Case When Coalesce(SvcAccount.InvoID,-1)<=0 Then 1 End), Max(SvcAccount.InvoID)" &
+            Dim oRow As DataRow = m_objService.DB_CmdTable("Select Count(*), Count(Case When Coalesce(SvcAccount.InvoID,-1)<0 Then 1 End), Max(SvcAccount.InvoID)" &
                 " From SvcCheckNote Inner Join SvcCheckNoteDetail On SvcCheckNote.CheckNoteID=SvcCheckNoteDetail.CheckNoteID" &
                 " Inner Join SvcAccount On SvcCheckNoteDetail.AccountID=SvcAccount.AccountID" &
                 " Where SvcCheckNote.CheckNoteID In (" & strIDs & ") And Coalesce(SvcCheckNote.ChkCdtDbtType,0)=?", lCdtDbtType).Rows(0)

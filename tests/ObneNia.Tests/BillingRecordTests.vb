@@ -159,7 +159,7 @@ Public Class BillingRecordTests
         Dim k As Integer = ScriptKey(d)
         Assert.Matches("^DA\d{8}\|CK" & n & "\|1\|3\|1\|0\|admin$", CStr(PageDriver.Scalar("select CheckNoteFlowCode||'|'||CheckObjectNo||'|'||ChkCdtDbtType||'|'||InnerType||'|'||ISTMSFlag||'|'||ISFMSFlag||'|'||MakingPersonNo from SvcCheckNote where CheckNoteID=@p0", k)))
         ' the statement takes the fees: its side adds, the other subtracts, another currency counts at its rate
-        For Each a In {NewAccount("CK" & n, 1, 100D, Today), NewAccount("CK" & n, 0, 30D, Today), NewAccount("CK" & n, 1, 10D, Today, 0, 1, 7D)}
+        For Each a In {NewAccount("CK" & n, 1, 100D, Today), NewAccount("CK" & n, 0, 30D, Today), NewAccount("CK" & n, 1, 10D, Today, -1, 1, 7D)}
             PageDriver.Scalar("insert into SvcCheckNoteDetail (CheckNoteID, AccountID) values (@p0, @p1)", k, a)
         Next
         d.Open("BMSChkAccountRec.aspx?MainKey=" & k & "&MatchIndex=1")

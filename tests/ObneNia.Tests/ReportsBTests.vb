@@ -13,7 +13,7 @@ Public Class ReportsBTests
             "values (@p0, 0, 0, 0, 10, @p1, @p2, @p2, @p3, @p4, 10, now()) returning HBillID", job, lockFlag, "S" & k, cust, ls))
         Dim inv = CInt(PageDriver.Scalar("insert into SvcInvoice default values returning InvoiceID"))
         PageDriver.Scalar("insert into SvcAccount (HBillID, CreditDebitType, AccountType, InnerFeeType, OverFlag, ConfirmFlag, TotalFeeAmount, OverFeeAmount, ExchangeRate, InvoID, Receivable) values " &
-            "(@p0, 1, 0, 0, 0, 1, 1000, 0, 1, 0, 20), (@p0, 0, 0, 0, 0, 1, 600, 0, 1, 0, 45), (@p0, 1, 0, 0, 0, 1, 100, 0, 7, @p1, 100)", hbill, inv)
+            "(@p0, 1, 0, 0, 0, 1, 1000, 0, 1, -1, 20), (@p0, 0, 0, 0, 0, 1, 600, 0, 1, -1, 45), (@p0, 1, 0, 0, 0, 1, 100, 0, 7, @p1, 100)", hbill, inv)
         Return job
     End Function
 

@@ -151,7 +151,7 @@ Public Class TransportSmallTests
         Dim lCus As Integer = CInt(PageDriver.Scalar("insert into SvcOrderCustomer (CustomerNo) values (@p0) returning OrderCustomerID", c))
         Dim lOrder As Integer = CInt(PageDriver.Scalar("insert into SvcOrderBill (OBLInnerType, OrderCustomerID, MakingDate) values (182, @p0, now()) returning OrderBillID", lCus))
         Dim lInvo As Integer = CInt(PageDriver.Scalar("insert into SvcInvoice (InvoiceDate, FirstSHFlag) values ('2019-03-05', 1) returning InvoiceID"))
-        For Each t In {New Object() {0, 60, 0}, New Object() {1, 100, lInvo}}
+        For Each t In {New Object() {0, 60, -1}, New Object() {1, 100, lInvo}}
             Dim lAcc As Integer = CInt(PageDriver.Scalar("insert into SvcAccount (OrderBillID, CreditDebitType, TotalFeeAmount, TotalTaxAmount, InvoID) values (@p0, @p1, @p2, @p2, @p3) returning AccountID", lOrder, t(0), t(1), t(2)))
             PageDriver.Scalar("insert into SvcOrderFee (AccountID, OrderBillID) values (@p0, @p1)", lAcc, lOrder)
         Next
