@@ -230,7 +230,7 @@ BEGIN
                            'tsql_t_' || names[i] || '_' || replace(t, ' ', '_'));
         END LOOP;
     END LOOP;
-    -- LIKE on a number: SQL Server compares its text
+    -- LIKE on a number: SQL Server compares its text (the translator sends LIKE as ILIKE)
     FOREACH t IN ARRAY ARRAY['integer', 'bigint', 'numeric'] LOOP
         EXECUTE format('CREATE OR REPLACE FUNCTION %I(%s, text) RETURNS boolean LANGUAGE sql IMMUTABLE AS $f$ SELECT $1::text LIKE $2 $f$',
                        'tsql_like_' || t, t);
@@ -240,6 +240,10 @@ BEGIN
         EXECUTE format('CREATE OPERATOR ~~ (LEFTARG = %s, RIGHTARG = text, FUNCTION = %I)', t, 'tsql_like_' || t);
         EXECUTE format('DROP OPERATOR IF EXISTS !~~ (%s, text)', t);
         EXECUTE format('CREATE OPERATOR !~~ (LEFTARG = %s, RIGHTARG = text, FUNCTION = %I)', t, 'tsql_notlike_' || t);
+        EXECUTE format('DROP OPERATOR IF EXISTS ~~* (%s, text)', t);
+        EXECUTE format('CREATE OPERATOR ~~* (LEFTARG = %s, RIGHTARG = text, FUNCTION = %I)', t, 'tsql_like_' || t);
+        EXECUTE format('DROP OPERATOR IF EXISTS !~~* (%s, text)', t);
+        EXECUTE format('CREATE OPERATOR !~~* (LEFTARG = %s, RIGHTARG = text, FUNCTION = %I)', t, 'tsql_notlike_' || t);
     END LOOP;
 END $$;
 

@@ -31,7 +31,7 @@ Namespace ADODB
 
         ' Words after which a string literal is an operand, not a column alias.
         Private Shared ReadOnly OperandKeywords As New HashSet(Of String)(StringComparer.OrdinalIgnoreCase) From {
-            "select", "where", "and", "or", "not", "like", "then", "else", "when", "in", "is", "by", "on", "set",
+            "select", "where", "and", "or", "not", "like", "ilike", "then", "else", "when", "in", "is", "by", "on", "set",
             "values", "return", "case", "escape", "having", "distinct", "all", "any", "some", "exists", "between",
             "interval", "default", "union", "exec", "execute", "print", "top", "from", "join", "as", "with", "into",
             "over", "partition", "order", "group", "null", "limit", "offset", "percent"}
@@ -513,6 +513,8 @@ Namespace ADODB
                         If IsKw(t, "dbo") AndAlso IsDot(nt) Then
                             l.RemoveRange(i, nx - i + 1) : Continue While
                         End If
+                        ' SQL Server's default collation matches text without regard to case
+                        If IsKw(t, "like") Then t.Text = "ILIKE"
                         ' table hints: WITH (NOLOCK), (NOLOCK)
                         If nt IsNot Nothing AndAlso nt.Kind = TK.Group AndAlso IsHint(nt) Then
                             If IsKw(t, "with") Then
