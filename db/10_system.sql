@@ -196,11 +196,11 @@ CREATE TABLE IF NOT EXISTS SysDebugLog (
     DebugText text NOT NULL DEFAULT ''
 );
 
--- Seed: the administrator (admin/admin) in the group that holds every right
+-- Seed: the administrator (admin/admin) in the group that holds every right, of department 101 (db/40_md_a.sql)
 INSERT INTO SysPrevilige (PreviligeID, PreviligeName, ObjTypePrv, AllPrvFlag, ValidFlag, Note)
 VALUES (1, '系统管理员', 2147483647, 1, 1, 'Administrators: every right') ON CONFLICT DO NOTHING;
-INSERT INTO MTEmployee (EmployeeNo, EmployeeNameC, EmployeeNameE, Password, PreviligeID, InetFlag, ValidFlag, MakingDate, MakingPersonNo)
-VALUES ('admin', '系统管理员', 'Administrator', 'admin', 1, 2147483647, 1, timestamp '2026-01-01', 'admin') ON CONFLICT DO NOTHING;
+INSERT INTO MTEmployee (EmployeeNo, EmployeeNameC, EmployeeNameE, Password, PreviligeID, InetFlag, ValidFlag, MakingDate, MakingPersonNo, DepartmentNo)
+VALUES ('admin', '系统管理员', 'Administrator', 'admin', 1, 2147483647, 1, timestamp '2026-01-01', 'admin', '101') ON CONFLICT DO NOTHING;
 
 -- Seed: captions the common buttons and the first pages use
 INSERT INTO SysCaption (CaptionIndex, Caption0, Caption1) VALUES

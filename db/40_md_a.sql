@@ -142,6 +142,9 @@ ALTER TABLE MTDepartment ADD COLUMN IF NOT EXISTS RMBBankName varchar(200);
 ALTER TABLE MTDepartment ADD COLUMN IF NOT EXISTS RMBBankCode varchar(200);
 ALTER TABLE MTDepartment ADD COLUMN IF NOT EXISTS Note text;
 ALTER TABLE MTDepartment ADD COLUMN IF NOT EXISTS ValidFlag integer;
+-- The administrator's department; pages compare a login's department as a number (FMSFeeRecCopy)
+INSERT INTO MTDepartment (DepartmentNo, DepartmentNameC, DepartmentNameE, SubLevel, BaseCurrType, ValidFlag)
+VALUES ('101', '总部', 'Head office', 1, 0, 1) ON CONFLICT DO NOTHING;
 
 -- Sections (MTSection)
 CREATE TABLE IF NOT EXISTS MTSection (SectionNo varchar(50) PRIMARY KEY);

@@ -116,7 +116,7 @@ Public Class MasterDataATests
         Dim d = PageDriver.Login()
         Dim k As String = Code("DR")
         d.Open("MTEmployeeDriverRec.aspx?LicenseCode=沪A1")
-        d.Post("BtnSave", PageDriver.Fields("txtEmployeeNo", k, "txtEmployeeNameC", "王师傅"))
+        d.Post("BtnSave", PageDriver.Fields("txtEmployeeNo", k, "txtEmployeeNameC", "王师傅", "mtDepartmentNo", ""))
         Assert.Contains("请选择所属部门", d.Html)
         Assert.Null(PageDriver.Scalar("select EmployeeNo from MTEmployee where EmployeeNo=@p0", k))
         d.Post("BtnSave", PageDriver.Fields("txtEmployeeNo", k, "txtEmployeeNameC", "王师傅", "mtDepartmentNo", "D01"))
