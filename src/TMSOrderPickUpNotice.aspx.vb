@@ -102,7 +102,7 @@ Public Class TMSOrderPickUpNotice
 
                                 Dim lBytes As Byte() = oPDF.ExportStream().GetBuffer
 
-                                Dim sStreamFilePath As String = "E:\SyriTec\TMS\文件下载\" + strFileName & ".pdf"
+                                Dim sStreamFilePath As String = IO.Path.Combine(Server.MapPath(ConfigurationManager.AppSettings("TMSDownloadPath")), strFileName & ".pdf")
                                 Dim oStream As System.IO.FileStream = System.IO.File.OpenWrite(sStreamFilePath)
                                 oStream.Write(lBytes, 0, lBytes.Length)
                                 oStream.Flush()
