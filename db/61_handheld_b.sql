@@ -70,7 +70,7 @@ INSERT INTO SysCaption (CaptionIndex, Caption0, Caption1) VALUES
 ON CONFLICT DO NOTHING;
 
 -- The account the system sends its notices from (WXSendNotiMsg takes the token of account 1);
--- its AppID and AppSecret are entered on WXMTCustomerRec.
-INSERT INTO WXMTCustomer (WXCustomerID, CustomerType, CustomerName, ValidFlag) VALUES (1, 2, '本公司', 1)
+-- its AppID and AppSecret (here the ones the stand-in stubs/WeiXin takes) are changed on WXMTCustomerRec.
+INSERT INTO WXMTCustomer (WXCustomerID, CustomerType, CustomerName, ValidFlag, AppID, AppSecret) VALUES (1, 2, '本公司', 1, 'wxobnenia', 'obnenia')
 ON CONFLICT DO NOTHING;
 SELECT setval(pg_get_serial_sequence('wxmtcustomer', 'wxcustomerid'), greatest(1, (SELECT max(WXCustomerID) FROM WXMTCustomer)));
