@@ -1,7 +1,8 @@
 #!/bin/bash
 # Builds and serves ObneNia on http://127.0.0.1:$PORT/ (default 8080):
 # PostgreSQL 15 (a cluster of its own, 127.0.0.1:5432), redis-server (127.0.0.1:6379), the
-# stand-ins in stubs/ (mail 2525, WeChat API 8091, appointment API 8093, e-invoice 8094, GPS receiver 8095; what they get in .run/<name>/),
+# stand-ins in stubs/ (mail 2525, WeChat API 8091, appointment API 8093, e-invoice 8094, GPS receiver 8095,
+# EDI partners 8096; what they get in .run/<name>/),
 # nginx in front of fastcgi-mono-server4 serving src/.
 #   ./start.sh            build, start what is not running, restart the site, wait until it answers
 #   ./start.sh stop       stop what it started (by the pid files)
@@ -78,9 +79,9 @@ redis_start() { # the real redis-server, with the password that src/Redis.vb nam
         --pidfile "$RUN/redis.pid" --dir "$RUN" --save '' --logfile "$RUN/redis.log"
 }
 
-stubs_start() { # the stand-ins the pages reach through web.config: mail (SmtpSink), WeChat API, appointment API, e-invoice, GPS receiver;
+stubs_start() { # the stand-ins the pages reach through web.config: mail (SmtpSink), WeChat API, appointment API, e-invoice, GPS receiver, and the EDI partners (through the EDI types of the seed);
     local name port # each keeps what it receives in .run/<name>/
-    for name in SmtpSink:2525 WeiXin:8091 Appointment:8093 EInvoice:8094 GPSRecv:8095; do
+    for name in SmtpSink:2525 WeiXin:8091 Appointment:8093 EInvoice:8094 GPSRecv:8095 EDIPartner:8096; do
         port=${name#*:}; name=${name%:*}
         alive "$RUN/$name.pid" && continue
         (cd "$ROOT" && flock /tmp/obnenia.build.lock dotnet build "stubs/$name/$name.vbproj" -nologo -v q -o "$RUN/bin-$name" >/dev/null)
@@ -111,7 +112,7 @@ stop_all() {
     stop_pid "$RUN/fastcgi.pid"; rm -f "$RUN/fastcgi.sock"
     stop_pid "$RUN/nginx.pid" QUIT
     stop_pid "$RUN/redis.pid"
-    for p in SmtpSink WeiXin Appointment EInvoice GPSRecv; do stop_pid "$RUN/$p.pid"; done
+    for p in SmtpSink WeiXin Appointment EInvoice GPSRecv EDIPartner; do stop_pid "$RUN/$p.pid"; done
     if as_pg "$PGBIN/pg_ctl" -D "$PGDATA" status >/dev/null 2>&1; then
         as_pg "$PGBIN/pg_ctl" -D "$PGDATA" -m fast -w stop >/dev/null
     fi

@@ -90,10 +90,16 @@ ALTER TABLE FinInvoiceVoucherTB
     ADD COLUMN IF NOT EXISTS AssistAccounting varchar(200), ADD COLUMN IF NOT EXISTS GovernmentSubsidies varchar(200), ADD COLUMN IF NOT EXISTS TransactionType varchar(200),
     ADD COLUMN IF NOT EXISTS status integer, ADD COLUMN IF NOT EXISTS MakingDate timestamp, ADD COLUMN IF NOT EXISTS MakingPersonNo varchar(200),
     ADD COLUMN IF NOT EXISTS DeleteFlag integer, ADD COLUMN IF NOT EXISTS DeleteDate timestamp, ADD COLUMN IF NOT EXISTS DeletePersonNo varchar(200);
--- The e-invoicing platform's issue call (BMSBWInvoicePrint, EDI method baiwang.output.invoice.issue); its address
--- (MTSendURL) is the platform's, to be set where it is used.
+-- The e-invoicing platform's issue call (BMSBWInvoicePrint, EDI method baiwang.output.invoice.issue), and the
+-- transport partner's calls (TMSOrderRec's order push, TMSCarBillRec's delivery bill push and withdrawal,
+-- TMSGetSignNum's sign sync); their address (MTSendURL) is the partners' stand-in, stubs/EDIPartner.
 INSERT INTO SysEDIOpMTType (EDIOpTypeIdx, EDIOpTypeName, EDIOpMethod, MTInOutType, MTSendURL, ValidFlag, MTEDINote)
-SELECT 5001, '全电发票开具', 'baiwang.output.invoice.issue', 0, '', 1, 'Issues a fully digital invoice (the invoice key as KeyID)'
-WHERE NOT EXISTS (SELECT 1 FROM SysEDIOpMTType WHERE EDIOpMethod = 'baiwang.output.invoice.issue');
+SELECT v.* FROM (VALUES
+    (5001, '全电发票开具', 'baiwang.output.invoice.issue', 0, 'http://127.0.0.1:8096/baiwang.output.invoice.issue', 1, 'Issues a fully digital invoice (the invoice key as KeyID)'),
+    (88001, '签收单同步', 'TMS.SignDeliverybill', 0, 'http://127.0.0.1:8096/TMS.SignDeliverybill', 1, 'The deliveries signed in a range of dates (KeyID to MainKey)'),
+    (88002, '订单推送', 'TMS.OrderBill', 0, 'http://127.0.0.1:8096/TMS.OrderBill', 1, 'Pushes a truck order (the order key as KeyID)'),
+    (88003, '送货单推送', 'TMS.SetDeliverybill', 0, 'http://127.0.0.1:8096/TMS.SetDeliverybill', 1, 'Pushes a delivery bill (the car bill key as KeyID)'),
+    (88004, '送货单废弃', 'TMS.DleDeliverybill', 0, 'http://127.0.0.1:8096/TMS.DleDeliverybill', 1, 'Withdraws a pushed delivery bill (the car bill key as KeyID)')
+) v WHERE NOT EXISTS (SELECT 1 FROM SysEDIOpMTType t WHERE t.EDIOpMethod = v.column3);
 -- The warehouses an invoice may name are its party's (BMSInvoiceRecl: MTWareHouse.ObjectNo).
 ALTER TABLE MTWareHouse ADD COLUMN IF NOT EXISTS ObjectNo varchar(200);

@@ -39,8 +39,9 @@ Namespace Global.Tatium.SysInterface
         ''' <summary>
         ''' Runs the EDI method oIn.Method as its valid operation type (SysEDIOpMTType.EDIOpMethod)
         ''' says: data received (MTInOutType 1) is kept; data to send (0) is posted to the type's
-        ''' address and the partner's answer comes back in oResult.Data. A call of a known type is
-        ''' kept in the history (SysEDIOpHis); every call is logged (SysEDIOpMain).
+        ''' address (oIn.DataContent, else the record oIn.KeyID names: RecordData) and the partner's
+        ''' answer comes back in oResult.Data, its refusal in oResult.ErrorMessage (Taken). A call of
+        ''' a known type is kept in the history (SysEDIOpHis); every call is logged (SysEDIOpMain).
         ''' </summary>
         Public Function EDIExecMethod(ByVal oIn As EDIReceive, ByVal oResult As EDIResult) As Boolean
             ErrorMessage = ""
@@ -54,7 +55,8 @@ Namespace Global.Tatium.SysInterface
                 oResult.ErrorMessage = "EDI方法" & oIn.Method & "不存在或无效"
             ElseIf oType.MTInOutType = 0 Then
                 Dim strAnswer As String = ""
-                If PostData(oType, oIn.DataContent, strAnswer) Then
+                If oIn.DataContent.Length = 0 Then oIn.DataContent = RecordData(oIn)
+                If PostData(oType, oIn.DataContent, strAnswer) AndAlso Taken(oIn, strAnswer) Then
                     oResult.OK = True
                     oResult.Data = strAnswer
                 Else
@@ -80,6 +82,69 @@ Namespace Global.Tatium.SysInterface
             oLog.MakeEDIResult(If(bFound, oType.EDIOpTypeIdx, 0), bFound AndAlso oType.MTInOutType <> 0, If(oResult.OK, 1, 0),
                                If(oResult.OK, "", oResult.ErrorMessage), -1, -1, oIn.MainKey, oIn.DataContent, oResult.Data, oIn.Note, 1)
             Return oResult.OK
+        End Function
+
+        ''' <summary>
+        ''' The record call oIn names by KeyID, as JSON of its fields: the rows of each of its tables
+        ''' under the table's name (an order with its parts; a delivery bill with its
+        ''' orders; an invoice with its fee lines and its buyer), or the sign sync's range KeyID to
+        ''' MainKey; "" for a method that names none.
+        ''' </summary>
+        Private Function RecordData(ByVal oIn As EDIReceive) As String
+            Dim lKey As Integer = CInt(m_objService.SB_MyVal(oIn.KeyID))
+            Dim oData As New Dictionary(Of String, Object)
+            Select Case oIn.Method.ToLower()
+                Case "tms.orderbill"
+                    oData("SvcOrderBill") = Rows("Select * From SvcOrderBill Where OrderBillID=?", lKey)
+                    For Each strPart As String In {"Customer", "Shipper", "Port", "Quantity", "Stock"}
+                        oData("SvcOrder" & strPart) = Rows("Select p.* From SvcOrder" & strPart & " p Inner Join SvcOrderBill o On o.Order" & strPart & "ID=p.Order" & strPart & "ID Where o.OrderBillID=?", lKey)
+                    Next
+                Case "tms.setdeliverybill", "tms.dledeliverybill"
+                    oData("TrkCarBill") = Rows("Select * From TrkCarBill Where TrkCarBillID=?", lKey)
+                    oData("SvcOrderBill") = Rows("Select * From SvcOrderBill Where OrderBillID In (Select OrderBillID From TrkTransBill Where TrkCarBillID=?) Order By OrderBillID", lKey)
+                Case "baiwang.output.invoice.issue"
+                    oData("SvcInvoice") = Rows("Select * From SvcInvoice Where InvoiceID=?", lKey)
+                    oData("SvcInvoiceFee") = Rows("Select * From SvcInvoiceFee Where InvoiceID=? Order By InvoiceFeeID", lKey)
+                    oData("MTObject") = Rows("Select m.* From MTObject m Inner Join SvcInvoice i On i.AccountObjectNo=m.ObjectNo Where i.InvoiceID=?", lKey)
+                Case "tms.signdeliverybill"
+                    oData("StartDate") = oIn.KeyID
+                    oData("EndDate") = oIn.MainKey
+                Case Else
+                    Return ""
+            End Select
+            Return Newtonsoft.Json.JsonConvert.SerializeObject(oData)
+        End Function
+
+        ''' <summary>The rows strSQL selects for key lKey, their fields named as the database names them (lower case).</summary>
+        Private Function Rows(ByVal strSQL As String, ByVal lKey As Integer) As DataTable
+            Dim oTable As DataTable = m_objService.DB_CmdTable(strSQL, lKey)
+            For Each oColumn As DataColumn In oTable.Columns
+                oColumn.ColumnName = oColumn.ColumnName.ToLower()
+            Next
+            Return oTable
+        End Function
+
+        ''' <summary>
+        ''' Whether the partner took call oIn: an answer {"success":false,"message":...} is its
+        ''' refusal (in ErrorMessage). What the pages read of a push follows a taken one: the order
+        ''' is marked pushed (SingleType 1), the delivery bill pushed (CarAirSeaType 1) with the
+        ''' code the partner answers (data.deliveryCode, as CarBillCode), a withdrawn one 2.
+        ''' </summary>
+        Private Function Taken(ByVal oIn As EDIReceive, ByVal strAnswer As String) As Boolean
+            Dim oAnswer As Newtonsoft.Json.Linq.JObject
+            Try
+                oAnswer = Newtonsoft.Json.Linq.JObject.Parse(strAnswer)
+            Catch
+                Return True
+            End Try
+            If oAnswer.Value(Of Boolean?)("success") = False Then ErrorMessage = oAnswer.Value(Of String)("message") & "" : Return False
+            Dim lKey As Integer = CInt(m_objService.SB_MyVal(oIn.KeyID))
+            Select Case oIn.Method.ToLower()
+                Case "tms.orderbill" : m_objService.DB_CmdTable("Update SvcOrderBill Set SingleType=1 Where OrderBillID=?", lKey)
+                Case "tms.setdeliverybill" : m_objService.DB_CmdTable("Update TrkCarBill Set CarAirSeaType=1, CarBillCode=? Where TrkCarBillID=?", CStr(oAnswer.SelectToken("data.deliveryCode")) & "", lKey)
+                Case "tms.dledeliverybill" : m_objService.DB_CmdTable("Update TrkCarBill Set CarAirSeaType=2 Where TrkCarBillID=?", lKey)
+            End Select
+            Return True
         End Function
 
         ''' <summary>

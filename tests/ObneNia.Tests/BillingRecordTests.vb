@@ -338,7 +338,8 @@ Public Class BillingRecordTests
     <Fact>
     Public Sub BMSBWInvoicePrintIssuesAReviewedFullyDigitalInvoiceOnlyFromAnInvoicingAccount()
         PageDriver.Scalar("insert into MTEmployee (EmployeeNo, EmployeeNameC, Password, PreviligeID, ValidFlag) values ('HQ-ZT', '开票员', 'hqzt', 1, 1) on conflict do nothing")
-        Dim i As Integer = Insert("insert into SvcInvoice (InvoiceCode, BusinessSHFlag, FirstSHFlag, InvoiceSpecies, InvoiceServiceType) values (@p0, 0, 1, 2, 0) returning InvoiceID", "FP" & Uniq())
+        Dim strCode As String = "FP" & Uniq()
+        Dim i As Integer = Insert("insert into SvcInvoice (InvoiceCode, BusinessSHFlag, FirstSHFlag, InvoiceSpecies, InvoiceServiceType) values (@p0, 0, 1, 2, 0) returning InvoiceID", strCode)
         PageDriver.Scalar("insert into SvcInvoiceFee (InvoiceID, PrintFeeName, FeeAmount) values (@p0, '*运输服务*运费', 100)", i)
         Dim d = PageDriver.Login("HQ-ZT", "hqzt")
         d.Open("BMSBWInvoicePrint.aspx?MainKey=" & i)
@@ -349,24 +350,19 @@ Public Class BillingRecordTests
         PageDriver.Scalar("insert into SvcInvoiceServiceDetail (InvoiceID) values (@p0)", i)
         Assert.Contains("该账户不是开票账户", PageDriver.Login().Open("BMSBWInvoicePrint.aspx?MainKey=" & i))
         Assert.Null(PageDriver.Scalar("select InvoiceIssuedPsnName from SvcInvoice where InvoiceID=@p0", i))
-        ' the platform (here the test) takes the issue call; the issuer names stand on the invoice
-        Dim lPort As Integer = Rnd.Next(20000, 30000)
-        Using oPlatform As New HttpListener()
-            oPlatform.Prefixes.Add("http://127.0.0.1:" & lPort & "/")
-            oPlatform.Start()
-            PageDriver.Scalar("update SysEDIOpMTType set MTSendURL=@p0 where EDIOpMethod='baiwang.output.invoice.issue'", "http://127.0.0.1:" & lPort & "/issue")
-            Dim tCall = oPlatform.GetContextAsync().ContinueWith(Function(t)
-                                                                      t.Result.Response.Close()
-                                                                      Return t.Result.Request.Url.AbsolutePath
-                                                                  End Function)
-            Try
-                Assert.Contains("开票成功", d.Open("BMSBWInvoicePrint.aspx?MainKey=" & i))
-                Assert.Equal("/issue", tCall.Result)
-            Finally
-                PageDriver.Scalar("update SysEDIOpMTType set MTSendURL='' where EDIOpMethod='baiwang.output.invoice.issue'")
-            End Try
-        End Using
+        ' the platform (stubs/EDIPartner) gets the invoice with its lines and buyer: one with no buyer it refuses, the issuer names stay
+        Assert.Contains("开票失败，发票没有购方", d.Open("BMSBWInvoicePrint.aspx?MainKey=" & i))
         Assert.Equal("张敏|张敏|刘建国", CStr(PageDriver.Scalar("select InvoiceIssuedPsnName||'|'||InvoiceCheckedPsnName||'|'||InvoiceCashPsnName from SvcInvoice where InvoiceID=@p0", i)))
-        Assert.Contains("开票失败，EDI操作类型5001没有发送地址", d.Open("BMSBWInvoicePrint.aspx?MainKey=" & i))
+        Dim strBuyer As String = "BW" & Uniq()
+        PageDriver.Scalar("insert into MTObject (ObjectNo, ObjectNameC, FinCode) values (@p0, '开票客户', @p0); update SvcInvoice set AccountObjectNo=@p0 where InvoiceID=@p1", strBuyer, i)
+        Assert.Contains("开票成功", d.Open("BMSBWInvoicePrint.aspx?MainKey=" & i))
+        Dim oSent = Text.Json.Nodes.JsonNode.Parse(PageDriver.Received("EDIPartner").Last(Function(s) s.Contains(strCode)))
+        Assert.Equal("*运输服务*运费|" & strBuyer, oSent("SvcInvoiceFee")(0)("printfeename").ToString() & "|" & oSent("MTObject")(0)("objectno").ToString())
+        ' the platform now holds the invoice it issued, under its next number and the total of the lines, for the buyer's MDM code
+        Dim lInvo As Integer = Insert("insert into SvcInvoice (AccountObjectNo) values (@p0) returning InvoiceID", strBuyer)
+        Dim d2 = PageDriver.Login()
+        d2.Open("SVCAddinvoiceChoice.aspx?InvoiceID=" & lInvo)
+        d2.Post("", PageDriver.Fields("CtlQuery1$go", "查询"))
+        Assert.Matches("<td>" & strCode & "</td><td>\d{8}</td><td>" & Date.Today.ToString("yyyy-MM-dd") & "</td><td>100</td><td>0</td><td>100</td>", d2.Html)
     End Sub
 End Class

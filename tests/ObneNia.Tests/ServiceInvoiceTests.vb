@@ -358,33 +358,21 @@ Public Class ServiceInvoiceTests
         Dim strMDM = "MDM" & Rnd.Next(100000, 999999)
         PageDriver.Scalar("update MTObject set FinCode=@p1 where ObjectNo=@p0", strCust, strMDM)
         Dim lInvo = CInt(PageDriver.Scalar("insert into SvcInvoice (AccountObjectNo) values (@p0) returning InvoiceID", strCust))
-        Dim oListener As New HttpListener()
-        Dim lPort = 18000 + Rnd.Next(0, 1000)
-        oListener.Prefixes.Add("http://127.0.0.1:" & lPort & "/")
-        oListener.Start()
-        Dim strAsked As String = ""
-        Dim oPlatform = Threading.Tasks.Task.Run(Sub()
-                                                    Dim ctx = oListener.GetContext()
-                                                    strAsked = New IO.StreamReader(ctx.Request.InputStream).ReadToEnd()
-                                                    Dim aBody = Text.Encoding.UTF8.GetBytes("{""success"":true,""data"":[{""invoiceCode"":""3100"",""invoiceNumber"":""N" & strMDM & """,""printDate"":""2026-03-04"",""amount"":""100"",""tax"":""6"",""totalAmount"":""106"",""remark"":""ok""}]}")
-                                                    ctx.Response.OutputStream.Write(aBody, 0, aBody.Length)
-                                                    ctx.Response.Close()
-                                                End Sub)
-        Try
-            PageDriver.Scalar("update SysEDIOpMTType set MTSendURL=@p0 where EDIOpMethod='InvoiceSearch'", "http://127.0.0.1:" & lPort & "/")
-            Dim d = PageDriver.Login()
-            d.Open("SVCAddinvoiceChoice.aspx?InvoiceID=" & lInvo)
-            Assert.Contains("onclick=""DoAddinv()""", d.Html)
-            d.Post("", PageDriver.Fields("CtlQuery1$go", "查询"))
-            oPlatform.Wait(5000)
-            Assert.Contains(strMDM, strAsked)
-            Assert.Contains("<td>N" & strMDM & "</td><td>2026-03-04</td><td>100</td><td>6</td><td>106</td>", d.Html)
-            PageDriver.Scalar("update MTObject set FinCode='' where ObjectNo=@p0", strCust)
-            d.Post("", PageDriver.Fields("CtlQuery1$go", "查询"))
-            Assert.Contains("该发票抬头供应商无MDM编码", d.Html)
-        Finally
-            PageDriver.Scalar("update SysEDIOpMTType set MTSendURL='' where EDIOpMethod='InvoiceSearch'")
-            oListener.Stop()
-        End Try
+        ' the platform (stubs/EDIPartner) holds an invoice the supplier issued: one placed in its folder .run/EDIPartner/invoices/
+        Dim strDir As String = AppContext.BaseDirectory
+        Do Until IO.File.Exists(IO.Path.Combine(strDir, "start.sh"))
+            strDir = IO.Path.GetDirectoryName(strDir.TrimEnd(IO.Path.DirectorySeparatorChar))
+        Loop
+        strDir = IO.Directory.CreateDirectory(IO.Path.Combine(strDir, ".run", "EDIPartner", "invoices")).FullName
+        IO.File.WriteAllText(IO.Path.Combine(strDir, "S" & strMDM & ".json"), "{""invoiceCode"":""3100"",""invoiceNumber"":""N" & strMDM & """,""printDate"":""2026-03-04"",""amount"":100,""tax"":6,""totalAmount"":106,""remark"":""ok"",""sellerMdmCode"":""" & strMDM & """}")
+        Dim d = PageDriver.Login()
+        d.Open("SVCAddinvoiceChoice.aspx?InvoiceID=" & lInvo)
+        Assert.Contains("onclick=""DoAddinv()""", d.Html)
+        d.Post("", PageDriver.Fields("CtlQuery1$go", "查询"))
+        Assert.Equal("{""mdmCode"":""" & strMDM & """}", PageDriver.Received("EDIPartner").Last())
+        Assert.Contains("<td>3100</td><td>N" & strMDM & "</td><td>2026-03-04</td><td>100</td><td>6</td><td>106</td>", d.Html)
+        PageDriver.Scalar("update MTObject set FinCode='' where ObjectNo=@p0", strCust)
+        d.Post("", PageDriver.Fields("CtlQuery1$go", "查询"))
+        Assert.Contains("该发票抬头供应商无MDM编码", d.Html)
     End Sub
 End Class

@@ -102,7 +102,7 @@ Public Class TruckOrderTests
         d.Post("BtnCommit")
         Assert.Contains("当前状态不为初始，不能修改为受理", d.Html)
         d.Post("BtnOrderPush")
-        Assert.Contains("未推送至瑞澜：EDI方法TMS.OrderBill不存在或无效", d.Html)
+        Assert.Contains("订单推送成功", d.Html)
     End Sub
 
     <Fact>
@@ -397,10 +397,10 @@ Public Class TruckOrderTests
         Assert.Equal(Date.Today.AddDays(-3).ToString("yyyy-MM-dd"), d.Value("dtstartDate"))
         d.Post("BtnSave", PageDriver.Fields("dtendDate", "2026-06-30"))
         Assert.Contains("同步入库单失败，EDI方法TMS.SignDeliverybill不存在或无效", d.Html)
-        PageDriver.Scalar("insert into SysEDIOpMTType(EDIOpTypeIdx,EDIOpTypeName,EDIOpMethod,MTInOutType,ValidFlag) values (88001,'签收单同步','TMS.SignDeliverybill',1,1)")
+        PageDriver.Scalar("update SysEDIOpMTType set ValidFlag=1 where EDIOpMethod='TMS.SignDeliverybill'")
         d.Post("BtnSave", PageDriver.Fields("dtendDate", "2026-06-30"))
         Assert.Contains("同步入库单成功", d.Html)
-        Assert.Equal("1|1", Row("select InFlag||'|'||ResultFlag from SysEDIOpMain where EDIOpTypeIdx=88001 and MainKey='2026-06-30' order by EDIOpMainID desc limit 1"))
+        Assert.Equal("0|1", Row("select InFlag||'|'||ResultFlag from SysEDIOpMain where EDIOpTypeIdx=88001 and MainKey='2026-06-30' order by EDIOpMainID desc limit 1"))
     End Sub
 
     <Fact>
