@@ -12,7 +12,7 @@
 <body>
     <form id="Form1" runat="server">
         <table>
-            <tr><td>ATDDate</td><td><cc1:CtlDate ID="dtATDDate" runat="server" /></td></tr>
+            <tr><td>ATDDate</td><td><cc1:CtlDate ID="dtATDDate" runat="server" ShowTime="true" /></td></tr>
             <tr><td></td><td><cc1:CtlButton ID="BtnSave1" runat="server" CaptionIndex="7004008" ClickFunction="document.getElementById('BtnSave').click()" /> <cc1:CtlButton ID="BtnBack" runat="server" Text="返回" ClickFunction="history.back()" /> <input type="button" id="BtnSave" runat="server" value="保存" /></td></tr>
         </table>
     </form>

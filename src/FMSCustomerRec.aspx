@@ -18,7 +18,7 @@
             <cc1:CtlText ID="txtCheckDocCode" runat="server" />
             <cc1:CtlMT ID="mtCustomStaffNo" runat="server" MTType="1" />
             <cc1:CtlMT ID="mtCheckStaffNo" runat="server" MTType="1" />
-            <cc1:CtlDate ID="dtEDISendDate" runat="server" />
+            <cc1:CtlDate ID="dtEDISendDate" runat="server" ShowTime="true" />
             <cc1:CtlMT ID="mtCustomDeClearPerNo" runat="server" MTType="1" />
             <cc1:CtlDate ID="dtCustomDeClearDate" runat="server" />
             <cc1:CtlMT ID="mtQuaClearPerNo" runat="server" MTType="1" />

@@ -24,8 +24,8 @@
             <cc1:CtlConst ID="ctAsignType" runat="server" ConstType="9000105" />
             <cc1:CtlMT ID="mtLoadingPortNo" runat="server" MTType="1702" />
             <cc1:CtlMT ID="mtDeliveryPortNo" runat="server" MTType="1702" />
-            <cc1:CtlDate ID="dtETDDate" runat="server" />
-            <cc1:CtlDate ID="dtETADate" runat="server" />
+            <cc1:CtlDate ID="dtETDDate" runat="server" ShowTime="true" />
+            <cc1:CtlDate ID="dtETADate" runat="server" ShowTime="true" />
             <input type="button" id="BtnSave" runat="server" value="保存" />
     </form>
 </body>

@@ -17,8 +17,8 @@
             <tr><td>FCLFlag</td><td><cc1:CtlConst ID="ctFCLFlag" runat="server" ConstType="9008701" /></td></tr>
             <tr><td>Mode</td><td><cc1:CtlConst ID="ctMode" runat="server" ConstType="9008709" /></td></tr>
             <tr><td>ShipperNo</td><td><cc1:CtlMT ID="mtShipperNo" runat="server" MTType="7" /></td></tr>
-            <tr><td>ETDDate</td><td><cc1:CtlDate ID="dtETDDate" runat="server" /></td></tr>
-            <tr><td>ETADate</td><td><cc1:CtlDate ID="dtETADate" runat="server" /></td></tr>
+            <tr><td>ETDDate</td><td><cc1:CtlDate ID="dtETDDate" runat="server" ShowTime="true" /></td></tr>
+            <tr><td>ETADate</td><td><cc1:CtlDate ID="dtETADate" runat="server" ShowTime="true" /></td></tr>
             <tr><td>FullNameShipperNo</td><td><cc1:CtlMT ID="mtFullNameShipperNo" runat="server" MTType="7" /></td></tr>
             <tr><td>Shipper</td><td><cc1:CtlText ID="txtShipper" runat="server" /></td></tr>
             <tr><td>JobOperator</td><td><cc1:CtlText ID="txtJobOperator" runat="server" /></td></tr>
@@ -27,7 +27,7 @@
             <tr><td>FullNameShipperName</td><td><cc1:CtlText ID="txtFullNameShipperName" runat="server" /></td></tr>
             <tr><td>CarrierName</td><td><cc1:CtlText ID="txtCarrierName" runat="server" /></td></tr>
             <tr><td>CustomerNo</td><td><cc1:CtlMT ID="mtCustomerNo" runat="server" MTType="7" /></td></tr>
-            <tr><td>ATADate</td><td><cc1:CtlDate ID="dtATADate" runat="server" /></td></tr>
+            <tr><td>ATADate</td><td><cc1:CtlDate ID="dtATADate" runat="server" ShowTime="true" /></td></tr>
             <tr><td>WMCount</td><td><cc1:CtlNumber ID="nmWMCount" runat="server" /></td></tr>
             <tr><td>CustomerName</td><td><cc1:CtlText ID="txtCustomerName" runat="server" /></td></tr>
             <tr><td>VessleName</td><td><cc1:CtlText ID="txtVessleName" runat="server" /></td></tr>

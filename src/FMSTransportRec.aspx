@@ -30,7 +30,7 @@
             <tr><td>ProcessFrmDate</td><td><cc1:CtlDate ID="dtProcessFrmDate" runat="server" /></td></tr>
             <tr><td>ProcessToDate</td><td><cc1:CtlDate ID="dtProcessToDate" runat="server" /></td></tr>
             <tr><td>SendBegDate</td><td><cc1:CtlDate ID="dtSendBegDate" runat="server" /></td></tr>
-            <tr><td>ActDepDate</td><td><cc1:CtlDate ID="dtActDepDate" runat="server" /></td></tr>
+            <tr><td>ActDepDate</td><td><cc1:CtlDate ID="dtActDepDate" runat="server" ShowTime="true" /></td></tr>
             <tr><td>TrkQtyCount</td><td><cc1:CtlNumber ID="nmTrkQtyCount" runat="server" /></td></tr>
             <tr><td>CarQtyCount</td><td><cc1:CtlNumber ID="nmCarQtyCount" runat="server" /></td></tr>
             <tr><td>BadQty</td><td><cc1:CtlNumber ID="nmBadQty" runat="server" /></td></tr>

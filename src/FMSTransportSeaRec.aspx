@@ -65,7 +65,7 @@
             <tr><td>DisPersonNo</td><td><cc1:CtlMT ID="mtDisPersonNo" runat="server" MTType="1" /></td></tr>
             <tr><td>DisDate</td><td><cc1:CtlDate ID="dtDisDate" runat="server" /></td></tr>
             <tr><td>LoadBegDate</td><td><cc1:CtlDate ID="dtLoadBegDate" runat="server" /></td></tr>
-            <tr><td>ActDepDate</td><td><cc1:CtlDate ID="dtActDepDate" runat="server" /></td></tr>
+            <tr><td>ActDepDate</td><td><cc1:CtlDate ID="dtActDepDate" runat="server" ShowTime="true" /></td></tr>
             <tr><td>OverFlag</td><td><cc1:CtlConst ID="ctOverFlag" runat="server" ConstType="9000105" /></td></tr>
             <tr><td>TrkOPNo</td><td><cc1:CtlMT ID="mtTrkOPNo" runat="server" MTType="1" /></td></tr>
             <tr><td>OverDate</td><td><cc1:CtlDate ID="dtOverDate" runat="server" /></td></tr>

@@ -18,10 +18,10 @@
             <tr><td>DriverName2</td><td><cc1:CtlText ID="txtDriverName2" runat="server" /></td></tr>
             <tr><td>LoadAddress</td><td><cc1:CtlText ID="txtLoadAddress" runat="server" /></td></tr>
             <tr><td>DestAddress</td><td><cc1:CtlText ID="txtDestAddress" runat="server" /></td></tr>
-            <tr><td>CarPreDepartDate</td><td><cc1:CtlDate ID="dtCarPreDepartDate" runat="server" /></td></tr>
-            <tr><td>CarActDepartDate</td><td><cc1:CtlDate ID="dtCarActDepartDate" runat="server" /></td></tr>
+            <tr><td>CarPreDepartDate</td><td><cc1:CtlDate ID="dtCarPreDepartDate" runat="server" ShowTime="true" /></td></tr>
+            <tr><td>CarActDepartDate</td><td><cc1:CtlDate ID="dtCarActDepartDate" runat="server" ShowTime="true" /></td></tr>
             <tr><td>OpNo</td><td><cc1:CtlMT ID="mtOpNo" runat="server" MTType="1" /></td></tr>
-            <tr><td>OPDate</td><td><cc1:CtlDate ID="dtOPDate" runat="server" /></td></tr>
+            <tr><td>OPDate</td><td><cc1:CtlDate ID="dtOPDate" runat="server" ShowTime="true" /></td></tr>
             <tr><td>OPNote</td><td><cc1:CtlText ID="txtOPNote" runat="server" /></td></tr>
             <tr><td colspan="2"><cc1:CtlTabExt ID="CtlTabExt1" runat="server" /></td></tr>
             <tr><td></td><td><input type="button" id="BtnSave" runat="server" value="保存" /> <input type="button" id="BtnNew" runat="server" value="BtnNew" /></td></tr>

@@ -37,7 +37,7 @@
             <tr><td>TotalVol</td><td><cc1:CtlNumber ID="nmTotalVol" runat="server" /></td></tr>
             <tr><td>PackageNo</td><td><cc1:CtlMT ID="mtPackageNo" runat="server" MTType="1302" /></td></tr>
             <tr><td>BadQtyCount</td><td><cc1:CtlNumber ID="nmBadQtyCount" runat="server" /></td></tr>
-            <tr><td>ATADate</td><td><cc1:CtlDate ID="dtATADate" runat="server" /></td></tr>
+            <tr><td>ATADate</td><td><cc1:CtlDate ID="dtATADate" runat="server" ShowTime="true" /></td></tr>
             <tr><td>Mark</td><td><cc1:CtlText ID="txtMark" runat="server" /></td></tr>
             <tr><td>InMainNote</td><td><cc1:CtlText ID="txtInMainNote" runat="server" /></td></tr>
             <tr><td>WearHouseSize</td><td><cc1:CtlText ID="txtWearHouseSize" runat="server" /></td></tr>

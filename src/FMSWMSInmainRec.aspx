@@ -27,7 +27,7 @@
             <tr><td>TotalVol</td><td><cc1:CtlNumber ID="nmTotalVol" runat="server" /></td></tr>
             <tr><td>Mark</td><td><cc1:CtlText ID="txtMark" runat="server" /></td></tr>
             <tr><td>DepartmentNo</td><td><cc1:CtlMT ID="mtDepartmentNo" runat="server" MTType="400" /></td></tr>
-            <tr><td>ATADate</td><td><cc1:CtlDate ID="dtATADate" runat="server" /></td></tr>
+            <tr><td>ATADate</td><td><cc1:CtlDate ID="dtATADate" runat="server" ShowTime="true" /></td></tr>
             <tr><td>SuckerDate</td><td><cc1:CtlDate ID="dtSuckerDate" runat="server" /></td></tr>
             <tr><td>InMainNote</td><td><cc1:CtlText ID="txtInMainNote" runat="server" /></td></tr>
             <tr><td colspan="2"><cc1:CtlEditGrid ID="CtlGridEdit1" runat="server" FormIndex="8703" /></td></tr>

@@ -8,7 +8,7 @@
 </head>
 <body>
     <form id="Form1" runat="server">
-        出库日期<cc1:CtlDate ID="dtStockOutDate" runat="server" />
+        出库日期<cc1:CtlDate ID="dtStockOutDate" runat="server" ShowTime="true" />
         出库人<cc1:CtlMT ID="mtStockOutPerNo" runat="server" MTType="1" />
         <cc1:CtlButton ID="BtnSave1" runat="server" CaptionIndex="7004008" ClickFunction="document.getElementById('BtnSave').click()" />
         <cc1:CtlButton ID="BtnBack" runat="server" Text="返回" ClickFunction="history.back()" />

@@ -54,8 +54,8 @@
             <tr><td>MiddlePortNo</td><td><cc1:CtlMT ID="mtMiddlePortNo" runat="server" MTType="1702" /></td></tr>
             <tr><td>DevportNo</td><td><cc1:CtlMT ID="mtDevportNo" runat="server" MTType="1702" /></td></tr>
             <tr><td>FinPortName</td><td><cc1:CtlText ID="txtFinPortName" runat="server" /></td></tr>
-            <tr><td>ETDDate</td><td><cc1:CtlDate ID="dtETDDate" runat="server" /></td></tr>
-            <tr><td>ETADate</td><td><cc1:CtlDate ID="dtETADate" runat="server" /></td></tr>
+            <tr><td>ETDDate</td><td><cc1:CtlDate ID="dtETDDate" runat="server" ShowTime="true" /></td></tr>
+            <tr><td>ETADate</td><td><cc1:CtlDate ID="dtETADate" runat="server" ShowTime="true" /></td></tr>
             <tr><td>TradeModeType</td><td><cc1:CtlConst ID="ctTradeModeType" runat="server" ConstType="9008711" /></td></tr>
             <tr><td>OMSTransModeType</td><td><cc1:CtlConst ID="ctOMSTransModeType" runat="server" ConstType="9008713" /></td></tr>
             <tr><td>FCLFlag</td><td><cc1:CtlConst ID="ctFCLFlag" runat="server" ConstType="9008701" /></td></tr>

@@ -81,7 +81,7 @@
             <tr><td>司机</td><td><cc1:CtlMT ID="mtDriverNo" runat="server" /></td></tr>
             <tr><td>GPS经度</td><td><cc1:CtlNumber ID="nmGPSLongitude" runat="server" /></td></tr>
             <tr><td>GPS纬度</td><td><cc1:CtlNumber ID="nmGPSLatitude" runat="server" /></td></tr>
-            <tr><td>GPS时间</td><td><cc1:CtlDate ID="dtGPSTime" runat="server" /></td></tr>
+            <tr><td>GPS时间</td><td><cc1:CtlDate ID="dtGPSTime" runat="server" ShowTime="true" /></td></tr>
             <tr><td>GPS位置</td><td><cc1:CtlText ID="txtGPSLocation" runat="server" /></td></tr>
             <tr><td>GPS状态</td><td><cc1:CtlConst ID="ctGPSStatus" runat="server" /></td></tr>
             <tr><td>GPS车辆编码</td><td><cc1:CtlText ID="txtGPSCarCode" runat="server" /></td></tr>

@@ -26,7 +26,7 @@
     <form id="Form1" runat="server">
         <table>
             <tr><td>发送人</td><td><cc1:CtlMT ID="mtMakingPersonNo" runat="server" MTType="1" /></td>
-                <td>发送日期</td><td><cc1:CtlDate ID="dtMakingDate" runat="server" /></td></tr>
+                <td>发送日期</td><td><cc1:CtlDate ID="dtMakingDate" runat="server" ShowTime="true" /></td></tr>
             <tr><td>主题</td><td colspan="3"><cc1:CtlText ID="txtSubstract" runat="server" /></td></tr>
             <tr><td>内容</td><td colspan="3"><cc1:CtlText ID="txtContent" runat="server" /></td></tr>
             <tr><td>级别</td><td><cc1:CtlNumber ID="nmLevelCount" runat="server" /></td>

@@ -40,8 +40,8 @@
             <tr><td>CarrierNo</td><td><cc1:CtlMT ID="mtCarrierNo" runat="server" MTType="1503" /></td></tr>
             <tr><td>ShippingDate</td><td><cc1:CtlDate ID="dtShippingDate" runat="server" /></td></tr>
             <tr><td>ArriveDate</td><td><cc1:CtlDate ID="dtArriveDate" runat="server" /></td></tr>
-            <tr><td>ATDDate</td><td><cc1:CtlDate ID="dtATDDate" runat="server" /></td></tr>
-            <tr><td>ATADate</td><td><cc1:CtlDate ID="dtATADate" runat="server" /></td></tr>
+            <tr><td>ATDDate</td><td><cc1:CtlDate ID="dtATDDate" runat="server" ShowTime="true" /></td></tr>
+            <tr><td>ATADate</td><td><cc1:CtlDate ID="dtATADate" runat="server" ShowTime="true" /></td></tr>
             <tr><td>SingleType</td><td><cc1:CtlConst ID="cSingleType" runat="server" ConstType="9008712" /></td></tr>
             <tr><td>TransModeType</td><td><cc1:CtlConst ID="ctTransModeType" runat="server" ConstType="9008713" /></td></tr>
             <tr><td>FCLFlag</td><td><cc1:CtlConst ID="cFCLFlag" runat="server" ConstType="9008701" /></td></tr>

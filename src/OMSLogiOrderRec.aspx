@@ -20,8 +20,8 @@
             <tr><td>PLTWareHouseNo</td><td><cc1:CtlMT ID="mtPLTWareHouseNo" runat="server" MTType="503" /></td></tr>
             <tr><td>PLTCustomNo</td><td><cc1:CtlMT ID="mtPLTCustomNo" runat="server" MTType="7" /></td></tr>
             <tr><td>PLTTruckNo</td><td><cc1:CtlMT ID="mtPLTTruckNo" runat="server" MTType="7" /></td></tr>
-            <tr><td>CtlDateETD</td><td><cc1:CtlDate ID="CtlDateETD" runat="server" /></td></tr>
-            <tr><td>CtlDateETA</td><td><cc1:CtlDate ID="CtlDateETA" runat="server" /></td></tr>
+            <tr><td>CtlDateETD</td><td><cc1:CtlDate ID="CtlDateETD" runat="server" ShowTime="true" /></td></tr>
+            <tr><td>CtlDateETA</td><td><cc1:CtlDate ID="CtlDateETA" runat="server" ShowTime="true" /></td></tr>
             <tr><td>AirSeaType</td><td><cc1:CtlConst ID="ctAirSeaType" runat="server" ConstType="9001814" /></td></tr>
             <tr><td>ImExType</td><td><cc1:CtlConst ID="ctImExType" runat="server" ConstType="9000703" /></td></tr>
             <tr><td>BLType</td><td><cc1:CtlConst ID="ctBLType" runat="server" ConstType="9008718" /></td></tr>
@@ -32,8 +32,8 @@
             <tr><td>RGType</td><td><cc1:CtlConst ID="ctRGType" runat="server" ConstType="9008720" /></td></tr>
             <tr><td>POL</td><td><cc1:CtlMT ID="mtPOL" runat="server" MTType="1702" /></td></tr>
             <tr><td>POD</td><td><cc1:CtlMT ID="mtPOD" runat="server" MTType="1702" /></td></tr>
-            <tr><td>RETD</td><td><cc1:CtlDate ID="dtRETD" runat="server" /></td></tr>
-            <tr><td>RETA</td><td><cc1:CtlDate ID="dtRETA" runat="server" /></td></tr>
+            <tr><td>RETD</td><td><cc1:CtlDate ID="dtRETD" runat="server" ShowTime="true" /></td></tr>
+            <tr><td>RETA</td><td><cc1:CtlDate ID="dtRETA" runat="server" ShowTime="true" /></td></tr>
             <tr><td>POLName</td><td><cc1:CtlText ID="txtPOLName" runat="server" /></td></tr>
             <tr><td>PODName</td><td><cc1:CtlText ID="txtPODName" runat="server" /></td></tr>
             <tr><td>IncotermType</td><td><cc1:CtlConst ID="ctIncotermType" runat="server" ConstType="9008719" /></td></tr>

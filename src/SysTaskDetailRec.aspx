@@ -15,8 +15,8 @@
             <tr><td>间隔</td><td><cc1:CtlNumber ID="nmInterval" runat="server" /></td></tr>
             <tr><td>时间单位</td><td><cc1:CtlConst ID="ctTimeUntilType" runat="server" ConstType="9000112" /></td></tr>
             <tr><td>插件名</td><td><cc1:CtlText ID="txtPlugInName" runat="server" /></td></tr>
-            <tr><td>上次执行</td><td><cc1:CtlDate ID="dtLastRunDate" runat="server" /></td></tr>
-            <tr><td>下次执行</td><td><cc1:CtlDate ID="dtNextRunDate" runat="server" /></td></tr>
+            <tr><td>上次执行</td><td><cc1:CtlDate ID="dtLastRunDate" runat="server" ShowTime="true" /></td></tr>
+            <tr><td>下次执行</td><td><cc1:CtlDate ID="dtNextRunDate" runat="server" ShowTime="true" /></td></tr>
             <tr><td>执行结果</td><td><cc1:CtlConst ID="ctResultFlag" runat="server" ConstType="9000113" /></td></tr>
             <tr><td>有效标识</td><td><cc1:CtlConst ID="ctValidFlag" runat="server" ConstType="9000101" /></td></tr>
             <tr><td>错误信息</td><td><cc1:CtlText ID="txtErrorNote" runat="server" Rows="3" /></td></tr>

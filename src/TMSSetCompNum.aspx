@@ -11,7 +11,7 @@
         <input type="hidden" id="lOK" value="<%= lOK %>" />
         <table>
             <tr><td>实际赔偿数量</td><td><cc1:CtlNumber ID="nmCompensateCount" runat="server" /></td></tr>
-            <tr><td>赔偿日期</td><td><cc1:CtlDate ID="dtCompensateDate" runat="server" /></td></tr>
+            <tr><td>赔偿日期</td><td><cc1:CtlDate ID="dtCompensateDate" runat="server" ShowTime="true" /></td></tr>
             <tr><td>登记人</td><td><cc1:CtlMT ID="mtCompensatePersonNo" runat="server" MTType="1" /></td></tr>
             <tr><td></td><td><input type="button" id="BtnSave" runat="server" value="保存" />
                 <cc1:CtlButton ID="BtnSave1" runat="server" Text="关闭" ClickFunction="window.close()" /></td></tr>

@@ -190,7 +190,7 @@ Namespace Global.AWWebSvrCtl.CustomControls
         End Sub
 
         Protected Overrides Sub RenderInput(ByVal writer As HtmlTextWriter)
-            writer.Write("<input type=""text"" placeholder=""yyyy-MM-dd"" value=""" & CtlDB.Attr(Text) & """" & InputAttrs("readonly=""readonly""") & " />")
+            writer.Write("<input type=""text"" placeholder=""" & If(ShowTime, "yyyy-MM-dd HH:mm", "yyyy-MM-dd") & """ value=""" & CtlDB.Attr(Text) & """" & InputAttrs("readonly=""readonly""") & " />")
         End Sub
     End Class
 

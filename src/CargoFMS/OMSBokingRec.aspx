@@ -51,8 +51,8 @@
             <tr><td>LodportNo</td><td><cc1:CtlMT ID="mtLodportNo" runat="server" MTType="1702" /></td></tr>
             <tr><td>MiddlePortNo</td><td><cc1:CtlMT ID="mtMiddlePortNo" runat="server" MTType="1702" /></td></tr>
             <tr><td>DevportNo</td><td><cc1:CtlMT ID="mtDevportNo" runat="server" MTType="1702" /></td></tr>
-            <tr><td>ETDDate</td><td><cc1:CtlDate ID="dtETDDate" runat="server" /></td></tr>
-            <tr><td>ETADate</td><td><cc1:CtlDate ID="dtETADate" runat="server" /></td></tr>
+            <tr><td>ETDDate</td><td><cc1:CtlDate ID="dtETDDate" runat="server" ShowTime="true" /></td></tr>
+            <tr><td>ETADate</td><td><cc1:CtlDate ID="dtETADate" runat="server" ShowTime="true" /></td></tr>
             <tr><td>Insurance</td><td><cc1:CtlConst ID="ctInsurance" runat="server" ConstType="9000105" /></td></tr>
             <tr><td>QtyCount</td><td><cc1:CtlNumber ID="nmQtyCount" runat="server" /></td></tr>
             <tr><td>PackageNo</td><td><cc1:CtlMT ID="mtPackageNo" runat="server" MTType="1302" /></td></tr>

@@ -16,7 +16,7 @@
 <body>
     <form id="Form1" runat="server">
         <table>
-            <tr><td>到站时间</td><td><cc1:CtlDate ID="dtOrderNode9Date" runat="server" /></td></tr>
+            <tr><td>到站时间</td><td><cc1:CtlDate ID="dtOrderNode9Date" runat="server" ShowTime="true" /></td></tr>
             <tr><td colspan="2"><cc1:CtlGridEdit ID="CtlGridEdit1" runat="server" FormIndex="19000" /></td></tr>
         </table>
         <div><cc1:CtlButton ID="BtnSave1" runat="server" CaptionIndex="7004008" ClickFunction="document.getElementById('BtnSave').click()" /> <input type="button" id="BtnSave" runat="server" value="保存" /></div>

@@ -32,7 +32,7 @@
             <tr><td>制单日期</td><td><cc1:CtlDate ID="dtMakingDate" runat="server" /></td><td>制单人</td><td><cc1:CtlMT ID="mtMakingPersonNo" runat="server" MTType="1" /></td><td>危险等级</td><td><cc1:CtlConst ID="ctDangerousLevel" runat="server" /></td></tr>
             <tr><td>页数</td><td><cc1:CtlNumber ID="nmPageNumber" runat="server" /></td><td>发货人</td><td><cc1:CtlText ID="txtItemShipper" runat="server" /></td><td>实际发货人</td><td><cc1:CtlText ID="txtItemActShipperName" runat="server" /></td></tr>
             <tr><td>发货电话</td><td><cc1:CtlText ID="txtItemShipperTel" runat="server" /></td><td>收货人</td><td><cc1:CtlText ID="txtConsignee" runat="server" /></td><td>实际收货人</td><td><cc1:CtlText ID="txtActConsignee" runat="server" /></td></tr>
-            <tr><td>收货电话</td><td><cc1:CtlText ID="txtConsigneeTel" runat="server" /></td><td>备注</td><td><cc1:CtlText ID="txtCargoItemNote" runat="server" /></td><td>到站日期</td><td><cc1:CtlDate ID="dtRailWayStationDate" runat="server" /></td></tr>
+            <tr><td>收货电话</td><td><cc1:CtlText ID="txtConsigneeTel" runat="server" /></td><td>备注</td><td><cc1:CtlText ID="txtCargoItemNote" runat="server" /></td><td>到站日期</td><td><cc1:CtlDate ID="dtRailWayStationDate" runat="server" ShowTime="true" /></td></tr>
         </table>
         <div><cc1:CtlButton ID="BtnSave1" runat="server" CaptionIndex="7004008" ClickFunction="if(typeof SysChkFormInput!='function'||SysChkFormInput())document.getElementById('BtnSave').click();" />
             <cc1:CtlButton ID="BtnNew1" runat="server" Text="新增" ClickFunction="document.getElementById('BtnNew').click();" />

@@ -10,7 +10,7 @@
     <form id="Form1" runat="server">
         <table>
             <tr><td>回单号</td><td><cc1:CtlText ID="txtOrderAgentNo" runat="server" /></td><td>回单人</td><td><cc1:CtlMT ID="mtWebMBLPersonNo" runat="server" MTType="1" /></td></tr>
-            <tr><td>回单日期</td><td><cc1:CtlDate ID="dtWebMBLDate" runat="server" /></td><td>备注</td><td><cc1:CtlText ID="txtTrcMBadNote" runat="server" /></td></tr>
+            <tr><td>回单日期</td><td><cc1:CtlDate ID="dtWebMBLDate" runat="server" ShowTime="true" /></td><td>备注</td><td><cc1:CtlText ID="txtTrcMBadNote" runat="server" /></td></tr>
         </table>
         <div><cc1:CtlButton ID="BtnSave1" runat="server" CaptionIndex="7004008" ClickFunction="document.getElementById('BtnSave').click();" />
             <cc1:CtlButton ID="BtnNew" runat="server" Text="新增" ClickFunction="location.href=location.pathname;" />

@@ -12,7 +12,7 @@
         <table>
             <tr><td>TraceNote</td><td><cc1:CtlText ID="txtTraceNote" runat="server" /></td></tr>
             <tr><td>TracePersonNo</td><td><cc1:CtlMT ID="mtTracePersonNo" runat="server" MTType="1" /></td></tr>
-            <tr><td>TraceDate</td><td><cc1:CtlDate ID="dtTraceDate" runat="server" /></td></tr>
+            <tr><td>TraceDate</td><td><cc1:CtlDate ID="dtTraceDate" runat="server" ShowTime="true" /></td></tr>
         </table>
         <div><cc1:CtlButton ID="BtnSave1" runat="server" CaptionIndex="7004008" ClickFunction="document.getElementById('BtnSave').click()" /> <input type="button" id="BtnSave" runat="server" value="保存" /></div>
     </form>

@@ -15,7 +15,7 @@
             <tr><td>经度</td><td><cc1:CtlNumber ID="nmTrcLongitude" runat="server" /></td></tr>
             <tr><td>纬度</td><td><cc1:CtlNumber ID="nmTrcLatitude" runat="server" /></td></tr>
             <tr><td>地址</td><td><cc1:CtlText ID="txtTraceAddress" runat="server" /></td></tr>
-            <tr><td>跟踪日期</td><td><cc1:CtlDate ID="dtShowDate" runat="server" /></td></tr>
+            <tr><td>跟踪日期</td><td><cc1:CtlDate ID="dtShowDate" runat="server" ShowTime="true" /></td></tr>
             <tr><td>备注</td><td><cc1:CtlText ID="txtTraceNote" runat="server" /></td></tr>
             <tr><td>制单人</td><td><cc1:CtlMT ID="mtMakingPersonNo" runat="server" MTType="1" /></td></tr>
             <tr><td>制单日期</td><td><cc1:CtlDate ID="dtMakingDate" runat="server" /></td></tr>

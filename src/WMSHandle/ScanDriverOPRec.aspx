@@ -21,10 +21,10 @@
         子作业<cc1:CtlText ID="txtSubWorkCode" runat="server" />
         到达说明<cc1:CtlText ID="txtArriveNote" runat="server" />
         <asp:ImageButton ID="ImageButton1" runat="server" AlternateText="到达" />
-        开始<cc1:CtlDate ID="dtBeginDate" runat="server" />
+        开始<cc1:CtlDate ID="dtBeginDate" runat="server" ShowTime="true" />
         说明<cc1:CtlText ID="txtProcessNote" runat="server" />
         <asp:ImageButton ID="ImageButton2" runat="server" AlternateText="开始" />
-        完成<cc1:CtlDate ID="dtOverDate" runat="server" />
+        完成<cc1:CtlDate ID="dtOverDate" runat="server" ShowTime="true" />
         完成说明<cc1:CtlText ID="txtOverNote" runat="server" />
         <asp:ImageButton ID="ImageButton3" runat="server" AlternateText="完成" />
         <% if (bSaveOK) { %><div id="SaveOK">保存成功</div><% } %>

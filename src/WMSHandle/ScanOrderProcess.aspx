@@ -12,7 +12,7 @@
         订单号<cc1:CtlText ID="txtOrderBillCode" runat="server" />
         发货<cc1:CtlDate ID="dtShippingDate" runat="server" />
         客户<cc1:CtlMT ID="mtCustomerNo" runat="server" MTType="7" />
-        到达<cc1:CtlDate ID="dtArriveDate" runat="server" />
+        到达<cc1:CtlDate ID="dtArriveDate" runat="server" ShowTime="true" />
         件数<cc1:CtlNumber ID="nmTrkQtyCount" runat="server" />
         城市<cc1:CtlMT ID="mtDeliveryCityNo" runat="server" />
         区域<cc1:CtlMT ID="mtDeliveryAreaNo" runat="server" />

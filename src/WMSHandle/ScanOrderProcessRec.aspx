@@ -11,13 +11,13 @@
     <form id="Form1" runat="server">
         订单号<cc1:CtlText ID="txtOrderBillCode" runat="server" />
         状态<cc1:CtlConst ID="ctBillStatus" runat="server" />
-        开始<cc1:CtlDate ID="dtBeginDate" runat="server" />
+        开始<cc1:CtlDate ID="dtBeginDate" runat="server" ShowTime="true" />
         作业<cc1:CtlText ID="txtWorkCode" runat="server" />
         联系人<cc1:CtlText ID="txtPrcContact" runat="server" />
         电话<cc1:CtlText ID="txtPrcTel" runat="server" />
         地址<cc1:CtlText ID="txtPrcAddr" runat="server" />
         说明<cc1:CtlText ID="txtProcessNote" runat="server" />
-        完成<cc1:CtlDate ID="dtOverDate" runat="server" />
+        完成<cc1:CtlDate ID="dtOverDate" runat="server" ShowTime="true" />
         子作业<cc1:CtlText ID="txtSubWorkCode" runat="server" />
         备注<cc1:CtlText ID="txtPrcNote" runat="server" />
         <input type="button" id="BtnSave" runat="server" />
