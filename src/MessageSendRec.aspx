@@ -31,8 +31,8 @@
             <tr><td>内容</td><td colspan="3"><cc1:CtlText ID="txtContent" runat="server" /></td></tr>
             <tr><td>级别</td><td><cc1:CtlNumber ID="nmLevelCount" runat="server" /></td>
                 <td>消息类型</td><td><cc1:CtlConst ID="ctMessageType" runat="server" ConstType="9000291" /></td></tr>
-            <tr><td>有效期自</td><td><cc1:CtlDate ID="dtValidFromDate" runat="server" /></td>
-                <td>至</td><td><cc1:CtlDate ID="dtValidToDate" runat="server" /></td></tr>
+            <tr><td>有效期自</td><td><cc1:CtlDate ID="dtValidFromDate" runat="server" ShowTime="true" /></td>
+                <td>至</td><td><cc1:CtlDate ID="dtValidToDate" runat="server" ShowTime="true" /></td></tr>
             <tr><td>备注</td><td><cc1:CtlText ID="txtMsgNote" runat="server" /></td>
                 <td>链接</td><td><cc1:CtlText ID="txtHTMLLink" runat="server" /></td></tr>
             <tr><td>有效标识</td><td><cc1:CtlConst ID="ctValidFlag" runat="server" ConstType="9000101" /></td>
