@@ -6,15 +6,12 @@
 ' factories ("一厂", "二厂") take deliveries on working days in four periods, each with room for
 ' 10 trucks, 5 containers and 3 rail cars; a past date or a weekend has none.
 Imports System.Net
-Imports System.IO
-Imports System.Text
 Imports System.Text.Json
 Imports System.Text.Json.Nodes
 
 Namespace Global.ObneNiaStubs
     Public Class AppointmentApi
-        Private ReadOnly m_oListener As New HttpListener
-        Private ReadOnly m_strDir As String
+        Inherits HttpStub
         ''' <summary>The bodies (JSON) of the requests received, in order.</summary>
         Public ReadOnly Property Requests As New List(Of String)
         Private ReadOnly m_oCodes As New Dictionary(Of String, String)
@@ -23,51 +20,19 @@ Namespace Global.ObneNiaStubs
         Private Shared ReadOnly Room() As KeyValuePair(Of String, Integer) = {New KeyValuePair(Of String, Integer)("car", 10), New KeyValuePair(Of String, Integer)("cabinet", 5), New KeyValuePair(Of String, Integer)("card", 3)}
 
         Public Sub New(Optional ByVal lPort As Integer = 8093, Optional ByVal strDir As String = "")
-            m_oListener.Prefixes.Add("http://127.0.0.1:" & lPort & "/")
-            m_strDir = strDir
+            MyBase.New(lPort, strDir)
         End Sub
 
-        Public Sub Start()
-            m_oListener.Start()
-            Dim oThread As New Threading.Thread(AddressOf Serve) With {.IsBackground = True}
-            oThread.Start()
-        End Sub
-
-        Public Sub [Stop]()
-            m_oListener.Close()
-        End Sub
-
-        Private Sub Serve()
-            While m_oListener.IsListening
-                Dim oCtx As HttpListenerContext
-                Try
-                    oCtx = m_oListener.GetContext()
-                Catch
-                    Return
-                End Try
-                Dim strAns As String
-                If oCtx.Request.Url.AbsolutePath.EndsWith("/getDriverAvailableSrmMstAppointmentPeriodAll") AndAlso oCtx.Request.HttpMethod = "POST" Then
-                    Using oReader As New StreamReader(oCtx.Request.InputStream, Encoding.UTF8)
-                        strAns = Answer(oReader.ReadToEnd())
-                    End Using
-                Else
-                    strAns = "{""code"":0,""info"":""unknown""}"
-                End If
-                Dim aBytes() As Byte = Encoding.UTF8.GetBytes(strAns)
-                oCtx.Response.ContentType = "application/json"
-                oCtx.Response.OutputStream.Write(aBytes, 0, aBytes.Length)
-                oCtx.Response.Close()
-            End While
-        End Sub
+        Protected Overrides Function Respond(ByVal oRequest As HttpListenerRequest, ByVal strBody As String, ByRef strType As String) As String
+            If oRequest.Url.AbsolutePath.EndsWith("/getDriverAvailableSrmMstAppointmentPeriodAll") AndAlso oRequest.HttpMethod = "POST" Then Return Answer(strBody)
+            Return "{""code"":0,""info"":""unknown""}"
+        End Function
 
         ''' <summary>The free periods for the request strBody (kept first).</summary>
         Public Function Answer(ByVal strBody As String) As String
             SyncLock Requests
                 Requests.Add(strBody)
-                If m_strDir.Length > 0 Then
-                    Directory.CreateDirectory(m_strDir)
-                    File.WriteAllText(Path.Combine(m_strDir, Now.ToString("yyyyMMddHHmmssfff") & "_" & Requests.Count & ".json"), strBody)
-                End If
+                Keep(Requests.Count & ".json", strBody)
                 Dim oReq As JsonNode
                 Try
                     oReq = JsonNode.Parse(strBody)

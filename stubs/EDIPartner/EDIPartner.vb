@@ -17,55 +17,29 @@
 '   deliveries it holds that it took in that range.
 Imports System.Net
 Imports System.IO
-Imports System.Text
 Imports System.Text.Json
 Imports System.Text.Json.Nodes
 
 Namespace Global.ObneNiaStubs
     Public Class EDIPartner
-        Private ReadOnly m_oListener As New HttpListener
-        Private ReadOnly m_strDir As String
+        Inherits HttpStub
         Private m_lCount As Integer
         Private Shared ReadOnly Options As New JsonSerializerOptions With {.Encoder = System.Text.Encodings.Web.JavaScriptEncoder.UnsafeRelaxedJsonEscaping}
 
         Public Sub New(ByVal lPort As Integer, ByVal strDir As String)
-            m_oListener.Prefixes.Add("http://127.0.0.1:" & lPort & "/")
-            m_strDir = strDir
+            MyBase.New(lPort, strDir)
         End Sub
 
-        Public Sub Start()
-            m_oListener.Start()
-            Dim oThread As New Threading.Thread(AddressOf Serve) With {.IsBackground = True}
-            oThread.Start()
-        End Sub
-
-        Private Sub Serve()
-            While m_oListener.IsListening
-                Dim oCtx As HttpListenerContext
-                Try
-                    oCtx = m_oListener.GetContext()
-                Catch
-                    Return
-                End Try
-                Dim strMethod As String = oCtx.Request.Url.AbsolutePath.Trim("/"c)
-                Dim strBody As String
-                Using oReader As New StreamReader(oCtx.Request.InputStream, Encoding.UTF8)
-                    strBody = oReader.ReadToEnd()
-                End Using
-                Dim oAnswer As JsonObject
-                m_lCount += 1
-                File.WriteAllText(Path.Combine(Folder(""), Now.ToString("yyyyMMddHHmmssfff") & "_" & m_lCount & "_" & strMethod & ".json"), strBody)
-                Try
-                    oAnswer = Answer(strMethod, JsonNode.Parse(strBody).AsObject())
-                Catch ex As Exception
-                    oAnswer = Refuse("请求格式错误：" & ex.Message)
-                End Try
-                Dim aBytes() As Byte = Encoding.UTF8.GetBytes(oAnswer.ToJsonString(Options))
-                oCtx.Response.ContentType = "application/json"
-                oCtx.Response.OutputStream.Write(aBytes, 0, aBytes.Length)
-                oCtx.Response.Close()
-            End While
-        End Sub
+        Protected Overrides Function Respond(ByVal oRequest As HttpListenerRequest, ByVal strBody As String, ByRef strType As String) As String
+            Dim strMethod As String = oRequest.Url.AbsolutePath.Trim("/"c)
+            m_lCount += 1
+            Keep(m_lCount & "_" & strMethod & ".json", strBody)
+            Try
+                Return Answer(strMethod, JsonNode.Parse(strBody).AsObject()).ToJsonString(Options)
+            Catch ex As Exception
+                Return Refuse("请求格式错误：" & ex.Message).ToJsonString(Options)
+            End Try
+        End Function
 
         Private Function Answer(ByVal strMethod As String, ByVal oReq As JsonObject) As JsonObject
             Select Case strMethod

@@ -5,57 +5,34 @@
 ' total of the items, or 9999 with the reason when there is no buyer or nothing to invoice. Nothing leaves the machine.
 Imports System.Net
 Imports System.IO
-Imports System.Text
 Imports System.Xml.Linq
 
 Namespace Global.ObneNiaStubs
     Public Class EInvoiceService
+        Inherits HttpStub
         Private Const SERVICE_NS As String = "http://service.sl.shdzfp.sajt"
-        Private ReadOnly m_oListener As New HttpListener
-        Private ReadOnly m_strDir As String
         ''' <summary>The invoices (in0) received, in order.</summary>
         Public ReadOnly Property Invoices As New List(Of String)
 
         Public Sub New(Optional ByVal lPort As Integer = 8094, Optional ByVal strDir As String = "")
-            m_oListener.Prefixes.Add("http://127.0.0.1:" & lPort & "/")
-            m_strDir = strDir
+            MyBase.New(lPort, strDir)
         End Sub
 
-        Public Sub Start()
-            m_oListener.Start()
-            Dim oThread As New Threading.Thread(AddressOf Serve) With {.IsBackground = True}
-            oThread.Start()
-        End Sub
-
-        Private Sub Serve()
-            While m_oListener.IsListening
-                Dim oCtx As HttpListenerContext
-                Try
-                    oCtx = m_oListener.GetContext()
-                Catch
-                    Return
-                End Try
-                Dim strAns As String
-                Try
-                    Dim oEnv As XDocument
-                    Using oReader As New StreamReader(oCtx.Request.InputStream, Encoding.UTF8)
-                        oEnv = XDocument.Parse(oReader.ReadToEnd())
-                    End Using
-                    Dim oIn As XElement = oEnv.Descendants(XName.Get("in0", SERVICE_NS)).FirstOrDefault()
-                    If oIn Is Nothing Then oIn = oEnv.Descendants("in0").First()
-                    strAns = Issue(oIn.Value)
-                Catch ex As Exception
-                    strAns = Answer("9999", "bad request: " & ex.Message, "", "", 0)
-                End Try
-                Dim oBody As New XElement(XName.Get("eiInterfaceResponse", SERVICE_NS), New XElement(XName.Get("return", SERVICE_NS), strAns))
-                Dim strSoap As String = "<?xml version=""1.0"" encoding=""utf-8""?><soapenv:Envelope xmlns:soapenv=""http://schemas.xmlsoap.org/soap/envelope/""><soapenv:Body>" &
-                    oBody.ToString(SaveOptions.DisableFormatting) & "</soapenv:Body></soapenv:Envelope>"
-                Dim aBytes() As Byte = Encoding.UTF8.GetBytes(strSoap)
-                oCtx.Response.ContentType = "text/xml; charset=utf-8"
-                oCtx.Response.OutputStream.Write(aBytes, 0, aBytes.Length)
-                oCtx.Response.Close()
-            End While
-        End Sub
+        Protected Overrides Function Respond(ByVal oRequest As HttpListenerRequest, ByVal strBody As String, ByRef strType As String) As String
+            Dim strAns As String
+            Try
+                Dim oEnv As XDocument = XDocument.Parse(strBody)
+                Dim oIn As XElement = oEnv.Descendants(XName.Get("in0", SERVICE_NS)).FirstOrDefault()
+                If oIn Is Nothing Then oIn = oEnv.Descendants("in0").First()
+                strAns = Issue(oIn.Value)
+            Catch ex As Exception
+                strAns = Answer("9999", "bad request: " & ex.Message, "", "", 0)
+            End Try
+            Dim oBody As New XElement(XName.Get("eiInterfaceResponse", SERVICE_NS), New XElement(XName.Get("return", SERVICE_NS), strAns))
+            strType = "text/xml; charset=utf-8"
+            Return "<?xml version=""1.0"" encoding=""utf-8""?><soapenv:Envelope xmlns:soapenv=""http://schemas.xmlsoap.org/soap/envelope/""><soapenv:Body>" &
+                oBody.ToString(SaveOptions.DisableFormatting) & "</soapenv:Body></soapenv:Envelope>"
+        End Function
 
         ''' <summary>Keeps the invoice and answers it.</summary>
         Private Function Issue(ByVal strInvoice As String) As String
@@ -65,8 +42,7 @@ Namespace Global.ObneNiaStubs
                 Invoices.Add(strInvoice)
                 lCount = Invoices.Count
                 If m_strDir.Length > 0 Then
-                    Directory.CreateDirectory(m_strDir)
-                    File.WriteAllText(Path.Combine(m_strDir, Now.ToString("yyyyMMddHHmmssfff") & "_" & lCount & ".xml"), strInvoice)
+                    Keep(lCount & ".xml", strInvoice)
                     lCount = Directory.GetFiles(m_strDir).Length
                 End If
             End SyncLock
