@@ -189,7 +189,7 @@ Public Class FreightTests
         Assert.Equal(1, CInt(PageDriver.Scalar("select OverFlag from SvcOrderProcess where OrderProcessID=@p0 and OverNote='ok'", k)))
         PageDriver.Scalar("update SvcOrderProcess set DriverPersonNo='D2', PrcAddr='P' || OrderProcessID where OrderProcessID=@p0", k)
         Assert.Contains("ScanDriverOPRec.aspx?OrderProcessID=" & k & "&", d.Open("WMSHandle/ScanDriverOPList.aspx?UID=D2").Replace("&amp;", "&"))
-        Assert.DoesNotContain("P" & k, d.Open("WMSHandle/ScanAttitudeList.aspx?UID=D3"))
+        Assert.DoesNotContain("<td>P" & k & "</td>", d.Open("WMSHandle/ScanAttitudeList.aspx?UID=D3"))
     End Sub
     <Fact>
     Public Sub NewLogisticsOrderOpensThePageOfItsKind()

@@ -32,7 +32,7 @@ Public Class OtherPagesTests
         ScriptPrintTests.Ajax("<MethodPara><OPType>920201</OPType><AjaxType>1</AjaxType><Para1 Value=""" & id & """/><Para2 Value=""admin""/></MethodPara>")
         Assert.Equal(1L, PageDriver.Scalar("select count(*) from MsgToPerson where MessageID=@p0", id))
         d.Open("MessageSendRec.aspx?MainKey=" & id)
-        Assert.Contains("<td>admin</td>", d.Html)
+        Assert.Matches("CtlListView1\$chk"" value=""\d+"" /></td><td>admin</td>", d.Html)   ' the recipients, not the employees to pick from
         Assert.Contains("function OnRemove()", d.Html)
         Dim toId = PageDriver.Scalar("select ToPersonID from MsgToPerson where MessageID=@p0", id)
         ScriptPrintTests.Ajax("<MethodPara><OPType>920101</OPType><AjaxType>1</AjaxType><Para1 Value=""" & id & """/><Para2 Value=""" & toId.ToString() & """/></MethodPara>")

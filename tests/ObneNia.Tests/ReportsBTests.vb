@@ -66,7 +66,7 @@ Public Class ReportsBTests
     <Fact>
     Public Sub DepartmentReportsCountTheJobs()
         Dim h As Integer, job = NewJob(h)
-        Assert.Contains("|1|", Report("FMSBusinessdepartment.aspx", job))
+        Assert.Contains("|组" & job.Substring(3) & "|1|", Report("FMSBusinessdepartment.aspx", job))
         Assert.Contains("|" & job & "|", Report("FMSYWZLMX.aspx?MainKey=C" & (job.Substring(3)), job))
         Assert.Contains("|10|", Report("FMSBusinessprofit.aspx", job))
     End Sub

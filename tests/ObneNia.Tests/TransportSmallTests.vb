@@ -141,7 +141,7 @@ Public Class TransportSmallTests
         d.Open("TMS/ApnFeePrftRefno.aspx?AttSQL=" & Uri.EscapeDataString(" And TruckCarrierNo.ObjectNo='" & c & "'"))
         d.Post()
         Assert.Contains("合计", d.Html)
-        Assert.Matches("40(\.0+)?<", d.Html)
+        Assert.Matches("<td>40(\.0+)?</td>", d.Html)
     End Sub
 
     <Fact>

@@ -23,11 +23,11 @@ Public Class WarehouseBillTests
         Return {g, w, c}
     End Function
 
-    ''' <summary>The cells of the list row that holds strText.</summary>
+    ''' <summary>The cells of the list row whose first cell, its key, is strText.</summary>
     Private Shared Function RowOf(ByVal html As String, ByVal strText As String) As List(Of String)
         For Each m As Match In Regex.Matches(html, "<tr>(.*?)</tr>", RegexOptions.Singleline)
             Dim cells = Regex.Matches(m.Groups(1).Value, "<td[^>]*>(.*?)</td>", RegexOptions.Singleline).Cast(Of Match)().Select(Function(c) WebUtility.HtmlDecode(c.Groups(1).Value)).ToList()
-            If cells.Contains(strText) Then Return cells
+            If cells.FirstOrDefault() = strText Then Return cells
         Next
         Return New List(Of String)
     End Function
