@@ -347,7 +347,7 @@ ON CONFLICT DO NOTHING;
 INSERT INTO SysDBField (DBFieldIndex, TableName, FieldName, DataType, ConstTypeID, MaintainType) VALUES
     (88005001, '', 'FeeObjectNo', 2, 0, 0), (88005002, '', 'FeeTypeNo', 2, 0, 0), (88005003, '', 'AccountType', 3, 0, 0), (88005004, '', 'DepartmentNo', 2, 0, 0),
     (88005005, '', 'CreditDebitType', 3, 0, 0), (88005006, '', 'CurrencyType', 3, 0, 0), (88005007, '', 'UnitPrice', 3, 0, 0), (88005008, '', 'Unit', 3, 0, 0),
-    (88005009, '', 'TotalFeeAmount', 3, 0, 0), (88005010, '', 'TaxRateType', 3, 0, 0), (88005011, '', 'TotalTaxAmount', 3, 0, 0), (88005012, '', 'TaxAmount', 3, 0, 0),
+    (88005009, '', 'TotalFeeAmount', 3, 0, 0), (88005010, '', 'TaxRateType', 3, 9096002, 0), (88005011, '', 'TotalTaxAmount', 3, 0, 0), (88005012, '', 'TaxAmount', 3, 0, 0),
     (88005013, '', 'AccountPayType', 3, 0, 0), (88005014, '', 'ExchangeRate', 3, 0, 0), (88005015, '', 'UnitType', 3, 0, 0), (88005016, '', 'ClassNo', 2, 0, 0),
     (88005017, '', 'FeePayType', 3, 0, 0), (88005018, '', 'ExternalAuthority', 3, 0, 0), (88005019, '', 'FeeNote', 2, 0, 0)
 ON CONFLICT DO NOTHING;

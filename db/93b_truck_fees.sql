@@ -69,7 +69,7 @@ INSERT INTO SysDBField (DBFieldIndex, TableName, FieldName, DataType, ConstTypeI
     (9310101, 'SvcAccount', 'FeeObjectNo', 2, 0), (9310102, 'SvcAccount', 'FeeTypeNo', 2, 0), (9310103, 'SvcAccount', 'AccountType', 3, 0),
     (9310104, 'SvcAccount', 'DepartmentNo', 2, 0), (9310105, 'SvcAccount', 'CreditDebitType', 3, 0), (9310106, 'SvcAccount', 'CurrencyType', 3, 0),
     (9310107, 'SvcAccount', 'ExchangeRate', 3, 0), (9310108, 'SvcAccount', 'UnitPrice', 3, 0), (9310109, 'SvcAccount', 'Unit', 3, 0),
-    (9310110, 'SvcAccount', 'TotalFeeAmount', 3, 0), (9310111, 'SvcAccount', 'TaxRateType', 3, 0), (9310112, 'SvcAccount', 'TotalTaxAmount', 3, 0),
+    (9310110, 'SvcAccount', 'TotalFeeAmount', 3, 0), (9310111, 'SvcAccount', 'TaxRateType', 3, 9096002), (9310112, 'SvcAccount', 'TotalTaxAmount', 3, 0),
     (9310113, 'SvcAccount', 'TaxAmount', 3, 0), (9310114, 'SvcOrderFee', 'ClassNo', 2, 0), (9310115, 'SvcOrderFee', 'FeePayType', 3, 0),
     (9310116, 'SvcAccount', 'AccountPayType', 3, 0), (9310117, 'SvcOrderFee', 'UnitType', 3, 0), (9310118, 'SvcAccount', 'ExternalAuthority', 3, 0),
     (9310119, 'SvcAccount', 'FeeNote', 2, 0),

@@ -15,7 +15,7 @@
             <tr><td>开票对象</td><td><cc1:CtlMT ID="mtAccountObjectNo" runat="server" MTType="7" /></td><td>抬头</td><td><cc1:CtlText ID="txtObjectName" runat="server" /></td></tr>
             <tr><td>开票日期</td><td><cc1:CtlDate ID="dtInvoiceDate" runat="server" /></td><td>收付</td><td><cc1:CtlConst ID="ctCreditDebitType" runat="server" ConstType="9000700" /></td></tr>
             <tr><td>币种</td><td><cc1:CtlConst ID="ctCurrencyType" runat="server" ConstType="61" /></td><td>金额</td><td><cc1:CtlNumber ID="nmTotalFeeAmount" runat="server" /></td></tr>
-            <tr><td>税率</td><td><cc1:CtlConst ID="ctTaxRate" runat="server" ConstType="9000803" /></td><td>已核销</td><td><cc1:CtlNumber ID="nmOverFeeAmount" runat="server" /></td></tr>
+            <tr><td>税率</td><td><cc1:CtlConst ID="ctTaxRate" runat="server" ConstType="9096002" /></td><td>已核销</td><td><cc1:CtlNumber ID="nmOverFeeAmount" runat="server" /></td></tr>
             <tr><td>归属分公司</td><td><cc1:CtlMT ID="mtDepartmentNo" runat="server" MTType="400" /></td><td>销售</td><td><cc1:CtlText ID="txtInvoSales" runat="server" /></td></tr>
             <tr><td>提单号</td><td><cc1:CtlText ID="txtDRCode" runat="server" /></td><td>JOB号</td><td><cc1:CtlText ID="txtJOBNO" runat="server" /></td></tr>
             <tr><td>船名</td><td><cc1:CtlText ID="txtVessleName" runat="server" /></td><td>航次</td><td><cc1:CtlText ID="txtVoyage" runat="server" /></td></tr>

@@ -16,7 +16,7 @@
 </head>
 <body>
     <form id="Form1" runat="server">
-        <div><label>税率</label> <cc1:CtlConst ID="ctTaxRateType" runat="server" ConstType="9000803" /></div>
+        <div><label>税率</label> <cc1:CtlConst ID="ctTaxRateType" runat="server" ConstType="9096002" /></div>
         <div><label>费用金额</label> <cc1:CtlNumber ID="nmTotalFeeAmount" runat="server" /></div>
         <div><label>税额</label> <cc1:CtlNumber ID="nmTaxAmount" runat="server" /></div>
         <div><label>税后金额</label> <cc1:CtlNumber ID="nmTotalTaxAmount" runat="server" /></div>

@@ -12,7 +12,7 @@
         <table>
             <tr><td>账目编号</td><td><cc1:CtlText ID="txtAccountCode" runat="server" /></td><td>费用对象</td><td><cc1:CtlMT ID="mtFeeObjectNo" runat="server" MTType="7" /></td></tr>
             <tr><td>费用类型</td><td><cc1:CtlMT ID="mtFeeTypeNo" runat="server" MTType="8600" /></td><td>管理费用</td><td><cc1:CtlConst ID="ctMgrcostFeeFlag" runat="server" ConstType="9008604" /></td></tr>
-            <tr><td>收付</td><td><cc1:CtlConst ID="ctCreditDebitType" runat="server" ConstType="9000700" /></td><td>税率</td><td><cc1:CtlConst ID="ctTaxRateType" runat="server" ConstType="9000803" /></td></tr>
+            <tr><td>收付</td><td><cc1:CtlConst ID="ctCreditDebitType" runat="server" ConstType="9000700" /></td><td>税率</td><td><cc1:CtlConst ID="ctTaxRateType" runat="server" ConstType="9096002" /></td></tr>
             <tr><td>单价</td><td><cc1:CtlNumber ID="nmUnitPrice" runat="server" /></td><td>数量</td><td><cc1:CtlNumber ID="nmUnit" runat="server" /></td></tr>
             <tr><td>金额</td><td><cc1:CtlNumber ID="nmTotalFeeAmount" runat="server" /></td><td>币种</td><td><cc1:CtlConst ID="ctCurrencyType" runat="server" ConstType="61" /></td></tr>
             <tr><td>汇率</td><td><cc1:CtlNumber ID="nmExchangeRate" runat="server" /></td><td>项目类型</td><td><cc1:CtlConst ID="ctFinItemProjectType" runat="server" ConstType="9008607" /></td></tr>

@@ -14,7 +14,7 @@
             <tr><td>收付</td><td><cc1:CtlConst ID="ctCreditDebitType" runat="server" ConstType="9000700" /></td><td>费用类别</td><td><cc1:CtlConst ID="ctAccountType" runat="server" ConstType="9008600" /></td></tr>
             <tr><td>单价</td><td><cc1:CtlNumber ID="nmUnitPrice" runat="server" /></td><td>数量</td><td><cc1:CtlNumber ID="nmUnit" runat="server" /></td></tr>
             <tr><td>金额</td><td><cc1:CtlNumber ID="nmTotalFeeAmount" runat="server" /></td><td>币种</td><td><cc1:CtlConst ID="ctCurrencyType" runat="server" ConstType="61" /></td></tr>
-            <tr><td>汇率</td><td><cc1:CtlNumber ID="nmExchangeRate" runat="server" /></td><td>税率</td><td><cc1:CtlConst ID="ctTaxRateType" runat="server" ConstType="9000803" /></td></tr>
+            <tr><td>汇率</td><td><cc1:CtlNumber ID="nmExchangeRate" runat="server" /></td><td>税率</td><td><cc1:CtlConst ID="ctTaxRateType" runat="server" ConstType="9096002" /></td></tr>
             <tr><td>税额</td><td><cc1:CtlNumber ID="nmTotalTaxAmount" runat="server" /></td><td>不含税金额</td><td><cc1:CtlNumber ID="nmTaxAmount" runat="server" /></td></tr>
             <tr><td>内部费用</td><td><cc1:CtlConst ID="ctInnerFeeType" runat="server" ConstType="9008601" /></td><td>对外</td><td><cc1:CtlConst ID="ctExternalAuthority" runat="server" ConstType="9008602" /></td></tr>
             <tr><td>结算方式</td><td><cc1:CtlConst ID="ctAccountPayType" runat="server" ConstType="9008606" /></td><td>小组</td><td><cc1:CtlMT ID="mtSectionNo" runat="server" MTType="401" /></td></tr>

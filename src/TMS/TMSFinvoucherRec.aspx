@@ -23,7 +23,7 @@
             <tr><td>借贷差额</td><td><cc1:CtlNumber ID="nmDifference" runat="server" /></td><td>借方</td><td><cc1:CtlNumber ID="nmVPayMakeAmount1" runat="server" /></td></tr>
             <tr><td>贷方</td><td><cc1:CtlNumber ID="txtVPayMakeCreditAmount1" runat="server" /></td><td>汇兑损益</td><td><cc1:CtlNumber ID="nmExchLostAmount" runat="server" /></td></tr>
             <tr><td>银行费用</td><td><cc1:CtlNumber ID="nmVBankFeeAmount" runat="server" /></td><td>银行费用币种</td><td><cc1:CtlConst ID="ctVBankFeeCurrType" runat="server" ConstType="61" /></td></tr>
-            <tr><td>结算方式</td><td><cc1:CtlConst ID="ctBalanceType" runat="server" ConstType="9001803" /></td><td>税率</td><td><cc1:CtlConst ID="ctVTaxRate" runat="server" ConstType="9000803" /></td></tr>
+            <tr><td>结算方式</td><td><cc1:CtlConst ID="ctBalanceType" runat="server" ConstType="9001803" /></td><td>税率</td><td><cc1:CtlConst ID="ctVTaxRate" runat="server" ConstType="9096002" /></td></tr>
             <tr><td>代缴税</td><td><cc1:CtlNumber ID="nmTaxpayment" runat="server" /></td><td>预付余额</td><td><cc1:CtlNumber ID="nmAdvanceBalance" runat="server" /></td></tr>
             <tr><td>已预付</td><td><cc1:CtlNumber ID="nmPrepaidAmount" runat="server" /></td><td>核销号</td><td><cc1:CtlText ID="txtVOverCode" runat="server" /></td></tr>
             <tr><td>销账</td><td><cc1:CtlConst ID="ctVOverFlag" runat="server" ConstType="9001810" /></td><td>销账日期</td><td><cc1:CtlDate ID="dtVOverDate" runat="server" /></td></tr>

@@ -14,7 +14,7 @@
             <tr><td>开票对象</td><td><cc1:CtlMT ID="mtAccountObjectNo" runat="server" MTType="7" /></td><td>抬头</td><td><cc1:CtlText ID="txtObjectName" runat="server" /></td></tr>
             <tr><td>开票日期</td><td><cc1:CtlDate ID="dtInvoiceDate" runat="server" /></td><td>收付</td><td><cc1:CtlConst ID="ctCreditDebitType" runat="server" ConstType="9000700" /></td></tr>
             <tr><td>币种</td><td><cc1:CtlConst ID="ctCurrencyType" runat="server" ConstType="61" /></td><td>金额</td><td><cc1:CtlNumber ID="nmTotalFeeAmount" runat="server" /></td></tr>
-            <tr><td>税率</td><td><cc1:CtlConst ID="ctTaxRate" runat="server" ConstType="9000803" /></td><td>已核销</td><td><cc1:CtlNumber ID="nmOverFeeAmount" runat="server" /></td></tr>
+            <tr><td>税率</td><td><cc1:CtlConst ID="ctTaxRate" runat="server" ConstType="9096002" /></td><td>已核销</td><td><cc1:CtlNumber ID="nmOverFeeAmount" runat="server" /></td></tr>
             <tr><td>税号</td><td><cc1:CtlText ID="txtTaxCode" runat="server" /></td><td>地址电话</td><td><cc1:CtlText ID="txtEMail3" runat="server" /></td></tr>
             <tr><td>开户行</td><td><cc1:CtlText ID="txtRMBBankName" runat="server" /></td><td>银行账号</td><td><cc1:CtlText ID="txtRMBBankCode" runat="server" /></td></tr>
             <tr><td>归属分公司</td><td><cc1:CtlMT ID="mtDepartmentNo" runat="server" MTType="400" /></td><td>小组</td><td><cc1:CtlMT ID="mtSectionNo" runat="server" MTType="401" /></td></tr>

@@ -9,8 +9,8 @@
     <script type="text/javascript">
         // 税率、含税金额变更：税额 = 含税金额 × 税率 / (100 + 税率)
         function calculate(row, colRate, colTotal, colTax) {
-            var r = parseFloat(FeeCell(row, colRate).value), t = parseFloat(FeeCell(row, colTotal).value);
-            FeeCell(row, colTax).value = Math.round((isNaN(t) ? 0 : t) * (isNaN(r) ? 0 : r) / (100 + (isNaN(r) ? 0 : r)) * 100) / 100;
+            var r = { '1060': 6, '1090': 9, '1130': 13 }[FeeCell(row, colRate).value] || 0, t = parseFloat(FeeCell(row, colTotal).value);
+            FeeCell(row, colTax).value = Math.round((isNaN(t) ? 0 : t) * r / (100 + r) * 100) / 100;
         }
     </script>
 </head>

@@ -26,7 +26,7 @@
         <div>FeeAmount: <cc1:CtlNumber ID="nmFeeAmount" runat="server" /></div>
         <div>ExchangeRate: <cc1:CtlNumber ID="nmExchangeRate" runat="server" /></div>
         <div>AccountType: <cc1:CtlConst ID="ctAccountType" runat="server" ConstType="9002512" /></div>
-        <div>TaxAmount: <cc1:CtlConst ID="ctTaxAmount" runat="server" ConstType="9000803" /></div>
+        <div>TaxAmount: <cc1:CtlConst ID="ctTaxAmount" runat="server" ConstType="9096002" /></div>
         <div>CtUnitType: <cc1:CtlConst ID="CtUnitType" runat="server" ConstType="9000702" /></div>
         <div>FeeNote: <cc1:CtlText ID="txtFeeNote" runat="server" /></div>
         <div>PrintFeeName: <cc1:CtlText ID="txtPrintFeeName" runat="server" /></div>

@@ -7,9 +7,9 @@
     <title>快速录入运输费用</title>
     <script type="text/javascript" src="../FMSFee.js"></script>
     <script type="text/javascript">
-        // A row's tax (column colTax) and the amount less tax (colNet) from its amount (colAmount) at the row's rate (colRate: 0 6%, 1 9%, 2 13%).
+        // A row's tax (column colTax) and the amount less tax (colNet) from its amount (colAmount) at the row's rate (colRate: 1060 6%, 1090 9%, 1130 13%).
         function calculate(row, colRate, colAmount, colNet) {
-            var r = { '0': 0.06, '1': 0.09, '2': 0.13 }[FeeCell(row, colRate).value] || 0, a = parseFloat(FeeCell(row, colAmount).value);
+            var r = { '1060': 0.06, '1090': 0.09, '1130': 0.13 }[FeeCell(row, colRate).value] || 0, a = parseFloat(FeeCell(row, colAmount).value);
             if (!isNaN(a)) FeeCell(row, colNet).value = Math.round(a / (1 + r) * 100) / 100;
         }
     </script>

@@ -245,4 +245,17 @@ Public Class TruckFeeTests
         d.Post("BtnCanReserve")
         Assert.Contains("运单未预约", d.Html)
     End Sub
+
+    <Fact>
+    Public Sub FeeRecOffersTheInvoiceTaxRatesNinePercentForANewFee()
+        Dim o As Integer = NewId("insert into SvcOrderBill (OBLInnerType) values (182) returning OrderBillID")
+        Dim d = PageDriver.Login()
+        Dim fTax = Function() d.Value("ctTaxRateType") & "|" & Regex.Match(d.Html, "name=""ctTaxRateType""(?:(?!</select>).)*?selected=""selected"">([^<]*)<", RegexOptions.Singleline).Groups(1).Value
+        d.Open("TMS/TMSFeeRec.aspx?OrdetBillID=" & o & "&CreditDebitType=0&AccountType=0")
+        Assert.Equal("1090|9%", fTax())
+        d.Post("BtnSave", PageDriver.Fields("mtFeeObjectNo", Code("CR"), "mtFeeTypeNo", "TF1", "nmTotalFeeAmount", "50", "ctCurrencyType", "0", "ctTaxRateType", "1060"))
+        Dim k As Integer = CInt(Regex.Match(d.Url, "MainKey=(\d+)").Groups(1).Value)
+        d.Open("TMS/TMSFeeRec.aspx?MainKey=" & k)
+        Assert.Equal("1060|6%|1060", fTax() & "|" & CStr(PageDriver.Scalar("select TaxRateType from SvcAccount where AccountID=@p0", k)))
+    End Sub
 End Class
