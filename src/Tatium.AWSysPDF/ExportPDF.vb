@@ -19,9 +19,9 @@ Namespace Global.Tatium.AWSysPDF
 
         Private Const MM As Single = 72.0F / 25.4F
         Private ReadOnly m_oPage As System.Web.UI.Page
-        Private ReadOnly m_oStream As New IO.MemoryStream
-        Private ReadOnly m_oDoc As Document
-        Private ReadOnly m_oWriter As PdfWriter
+        Private m_oStream As IO.MemoryStream
+        Private m_oDoc As Document
+        Private m_oWriter As PdfWriter
         Private ReadOnly m_sFontSize As Single
         Private ReadOnly m_strFontName As String
         Private ReadOnly m_strEncoding As String
@@ -33,7 +33,12 @@ Namespace Global.Tatium.AWSysPDF
             m_sFontSize = sFontSize
             m_strFontName = strFontName
             m_strEncoding = strEncoding
-            m_oDoc = New Document(PaperRect(oPaper), 0, 0, 0, 0)
+            Begin(PaperRect(oPaper))
+        End Sub
+
+        Private Sub Begin(ByVal oRect As Rectangle)
+            m_oStream = New IO.MemoryStream
+            m_oDoc = New Document(oRect, 0, 0, 0, 0)
             m_oWriter = PdfWriter.GetInstance(m_oDoc, m_oStream)
             m_oWriter.CloseStream = False
             m_oDoc.Open()
@@ -74,14 +79,21 @@ Namespace Global.Tatium.AWSysPDF
             m_oWriter.DirectContent.AddImage(oImage)
         End Sub
 
-        ''' <summary>The finished document (GetBuffer gives exactly its bytes).</summary>
+        ''' <summary>The document as drawn so far (GetBuffer gives exactly its bytes); it stays open for more drawing.</summary>
         Public Function ExportStream() As IO.MemoryStream
-            If m_oDoc.IsOpen() Then m_oDoc.Close()
+            m_oDoc.Close()
             Dim aBytes() As Byte = m_oStream.ToArray()
+            Dim oReader As New PdfReader(aBytes)
+            Begin(oReader.GetPageSize(1))
+            For i As Integer = 1 To oReader.NumberOfPages
+                m_oDoc.SetPageSize(oReader.GetPageSize(i))
+                m_oDoc.NewPage()
+                m_oWriter.DirectContent.AddTemplate(m_oWriter.GetImportedPage(oReader, i), 0, 0)
+            Next
             Return New IO.MemoryStream(aBytes, 0, aBytes.Length, False, True)
         End Function
 
-        ''' <summary>Sends the finished document as the page's answer (application/pdf).</summary>
+        ''' <summary>Sends the document, every page drawn, as the page's answer (application/pdf).</summary>
         Public Sub ExportResponse()
             Dim aBytes() As Byte = ExportStream().ToArray()
             m_oPage.Response.Clear()

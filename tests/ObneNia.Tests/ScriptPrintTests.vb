@@ -154,4 +154,16 @@ Public Class ScriptPrintTests
         Assert.DoesNotContain("ImageButton1", d.Html)
         Assert.Contains("ImageButton2", d.Html)
     End Sub
+
+    <Fact>
+    Public Sub PickUpNoticeForMailingOfTwoOrdersIsAPdfPageForEach()
+        Dim strTag = Rnd.Next(100000, 999999).ToString()
+        Dim aIDs = NewCarBill(strTag, 2)
+        Using oPdf = UglyToad.PdfPig.PdfDocument.Open(PageDriver.Login().Download("TMSOrderPickUpNotice.aspx?SendMail=1&TrkCarBillID=" & aIDs(0)))
+            Dim aPages = oPdf.GetPages().Select(Function(p) p.Text).ToList()
+            Assert.Equal(2, aPages.Count)
+            Assert.Contains("发货" & strTag & "1", aPages.Single(Function(t) t.Contains("收货" & strTag & "1")))
+            Assert.Contains("发货" & strTag & "2", aPages.Single(Function(t) t.Contains("收货" & strTag & "2")))
+        End Using
+    End Sub
 End Class
