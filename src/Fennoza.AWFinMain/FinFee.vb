@@ -47,7 +47,8 @@ Namespace Global.Fennoza.AWFinMain
         ''' is written as a fee of its own, with a new key. The line repeats what it shares with the account (fee
         ''' type, party, side, kind, currency, price, quantity, amount, bill and order) and keeps its own dates,
         ''' notes and documents; a new line gets the account's maker and date; the account takes the line's
-        ''' invoice when it has none.
+        ''' invoice when it has none, and the invoice it is on gets its total again (SvcInvoice.SetTotal by
+        ''' the invoice's own credit/debit type).
         ''' </summary>
         Public Function SaveToDB() As Boolean
             ErrorMessage = ""
@@ -80,6 +81,9 @@ Namespace Global.Fennoza.AWFinMain
                     Return False
                 End If
             End With
+            Dim oInvo As New Tatium.AWFinMain.SvcInvoice
+            oInvo.SetService(m_objService)
+            If Obj_Acc.InvoID >= 0 AndAlso oInvo.LoadFromDB(Obj_Acc.InvoID) Then oInvo.SetTotal(Obj_Acc.InvoID, oInvo.CreditDebitType)
             Return True
         End Function
 

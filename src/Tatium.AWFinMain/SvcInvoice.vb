@@ -155,8 +155,8 @@ Namespace Global.Tatium.AWFinMain
 
         ''' <summary>
         ''' Puts the accounts of fees strFeeIDs that are on no invoice yet on invoice lInvoiceID
-        ''' (SvcAccount.InvoID, InvoiceCode) and sets the invoice's total: accounts of credit/debit
-        ''' type lCDType add, the others subtract. False when no account was free.
+        ''' (SvcAccount.InvoID, InvoiceCode) and sets the invoice's total (SetTotal, by lCDType). False
+        ''' when no account was free.
         ''' </summary>
         Public Function MakInvoiceNew(ByVal strFeeIDs As String, ByVal lInvoiceID As Integer, ByVal lCDType As Integer) As Boolean
             ErrorMessage = ""
@@ -165,11 +165,16 @@ Namespace Global.Tatium.AWFinMain
             Dim oDone As DataTable = m_objService.DB_CmdTable("Update SvcAccount Set InvoID=?, InvoiceCode=(Select InvoiceCode From SvcInvoice Where InvoiceID=?)" &
                 " Where Coalesce(InvoID,-1)<0 And AccountID In (Select AccountID From SvcOrderFee Where OrderFeeID In (" & strIDs & ")) Returning AccountID", lInvoiceID, lInvoiceID)
             If oDone.Rows.Count = 0 Then ErrorMessage = "费用已开票或不存在！" : Return False
+            SetTotal(lInvoiceID, lCDType)
+            Return True
+        End Function
+
+        ''' <summary>Sets the total of invoice lInvoiceID from its accounts: those of credit/debit type lCDType add, the others subtract.</summary>
+        Public Sub SetTotal(ByVal lInvoiceID As Integer, ByVal lCDType As Integer)
             Dim oSum As DataTable = m_objService.DB_CmdTable("Update SvcInvoice Set TotalFeeAmount=(Select Coalesce(Sum(Case When Coalesce(CreditDebitType,0)=? Then TotalFeeAmount Else -TotalFeeAmount End),0)" &
                 " From SvcAccount Where InvoID=?) Where InvoiceID=? Returning TotalFeeAmount", lCDType, lInvoiceID, lInvoiceID)
             If oSum.Rows.Count > 0 AndAlso InvoiceID = lInvoiceID Then TotalFeeAmount = CDec(m_objService.SB_MyVal(oSum.Rows(0)(0)))
-            Return True
-        End Function
+        End Sub
 
         ''' <summary>Sets whether invoice lInvoiceID may be applied for (ApplyFlag).</summary>
         Public Function ChangeAppFlag(ByVal lInvoiceID As Integer, ByVal lFlag As Integer) As Boolean

@@ -375,4 +375,20 @@ Public Class ServiceInvoiceTests
         d.Post("", PageDriver.Fields("CtlQuery1$go", "查询"))
         Assert.Contains("该发票抬头供应商无MDM编码", d.Html)
     End Sub
+
+    <Fact>
+    Public Sub FeesEnteredOnATruckInvoicesFeeTabMakeItsAmount()
+        Dim strCust = NewCustomer()
+        Dim d = PageDriver.Login()
+        d.Open("TMS/TMSInvoiceRec.aspx")
+        d.Post("BtnSave", PageDriver.Fields("mtAccountObjectNo", strCust, "ctCreditDebitType", "1"))
+        Dim lInvo = CInt(Regex.Match(d.Html, "MainKey=(\d+)").Groups(1).Value)
+        d.Open("TMS/TMSInvoiceRec.aspx?MainKey=" & lInvo)
+        ' the fee tab as the invoice links it; its hidden BtnSave posts the grid (col 1 party, 2 fee type, 10 amount)
+        d.Open("TMS/" & WebUtility.HtmlDecode(Regex.Match(d.Html, "id=""CtlTabExt1_930103"" href=""([^""]+)""").Groups(1).Value))
+        d.Post("BtnSave", PageDriver.Fields("CtlGridEdit1$0_1", strCust, "CtlGridEdit1$0_2", "TF5", "CtlGridEdit1$0_10", "30",
+            "CtlGridEdit1$1_1", strCust, "CtlGridEdit1$1_2", "TF5", "CtlGridEdit1$1_10", "25"))
+        d.Open("TMS/TMSInvoiceRec.aspx?MainKey=" & lInvo)
+        Assert.Equal("55", d.Value("nmTotalFeeAmount"))
+    End Sub
 End Class
