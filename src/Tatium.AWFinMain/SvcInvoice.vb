@@ -31,7 +31,8 @@ Namespace Global.Tatium.AWFinMain
         Public Property SubRedNote As String
         Public Property InvoiceType As Integer
         Public Property CurrencyType As Integer
-        Public Property TaxRate As Integer
+        ''' <summary>Tax rate, a value of list 9096002; a new invoice's is 1000 (0%), as the invoice pages default it.</summary>
+        Public Property TaxRate As Integer = 1000
         Public Property AccountObjectNo As String
         Public Property DepartmentNo As String
         Public Property InnerType As Integer

@@ -389,6 +389,6 @@ Public Class ServiceInvoiceTests
         d.Post("BtnSave", PageDriver.Fields("CtlGridEdit1$0_1", strCust, "CtlGridEdit1$0_2", "TF5", "CtlGridEdit1$0_10", "30",
             "CtlGridEdit1$1_1", strCust, "CtlGridEdit1$1_2", "TF5", "CtlGridEdit1$1_10", "25"))
         d.Open("TMS/TMSInvoiceRec.aspx?MainKey=" & lInvo)
-        Assert.Equal("55", d.Value("nmTotalFeeAmount"))
+        Assert.Equal("55|1000", d.Value("nmTotalFeeAmount") & "|" & d.Value("ctTaxRate"))
     End Sub
 End Class
