@@ -81,8 +81,7 @@ Namespace Global.Tatium.AWSysPDF
 
         ''' <summary>The document as drawn so far (GetBuffer gives exactly its bytes); it stays open for more drawing.</summary>
         Public Function ExportStream() As IO.MemoryStream
-            m_oDoc.Close()
-            Dim aBytes() As Byte = m_oStream.ToArray()
+            Dim aBytes() As Byte = Finish()
             Dim oReader As New PdfReader(aBytes)
             Begin(oReader.GetPageSize(1))
             For i As Integer = 1 To oReader.NumberOfPages
@@ -95,11 +94,17 @@ Namespace Global.Tatium.AWSysPDF
 
         ''' <summary>Sends the document, every page drawn, as the page's answer (application/pdf).</summary>
         Public Sub ExportResponse()
-            Dim aBytes() As Byte = ExportStream().ToArray()
+            Dim aBytes() As Byte = Finish()
             m_oPage.Response.Clear()
             m_oPage.Response.ContentType = "application/pdf"
             m_oPage.Response.BinaryWrite(aBytes)
         End Sub
+
+        ''' <summary>Ends the document and gives its bytes.</summary>
+        Private Function Finish() As Byte()
+            m_oDoc.Close()
+            Return m_oStream.ToArray()
+        End Function
 
         Private Shared Function PaperRect(ByVal oPaper As System.Drawing.SizeF) As Rectangle
             Return New Rectangle(oPaper.Width * MM, oPaper.Height * MM)
