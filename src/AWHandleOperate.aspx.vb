@@ -70,6 +70,11 @@ Public Class HandleOperate
 
         Catch ex As Exception
             G_objService.Sys_WriteDebug("HandleOperate", Err.Description)
+            oDocXMLRet = New XmlDocument
+            oRootRet = oDocXMLRet.CreateElement("XMLMethodRet")
+            GetXmlRetBase(oDocXMLRet, oRootRet, False, ex.Message)
+            oDocXMLRet.AppendChild(oRootRet)
+            strXMLRet = oDocXMLRet.OuterXml
         End Try
 
         If G_objService.SB_MyVal(G_objService.DB_GetSystemValue(21451)) > 0 Then
