@@ -14,7 +14,7 @@ Partial Public Class BMSAmounToccupyRec
     Public lback As Integer = 0   '控制 按钮执行是不再执行加载事件
     Private Sub Page_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
         lKey = G_objService.SB_MyVal(Request("BankcashIDs"))    '流水单号主键
-        BankCurrencys = G_objService.SB_MyTrim(Request("'BankCurrencys"))
+        BankCurrencys = G_objService.SB_MyTrim(Request("BankCurrencys"))
         bancash.SetService(G_objService)
         oinv.SetService(G_objService)
         Ctllistview1.IsCheckBox = True

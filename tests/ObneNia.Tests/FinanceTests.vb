@@ -104,6 +104,16 @@ Public Class FinanceTests
         Assert.Equal(1L, CLng(PageDriver.Scalar("select count(*) from FinBankCashDtl where BankCashID=@p0 and VoucherID=-1 and MakingPersonNo='admin'", k)))
     End Sub
     <Fact>
+    Public Sub BMSAmounToccupyRecListsOnlyTheInvoicesInTheSlipsCurrency()
+        Dim n As String = "客户" & Guid.NewGuid().ToString("N").Substring(0, 8)
+        Dim k As Integer = CInt(PageDriver.Scalar("insert into FinBankCash (CdtDbtObjectName, CdtDbtType, BankAmount, OverFeeAmount, OccupyAmount, Begindate) values (@p0, 1, 1000, 0, 0, '2020-01-01') returning BankCashID", n))
+        PageDriver.Scalar("insert into SvcInvoice (InvoiceCode, ObjectName, FirstSHFlag, CreditDebitType, CurrencyType) values ('FPU-' || @p0, @p0, 1, 1, 1), ('FPR-' || @p0, @p0, 1, 1, 0)", n)
+        Dim d = PageDriver.Login()
+        d.Open("BMSAmounToccupyRec.aspx?BankcashIDs=" & k & "&BankCurrencys=USD")
+        Assert.Contains("FPU-" & n, d.Html)
+        Assert.DoesNotContain("FPR-" & n, d.Html)
+    End Sub
+    <Fact>
     Public Sub FinOtherVoucherRecTotalsItsLinesCopiesAndRefusesChangeOnceConfirmed()
         Dim n As String = "转账" & Guid.NewGuid().ToString("N").Substring(0, 8)
         Dim d = PageDriver.Login()
