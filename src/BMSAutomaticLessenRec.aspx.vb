@@ -206,11 +206,10 @@ Partial Class BMSAutomaticLessenRec
                     G_objService.DB_ExecUpdateSQL(" Update FinBankCashDtl set FeeAmount=0  " & _
                                         " where BankCashdtlID=" & lbankcashdtlID, False)
                     For i As Integer = 0 To dtAcc.Rows.Count - 1
-                        ' The run ends once a row has brought leftmoney to 0. This early return
-                        ' skips the bank recalculation and OccupyAmount reset below.
+                        ' The run ends once a row has brought leftmoney to 0. The bank
+                        ' recalculation and OccupyAmount reset below still run.
                         If leftmoney = 0 And issaveend = 1 Then
-                            Response.Write("<script>alert('销账成功！');parent.G_DialogClose(1); </script>")
-                            Return True
+                            Exit For
                         End If
                         Dim iscancon As Boolean = True
                         ' Worked case: leftmoney 300 with charges -50, 200, 400 takes -50
@@ -227,11 +226,13 @@ Partial Class BMSAutomaticLessenRec
                         leftmoney = leftmoney - okmoney
                         If leftmoney = 0 Then issaveend = 1
                         ' A failed charge does not stop the loop. Its message is collected, and
-                        ' the bank rows below are still updated by okmoney.
+                        ' the bank rows below are updated by okmoney only for charges that succeed.
                         iscancon = oVoucher.MakeAccountOver(oVoucher.VoucherID, Val(dtAcc.Rows(i)("AccountID").ToString), okmoney, dtCommitDate.Value)
-                        G_objService.DB_ExecUpdateSQL(" Update FinBankCashDtl set VoucherID=" & oVoucher.VoucherID & ",FeeAmount=FeeAmount+" & okmoney & "  " & _
-                                    "where BankCashdtlID=" & lbankcashdtlID, False)
-                        G_objService.DB_ExecUpdateSQL(" update  FinBankCash set OverFeeAmount=OverFeeAmount+" & okmoney & " where BankCashID=" & lbankcashID, False)
+                        If iscancon Then
+                            G_objService.DB_ExecUpdateSQL(" Update FinBankCashDtl set VoucherID=" & oVoucher.VoucherID & ",FeeAmount=FeeAmount+" & okmoney & "  " & _
+                                        "where BankCashdtlID=" & lbankcashdtlID, False)
+                            G_objService.DB_ExecUpdateSQL(" update  FinBankCash set OverFeeAmount=OverFeeAmount+" & okmoney & " where BankCashID=" & lbankcashID, False)
+                        End If
                         If iscancon = False Then
                             errormsg &= oVoucher.ErrorMessage & "<br/> "
                         End If
@@ -250,13 +251,16 @@ Partial Class BMSAutomaticLessenRec
                         Return False
                     End If
                 Else
-
+                    Response.Write("<script>alert('凭证保存失败，请联系管理员！'); parent.G_DialogClose(1);</script>")
+                    Return False
                 End If
             Else
-
+                Response.Write("<script>alert('发票加载失败，请联系管理员！'); parent.G_DialogClose(1);</script>")
+                Return False
             End If
         Else
-
+            Response.Write("<script>alert('无效数据，请检查'); parent.G_DialogClose(1);</script>")
+            Return False
         End If
     End Function
 End Class

@@ -255,6 +255,21 @@ Public Class FinanceTests
         Assert.Equal(m & "|0.00", CStr(PageDriver.Scalar("select round(OverFeeAmount,2)||'|'||round(OccupyAmount,2) from FinBankCash where BankCashID=@p0", k)))
     End Sub
     <Fact>
+    Public Sub BMSAutomaticLessenRecClearsTheReservationWhenTheAmountRunsOutBeforeTheLastAccount()
+        Dim n As String = "销账客户" & Guid.NewGuid().ToString("N").Substring(0, 8)
+        Dim m As String = "3" & New Random().Next(10, 99) & "." & New Random().Next(10, 99)
+        PageDriver.Scalar("insert into MTObject (ObjectNo, ObjectNameC) values (@p0, @p0)", n)
+        Dim inv As Integer = CInt(PageDriver.Scalar("insert into SvcInvoice (InvoiceCode, ObjectName, FirstSHFlag, CreditDebitType) values ('FP', @p0, 1, 1) returning InvoiceID", n))
+        PageDriver.Scalar("insert into SvcAccount (InvoID, CurrencyType, ExchangeRate, CreditDebitType, TotalFeeAmount, OverFeeAmount) values (@p0, 0, 1, 1, 300, 0), (@p0, 0, 1, 1, 200, 0), (@p0, 0, 1, 1, 100, 0)", inv)
+        Dim k As Integer = CInt(PageDriver.Scalar("insert into FinBankCash (BankCashCode, CdtDbtObjectName, BankAmount, OverFeeAmount, OccupyAmount) values ('LS-B', @p0, 1000, 0, @p1::numeric) returning BankCashID", n, m))
+        PageDriver.Scalar("insert into FinBankCashDtl (BankCashID, FeeAmount, MakingPersonNo) values (@p0, @p1::numeric, 'admin')", k, m)
+        Dim d = PageDriver.Login()
+        d.Open("BMSAutomaticLessenRec.aspx?invoIDs=" & inv & "&bankcashmoney=" & m & "&bankcashID=" & k)
+        d.Post("BtnSave")
+        Assert.Contains("销账成功", d.Html)
+        Assert.Equal(m & "|0.00", CStr(PageDriver.Scalar("select round(OverFeeAmount,2)||'|'||round(OccupyAmount,2) from FinBankCash where BankCashID=@p0", k)))
+    End Sub
+    <Fact>
     Public Sub SVCUpdTaxAmountRecSavesWithinOneAndLogsElseRefuses()
         Dim k As Integer = CInt(PageDriver.Scalar("insert into SvcAccount (TotalFeeAmount, OrderBillID, TaxRateType, TaxAmount, TotalTaxAmount) values (100, 55, 1060, 6, 94) returning AccountID"))
         Dim d = PageDriver.Login()
