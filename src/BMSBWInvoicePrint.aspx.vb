@@ -121,7 +121,7 @@ Public Class BMSBWInvoicePrint
             If vResult.ErrorMessage <> "" Then
                 '开票失败，开票失败原因为
 
-                strMsg = "开票失败，" & vResult.ErrorMessage
+                strMsg = "开票失败，" & System.Web.HttpUtility.JavaScriptStringEncode(vResult.ErrorMessage)
                 Response.Write("<script>alert('" & strMsg & "');window.close();</script>")
                 Exit Sub
             Else
@@ -133,7 +133,7 @@ Public Class BMSBWInvoicePrint
             End If
         Else
             ' The call itself failed. ErrorMessage may be empty here, leaving only the prefix.
-            strMsg = "开票失败，" & vResult.ErrorMessage
+            strMsg = "开票失败，" & System.Web.HttpUtility.JavaScriptStringEncode(vResult.ErrorMessage)
             Response.Write("<script>alert('" & strMsg & "');window.close();</script>")
             Exit Sub
         End If
