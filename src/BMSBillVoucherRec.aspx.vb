@@ -292,9 +292,9 @@ Public Class BMSBillVoucherRec
         strSql += "GovernmentSubsidies='" & Replace(txtGovernmentSubsidies.Value, "'", "''") & "',"
         strSql += "TransactionType='" & Replace(txtTransactionType.Value, "'", "''") & "',"
         strSql += "status=1"
-        ' The same values are written to every row with this InvoiceID, whatever its line number
-        ' or DeleteFlag. status=1 marks the rows as edited by hand.
-        strSql += " Where InvoiceID=" & lMainKey
+        ' The same values are written to every undeleted row with this InvoiceID, whatever its
+        ' line number. status=1 marks the rows as edited by hand.
+        strSql += " Where DeleteFlag=0 and InvoiceID=" & lMainKey
         If G_objService.DB_ExecUpdateSQL(strSql, False) Then
             Response.Write("<script>alert('保存成功!');</script>")
         Else
@@ -304,9 +304,8 @@ Public Class BMSBillVoucherRec
     End Function
 
     Private Sub ShowFrObj()
-        ' The form is filled from the first returned row only, and the query has no DeleteFlag
-        ' filter.
-        Dim sqlStr As String = "select * from FinInvoiceVoucherTB where InvoiceID =" & lMainKey & ""
+        ' The form is filled from the first returned undeleted row only.
+        Dim sqlStr As String = "select * from FinInvoiceVoucherTB where DeleteFlag=0 and InvoiceID =" & lMainKey & ""
         Dim dt As DataTable = G_objService.DB_ExecSelectSQLTable(sqlStr, False)
         If dt.Rows.Count > 0 Then
             Me.strVouchercode = G_objService.SB_MyTrim(dt.Rows(0)("VoucherCode"))

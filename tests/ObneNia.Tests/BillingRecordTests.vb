@@ -336,6 +336,22 @@ Public Class BillingRecordTests
     End Sub
 
     <Fact>
+    Public Sub BMSBillVoucherRecOpenedAgainShowsAndSavesOnlyTheNewVoucher()
+        Dim n As String = Uniq()
+        Dim i As Integer = Insert("insert into SvcInvoice (InvoiceCode, ObjectName, InvoiceDate, CurrencyType) values (@p0, @p1, '2031-05-20', 0) returning InvoiceID", "FP" & n, "凭证客户" & n)
+        PageDriver.Scalar("insert into SvcInvoiceFee (InvoiceID, PrintFeeName, FeeAmount, TaxAmount, Unit, MakingPersonNo) values (@p0, '运费', 106, 1060, 2, 'admin')", i)
+        Dim d = PageDriver.Login()
+        d.Open("BMSBillVoucherRec.aspx?MainKey=" & i)
+        Dim strOld As String = d.Value("txtVoucherCode")
+        d.Open("BMSBillVoucherRec.aspx?MainKey=" & i)
+        Dim strNew As String = CStr(PageDriver.Scalar("select max(VoucherCode) from FinInvoiceVoucherTB where InvoiceID=@p0 and DeleteFlag=0", i))
+        Assert.NotEqual(strOld, strNew)
+        Assert.Equal(strNew, d.Value("txtVoucherCode"))
+        d.Post("BtnSave", PageDriver.Fields("txtReference", "REF" & n))
+        Assert.Equal(strOld, CStr(PageDriver.Scalar("select string_agg(distinct VoucherCode, ',') from FinInvoiceVoucherTB where InvoiceID=@p0 and DeleteFlag=1", i)))
+    End Sub
+
+    <Fact>
     Public Sub BMSBWInvoicePrintIssuesAReviewedFullyDigitalInvoiceOnlyFromAnInvoicingAccount()
         PageDriver.Scalar("insert into MTEmployee (EmployeeNo, EmployeeNameC, Password, PreviligeID, ValidFlag) values ('HQ-ZT', '开票员', 'hqzt', 1, 1) on conflict do nothing")
         Dim strCode As String = "FP" & Uniq()
