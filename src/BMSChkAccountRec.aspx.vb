@@ -135,6 +135,7 @@ Public Class BMSChkAccountRec
         If Not rs.EOF Then
             mtChkObject.Locked = True
         End If
+        rs.Close()
         Call PrvCheck()
         ' Checked after the group-39 unlock, so a group-38 user ends up with the whole form
         ' locked.
@@ -143,6 +144,7 @@ Public Class BMSChkAccountRec
                 Call PageLockForm()
             End If
         End If
+        reSetUserSql.Close()
     End Sub
 
 #Region "按钮事件"
