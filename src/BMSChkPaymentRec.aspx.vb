@@ -125,6 +125,7 @@ Public Class BMSChkPaymentRec
         Else
             mtChkObject.Locked = False
         End If
+        rd.Close()
 
 
         '检查权限
@@ -135,6 +136,7 @@ Public Class BMSChkPaymentRec
                 PageLockForm()
             End If
         End If
+        rs.Close()
 
     End Sub
 
