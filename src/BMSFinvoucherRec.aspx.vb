@@ -214,7 +214,7 @@ Public Class BMSFinvoucherRec
         oVoucher.VBankFeeAmount = nmVBankFeeAmount.Value
         oVoucher.VBalanceType = ctBalanceType.Value
         oVoucher.VBankFeeCurrType = ctVBankFeeCurrType.Value
-        oVoucher.VOverCode = txtVoucherCode.Value
+        oVoucher.VOverCode = txtVOverCode.Value
     End Sub
 
     Private Sub PrvCheck()

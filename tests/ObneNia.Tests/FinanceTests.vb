@@ -87,6 +87,14 @@ Public Class FinanceTests
         Assert.Contains("凭证已确认完成", d.Html)
     End Sub
     <Fact>
+    Public Sub BMSFinvoucherRecKeepsTheOverCodeTyped()
+        Dim n As String = "核销" & Guid.NewGuid().ToString("N").Substring(0, 8)
+        Dim d = PageDriver.Login()
+        d.Open("BMSFinvoucherRec.aspx")
+        d.Post("BtnSave", PageDriver.Fields("txtVoucherNote", n, "txtVOverCode", "HX-" & n))
+        Assert.Equal("HX-" & n, CStr(PageDriver.Scalar("select VOverCode from FinVoucher where VoucherNote=@p0", n)))
+    End Sub
+    <Fact>
     Public Sub BMSAmounToccupyRecReservesOnlyWhatIsLeftOfTheSlip()
         Dim n As String = "客户" & Guid.NewGuid().ToString("N").Substring(0, 8)
         Dim k As Integer = CInt(PageDriver.Scalar("insert into FinBankCash (CdtDbtObjectName, CdtDbtType, BankAmount, OverFeeAmount, OccupyAmount, Begindate) values (@p0, 1, 1000, 100, 0, '2020-01-01') returning BankCashID", n))
