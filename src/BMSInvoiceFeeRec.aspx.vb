@@ -43,7 +43,7 @@ Partial Public Class BMSInvoiceFeeRec
         If linvoiceFeeid > 0 Then
             objInvoiceFee.SetService(G_objService)
             objInvoiceFee.ObjStatus = SysConst.SysObjStatusConstants.gc_lEditStatus
-            ' If this load fails, nothing is saved and neither m_strErrorMsg nor lOK is set.
+            ' If this load fails, nothing is saved and an error message is set.
             If objInvoiceFee.LoadFromDB(linvoiceFeeid) = True Then
                 Dim lInvoiceID As Integer = objInvoiceFee.InvoiceID
                 objInvoiceFee.UnitPrice = Me.nmUnitPrice.Value
@@ -59,6 +59,9 @@ Partial Public Class BMSInvoiceFeeRec
                     m_strErrorMsg = "Save Data Error!" + objInvoiceFee.ErrorMessage
                     lOK = 0
                 End If
+            Else
+                m_strErrorMsg = "数据加载失败！"
+                lOK = 0
             End If
         Else
             m_strErrorMsg = "未获取到费用ID，保存失败"
