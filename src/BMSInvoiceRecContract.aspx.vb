@@ -57,6 +57,7 @@ Public Class BMSInvoiceRecContract
             End If
         Else
             SaveToObj()
+            m_strErrorMsg = "Save Data Error! MainKey=" & Convert.ToString(lMainKey)
         End If
     End Sub
 
