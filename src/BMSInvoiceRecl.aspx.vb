@@ -76,7 +76,7 @@ Public Class BMSInvoiceRecl
         If Me.IsPostBack = False Then
             If lMainKey > 0 Then
                 If oInvo.LoadFromDB(lMainKey) Then
-                    If (oInvo.InvoiceDate = "1900-01-01" Or oInvo.FirstSHFlag = 0) And (G_objService.SB_MyTrim(rsPayable.Fields("UserGroupNo").Value) = "BMS-01" Or G_objService.LG_GetParaStr(101) = "XX") Then
+                    If (oInvo.InvoiceDate = "1900-01-01" Or oInvo.FirstSHFlag = 0) And ((rsPayable.EOF = False AndAlso G_objService.SB_MyTrim(rsPayable.Fields("UserGroupNo").Value) = "BMS-01") Or G_objService.LG_GetParaStr(101) = "XX") Then
                         oInvo.InvoiceDate = Now
                     End If
 
@@ -248,6 +248,7 @@ Public Class BMSInvoiceRecl
             oInvo.InvoiceCode = oInvo.FlowNo()
 
             SaveToObj()
+            oInvo.CreditDebitType = Me.ctCreditDebitType.Value
             oInvo.InnerType = 3
             If oInvo.SaveToDB() = False Then
                 m_strErrorMsg = "Save Data Error!" & oInvo.ErrorMessage

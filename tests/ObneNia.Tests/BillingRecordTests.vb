@@ -311,6 +311,15 @@ Public Class BillingRecordTests
     End Sub
 
     <Fact>
+    Public Sub BMSInvoiceReclGivesANewInvoiceTheSideItWasMadeFor()
+        Dim n As String = Uniq()
+        Dim d = PageDriver.Login()
+        d.Open("BMSInvoiceRecl.aspx?MatchIndex=1")
+        d.Post("BtnSave", PageDriver.Fields("txtObjectName", "应收客户" & n, "ctTaxRate", "1060", "ctInvoiceType", "0", "ctCurrencyType", "0"))
+        Assert.Equal(1, CInt(PageDriver.Scalar("select CreditDebitType from SvcInvoice where InvoiceID=@p0", ScriptKey(d))))
+    End Sub
+
+    <Fact>
     Public Sub BMSBillVoucherRecBooksAnInvoicesFeesAsThreeLinesEachAndSavesTheEditedVoucher()
         Dim n As String = Uniq()
         PageDriver.Scalar("insert into CRMBase (CRMBaseNo, CRMBaseNameC, StandarCode) values (@p0, @p1, '1234/X')", "CB" & n, "凭证客户" & n)
