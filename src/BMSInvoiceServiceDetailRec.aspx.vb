@@ -31,7 +31,7 @@ Public Class BMSInvoiceServiceDetailRec
                 End If
                 txtTransportNumberPlate.Value = oSvcInvoiceServiceDetail.TransportNumberPlate
                 txtFreightTransName.Value = oSvcInvoiceServiceDetail.FreightTransName
-                ctTransportType.Value = 1
+                ctTransportType.Value = oSvcInvoiceServiceDetail.TransportType
             End If
         End If
 

@@ -218,6 +218,16 @@ Public Class FinanceTests
         Assert.Equal("苏A12345", d.Value("txtTransportNumberPlate"))
     End Sub
     <Fact>
+    Public Sub BMSInvoiceServiceDetailRecShowsAndKeepsTheStoredTransportType()
+        Dim k As Integer = CInt(PageDriver.Scalar("insert into SvcInvoice (InvoiceSpecies) values (2) returning InvoiceID"))
+        Dim sd As Integer = CInt(PageDriver.Scalar("insert into SvcInvoiceServiceDetail (InvoiceID, InvoiceServiceType, TransportType, TransportNumberPlate) values (@p0, '04', 2, '沪B1') returning ServiceDetailID", k))
+        Dim d = PageDriver.Login()
+        d.Open("BMSInvoiceServiceDetailRec.aspx?MainKey=" & sd & "&InvoiceID=" & k)
+        Assert.Contains("<option value=""2"" selected=""selected"">", d.Html)
+        d.Post("BtnSave", PageDriver.Fields("txtTransportNumberPlate", "沪B2"))
+        Assert.Equal("2|沪B2", CStr(PageDriver.Scalar("select TransportType||'|'||TransportNumberPlate from SvcInvoiceServiceDetail where ServiceDetailID=@p0", sd)))
+    End Sub
+    <Fact>
     Public Sub FMSFinVoucherSFRecSavesAnOpenVoucherWithItsLineTotalsOnly()
         Dim k As Integer = CInt(PageDriver.Scalar("insert into FinVoucher (VoucherCode, VOverFlag, VConfirmFlag) values ('SF-1', 0, 0) returning VoucherID"))
         PageDriver.Scalar("insert into FinVoucherFee (VoucherID, VouDebitFee, VouCreditFee) values (@p0, 30, 0), (@p0, 0, 12)", k)
