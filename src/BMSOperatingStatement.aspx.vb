@@ -98,7 +98,7 @@ Partial Public Class BMSOperatingStatement
         End If
         ' Lower-casing here means callers must look keys up in lower case.
         strAttSQL = LCase(strAttSQL)
-        Dim astrEle() As String = strAttSQL.Split(New String() {"and"}, StringSplitOptions.RemoveEmptyEntries)
+        Dim astrEle() As String = System.Text.RegularExpressions.Regex.Split(strAttSQL, "\band\b")
         Dim i As Integer
         Dim strEle As String
         For Each strEle In astrEle
