@@ -23,13 +23,16 @@ Public Class BRIVEVIOPage
             Dim buffer(1024) As Byte ' 1 KB（K字节）= 1024 Byte（字节）
             Dim currentChunkSize As Integer
             Dim lFileSize As Integer = 0
-            currentChunkSize = Request.InputStream.Read(buffer, 0, 1024)
-            While currentChunkSize > 0
-                lFileSize = lFileSize + 1
-                stream.Write(buffer, 0, currentChunkSize)
+            Try
                 currentChunkSize = Request.InputStream.Read(buffer, 0, 1024)
-            End While
-            stream.Close()
+                While currentChunkSize > 0
+                    lFileSize = lFileSize + 1
+                    stream.Write(buffer, 0, currentChunkSize)
+                    currentChunkSize = Request.InputStream.Read(buffer, 0, 1024)
+                End While
+            Finally
+                stream.Close()
+            End Try
         End If
     End Sub
     Public Function UploadFile(ByVal lHBLID As Integer, ByVal FileData As Object) As String
