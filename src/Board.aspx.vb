@@ -73,15 +73,15 @@ Public Class Board
         strSQL += vbCrLf & "Select "
         ' A row with an empty or null CargoItemCodeNo adds nothing to CargoItemWT, because a null
         ' comparison falls through to the Else branch.
-        strSQL += vbCrLf & "	ISNULL(SUM(Case When  CargoItemCodeNo<>'' Then CargoItemWT else 0 End),0) As 'CargoItemWT'"
+        strSQL += vbCrLf & "	ISNULL(SUM(c.CargoItemWT),0) As 'CargoItemWT'"
         ' ISNULL turns the null sum of an empty match into 0. An aggregate without Group By still
         ' returns one row.
-        strSQL += vbCrLf & "	,ISNULL(sum(TotalWt),0) As 'TotalWt'"
-        strSQL += vbCrLf & "	,ISNULL(sum(TransItemWT),0) As 'TransItemWT'"
+        strSQL += vbCrLf & "	,ISNULL(sum(b.TotalWt),0) As 'TotalWt'"
+        strSQL += vbCrLf & "	,ISNULL(sum(t.TransItemWT),0) As 'TransItemWT'"
         strSQL += vbCrLf & "From "
-        strSQL += vbCrLf & "	SvcOrderBill Inner Join TrkCargoItem On SvcOrderBill.OrderBillID = TrkCargoItem.OrderBillID"
-        strSQL += vbCrLf & "	Left Join SvcConBill On SvcOrderBill.OrderBillID = SvcConBill.OrderBillID"
-        strSQL += vbCrLf & "	Left Join TrkTransItem On TrkCargoItem.TrkCargoItemID = TrkTransItem.TrkCargoItemID"
+        strSQL += vbCrLf & "	SvcOrderBill Inner Join (Select OrderBillID, SUM(Case When  CargoItemCodeNo<>'' Then CargoItemWT else 0 End) As CargoItemWT From TrkCargoItem Group By OrderBillID) c On SvcOrderBill.OrderBillID = c.OrderBillID"
+        strSQL += vbCrLf & "	Left Join (Select OrderBillID, SUM(TotalWt) As TotalWt From SvcConBill Group By OrderBillID) b On SvcOrderBill.OrderBillID = b.OrderBillID"
+        strSQL += vbCrLf & "	Left Join (Select TrkCargoItem.OrderBillID, SUM(TransItemWT) As TransItemWT From TrkCargoItem Inner Join TrkTransItem On TrkCargoItem.TrkCargoItemID = TrkTransItem.TrkCargoItemID Group By TrkCargoItem.OrderBillID) t On SvcOrderBill.OrderBillID = t.OrderBillID"
         strSQL += vbCrLf & "Where "
         strSQL += vbCrLf & "	SvcOrderBill.OBLInnerType=182"
 

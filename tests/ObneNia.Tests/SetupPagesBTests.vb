@@ -23,6 +23,18 @@ Public Class SetupPagesBTests
     End Sub
 
     <Fact>
+    Public Sub BoardCountsEachWeightOnceWhenAnOrderHasSeveralLines()
+        Dim d = PageDriver.Login()
+        Dim cargo = Cell(d, "CargoItemWT"), total = Cell(d, "TotalWt")
+        Dim ob = PageDriver.Scalar("insert into SvcOrderBill (OBLInnerType, SectionNo) values (182, '017') returning OrderBillID")
+        PageDriver.Scalar("insert into TrkCargoItem (OrderBillID, CargoItemCodeNo, CargoItemWT) values (@p0, 'C1', 10), (@p0, 'C2', 20)", ob)
+        PageDriver.Scalar("insert into SvcConBill (OrderBillID, TotalWt) values (@p0, 50), (@p0, 5)", ob)
+        d.Open("Board.aspx")
+        Assert.Equal(cargo + 30, Cell(d, "CargoItemWT"))
+        Assert.Equal(total + 55, Cell(d, "TotalWt"))
+    End Sub
+
+    <Fact>
     Public Sub SysEDITypeRecSavesANewTypeAndKeepsIt()
         Dim d = PageDriver.Login(), n = "类型" & Rnd.Next(100000, 999999)
         d.Open("SysEDITypeRec.aspx")
