@@ -30,7 +30,8 @@ Public Class BusinessAnalysis
             Response.ContentEncoding = System.Text.Encoding.GetEncoding("GB2312")
             Response.AddHeader("Content-Disposition", "attachment;filename=" & HttpUtility.UrlEncode(fname, System.Text.Encoding.UTF8))
             WorkBook.Write(Response.OutputStream)
-            Response.Write("<script>parent.G_DialogClose();</script>")
+            Response.Flush()
+            Response.SuppressContent = True
         Catch ex As Exception
             G_objService.Sys_WriteDebug("ex", ex.Message)
         End Try
@@ -151,7 +152,7 @@ Public Class BusinessAnalysis
                     Dim strtotal As String = "select '',a.CurrencyType, " & strmonthtemp
                     strtotal = strtotal & "SUM(cut) from SvcHBill right join (select SvcHBill.HBillID ,SvcAccount.Costcenter,SvcAccount.CurrencyType, svcaccount.FeeTypeNo,SUM(case when SvcAccount.CreditDebitType=1 and (SvcAccount.TotalFeeAmount-SysAccOverLog.OverFee)>0 then (SvcAccount.TotalFeeAmount-SysAccOverLog.OverFee) else 0 end)cut "
                     strtotal = strtotal & " ,SUM(case when SvcAccount.CreditDebitType=0 and (SvcAccount.TotalFeeAmount-SysAccOverLog.OverFee)>0 then (SvcAccount.TotalFeeAmount-SysAccOverLog.OverFee) else 0 end)cut1 from svchbill left join svcaccount on svcaccount.HBillID =svchbill.HBillID left join SysAccOverLog on SysAccOverLog.AccountID=SvcAccount.AccountID where   SvcAccount.ConfirmFlag=1 and SvcAccount.AccountType=4   and svcaccount.CurrencyType='" & dt.Rows(i).Item(0).ToString & "'"
-                    strtotal = strtotal & "group by  SvcHBill.HBillID ,SvcAccount.CurrencyType, svcaccount.FeeTypeNo,SvcAccount.Costcenter)a on a.HBillID =SvcHBill.HBillID left join MTProfitCenter on a.Costcenter =MTProfitCenter.ProfitCenterNo and a.Costcenter is not null "
+                    strtotal = strtotal & "group by  SvcHBill.HBillID ,SvcAccount.CurrencyType, svcaccount.FeeTypeNo,SvcAccount.Costcenter having SUM(case when SvcAccount.CreditDebitType=0 and (SvcAccount.TotalFeeAmount-SysAccOverLog.OverFee)>0 then (SvcAccount.TotalFeeAmount-SysAccOverLog.OverFee) else 0 end)<=0 and SUM(case when SvcAccount.CreditDebitType=1 and (SvcAccount.TotalFeeAmount-SysAccOverLog.OverFee)>0 then (SvcAccount.TotalFeeAmount-SysAccOverLog.OverFee) else 0 end)>0)a on a.HBillID =SvcHBill.HBillID left join MTProfitCenter on a.Costcenter =MTProfitCenter.ProfitCenterNo and a.Costcenter is not null "
                     strtotal = strtotal & strAttSQL
                     strtotal = strtotal & "  group by a.CurrencyType"
                     Dim DatasTotal As DataTable = G_objService.DB_ExecSelectSQLTable(strtotal, False)

@@ -77,6 +77,23 @@ Public Class ReportsCTests
         Assert.Equal(700.0, Double.Parse(r.GetCell(r.LastCellNum - 1).ToString()))
     End Sub
 
+    <Fact>
+    Public Sub BusinessAnalysisTotalsOnlyTheRowsItShows()
+        Dim m As String = "RC" & Rnd.Next(1000000, 9999999)
+        Dim strBill As String = "with h as (insert into SvcHBill (MasterCode, OrderCustomerID, ImExType, ETDDate, MBLCloseFlag, DeleteFlag) values (@p0, 920001, 0, '2024-03-06', 1, 0) returning HBillID), " &
+            "a as (insert into SvcAccount (HBillID, FeeTypeNo, CreditDebitType, ConfirmFlag, AccountType, InnerFeeType, CurrencyType, ExchangeRate, TotalFeeAmount, OverFeeAmount, Costcenter, FeeObjectNo) " &
+            "select HBillID, 'RCF', c, 1, 4, 0, 1, 7, v, 0, 'RC01', 'RCOBJ01' from h, (values {0}) x(c, v) returning AccountID) insert into SysAccOverLog (AccountID, OverFee) select AccountID, 0 from a"
+        PageDriver.Scalar(String.Format(strBill, "(1, 700)"), m)
+        PageDriver.Scalar(String.Format(strBill, "(1, 500), (0, 200)"), m)   ' still owed both ways: in no row of the report
+        Dim s = Book(PageDriver.Login(), "BusinessAnalysis.aspx?StrSQL=" & Uri.EscapeDataString(" and SvcHBill.MasterCode='" & m & "'")).GetSheet("USD")
+        Dim dRows As Double = 0, dTotal As Double = -1
+        For i As Integer = 2 To s.LastRowNum
+            Dim r = s.GetRow(i), v = Double.Parse(r.GetCell(r.LastCellNum - 1).ToString())
+            If r.GetCell(0).StringCellValue = "合计：" Then dTotal = v Else dRows += v
+        Next
+        Assert.Equal(dRows, dTotal)
+    End Sub
+
     ' template reports (blank stand-in templates in src/SysExclTemple): the figures land in the cells the code names
     <Fact>
     Public Sub TemplateReportsFillTheMonth()
