@@ -36,7 +36,7 @@ Public Class CRMAgreementRec
             oData = G_objService.DB_ExecSelectSQLTable(strSQL, False)
             If oData.Rows.Count > 0 Then
                 oCRMAgreement.CRMBaseNo = oData.Rows(0).Item("CRMBaseNo")
-                oCRMAgreement.UnifiedsocialCode = oData.Rows(0).Item("UnifiedsocialCode")
+                oCRMAgreement.UnifiedsocialCode = Convert.ToString(oData.Rows(0).Item("UnifiedsocialCode"))
             End If
 
         End If
@@ -49,7 +49,7 @@ Public Class CRMAgreementRec
             strSQL = "Select CRMBaseNo,UnifiedsocialCode From CRMBase Where CRMBaseNo='" & Replace(strCRMBaseNo, "'", "''") & "'"
             oData = G_objService.DB_ExecSelectSQLTable(strSQL, False)
             If oData.Rows.Count > 0 Then
-                oCRMAgreement.UnifiedsocialCode = oData.Rows(0).Item("UnifiedsocialCode")
+                oCRMAgreement.UnifiedsocialCode = Convert.ToString(oData.Rows(0).Item("UnifiedsocialCode"))
             End If
         End If
 
@@ -231,6 +231,7 @@ Public Class CRMAgreementRec
         oCRMAgreement.AgreementIndexNew = txtAgreementIndexNew.Value
         oCRMAgreement.AgreementIndex = txtAgreementIndex.Value
         oCRMAgreement.CustomerPersonNo = mtCustomerPersonNo.Value
+        oCRMAgreement.DelayDate = dtDelayDate.Value
         oCRMAgreement.AgreementNameType = ctAgreementNameType.Value
         oCRMAgreement.CustomerContractNo = txtCustomerContractNo.Value
         oCRMAgreement.ContractStates = ctContractStates.Value

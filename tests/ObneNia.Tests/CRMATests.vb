@@ -45,6 +45,15 @@ Public Class CRMATests
     End Sub
 
     <Fact>
+    Public Sub CRMAgreementRecKeepsTheDelayDateTyped()
+        Dim d = PageDriver.Login(), k = "HT" & Rnd.Next(100000, 999999).ToString()
+        PageDriver.Scalar("insert into CRMAgreement (CRMAgreementNo, CRMAgreementName, DeadlineDate, DeadlineEndDate) values (@p0, '延期协议', '2026-01-01', '2026-12-31')", k)
+        d.Open("CRMAgreementRec.aspx?MainKey=" & k)
+        d.Post("BtnSave", PageDriver.Fields("dtDelayDate", "2027-03-31"))
+        Assert.Equal(#2027-03-31#, CDate(PageDriver.Scalar("select DelayDate from CRMAgreement where CRMAgreementNo=@p0", k)))
+    End Sub
+
+    <Fact>
     Public Sub SupplementsClausesAndRenewalsOfAnAgreement()
         Dim d = PageDriver.Login(), k = "HT" & Rnd.Next(100000, 999999).ToString()
         PageDriver.Scalar("insert into CRMAgreement (CRMAgreementNo, CRMAgreementName, DeadlineDate, DeadlineEndDate) values (@p0, '原协议', '2026-01-01', '2026-12-31')", k)
