@@ -48,7 +48,7 @@ Public Class CRMAgreementRecBC
                 oDT = G_objService.DB_ExecSelectSQLTable(strSQL, False)
 
                 If oDT.Rows.Count > 0 Then
-                    oCRMAgreement.UnifiedsocialCode = CStr(oDT.Rows(0)("UnifiedsocialCode"))
+                    oCRMAgreement.UnifiedsocialCode = Convert.ToString(oDT.Rows(0)("UnifiedsocialCode"))
                 End If
             End If
         End If
@@ -103,7 +103,7 @@ Public Class CRMAgreementRecBC
         Dim strInvisibleCode As String = ""
         ' Supplementary agreements hide tab code 101. The codes build up as a comma-separated
         ' list.
-        If oCRMAgreement.CRMOriginalAgreementNo <> "" Then
+        If oCRMAgreement.CRMOriginalAgreementNo <> "" OrElse txtCRMOriginalAgreementNo.Value <> "" Then
             strInvisibleCode = strInvisibleCode & IIf(strInvisibleCode = "", "101", ",101")
 
         End If

@@ -54,6 +54,16 @@ Public Class CRMATests
     End Sub
 
     <Fact>
+    Public Sub AgreementPagesOpenForACustomerWithoutASocialCode()
+        Dim d = PageDriver.Login(), c = "TC" & Rnd.Next(100000, 999999).ToString()
+        PageDriver.Scalar("insert into CRMBase (CRMBaseNo, CRMBaseNameC, ValidFlag) values (@p0, @p0, 1)", c)
+        d.Open("CRMAgreementRec.aspx?CRMBaseNo=" & c)
+        Assert.Equal("", d.Value("txtUnifiedsocialCode"))
+        d.Open("CRMAgreementRecBC.aspx?CRMBaseNo=" & c)
+        Assert.Equal("", d.Value("txtUnifiedsocialCode"))
+    End Sub
+
+    <Fact>
     Public Sub SupplementsClausesAndRenewalsOfAnAgreement()
         Dim d = PageDriver.Login(), k = "HT" & Rnd.Next(100000, 999999).ToString()
         PageDriver.Scalar("insert into CRMAgreement (CRMAgreementNo, CRMAgreementName, DeadlineDate, DeadlineEndDate) values (@p0, '原协议', '2026-01-01', '2026-12-31')", k)
