@@ -46,6 +46,8 @@ Public Class CRMBaseRec
                 End If
                 ShowFrObj()
             End If
+        ElseIf strCRMBaseNo.Length > 0 Then
+            oCRMBase.LoadFromDB(strCRMBaseNo)
         End If
 
         Dim strObjectType As String = ""
@@ -128,6 +130,8 @@ Public Class CRMBaseRec
                         Dim strSql As String = GetAccLogSQL(0, -1, strNote, oCRMBase.CreditLimit, strCRMBaseNo, 3)
                         G_objService.DB_ExecUpdateSQL(strSql, False)
                     End If
+                    ViewState("CreditLimit") = oCRMBase.CreditLimit
+                    ViewState("CreditDeadline") = oCRMBase.CreditDeadline
 
                 Else
                     m_strErrorMsg = "objStatus=" & Convert.ToString(oCRMBase.ObjStatus) & "Save Data Error!" & oCRMBase.ErrorMessage

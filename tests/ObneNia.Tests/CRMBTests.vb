@@ -28,6 +28,19 @@ Public Class CRMBTests
     End Sub
 
     <Fact>
+    Public Sub CRMBaseRecLogsACreditChangeOnlyOnceWhenSavedAgain()
+        Dim d = PageDriver.Login()
+        Dim n As String = Code("客户")
+        d.Open("CRMBaseRec.aspx")
+        d.Post("BtnSave", PageDriver.Fields("txtCRMBaseNameC", n, "ctObjectType", "1"))
+        Dim k As String = CStr(PageDriver.Scalar("select CRMBaseNo from CRMBase where CRMBaseNameC=@p0", n))
+        d.Open("CRMBaseRec.aspx?MainKey=" & k)
+        d.Post("BtnSave", PageDriver.Fields("nmCreditLimit", "5000"))
+        d.Post("BtnSave", PageDriver.Fields("nmCreditLimit", "5000"))
+        Assert.Equal(1L, CLng(PageDriver.Scalar("select count(*) from SysAccLog where ObjectNo=@p0 and ObjectType=3", k)))
+    End Sub
+
+    <Fact>
     Public Sub CRMBaseRecGivesATemporaryCustomerItsNumberAsStandardCode()
         Dim d = PageDriver.Login()
         Dim n As String = Code("临时")
