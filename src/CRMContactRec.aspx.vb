@@ -82,7 +82,6 @@ Public Class CRMContactRec
             ' The record is reloaded first so properties not on the form keep their stored values
             ' when SaveToObj overwrites the rest.
             If oCRMContact.LoadFromDB(strCRMContactNo) = True Then
-                Call SaveToObj()
                 If oCRMContact.Mobile <> txtMobile.Value Then
                     If G_objService.DB_ExecSelectSQLTable(strSql, False).Rows.Count > 0 Then
                         If strCRMProObjectNo <> "" Then
@@ -102,6 +101,7 @@ Public Class CRMContactRec
 
                 End If
 
+                Call SaveToObj()
                 If oCRMContact.SaveToDB = True Then
                     ViewState("VS_ObjStatus") = AWSysBase.SysConst.SysObjStatusConstants.DB_OBJSTATUS_NORMAL
                 Else

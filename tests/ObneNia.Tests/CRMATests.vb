@@ -26,6 +26,19 @@ Public Class CRMATests
     End Sub
 
     <Fact>
+    Public Sub CRMContactRecRefusesAnEditedMobileTheCustomerHasAlready()
+        Dim d = PageDriver.Login(), c = Customer("联系客户" & Rnd.Next()), p = "XM" & Rnd.Next(100000, 999999).ToString()
+        Dim m1 = "138" & Rnd.Next(10000000, 99999999).ToString(), m2 = "137" & Rnd.Next(10000000, 99999999).ToString()
+        PageDriver.Scalar("insert into CRMProObject (CRMProObjectNo, CRMBaseNo) values (@p0, @p1)", p, c)
+        PageDriver.Scalar("insert into CRMContact (CRMContactNo, CRMBaseNo, Mobile, ContactsNameC, ValidFlag) values (@p0 || 'A', @p1, @p2, '甲', 1)", p, c, m1)
+        PageDriver.Scalar("insert into CRMContact (CRMContactNo, CRMBaseNo, CRMProObjectNo, Mobile, ContactsNameC, ValidFlag) values (@p0 || 'B', @p1, @p0, @p2, '乙', 1)", p, c, m2)
+        d.Open("CRMContactRec.aspx?MainKey=" & p & "B&CRMProObjectNo=" & p)
+        d.Post("BtnSave", PageDriver.Fields("txtMobile", m1))
+        Assert.Contains("该手机用户已存在!", d.Html)
+        Assert.Equal(m2, CStr(PageDriver.Scalar("select Mobile from CRMContact where CRMContactNo=@p0 || 'B'", p)))
+    End Sub
+
+    <Fact>
     Public Sub CRMAgreementRecNumbersANewAgreementKeepsItsContactAndChecksTheDates()
         Dim d = PageDriver.Login(), c = Customer("协议客户" & Rnd.Next())
         d.Open("CRMAgreementRec.aspx?CRMBaseNo=" & c)
