@@ -77,9 +77,9 @@ Public Class CRMCreditRelateRec
                 DtOpenTotalV.LastDate = Now
                 DtOpenTotalV.DeleteFlag = 0
                 DtOpenTotalV.CRMBaseCSFlag = oCRMCredit.CRMBaseCSFlag
-                oCRMCredit.LockFlag = 0
-                oCRMCredit.LockDate = "1900-01-01"
-                oCRMCredit.LockPersonNo = ""
+                DtOpenTotalV.LockFlag = 0
+                DtOpenTotalV.LockDate = "1900-01-01"
+                DtOpenTotalV.LockPersonNo = ""
                 DtOpenTotalV.Remark = ""
                 If DtOpenTotalV.SaveToDB() Then
                     PageAfterSaveInit(DtOpenTotalV.TaskID, "", 0)
