@@ -132,11 +132,11 @@ Public Class CRMCustomerCreditAging
                 If dtvAvailable.Rows.Count > 0 Then
                     For i As Integer = 0 To dtvAvailable.Rows.Count - 1
                         If G_objService.SB_MyTrim(dtvAvailable.Rows(i)("CRMBaseNameC")) = G_objService.SB_MyTrim(ADOAccountRecordset("CRMBaseNameC").Value) Then
+                            dblBankAvailableAmount = G_objService.SB_MyVal(dtvAvailable.Rows(i)("AvailableAmount"))
                             If strObjectName.IndexOf(G_objService.SB_MyTrim(dtvAvailable.Rows(i)("CRMBaseNameC"))) < 0 Then
                                 dblCurrencyAmount = 0
                                 dblActualPayAmount = dblCurrencyAmount - dblBankAvailableAmount
                             End If
-                            dblBankAvailableAmount = G_objService.SB_MyVal(dtvAvailable.Rows(i)("AvailableAmount"))
                         End If
                         If G_objService.SB_MyTrim(dtvAvailable.Rows(i)("CRMCreditNo")) = G_objService.SB_MyTrim(ADOAccountRecordset("CRMCreditNo").Value) Then
                             If strObjectName.IndexOf(G_objService.SB_MyTrim(dtvAvailable.Rows(i)("CRMBaseNameC"))) < 0 Then
@@ -184,6 +184,7 @@ Public Class CRMCustomerCreditAging
 
                 ADOAccountRecordset.MoveNext()
             Loop
+            ADOAccountRecordset.Close()
 
             If dtvLocal.Rows.Count > 0 Then
                 Dim dblAllValue(5) As Decimal

@@ -129,4 +129,16 @@ Public Class CRMATests
         d.Post()
         Assert.Matches(c & "</td><td>5000</td><td></td><td>4200</td><td>" & n & "</td><td>应收</td>", d.Html)
     End Sub
+
+    <Fact>
+    Public Sub CRMCustomerCreditAgingSetsTheBankCashOfACustomerWithNoInvoiceAgainstItsPayAmount()
+        Dim d = PageDriver.Login(), n = "无票客户" & Rnd.Next(), c = Customer(n)
+        PageDriver.Scalar("update CRMBase set ObjectNo=@p0 where CRMBaseNo=@p0", c)
+        PageDriver.Scalar("insert into FinBankCash (CdtDbtObjectNo, BankAmount, OverFeeAmount) values (@p0, 300, 0)", c)
+        PageDriver.Scalar("insert into CRMCreditTB (CRMCreditNo, CRMBaseNo, CreditLimit, ValidFlag, DeleteFlag) values (@p0, @p0, 5000, 1, 0)", c)
+        d.Open("CRMCustomerCreditAging.aspx")
+        d.Post()
+        ' no invoice: nothing due less the 300 of bank cash
+        Assert.Matches(c & "</td><td>5000</td><td></td><td>4700</td><td>" & n & "</td><td>应付</td><td>-300</td><td>0</td><td>300</td>", d.Html)
+    End Sub
 End Class
