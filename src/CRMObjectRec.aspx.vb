@@ -93,6 +93,7 @@ Public Class CRMObjectRec
 
     End Sub
     Protected Overrides Sub OnInit(ByVal e As EventArgs)
+        MyBase.OnInit(e)
     End Sub
 
     Private Sub Page_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
@@ -192,7 +193,7 @@ Public Class CRMObjectRec
                     SaveToContact()
                     ' This runs only after a first save, passing the new object number and the
                     ' maintenance type.
-                    PageAfterSaveInit(oMT.ObjectNo, "&MTType=" + lMaintainType.ToString, 1)
+                    PageAfterSaveInit(oMT.ObjectNo, "&MTType=" + CInt(lMaintainType).ToString, 1)
                 Else
                     m_strErrorMsg = "Save Data Error!" + oMT.ErrorMessage
                 End If
