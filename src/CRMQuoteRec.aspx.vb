@@ -34,9 +34,11 @@ Public Class CRMQuoteRec
             pSQL = "Select CRMBaseNo From CRMProObject Where CRMProObjectNo='" & strCRMProObjectNo.Replace("'", "''") & "'"
             pDataTable = G_objService.DB_ExecSelectSQLTable(pSQL, False)
 
-            ' The customer is always taken from the project row, replacing any CRMBaseNo passed in
-            ' the request, so the project number must match a CRMProObject record.
-            oCRMQuote.CRMBaseNo = pDataTable.Rows(0)("CRMBaseNo")
+            ' The customer is taken from the project row when one matches, replacing any CRMBaseNo
+            ' passed in the request; otherwise the CRMBaseNo from the request is kept.
+            If pDataTable.Rows.Count > 0 Then
+                oCRMQuote.CRMBaseNo = pDataTable.Rows(0)("CRMBaseNo")
+            End If
         End If
 
 
