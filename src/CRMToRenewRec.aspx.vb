@@ -23,7 +23,10 @@ Public Class CRMToRenewRec
         ' the dates as first shown.
         If Not IsPostBack Then
             If Not String.IsNullOrEmpty(strPrimaryKey) Then
-                oCRMAgreement.LoadFromDB(strPrimaryKey)
+                If Not oCRMAgreement.LoadFromDB(strPrimaryKey) Then
+                    m_strErrorMsg = "加载科目维护时发生意外"
+                    Exit Sub
+                End If
                 GetView()
             Else
                 oCRMAgreement.ValidFlag = 1
@@ -101,10 +104,10 @@ Public Class CRMToRenewRec
     ''' </summary>
     Private Sub MKAccLog()
         If oCRMAgreement.DeadlineDate <> G_objService.DB_MyDate(ViewState("DeadlineDate")) Then
-            CRMAgreement(G_objService, strPrimaryKey, "协议期限起从：" & G_objService.SB_MyTrim(ViewState("DeadlineDate")) & "修改为：" & CStr(oCRMAgreement.DeadlineDate))
+            CRMAgreement(G_objService, oCRMAgreement.CRMAgreementNo, "协议期限起从：" & G_objService.SB_MyTrim(ViewState("DeadlineDate")) & "修改为：" & CStr(oCRMAgreement.DeadlineDate))
         End If
         If oCRMAgreement.DeadlineEndDate <> G_objService.DB_MyDate(ViewState("DeadlineEndDate")) Then
-            CRMAgreement(G_objService, strPrimaryKey, "协议期限终从：" & G_objService.SB_MyTrim(ViewState("DeadlineEndDate")) & "修改为：" & CStr(oCRMAgreement.DeadlineEndDate))
+            CRMAgreement(G_objService, oCRMAgreement.CRMAgreementNo, "协议期限终从：" & G_objService.SB_MyTrim(ViewState("DeadlineEndDate")) & "修改为：" & CStr(oCRMAgreement.DeadlineEndDate))
         End If
     End Sub
 
