@@ -72,6 +72,13 @@ Partial Class CRMVisitRec
         '取业务数据进行保存 
 
         If m_lKeyID > 0 Then
+            '验证结果不为空
+            If ctVisitStatus.Value = 3 Then
+                If txtVisitResult.Value = "" Then
+                    m_strErrorMsg = "拜访结果不可为空"
+                    Exit Sub
+                End If
+            End If
             ' oCRMVisit is rebuilt on every request, so an edit reloads the stored record first
             ' and then overlays the form values before saving.
             If oCRMVisit.LoadFromDB(m_lKeyID) = True Then

@@ -129,6 +129,19 @@ Public Class CRMBTests
     End Sub
 
     <Fact>
+    Public Sub CRMVisitRecNeedsAResultWhenAnEditMarksAVisitDone()
+        Dim d = PageDriver.Login()
+        Dim c As String = Code("KH"), n As String = Code("面谈")
+        d.Open("CRMVisitRec.aspx?CRMBaseNo=" & c)
+        d.Post("BtnSave", PageDriver.Fields("ctVisitStatus", "1", "txtVisitContent", n))
+        Dim v As Integer = CInt(PageDriver.Scalar("select VisitID from CRMVisit where VisitContent=@p0", n))
+        d.Open("CRMVisitRec.aspx?MainKey=" & v)
+        d.Post("BtnSave", PageDriver.Fields("ctVisitStatus", "3"))
+        Assert.Contains("拜访结果不可为空", d.Html)
+        Assert.Equal(1, CInt(PageDriver.Scalar("select VisitStatus from CRMVisit where VisitID=@p0", v)))
+    End Sub
+
+    <Fact>
     Public Sub CRMByMailRecNumbersAnOrderTakenByMail()
         Dim d = PageDriver.Login()
         Dim n As String = Code("提货")
