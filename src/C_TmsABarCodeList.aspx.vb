@@ -39,7 +39,7 @@ Partial Public Class TMSABarCodeList
         ' With buffering off, each record goes to the client as soon as it is written.
         Response.Buffer = False
         Response.ContentType = "application/octet-stream"
-        Response.AppendHeader("content-disposition", "attachment;filename=" + Format(Now(), "yyMMddhhmmss") + ".txt;")
+        Response.AppendHeader("content-disposition", "attachment;filename=" + Format(Now(), "yyMMddHHmmss") + ".txt;")
     
         Dim i As Integer = 0
         ' The bounds are inclusive, so i runs from 0 to 100 and gives 101 records.
@@ -50,11 +50,11 @@ Partial Public Class TMSABarCodeList
             ' prefix plus these four digits fill the 20 positions listed in the rule table.
             Select Case Len(CStr(i))
                 Case 1
-                    strA &= "000" + CStr(i) & "null"
+                    strA &= "000" + CStr(i)
                 Case 2
-                    strA &= "00" + CStr(i) & "null"
+                    strA &= "00" + CStr(i)
                 Case 3
-                    strA &= "0" + CStr(i) & "null"
+                    strA &= "0" + CStr(i)
             End Select
             ' Fields are separated by '@', so the doubled '@' leaves one field empty.
             strA &= "@" + "@" + "20161020" + "@" + "京" + "@" + "200" + vbNewLine

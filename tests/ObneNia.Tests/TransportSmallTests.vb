@@ -216,6 +216,14 @@ Public Class TransportSmallTests
     End Sub
 
     <Fact>
+    Public Sub C_TmsABarCodeListWritesBarcodesOfTwentyPositions()
+        Dim d = PageDriver.Login()
+        d.Open("TMS/C_TmsABarCodeList.aspx")
+        d.Post("btnDownLoad")
+        Assert.StartsWith("5@81533074@000010@82D8BT015ZZBT6AH0000@@20161020@", d.Html)
+    End Sub
+
+    <Fact>
     Public Sub SwitchSiteChangesTheBranchOfTheLogin()
         Dim d = PageDriver.Login()
         d.Open("TMS/TMSSwitchSite.aspx")
