@@ -56,7 +56,7 @@ Public Class FMSVoyageNewsRec
             SOI.SetService(G_objService)
             SOI.ObjStatus = SysConst.SysObjStatusConstants.SysObjStatusLock
             If SOI.LoadFromDB(lMainKey) Then
-                If (Not SOI.ISVType(lOrderBillID, SOI.VoyageType, SOI.FlightInfoID)) Then
+                If (Not SOI.ISVType(lOrderBillID, Me.ctVoyageType.Value, SOI.FlightInfoID)) Then
                     Response.Write("<script>alert('Save Data Error!" & SOI.ErrorMessage & "');</script>")
                     Exit Function
                 End If

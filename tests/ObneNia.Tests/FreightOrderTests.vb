@@ -313,6 +313,18 @@ Public Class FreightOrderTests
     End Sub
 
     <Fact>
+    Public Sub CargoGoodsRefusesToTurnAVoyageIntoALegTheOrderHasAlready()
+        Dim d = PageDriver.Login()
+        Dim o = CInt(Q("insert into SvcOrderBill (OrderBillCode) values ('OB') returning OrderBillID"))
+        Q("insert into SvcOrderFlightInfo (OrderBillID, VoyageType, VoyageNumber) values (@p0, 0, '021E')", o)
+        d.Open("CargoGoods.aspx?OrderBillID=" & o)
+        d.Post("BtnSave", PageDriver.Fields("txtVoyageNumber", "7W", "ctVoyageType", "1"))
+        d.Post("BtnSave", PageDriver.Fields("ctVoyageType", "0"))
+        Assert.Contains("已有此类航程信息", d.Html)
+        Assert.Equal(1L, CLng(Q("select count(*) from SvcOrderFlightInfo where OrderBillID=@p0 and VoyageType=0", o)))
+    End Sub
+
+    <Fact>
     Public Sub FMSJOBSeaOrderDrawsTheSheetsOfSeaImportJobsAndFMSATDlDateRecLetsTheirOrderSail()
         Dim d = PageDriver.Login()
         Dim o = CInt(Q("insert into SvcOrderBill (OrderBillCode) values ('OB') returning OrderBillID"))
