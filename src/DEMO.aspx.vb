@@ -85,6 +85,8 @@ Public Class DEMO
 
             End If
         Else
+            oCRMVisit.MakingDate = Now
+            oCRMVisit.MakingPersonNo = G_objService.LG_GetParaStr(101)
             SaveToObj()
             If oCRMVisit.SaveToDB = True Then
                 ' VisitID is read after SaveToDB, once the new record has been written.

@@ -142,6 +142,15 @@ Public Class CRMBTests
     End Sub
 
     <Fact>
+    Public Sub DEMOStampsANewVisitWithItsMaker()
+        Dim d = PageDriver.Login()
+        Dim n As String = Code("演示")
+        d.Open("DEMO.aspx")
+        d.Post("BtnSave", PageDriver.Fields("txtVisitContent", n))
+        Assert.Equal("admin", CStr(PageDriver.Scalar("select MakingPersonNo from CRMVisit where VisitContent=@p0", n)))
+    End Sub
+
+    <Fact>
     Public Sub CRMByMailRecNumbersAnOrderTakenByMail()
         Dim d = PageDriver.Login()
         Dim n As String = Code("提货")
