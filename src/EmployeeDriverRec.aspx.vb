@@ -85,7 +85,7 @@ Public Class MTEmployeeDriverRec
             oMT.UserType = 2
             If (oMT.SaveToDB) Then
                 Response.Write("<script >alert('保存成功！');</script>")
-                Me.PageAfterSaveInit(oMT.EmployeeNo, "&MTType=" & lMaintainType.ToString, 1)
+                Me.PageAfterSaveInit(oMT.EmployeeNo, "&MTType=" & CInt(lMaintainType).ToString, 1)
             Else
                 m_strErrorMsg = "Save Data Error!" & oMT.ErrorMessage
                 Response.Write("<script >alert('" + System.Web.HttpUtility.JavaScriptStringEncode(Me.m_strErrorMsg) + "');</script>")
@@ -106,6 +106,7 @@ Public Class MTEmployeeDriverRec
         mtClassNo.Value = oMT.ClassNo                           ''车队
         txtIDCode.Value = oMT.IDCode                            ''身份证号
         mtMTCustomerNo.Value = oMT.MTCustomerNo                 ''客户编号
+        txtStandarCode.Value = oMT.StandarCode
         mtDepartmentNo.Value = oMT.DepartmentNo                 ''所属部门
     End Sub
 

@@ -122,4 +122,14 @@ Public Class MasterDataATests
         d.Post("BtnSave", PageDriver.Fields("txtEmployeeNo", k, "txtEmployeeNameC", "王师傅", "mtDepartmentNo", "D01"))
         Assert.Equal("沪A1|1048576|2", CStr(PageDriver.Scalar("select ClassNo || '|' || EmployeeType || '|' || UserType from MTEmployee where EmployeeNo=@p0", k)))
     End Sub
+
+    <Fact>
+    Public Sub MTEmployeeDriverRecKeepsTheStandardCodeOfASavedDriver()
+        Dim d = PageDriver.Login()
+        Dim k As String = Code("DR")
+        PageDriver.Scalar("insert into MTEmployee (EmployeeNo, EmployeeNameC, DepartmentNo, StandarCode) values (@p0, '李师傅', 'D01', 'BZ01')", k)
+        d.Open("MTEmployeeDriverRec.aspx?MainKey=" & k)
+        d.Post("BtnSave", PageDriver.Fields("txtMobile", "13900000001"))
+        Assert.Equal("BZ01|13900000001", CStr(PageDriver.Scalar("select StandarCode || '|' || Mobile from MTEmployee where EmployeeNo=@p0", k)))
+    End Sub
 End Class
