@@ -56,7 +56,8 @@ Public Class ExlSvcchecknote
                 ' and each space into '+'.
                 Response.AddHeader("Content-Disposition", "attachment;filename=" + System.Web.HttpUtility.UrlEncode(sFileName, System.Text.Encoding.UTF8))
                 oWork.Write(Response.OutputStream)
-            Catch q As System.Exception
+                Response.End()
+            Catch q As System.Exception When Not TypeOf q Is System.Threading.ThreadAbortException
                 ' Errors while writing the workbook are only logged under the key "ex". The page
                 ' then goes on to write the close script.
                 G_objService.Sys_WriteDebug("ex", q.Message)
@@ -325,7 +326,7 @@ Public Class ExlSvcchecknote
                 '总费用
                 cell = Nothing
                 cell = iRow.CreateCell(14)
-                cell.SetCellValue(orderTable.Rows(i).Item(14).ToString)
+                cell.SetCellValue(Val(orderTable.Rows(i).Item(14).ToString))
                 cell.CellStyle = style3
                 amount(3) += Val(orderTable.Rows(i).Item(14).ToString)
 
@@ -633,7 +634,7 @@ Public Class ExlSvcchecknote
                 '货物款号
                 cell = Nothing
                 cell = iRow.CreateCell(11)
-                cell.SetCellValue(Val(orderTable.Rows(i).Item(11).ToString))
+                cell.SetCellValue(orderTable.Rows(i).Item(11).ToString)
                 cell.CellStyle = style2
 
                 '数量
@@ -654,7 +655,7 @@ Public Class ExlSvcchecknote
                 '代垫费
                 cell = Nothing
                 cell = iRow.CreateCell(14)
-                cell.SetCellValue(orderTable.Rows(i).Item(14).ToString)
+                cell.SetCellValue(Val(orderTable.Rows(i).Item(14).ToString))
                 cell.CellStyle = style3
                 amount(2) += Val(orderTable.Rows(i).Item(14).ToString)
 

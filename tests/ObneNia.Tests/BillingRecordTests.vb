@@ -242,14 +242,14 @@ Public Class BillingRecordTests
         Dim fRow = Function(r As Integer) String.Join("|", Enumerable.Range(0, 16).Select(Function(i) If(sh.GetRow(r).GetCell(i) Is Nothing, "", sh.GetRow(r).GetCell(i).ToString())))
         Assert.Equal("中泰客户", sh.GetRow(1).GetCell(13).StringCellValue)
         Assert.Equal("三月", sh.GetRow(3).GetCell(13).StringCellValue)
-        Assert.Equal("OB" & n & "|S1|沪A1234|2031-03-05|上海|苏州|上海仓|苏州厂|张三|钢卷|88|12.50|300.00|50.00|350|整车/过路费", fRow(5))
+        Assert.Equal("OB" & n & "|S1|沪A1234|2031-03-05|上海|苏州|上海仓|苏州厂|张三|钢卷|88|12.50|300.00|50.00|350.00|整车/过路费", fRow(5))
         Dim strAdmin As String = CStr(PageDriver.Scalar("select EmployeeNameC from MTEmployee where EmployeeNo='admin'"))
         Assert.Equal("制单人|" & strAdmin & "||审核人|" & strAdmin & "|||||||运费合计|300.00|代垫费合计|50.00|", fRow(6))
         Assert.Equal(350, sh.GetRow(7).GetCell(14).NumericCellValue)
         ' the supply statement: a row per truck and unit price, with the units it carried
         wb = New NPOI.HSSF.UserModel.HSSFWorkbook(New IO.MemoryStream(d.Download("ExlSvcchecknote.aspx?ltype=3&CheckNoteID=" & c)))
         sh = wb.GetSheetAt(0)
-        Assert.Matches("^OB" & n & "\|\|沪A1234\|F001\|[^|]*2031[^|]*\|上海\|苏州\|上海仓\|苏州厂\|张三\|钢卷\|88\|3.00\|300.00\|50\|100.0000$", fRow(5))
+        Assert.Matches("^OB" & n & "\|\|沪A1234\|F001\|[^|]*2031[^|]*\|上海\|苏州\|上海仓\|苏州厂\|张三\|钢卷\|88\|3.00\|300.00\|50.00\|100.0000$", fRow(5))
         Assert.Equal("制单人", sh.GetRow(6).GetCell(0).StringCellValue)
     End Sub
 
