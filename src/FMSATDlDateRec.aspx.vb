@@ -26,7 +26,6 @@ Public Class FMSATDlDateRec
         ltype = G_objService.SB_MyVal(Request("type"))
         oOBL.SetService(G_objService)
         oHBL.SetService(G_objService)
-        Dim strErrorMsg As String
         If Not Page.IsPostBack Then
             If Len(strMainKey) > 0 Then
                 ' Type 1 shows one bill's stored date; otherwise MainKey is a comma list of order
@@ -52,7 +51,7 @@ Public Class FMSATDlDateRec
                             Next
                         End If
                         If oHBL.Obj_HBill.OpDrawSheet(orderbillid) = False Then
-                            strErrorMsg &= "ID=" & orderbillid & "操作错误！" & oHBL.ErrorMessage & "<BR>"
+                            m_strErrorMsg &= "ID=" & orderbillid & "操作错误！" & oHBL.ErrorMessage & "<BR>"
                         End If
                     Next
                 End If
@@ -70,6 +69,7 @@ Public Class FMSATDlDateRec
     Private Sub BtnSave_ServerClick(sender As Object, e As EventArgs) Handles BtnSave.ServerClick
         oOBL.SetService(G_objService)
         Dim j As Integer
+        Dim bSaved As Boolean = True
         If strMainKey > 0 Then
             Dim i As Integer
             For i = 1 To G_objService.SB_SeperateGetCount(strMainKey, ",")
@@ -85,6 +85,12 @@ Public Class FMSATDlDateRec
                     ' A failed save does not stop the loop; the messages pile up.
                     If oOBL.SaveToDB() = False Then
                         m_strErrorMsg &= " " & oOBL.ErrorMessage
+                        bSaved = False
+                    End If
+                    ' Each bill in the list is shipped after its date is set.
+                    If oOBL.DoShipping(j) = False Then
+                        m_strErrorMsg &= " " & oOBL.ErrorMessage
+                        bSaved = False
                     End If
 
                 End If
@@ -93,11 +99,8 @@ Public Class FMSATDlDateRec
 
         End If
 
-        ' This runs once, for the last ID only: MainKey "12,15" ships 15. It replaces earlier save
-        ' messages.
-        If oOBL.DoShipping(j) = False Then
-            m_strErrorMsg = oOBL.ErrorMessage
-        Else
+        ' Success is reported only when every save and shipping in the list succeeded.
+        If bSaved Then
             Response.Write("<script>alert('Save Successfully!'); parent.G_DialogClose();</script>")
         End If
 

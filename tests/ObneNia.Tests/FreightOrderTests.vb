@@ -351,6 +351,16 @@ Public Class FreightOrderTests
     End Sub
 
     <Fact>
+    Public Sub FMSATDlDateRecShipsEachOrderOfTheList()
+        Dim d = PageDriver.Login()
+        Dim o1 = CInt(Q("insert into SvcOrderBill (OrderBillCode) values ('OB') returning OrderBillID"))
+        Dim o2 = CInt(Q("insert into SvcOrderBill (OrderBillCode) values ('OB') returning OrderBillID"))
+        d.Open("FMSATDlDateRec.aspx?MainKey=" & o1 & "," & o2)
+        d.Post("BtnSave", PageDriver.Fields("dtATDDate", "2026-04-05"))
+        Assert.Equal(2L, CLng(Q("select count(*) from SvcOrderBill where OrderBillID in (@p0, @p1) and ShippingDate='2026-04-05'", o1, o2)))
+    End Sub
+
+    <Fact>
     Public Sub FMSTESprocessShowsTheStepsOfAJobLocked()
         Dim d = PageDriver.Login()
         Dim cu = CInt(Q("insert into SvcOrderCustom (CustomRateFlag) values (1) returning OrderCustomID"))
