@@ -273,6 +273,16 @@ Public Class FreightFeeTests
     End Sub
 
     <Fact>
+    Public Sub FMSBalanceSheetDetailTakesAPeriodWhoseMonthHasItsLeadingZero()
+        Dim y As String = CStr(Rnd.Next(3000, 3900))   ' a year no voucher of the other tests is in
+        PageDriver.Scalar("insert into FinMonthlyCloseDetail (CloseYear, CloseMonth, CloseFinItem, CloseInitAmount, CloseAmount) values (@p0, '07', '1002', 600, 600)", y)
+        Dim d = Clerk()
+        d.Open("FMSBalanceSheetDetail.aspx?AttSQL=" & Uri.EscapeDataString(" And oldyear = " & y & " And oldmonth = 07 And newyear = " & y & " And newmonth = 07"))
+        d.Post("", PageDriver.Fields("CtlQuery1$f860505", "1002"))
+        Assert.Equal("<tr><td>1002</td><td>银行存款</td><td>借</td><td>RMB</td><td>600</td><td>600</td><td>0</td><td>0</td><td>0</td><td>0</td><td>600</td><td>600</td></tr>", ReportRow(d, "1002"))
+    End Sub
+
+    <Fact>
     Public Sub FMSSvccusbillSavesACustomsGoodsLineAndOpensItAgain()
         Dim strPO As String = "PO" & Rnd.Next(1000000, 9999999).ToString()
         Dim d = Clerk()
