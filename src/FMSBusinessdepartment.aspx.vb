@@ -31,7 +31,6 @@ Public Class FMSBusinessdepartment
                 strAttSQL = strAttSQL & CtlQuery1.GetQrySQL
             End If
 
-            Dim dreader As ADODB.Recordset '用于读取数据
             Dim dt As DataTable
 
             Dim strSQL As String
@@ -39,9 +38,8 @@ Public Class FMSBusinessdepartment
             ' matching section or order customer drop out of the join.
             strSQL = "select MTSection.SectionNameC, COUNT(*) 票数   "
             strSQL += "from SvcHBill,MTSection,svcordercustomer "
-            strSQL += "where   SvcHBill.SectionNo = MTSection .SectionNo and SvcHBill.OrderCustomerID=svcordercustomer.ordercustomerid and  SvcHBill.HBillID>0 and SvcHBill.DeleteFlag!=1 group by MTSection.SectionNameC   "
+            strSQL += "where   SvcHBill.SectionNo = MTSection .SectionNo and SvcHBill.OrderCustomerID=svcordercustomer.ordercustomerid and  SvcHBill.HBillID>0 and SvcHBill.DeleteFlag!=1 " & strAttSQL & " group by MTSection.SectionNameC   "
 
-            dreader = G_objService.DB_ExecSelectSQL(strSQL, False)
             dt = G_objService.DB_ExecSelectSQLTable(strSQL, False)
 
             If dt.Rows.Count > 0 Then

@@ -72,6 +72,13 @@ Public Class ReportsBTests
     End Sub
 
     <Fact>
+    Public Sub FMSBusinessdepartmentCountsOnlyTheJobsAskedFor()
+        Dim h As Integer, job = NewJob(h)
+        PageDriver.Scalar("insert into SvcHBill (MasterCode, DeleteFlag, SectionNo, OrderCustomerID) select 'RBX', 0, SectionNo, OrderCustomerID from SvcHBill where HBillID=@p0", h)
+        Assert.Contains("|组" & job.Substring(3) & "|1|", Report("FMSBusinessdepartment.aspx", job))
+    End Sub
+
+    <Fact>
     Public Sub AgingPutsOpenPayablesInTheirBucket()
         Dim h As Integer, job = NewJob(h)
         ' the payable 600 of 45 days: all of it in 30-60 days
