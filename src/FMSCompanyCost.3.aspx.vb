@@ -9,8 +9,8 @@ Partial Public Class FMSCompanyCost
         Dim oSheet As NPOI.SS.UserModel.ISheet
         Dim oRow As NPOI.SS.UserModel.IRow
         oSheet = oWork.GetSheetAt(4)
-        ' oRow starts on a newly created row 0 and is reassigned below for months 1 to 12.
-        oRow = oSheet.CreateRow(0)
+        ' oRow starts on row 0 and is reassigned below for months 1 to 12.
+        oRow = If(oSheet.GetRow(0), oSheet.CreateRow(0))
 
         Dim styleBorderTopBottom As NPOI.SS.UserModel.ICellStyle = oWork.CreateCellStyle
         Dim fBorderTopBottom As NPOI.SS.UserModel.IFont = oWork.CreateFont
@@ -122,7 +122,7 @@ Partial Public Class FMSCompanyCost
         ' for example July gives 2 + 30 = 32. The template sheet must already hold that row,
         ' because GetRow returns Nothing for an undefined row and the CreateCell calls below would
         ' then throw. A month outside 1 to 12 matches no branch and leaves oRow on the row 0
-        ' created at the top.
+        ' taken at the top.
         If Val(strMonth) = 1 Then
             oRow = oSheet.GetRow(2)
         ElseIf Val(strMonth) = 2 Then
@@ -161,7 +161,7 @@ Partial Public Class FMSCompanyCost
         oRow.CreateCell(9).SetCellValue(Val(dt4.Rows(0)("a7").ToString()))
         oRow.CreateCell(10).SetCellValue(Val(dt4.Rows(0)("a8").ToString()))
         oRow.CreateCell(11).SetCellValue((Val(dt4.Rows(0)("a9").ToString())))
-        oRow.CreateCell(12).SetCellFormula("sum(D3:L3)")
+        oRow.CreateCell(12).SetCellFormula("sum(D" & (oRow.RowNum + 1) & ":L" & (oRow.RowNum + 1) & ")")
 
         oRow.CreateCell(13).SetCellValue(Val(dt4.Rows(0)("b1").ToString()))
         oRow.CreateCell(14).SetCellValue(Val(dt4.Rows(0)("b2").ToString()))
@@ -175,7 +175,7 @@ Partial Public Class FMSCompanyCost
         oRow.CreateCell(22).SetCellValue(Val(dt4.Rows(0)("b10").ToString()))
         oRow.CreateCell(23).SetCellValue(Val(dt4.Rows(0)("b11").ToString()))
         oRow.CreateCell(24).SetCellValue(Val(dt4.Rows(0)("b12").ToString()))
-        oRow.CreateCell(25).SetCellFormula("sum(N3:Y3)")
+        oRow.CreateCell(25).SetCellFormula("sum(N" & (oRow.RowNum + 1) & ":Y" & (oRow.RowNum + 1) & ")")
     End Sub
     ''' <summary>
     ''' Fills sheet index 5 in the same layout as ImPortExcel4, but over voucher sessions '027' and
@@ -185,7 +185,7 @@ Partial Public Class FMSCompanyCost
         Dim oSheet As NPOI.SS.UserModel.ISheet
         Dim oRow As NPOI.SS.UserModel.IRow
         oSheet = oWork.GetSheetAt(5)
-        oRow = oSheet.CreateRow(0)
+        oRow = If(oSheet.GetRow(0), oSheet.CreateRow(0))
 
         Dim styleBorderTopBottom As NPOI.SS.UserModel.ICellStyle = oWork.CreateCellStyle
         Dim fBorderTopBottom As NPOI.SS.UserModel.IFont = oWork.CreateFont
@@ -323,7 +323,7 @@ Partial Public Class FMSCompanyCost
         oRow.CreateCell(9).SetCellValue(Val(dt4.Rows(0)("a7").ToString()))
         oRow.CreateCell(10).SetCellValue(Val(dt4.Rows(0)("a8").ToString()))
         oRow.CreateCell(11).SetCellValue((Val(dt4.Rows(0)("a9").ToString())))
-        oRow.CreateCell(12).SetCellFormula("sum(D3:L3)")
+        oRow.CreateCell(12).SetCellFormula("sum(D" & (oRow.RowNum + 1) & ":L" & (oRow.RowNum + 1) & ")")
 
         oRow.CreateCell(13).SetCellValue(Val(dt4.Rows(0)("b1").ToString()))
         oRow.CreateCell(14).SetCellValue(Val(dt4.Rows(0)("b2").ToString()))
@@ -337,6 +337,6 @@ Partial Public Class FMSCompanyCost
         oRow.CreateCell(22).SetCellValue(Val(dt4.Rows(0)("b10").ToString()))
         oRow.CreateCell(23).SetCellValue(Val(dt4.Rows(0)("b11").ToString()))
         oRow.CreateCell(24).SetCellValue(Val(dt4.Rows(0)("b12").ToString()))
-        oRow.CreateCell(25).SetCellFormula("sum(N3:Y3)")
+        oRow.CreateCell(25).SetCellFormula("sum(N" & (oRow.RowNum + 1) & ":Y" & (oRow.RowNum + 1) & ")")
     End Sub
 End Class

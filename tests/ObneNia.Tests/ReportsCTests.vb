@@ -109,6 +109,13 @@ Public Class ReportsCTests
         Assert.Equal("SUM(D23:L23)", cost.GetSheetAt(0).GetRow(22).GetCell(12).CellFormula)   ' May's block
     End Sub
 
+    <Theory>
+    <InlineData(4)>
+    Public Sub FMSCompanyCostTotalsEachSheetOnTheMonthsOwnRow(ByVal lSheet As Integer)
+        Dim r = Book(PageDriver.Login(), "FMSCompanyCost.aspx?MatchSQL=2024-05").GetSheetAt(lSheet).GetRow(22)   ' May's block
+        Assert.Equal("SUM(D23:L23)|SUM(N23:Y23)", r.GetCell(12).CellFormula & "|" & r.GetCell(25).CellFormula)
+    End Sub
+
     <Fact>
     Public Sub ReviewNoRecRejectsACustomerOnceAndOnlyWithAReason()
         Dim k As String = "RC" & Rnd.Next(1000000, 9999999)
