@@ -22,7 +22,7 @@ Partial Public Class FMSCompanyCost
         ' fails before anything is written.
         Dim dt11 As NPOI.SS.UserModel.ISheet = oWork.GetSheetAt(10)
 
-        Dim dr11 As NPOI.SS.UserModel.IRow = dt11.CreateRow(0)
+        Dim dr11 As NPOI.SS.UserModel.IRow = If(dt11.GetRow(0), dt11.CreateRow(0))
 
         '定义单元格格式
         Dim miscellaneousStyle As ICellStyle = oWork.CreateCellStyle()
@@ -162,7 +162,7 @@ Partial Public Class FMSCompanyCost
         ElseIf Val(strMonth) = 11 Then
             dr11 = dt11.GetRow(52)
         ElseIf Val(strMonth) = 12 Then
-            ' A month outside 1 to 12 matches no branch, and dr11 stays the row created at index 0
+            ' A month outside 1 to 12 matches no branch, and dr11 stays the row at index 0 taken
             ' above.
             dr11 = dt11.GetRow(57)
         Else
@@ -181,7 +181,7 @@ Partial Public Class FMSCompanyCost
         dr11.CreateCell(11).SetCellValue(Val(dtTemp.Rows(0)("a9").ToString))
         ' The formula sits between the a and b blocks, so it must stay at index 12. Otherwise it
         ' would overwrite a value cell or be left out of the block sum.
-        dr11.CreateCell(12).SetCellFormula("sum(D3:L3)")
+        dr11.CreateCell(12).SetCellFormula("sum(D" & (dr11.RowNum + 1) & ":L" & (dr11.RowNum + 1) & ")")
         dr11.CreateCell(13).SetCellValue(Val(dtTemp.Rows(0)("b1").ToString))
         dr11.CreateCell(14).SetCellValue(Val(dtTemp.Rows(0)("b2").ToString))
         dr11.CreateCell(15).SetCellValue(Val(dtTemp.Rows(0)("b3").ToString))
@@ -196,7 +196,7 @@ Partial Public Class FMSCompanyCost
         dr11.CreateCell(23).SetCellValue(Val(dtTemp.Rows(0)("b11").ToString))
         dr11.CreateCell(24).SetCellValue(Val(dtTemp.Rows(0)("b12").ToString))
         '填充公式
-        dr11.CreateCell(25).SetCellFormula("sum(N3:Y3)")
+        dr11.CreateCell(25).SetCellFormula("sum(N" & (dr11.RowNum + 1) & ":Y" & (dr11.RowNum + 1) & ")")
 
     End Sub
 #End Region
@@ -212,7 +212,7 @@ Partial Public Class FMSCompanyCost
         ' The index is zero-based, so the template must contain at least twelve sheets.
         Dim dt11 As NPOI.SS.UserModel.ISheet = oWork.GetSheetAt(11)
 
-        Dim dr11 As NPOI.SS.UserModel.IRow = dt11.CreateRow(0)
+        Dim dr11 As NPOI.SS.UserModel.IRow = If(dt11.GetRow(0), dt11.CreateRow(0))
 
         '定义单元格格式
         Dim miscellaneousStyle As ICellStyle = oWork.CreateCellStyle()
@@ -354,7 +354,7 @@ Partial Public Class FMSCompanyCost
         dr11.CreateCell(9).SetCellValue(Val(dtTemp.Rows(0)("a7").ToString))
         dr11.CreateCell(10).SetCellValue(Val(dtTemp.Rows(0)("a8").ToString))
         dr11.CreateCell(11).SetCellValue(Val(dtTemp.Rows(0)("a9").ToString))
-        dr11.CreateCell(12).SetCellFormula("sum(D3:L3)")
+        dr11.CreateCell(12).SetCellFormula("sum(D" & (dr11.RowNum + 1) & ":L" & (dr11.RowNum + 1) & ")")
         dr11.CreateCell(13).SetCellValue(Val(dtTemp.Rows(0)("b1").ToString))
         dr11.CreateCell(14).SetCellValue(Val(dtTemp.Rows(0)("b2").ToString))
         dr11.CreateCell(15).SetCellValue(Val(dtTemp.Rows(0)("b3").ToString))
@@ -369,7 +369,7 @@ Partial Public Class FMSCompanyCost
         dr11.CreateCell(23).SetCellValue(Val(dtTemp.Rows(0)("b11").ToString))
         dr11.CreateCell(24).SetCellValue(Val(dtTemp.Rows(0)("b12").ToString))
         '填充公式
-        dr11.CreateCell(25).SetCellFormula("sum(N3:Y3)")
+        dr11.CreateCell(25).SetCellFormula("sum(N" & (dr11.RowNum + 1) & ":Y" & (dr11.RowNum + 1) & ")")
 
     End Sub
 #End Region

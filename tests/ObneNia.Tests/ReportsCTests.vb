@@ -111,6 +111,7 @@ Public Class ReportsCTests
 
     <Theory>
     <InlineData(4)>
+    <InlineData(10)>
     Public Sub FMSCompanyCostTotalsEachSheetOnTheMonthsOwnRow(ByVal lSheet As Integer)
         Dim r = Book(PageDriver.Login(), "FMSCompanyCost.aspx?MatchSQL=2024-05").GetSheetAt(lSheet).GetRow(22)   ' May's block
         Assert.Equal("SUM(D23:L23)|SUM(N23:Y23)", r.GetCell(12).CellFormula & "|" & r.GetCell(25).CellFormula)
