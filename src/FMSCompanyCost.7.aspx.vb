@@ -29,7 +29,7 @@ Partial Public Class FMSCompanyCost
         ' at least fifteen sheets.
         oSheet = oWork.GetSheetAt(14)
 
-        Dim oRow As IRow = oSheet.CreateRow(0)
+        Dim oRow As IRow = If(oSheet.GetRow(0), oSheet.CreateRow(0))
 
         Dim style As ICellStyle = oWork.CreateCellStyle
         Dim foot As IFont = oWork.CreateFont
@@ -129,7 +129,7 @@ Partial Public Class FMSCompanyCost
         ' Month m maps to row index 2 + 5 * (m - 1), so month rows sit five apart and month 12
         ' lands on index 57. GetRow returns Nothing if the sheet has no such row, and reading
         ' RowNum below then throws. A month outside 1 to 12 matches no branch and leaves oRow on
-        ' the row 0 created above.
+        ' the row 0 taken above.
         If Val(strMon) = 1 Then
             oRow = oSheet.GetRow(2)
         ElseIf Val(strMon) = 2 Then
@@ -202,7 +202,7 @@ Partial Public Class FMSCompanyCost
         ' Zero-based, so this is the sixteenth sheet, and the workbook must have at least sixteen.
         oSheet = oWork.GetSheetAt(15)
 
-        Dim oRow As IRow = oSheet.CreateRow(0)
+        Dim oRow As IRow = If(oSheet.GetRow(0), oSheet.CreateRow(0))
 
         Dim style As ICellStyle = oWork.CreateCellStyle
         Dim foot As IFont = oWork.CreateFont
