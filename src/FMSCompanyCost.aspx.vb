@@ -53,7 +53,7 @@ Partial Class FMSCompanyCost
 
         ''中鼎费用明细
         Call ImPortExcel5(lSql, oWork_Input)
-        Call ImPortExcel5(lSql, oWork_Input)
+        Call ImPortExcel6(lSql, oWork_Input)
         Call ImPortExcel7(lSql, oWork_Input)
         Call ImPortExcel8(lSql, oWork_Input)
         Call ImPortExcel9(lSql, oWork_Input)
@@ -87,7 +87,9 @@ Partial Class FMSCompanyCost
             ' The workbook is serialized straight into the response stream, so no copy is saved on
             ' the server.
             oWork_Input.Write(Response.OutputStream)
-            Response.Write("<script>parent.G_DialogClose();</script>")
+            Response.Flush()
+            Response.SuppressContent = True
+            HttpContext.Current.ApplicationInstance.CompleteRequest()
         Catch ex As Exception
             ' Exceptions are only logged through Sys_WriteDebug and not rethrown, so the page
             ' still completes and the browser gets whatever was written before the failure.
@@ -107,7 +109,7 @@ Partial Class FMSCompanyCost
         ' template changes where the data lands.
         Dim iSheets As ISheet = oWork.GetSheetAt(0)
         Dim ipRow As IRow
-        ipRow = iSheets.CreateRow(0)
+        ipRow = iSheets.GetRow(0)
         Dim rstInvoice As DataTable
         '单元格格式
         Dim cellStyle As ICellStyle = oWork.CreateCellStyle()
@@ -274,7 +276,7 @@ Partial Class FMSCompanyCost
 
         Dim iSheets As ISheet = oWork.GetSheetAt(1)
         Dim ipRow As IRow
-        ipRow = iSheets.CreateRow(0)
+        ipRow = iSheets.GetRow(0)
         Dim rstInvoice As DataTable
         '单元格格式
         Dim cellStyle As ICellStyle = oWork.CreateCellStyle()

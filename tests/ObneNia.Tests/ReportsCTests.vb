@@ -118,6 +118,12 @@ Public Class ReportsCTests
     End Sub
 
     <Fact>
+    Public Sub FMSCompanyCostFillsTheSeventhSheet()
+        Dim r = Book(PageDriver.Login(), "FMSCompanyCost.aspx?MatchSQL=2024-05").GetSheetAt(6).GetRow(22)   ' May's block
+        Assert.Equal("SUM(D23:L23)", r.GetCell(12).CellFormula)
+    End Sub
+
+    <Fact>
     Public Sub ReviewNoRecRejectsACustomerOnceAndOnlyWithAReason()
         Dim k As String = "RC" & Rnd.Next(1000000, 9999999)
         PageDriver.Scalar("insert into CRMBase (CRMBaseNo, CRMBaseNameC, MakingPersonNo, ReviewFlag) values (@p0, @p0, 'admin', 0)", k)
