@@ -23,7 +23,7 @@ Partial Public Class FMSCompanyCost '主营业务成本种
         Dim strYear As String, strMonth As String, strLastYear As String
         ' GetSheetAt is zero-based, so the workbook must hold at least seven sheets.
         oSheet = oWork.GetSheetAt(6) '第七个sheet
-        oRow = oSheet.CreateRow(0)
+        oRow = oSheet.GetRow(0)
         oStyleTemp = oWork.CreateCellStyle()
         oFont = oWork.CreateFont()
         oStyleTemp.BorderTop = NPOI.SS.UserModel.BorderStyle.DOTTED
@@ -218,7 +218,7 @@ Partial Public Class FMSCompanyCost '主营业务成本种
         Dim strYear As String, strMonth As String, strLastYear As String
         ' Zero-based index, so the workbook must hold at least eight sheets.
         oSheet = oWork.GetSheetAt(7) '第八个sheet
-        oRow = oSheet.CreateRow(0)
+        oRow = oSheet.GetRow(0)
         oStyleTemp = oWork.CreateCellStyle()
         oFont = oWork.CreateFont()
         oStyleTemp.BorderTop = NPOI.SS.UserModel.BorderStyle.DOTTED
