@@ -80,8 +80,10 @@ Public Class FMSCustomerRec
                     m_strErrorMsg = "Save Data Error!" & oHBL.ErrorMessage
                     Exit Function
                 Else
-                    Response.Write("<script>alert('Save Successfully!');window.location.href='" + Request.Url.GetLeftPart(UriPartial.Path).ToString() + "?MainKey=" + CStr(oHBL.Obj_HBill.HBillID) + "';</script>")
+                    Response.Write("<script>alert('Save Successfully!');window.location.href='" + System.Web.HttpUtility.JavaScriptStringEncode(Request.Url.GetLeftPart(UriPartial.Path).ToString()) + "?MainKey=" + CStr(oHBL.Obj_HBill.HBillID) + "';</script>")
                 End If
+            Else
+                m_strErrorMsg = "Load Data Error!" & oHBL.ErrorMessage
             End If
         Else
            
