@@ -44,6 +44,7 @@ Public Class FMSFeePreRec
         nmUnitPrice.AttEvents = "onkeyup|calculate()"
         nmUnit.AttEvents = "onkeyup|calculate()"
         nmTotalFeeAmount.AttEvents = "onchange|GetExchRate()"
+        ctCurrencyType.AttEvents = "onchange|GetExchRate()"
         Dim strSql As String = " select UserGroupNo from SysSetUserGroup where EmployeeNo ='" & Replace(G_objService.LG_GetParaStr(101), "'", "''") & "' "
 
 
