@@ -2,7 +2,7 @@
 Public Class FreightFeeTests
     Private Shared ReadOnly Rnd As New Random()
 
-    ''' <summary>A fee clerk of branch 101 (the fee lists name the login's branch unquoted).</summary>
+    ''' <summary>A fee clerk of branch 101.</summary>
     Private Shared Function Clerk() As PageDriver
         PageDriver.Scalar("insert into MTEmployee (EmployeeNo, EmployeeNameC, Password, PreviligeID, ValidFlag, DepartmentNo) values ('p11fee', '费用员', 'p11fee', 1, 1, '101') on conflict do nothing")
         Return PageDriver.Login("p11fee", "p11fee")
@@ -47,6 +47,16 @@ Public Class FreightFeeTests
         d.Post("BtnSave")
         Assert.StartsWith(ChrW(&HFFFD), d.Html) ' the workbook (an OLE file) comes first
     End Sub
+
+    <Fact>
+    Public Sub FMSFeeRecCopyListsTheFeesOfABranchWithALetteredCode()
+        Dim h As Integer = NewJob("JOBL" & Rnd.Next(100000, 999999).ToString(), "C86")
+        PageDriver.Scalar("insert into MTEmployee (EmployeeNo, EmployeeNameC, Password, PreviligeID, ValidFlag, DepartmentNo) values ('p11sh', '费用员', 'p11sh', 1, 1, 'SH') on conflict do nothing")
+        PageDriver.Scalar("insert into SvcAccount (HBillID, FeeTypeNo, FeeObjectNo, CreditDebitType, TotalFeeAmount, DepartmentNo) values (@p0, 'F86', 'C86', 1, 321, 'SH')", h)
+        Dim d = PageDriver.Login("p11sh", "p11sh")
+        Assert.Matches("应收</h4>.*<td>C86</td>.*<td>321</td>", Regex.Replace(d.Open("FMSFeeRecCopy.aspx?MainKey=" & h), "\s+", " "))
+    End Sub
+
     <Fact>
     Public Sub FMSFeeRecRefusesAFeeOnADeletedJobAndAChangeToALockedFee()
         Dim h As Integer = NewJob("JOBD" & Rnd.Next(100000, 999999).ToString(), "C86")
