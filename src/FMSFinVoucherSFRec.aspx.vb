@@ -54,7 +54,9 @@ Public Class FMSFinVoucherSFRec
                 Call ShowFrObj()
             End If
         Else
-
+            If lMainKey > 0 Then
+                Call oVoucher.LoadFromDB(lMainKey)
+            End If
         End If
         CtlTabExt1.FormPageIndex = 70201
 
@@ -90,7 +92,7 @@ Public Class FMSFinVoucherSFRec
             If oVoucher.SetVoucherFinish(lMainKey) Then
                 Response.Write("<script>alert('Save Successfully!');window.location.href='" & Request.Url.GetLeftPart(UriPartial.Path).ToString() & "?MainKey=" & oVoucher.VoucherID & "';</script>")
             Else
-                Response.Write("<script>alert('Save Data Error! " & oVoucher.ErrorMessage & "');window.location.href='" & Request.Url.GetLeftPart(UriPartial.Path).ToString() & "?MainKey=" & oVoucher.VoucherID & "';</script>")
+                Response.Write("<script>alert('Save Data Error! " & HttpUtility.JavaScriptStringEncode(oVoucher.ErrorMessage) & "');window.location.href='" & Request.Url.GetLeftPart(UriPartial.Path).ToString() & "?MainKey=" & oVoucher.VoucherID & "';</script>")
             End If
         End If
     End Function
@@ -110,13 +112,17 @@ Public Class FMSFinVoucherSFRec
                 End If
                 Call SaveToObj()
                 If oVoucher.SaveToDB() Then
-                    Response.Write("<script>alert('Save Successfully!');window.location.href='" & Request.Url.GetLeftPart(UriPartial.Path).ToString() & "?MainKey=" & oVoucher.VoucherID & "';</script>")
                     If Not oVoucher.SetVoucherCreditDebitAmount(lMainKey) Then
                         G_objService.Sys_WriteDebug("错误提示：", oVoucher.ErrorMessage)
+                        m_strErrorMsg = "Save Data Error!" & oVoucher.ErrorMessage
+                        Exit Function
                     End If
+                    Response.Write("<script>alert('Save Successfully!');window.location.href='" & Request.Url.GetLeftPart(UriPartial.Path).ToString() & "?MainKey=" & oVoucher.VoucherID & "';</script>")
                 Else
                     m_strErrorMsg = "Save Data Error!" + oVoucher.ErrorMessage
                 End If
+            Else
+                m_strErrorMsg = "Load Data Error!" & oVoucher.ErrorMessage
             End If
         End If
 
