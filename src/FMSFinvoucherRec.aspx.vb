@@ -45,6 +45,9 @@ Public Class FMSFinvoucherRec
                 ShowFrObj()
             End If
         Else
+            If lMainKey > 0 Then
+                oVoucher.LoadFromDB(lMainKey)
+            End If
         End If
 
         '利润、代缴费币种
@@ -118,21 +121,25 @@ Public Class FMSFinvoucherRec
             If oVoucher.LoadFromDB(lMainKey) Then
                 SaveToObj()
                 If oVoucher.SaveToDB() Then
-                    Response.Write("<script>alert('Save Successfully!');window.location.href='" & Request.Url.GetLeftPart(UriPartial.Path).ToString & "?MainKey=" & oVoucher.VoucherID & "';</script>")
                     '更新  发生额.
                     If Not oVoucher.SetVoucherCreditDebitAmount(lMainKey) Then
                         G_objService.Sys_WriteDebug("错误提示：", oVoucher.ErrorMessage)
+                        m_strErrorMsg = "Save Data Error!" & oVoucher.ErrorMessage
+                        Exit Function
                     End If
 
                     '预提帐目 贷记类科目贷记 费用帐目自动调整
                     Dim oFinTsVoucherMain As New Fennoza.AWFinMain.FinTsVoucherMain
                     oFinTsVoucherMain.SetService(G_objService)
                     oFinTsVoucherMain.MakeVoucher(lMainKey)
+                    Response.Write("<script>alert('Save Successfully!');window.location.href='" & Request.Url.GetLeftPart(UriPartial.Path).ToString & "?MainKey=" & oVoucher.VoucherID & "';</script>")
 
                 Else
                     '未保存成功
                     m_strErrorMsg = "Save Data Error!" & oVoucher.ErrorMessage
                 End If
+            Else
+                m_strErrorMsg = "Load Data Error!" & oVoucher.ErrorMessage
             End If
         Else
             '对于主表 载入
