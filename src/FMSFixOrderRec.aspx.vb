@@ -44,6 +44,12 @@ Public Class FMSFixOrderRec
         If lMainKey > 0 Then
             oHBL.SetService(G_objService)
             If oHBL.LoadFromDB(lMainKey) Then
+                Call SaveToObj()
+                If Not oHBL.SaveToDB() Then
+                    m_strErrorMsg = "Save Data Error!" & oHBL.ErrorMessage
+                End If
+            Else
+                m_strErrorMsg = "Load Data Error!" & oHBL.ErrorMessage
             End If
         Else
             oHBL.SetService(G_objService)

@@ -86,6 +86,16 @@ Public Class FreightTests
     End Sub
 
     <Fact>
+    Public Sub FMSFixOrderRecSavesTheChangesToAHouseBillItOpens()
+        Dim d = PageDriver.Login()
+        Dim b As String = "BL" & Rnd.Next(100000, 999999).ToString()
+        d.Open("FMSFixOrderRec.aspx")
+        d.Post("BtnSave", PageDriver.Fields("txtBLCode", b, "txtContactor", "李四"))
+        d.Post("BtnSave", PageDriver.Fields("txtContactor", "王五", "txtPOSONO", "PO9"))
+        Assert.Equal("王五|PO9", CStr(PageDriver.Scalar("select c.Contactor||'|'||h.POSONO from SvcHBill h join SvcOrderCustomer c on c.OrderCustomerID=h.OrderCustomerID where h.BLCode=@p0", b)))
+    End Sub
+
+    <Fact>
     Public Sub WMSSalespersonChangesTheSalesmanOfOrdersThatShareOne()
         Dim d = PageDriver.Login()
         Dim a As Integer = CInt(PageDriver.Scalar("insert into SvcOrderBill (SalesNo) values ('S1') returning OrderBillID"))
