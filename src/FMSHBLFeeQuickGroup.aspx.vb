@@ -140,6 +140,7 @@ Public Class FMSHBLFeeQuickGroup
     Private Sub SaveFeeToDB()
 
         Dim I As Integer
+        Dim bSaveFailed As Boolean = False
         Dim oFin As New Fennoza.AWFinMain.FinFee
         oFin.SetService(G_objService)
         For I = 0 To CtlGridEdit1.Rows() - 1
@@ -242,11 +243,13 @@ Public Class FMSHBLFeeQuickGroup
 
 
             ' Rows with a non-zero ObjStatus are saved without the completeness check below, and
-            ' the SaveToDB result is not used. Rows with status zero get a maker, time and
+            ' a failed SaveToDB is recorded. Rows with status zero get a maker, time and
             ' department, then are saved only if the amount is non-zero and payee, fee type and
             ' cost center are non-empty. This is what skips the ten unused blank rows.
             If oFin.Obj_Acc.ObjStatus <> 0 Then
                 If oFin.SaveToDB Then
+                Else
+                    bSaveFailed = True
                 End If
             Else
                 oFin.Obj_Acc.MakingDate = Now()
@@ -258,12 +261,18 @@ Public Class FMSHBLFeeQuickGroup
                     If oFin.SaveToDB Then
                         ' Writes the new ID back so the row now refers to the stored record.
                         CtlGridEdit1.CellData(I, 0) = oFin.Obj_Fee.OrderFeeID
+                    Else
+                        bSaveFailed = True
                     End If
                 End If
             End If
 
         Next
-        ' The alert and dialog close run after the loop whatever each row's save returned.
+        ' The success alert and dialog close run only when every attempted row save succeeded.
+        If bSaveFailed Then
+            Response.Write("<script>alert('Save Failed!');</script>")
+            Exit Sub
+        End If
         Response.Write("<script>alert('Save Successfully!'); parent.G_DialogClose(1);</script>")
         ' Empties the grid after saving, so rows are not shown again.
         CtlGridEdit1.ClearGridCtl(0)
