@@ -105,6 +105,8 @@ Public Class FMSHBLPakingRec
                     Me.PageAfterSaveInit(oCon.ConBillID, "", 0)
                 End If
 
+            Else
+                m_strErrorMsg = "Load Data Error!" & oCon.ErrorMessage
             End If
         Else
             oCon.SetService(G_objService)
