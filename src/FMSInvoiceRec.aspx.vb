@@ -54,10 +54,14 @@ Partial Class FMSInvoiceRec
                 Call ShowFrObj()
             End If
         Else
-
+            If lMainKey > 0 Then
+                If Not oInvo.LoadFromDB(lMainKey) Then
+                    m_strErrorMsg = "Load Data Error!" & oInvo.ErrorMessage
+                End If
+            End If
         End If
 
-        ' This check runs on postbacks too, before the save handler, while oInvo has not been
+        ' This check runs on postbacks too, before the save handler, after oInvo has been
         ' reloaded from the database on that request.
         If oInvo.ApplyFlag <> 0 Or oInvo.PrintFlag <> 0 Or oInvo.DeleteFlag <> 0 Or oInvo.ReceiveFlag <> 0 Or oInvo.TransFlag <> 0 Then
             PageLockForm()
@@ -129,6 +133,11 @@ Partial Class FMSInvoiceRec
             ' that SaveToObj does not set keep their stored values.
             oInvo.ObjStatus = SysObjStatusConstants.SysObjStatus_Modify
             If Not oInvo.LoadFromDB(lMainKey) Then
+                m_strErrorMsg = "Load Data Error!" & oInvo.ErrorMessage
+                Exit Function
+            End If
+            If oInvo.ApplyFlag <> 0 Or oInvo.PrintFlag <> 0 Or oInvo.DeleteFlag <> 0 Or oInvo.ReceiveFlag <> 0 Or oInvo.TransFlag <> 0 Then
+                m_strErrorMsg = "Save Data Error! The invoice is locked."
                 Exit Function
             End If
 

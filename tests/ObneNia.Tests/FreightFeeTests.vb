@@ -187,6 +187,21 @@ Public Class FreightFeeTests
         Assert.Equal("300|C86", CStr(PageDriver.Scalar("select string_agg(a.TotalFeeAmount::float8||'|'||a.FeeObjectNo, ',') from SvcAccount a join SvcOrderFee f on f.AccountID=a.AccountID and f.InvoiceID=@p0 where a.InvoID=@p0", k)))
     End Sub
 
+    <Fact>
+    Public Sub FMSInvoiceRecKeepsTheFeesTabOfAnInvoiceWhoseNewNumberIsTaken()
+        Dim strNo As String = "INV" & Rnd.Next(1000000, 9999999).ToString()
+        Dim d = Clerk()
+        For Each strCode As String In {strNo, strNo & "B"}
+            d.Open("FMSInvoiceRec.aspx")
+            d.Post("BtnSave", PageDriver.Fields("txtAccountCode", strCode, "mtAccountObjectNo", "C86", "ctCreditDebitType", "1", "ctCurrencyType", "0"))
+        Next
+        Dim k As Integer = CInt(PageDriver.Scalar("select InvoiceID from SvcInvoice where AccountCode=@p0", strNo & "B"))
+        d.Open("FMSInvoiceRec.aspx?MainKey=" & k)
+        d.Post("BtnSave", PageDriver.Fields("txtAccountCode", strNo))
+        Assert.Contains("发票号重复", d.Html)
+        Assert.Contains("FMSHBLFeeQuickGroup.aspx?InvoiceID=" & k & "&", WebUtility.HtmlDecode(d.Html))
+    End Sub
+
     ''' <summary>A receivable of party strObj that TMSAccOver writes off on a voucher made on FMSFinvoucherRec.</summary>
     Private Shared Function WrittenOffVoucher(ByVal d As PageDriver, ByVal strObj As String, ByVal strDate As String) As Integer
         Dim a As Integer = CInt(PageDriver.Scalar("insert into SvcAccount (FeeTypeNo, FeeObjectNo, CreditDebitType, CurrencyType, ExchangeRate, TotalFeeAmount, OverFeeAmount, InnerFeeType, Costcenter) values ('F86', @p0, 1, 0, 1, 300, 0, 0, 'PC86') returning AccountID", strObj))
