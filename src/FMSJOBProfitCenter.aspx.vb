@@ -39,7 +39,7 @@ Public Class FMSJOBProfitCenter
             sql += "SUM(Convert(decimal(18,2),ISNULL((CASE WHEN  INNERFEETYPE<>2  AND SVCACCOUNT.CREDITDEBITTYPE =1 AND ACCOUNTTYPE<>3 AND ACCOUNTTYPE<>4  THEN (CASE  WHEN SVCACCOUNT.EXCHANGERATE >0 THEN SVCACCOUNT.EXCHANGERATE ELSE 1 END)*SVCACCOUNT.TOTALFEEAMOUNT ELSE 0 END),0))),"
             sql += "SUM(Convert(decimal(18,2),ISNULL((CASE WHEN  INNERFEETYPE<>2  AND SVCACCOUNT.CREDITDEBITTYPE =0 AND ACCOUNTTYPE<>3 AND ACCOUNTTYPE<>4  THEN (CASE  WHEN SVCACCOUNT.EXCHANGERATE >0 THEN SVCACCOUNT.EXCHANGERATE ELSE 1 END)*SVCACCOUNT.TOTALFEEAMOUNT ELSE 0 END),0))),"
             sql += "Convert(decimal(18,2),(SUM(ISNULL((CASE WHEN  INNERFEETYPE<>2  AND SVCACCOUNT.CREDITDEBITTYPE =1 AND ACCOUNTTYPE<>3 AND ACCOUNTTYPE<>4  THEN (CASE  WHEN SVCACCOUNT.EXCHANGERATE >0 THEN SVCACCOUNT.EXCHANGERATE ELSE 1 END)*SVCACCOUNT.TOTALFEEAMOUNT ELSE 0 END),0))-SUM(ISNULL((CASE WHEN  INNERFEETYPE<>2  AND SVCACCOUNT.CREDITDEBITTYPE =0 AND ACCOUNTTYPE<>3 AND ACCOUNTTYPE<>4  THEN (CASE  WHEN SVCACCOUNT.EXCHANGERATE >0 THEN SVCACCOUNT.EXCHANGERATE ELSE 1 END)*SVCACCOUNT.TOTALFEEAMOUNT ELSE 0 END),0)))),"
-            sql += "Sum(Convert(decimal(18,0),SVCHBILL.PREQTY)),Sum(Convert(decimal(18,2),SVCHBILL.PREWT)),Sum(Convert(decimal(18,3),SVCHBILL.PREVOL)),sum(Convert(decimal(18,2),SVCHBILL.PREFEEWEIGHTCOUNT)),DBO.FUN_FMSGETEQUALTOCOUNT(SVCHBILL.HBILLID),"
+            sql += "Max(Convert(decimal(18,0),SVCHBILL.PREQTY)),Max(Convert(decimal(18,2),SVCHBILL.PREWT)),Max(Convert(decimal(18,3),SVCHBILL.PREVOL)),Max(Convert(decimal(18,2),SVCHBILL.PREFEEWEIGHTCOUNT)),DBO.FUN_FMSGETEQUALTOCOUNT(SVCHBILL.HBILLID),"
             sql += "( case  when SvcHBill.MAKINGDATE >'1900-01-01 00:00:00.000' then CONVERT(varchar(100),SvcHBill.MAKINGDATE,120) else '' end),(CASE WHEN SVCHBILL.IMEXTYPE =0 THEN (case when SVCHBILL.ETDDATE ='1900-01-01 00:00:00.000' then '' else CONVERT(varchar(100),SVCHBILL.ETDDATE,120) end) ELSE (case when SVCHBILL.ETADate ='1900-01-01 00:00:00.000' then '' else CONVERT(varchar(100),SVCHBILL.ETADate,120) end) END ),ltrim(SvcOrderBill.AirCarrierCode)+LTRIM(SvcOrderBill.DRCode),Costcenter.ProfitCenterNameC,HBLSalesNo.EmployeeNameC,ISNULL(SvcAccount.LockFeeDate,'1900-01-01 00:00:00.000')  "
             sql += "FROM SVCACCOUNT LEFT JOIN SVCHBILL  ON SVCACCOUNT.HBILLID =SVCHBILL.HBILLID LEFT JOIN SVCORDERCUSTOMER ON SVCHBILL.ORDERCUSTOMERID =SVCORDERCUSTOMER.ORDERCUSTOMERID "
             sql += " LEFT JOIN MTOBJECT AS CUSTOMEROBJECT ON SVCORDERCUSTOMER.CUSTOMERNO = CUSTOMEROBJECT.OBJECTNO "
@@ -74,6 +74,8 @@ Public Class FMSJOBProfitCenter
                 nr(14) = Math.Round(dt.AsEnumerable.Sum(Function(r) G_objService.SB_MyVal(r(14))), 2)
                 nr(15) = dt.AsEnumerable.Sum(Function(r) G_objService.SB_MyVal(r(15)))
                 nr(16) = dt.AsEnumerable.Sum(Function(r) G_objService.SB_MyVal(r(16)))
+                nr(17) = Math.Round(dt.AsEnumerable.Sum(Function(r) G_objService.SB_MyVal(r(17))), 2)
+                nr(18) = Math.Round(dt.AsEnumerable.Sum(Function(r) G_objService.SB_MyVal(r(18))), 3)
                 nr(19) = Math.Round(dt.AsEnumerable.Sum(Function(r) G_objService.SB_MyVal(r(19))), 2)
                 nr(20) = Math.Round(dt.AsEnumerable.Sum(Function(r) G_objService.SB_MyVal(r(20))), 2)
                 nr(21) = ""
@@ -116,5 +118,6 @@ Public Class FMSJOBProfitCenter
         End Try
         '清空流
         filesObject = Nothing
+        Response.End()
     End Sub
 End Class

@@ -58,6 +58,18 @@ Public Class FreightFeeTests
     End Sub
 
     <Fact>
+    Public Sub FMSJOBProfitCenterCountsTheJobsPiecesAndWeightOncePerJob()
+        Dim strJob As String = "JOBQ" & Rnd.Next(1000000, 9999999).ToString()
+        Dim h As Integer = NewJob(strJob, "C86")
+        PageDriver.Scalar("insert into SvcAccount (HBillID, FeeTypeNo, FeeObjectNo, CreditDebitType, CurrencyType, ExchangeRate, TotalFeeAmount, InnerFeeType, AccountType) values (@p0, 'F86', 'C86', 1, 0, 1, 100, 0, 0), (@p0, 'F86', 'C86', 1, 0, 1, 200, 0, 0)", h)
+        Dim d = Clerk()
+        d.Open("FMSJOBProfitCenter.aspx")
+        d.Post("", PageDriver.Fields("CtlQuery1$f860401", strJob))
+        Assert.Contains("<td>300.00</td><td>0.00</td><td>300.00</td><td>3</td><td>1500.00</td>", Regex.Match(d.Html, "<tr><td>" & strJob & "</td>.*?</tr>").Value)
+        Assert.Contains("<td>3</td><td>1500</td>", Regex.Match(d.Html, "<tr><td>合计：</td>.*?</tr>").Value)
+    End Sub
+
+    <Fact>
     Public Sub FMSFeeRecRefusesAFeeOnADeletedJobAndAChangeToALockedFee()
         Dim h As Integer = NewJob("JOBD" & Rnd.Next(100000, 999999).ToString(), "C86")
         Dim d = Clerk()
