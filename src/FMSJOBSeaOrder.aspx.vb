@@ -24,7 +24,7 @@ Public Partial Class FMSJOBSeaOrder
         strMainKey = G_objService.SB_MyTrim(Request("MainKey"))
         oHBL.SetService(G_objService)
 
-        ' Checks run only on the first request. The save handler does not repeat them and uses
+        ' Checks run on the first request. The save handler repeats them for each ID in
         ' MainKey as it is posted.
         If Not IsPostBack Then
             If Len(strMainKey) > 0 Then
@@ -88,7 +88,14 @@ Public Partial Class FMSJOBSeaOrder
 
             ' Each ID is saved on its own, and a failure does not stop the rest. Some bills can be
             ' saved while others fail.
-            If oQuo.OpDrawSheet(i, dtCDDate.Value) = False Then
+            oHBL.LoadFromDB(i)
+            If oHBL.Obj_HBill.ChFlag = 1 Then
+                bOK = False
+                strErrorMessage = strErrorMessage & "ID=" & i & "已有抽单时间,请检查" & "<BR>"
+            ElseIf Not (oHBL.Obj_HBill.AirSeaType = 0 And oHBL.Obj_HBill.ImExType = 1) Then
+                bOK = False
+                strErrorMessage = strErrorMessage & "ID=" & i & "不是海运进口数据,请检查" & "<BR>"
+            ElseIf oQuo.OpDrawSheet(i, dtCDDate.Value) = False Then
                 bOK = False
                 strErrorMessage = strErrorMessage & "ID=" & i & "操作错误！" & oQuo.ErrorMessage & "<BR>"
             End If
