@@ -102,6 +102,22 @@ Public Partial Class FMSJOBStatusType
             finlg = oHBL.FinFlag
             oHBL.ObjStatus = AWSysBase.SysConst.SysObjStatusConstants.O_ModifyStatus
 
+            If oHBL.MBLCloseFlag = 1 Then
+                Response.Write("<script>alert('该分单已锁单，不能修改状态');</script>")
+                lOK = 1
+                Exit Sub
+            End If
+
+            Dim bss As String = " select UserGroupNo from SysSetUserGroup where EmployeeNo ='" & Replace(G_objService.LG_GetParaStr(101), "'", "''") & "' "
+            Dim rs1 As ADODB.Recordset = G_objService.DB_ExecSelectSQL(bss, False)
+            If Not rs1.EOF Then
+                If G_objService.SB_MyVal(rs1.Fields("UserGroupNo").Value) = 38 Then
+                    Response.Write("<script>alert('没有权限进行此操作');</script>")
+                    lOK = 1
+                    Exit Sub
+                End If
+            End If
+
             ' Posted control values are copied into oHBL before the checks below, so the checks
             ' test the new flags.
             SaveToObj()
