@@ -58,10 +58,12 @@ Partial Class FMSLSCargoQuick
         End If
 
         ' Ten blank rows, each with currency type 1 as the default.
-        For i = 0 To 9
-            CtlGridEdit1.AddRow()
-            CtlGridEdit1.CellData(i, CtlGridEdit1.CvtColNameToIdx("CurrencyType")) = 1
-        Next
+        If Not IsPostBack Then
+            For i = 0 To 9
+                CtlGridEdit1.AddRow()
+                CtlGridEdit1.CellData(i, CtlGridEdit1.CvtColNameToIdx("CurrencyType")) = 1
+            Next
+        End If
 
         '设置默认脚本
         CtlGridEdit1.ColAttScript(CtlGridEdit1.CvtColNameToIdx("MatnrNo")) = _

@@ -254,6 +254,15 @@ Public Class FreightOrderTests
     End Sub
 
     <Fact>
+    Public Sub FMSLSCargoQuickKeepsTheCurrencyEnteredOnALine()
+        Dim d = PageDriver.Login()
+        Dim k = CInt(Q("insert into OMSLSOrder (POSONo) values ('') returning OMSLSOrderID"))
+        d.Open("FMSLSCargoQuick.aspx?OMSLSID=" & k)
+        d.Post("BtnSave", PageDriver.Fields("CtlGridEdit1$0_1", "PO-C", "CtlGridEdit1$0_6", "2", "CtlGridEdit1$0_7", "4"))
+        Assert.Equal(2, CInt(Q("select CurrencyType from OMSLSOrderItem where OMSLSOrderID=@p0", k)))
+    End Sub
+
+    <Fact>
     Public Sub OMSLogiOrderRecSavesABookingReportAndRefusesToOverwriteAChangedOne()
         Dim d = PageDriver.Login()
         Dim po = Code("PO")
