@@ -82,8 +82,8 @@ Public Class FMSMBLDangerRec
 
     Private Function DoSave() As Boolean
         ' The edit path reloads the stored row first, so only the form fields are overwritten and
-        ' other columns keep their stored values. If the reload fails, nothing is saved and no
-        ' message is set.
+        ' other columns keep their stored values. If the reload fails, nothing is saved and a load
+        ' error message is set.
         If lMainKey > 0 Then
             oDan.SetService(Me.G_objService)
             If oDan.LoadFromDB(lMainKey) Then
@@ -95,6 +95,8 @@ Public Class FMSMBLDangerRec
                     ' mode, so saving again updates it instead of adding another.
                     Response.Write("<script>alert('Save Successfully!');window.location.href='" & Request.Url.GetLeftPart(UriPartial.Path).ToString & "?MainKey=" & oDan.OrderDangerID & "';</script>")
                 End If
+            Else
+                m_strErrorMsg = "Load Data Error!" & oDan.ErrorMessage
             End If
         Else
             oDan.SetService(Me.G_objService)
