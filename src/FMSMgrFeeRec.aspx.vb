@@ -98,6 +98,9 @@ Partial Public Class FMSMgrFeeRec
                 Else
                     Call PageAfterSaveInit(CStr(oFinFee.Obj_Fee.OrderFeeID), "", 0)
                 End If
+            Else
+                m_strErrorMsg = "Load Data Error!" + oFinFee.ErrorMessage
+                Response.Write("<script>alert('" + System.Web.HttpUtility.JavaScriptStringEncode(m_strErrorMsg) + "');</script>")
             End If
         Else
             oFinFee.SetService(G_objService)
