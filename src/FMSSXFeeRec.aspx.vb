@@ -168,6 +168,7 @@ Partial Class FMSSXFeeRec
             strErrMsg = "选取的记录中存在已生成手续费的记录，不可以再次生成"
             Return False
         End If
+        Return True
     End Function
     ''' <summary>
     ''' Sums TotalFeeAmount per customer, transfer type and cost center over the accounts behind the
@@ -187,15 +188,15 @@ Partial Class FMSSXFeeRec
         Next
         Dim strsql As String = ""
         strsql = "select sum(SvcAccount.TotalFeeAmount) as TotalAmount,SvcOrderCustomer.CustomerNo"
-        ' Grouping uses the raw TranseferType, so rows with null and rows with 0 come back as
-        ' separate rows that both show 0.
+        ' Grouping uses isnull(TranseferType,0), so rows with null and rows with 0 fall into the
+        ' same row.
         strsql = strsql & "  ,isnull(SvcAccount.TranseferType,0) as TranseferType,SvcAccount.Costcenter "
         strsql = strsql & "  from SvcOrderFee "
         strsql = strsql & " inner join SvcAccount on SvcAccount.AccountID=SvcOrderFee.AccountID "
         strsql = strsql & " and SvcOrderFee.OrderFeeID in(" & String.Join(",", lstFeeIDs) & ")"
         strsql = strsql & " inner join SvcHBill on SvcHBill.HBillID =SvcAccount.HBillID "
         strsql = strsql & " inner join SvcOrderCustomer on SvcOrderCustomer.OrderCustomerID=SvcHBill.OrderCustomerID"
-        strsql = strsql & " group by SvcOrderCustomer.CustomerNo,SvcAccount.TranseferType,SvcAccount.Costcenter"
+        strsql = strsql & " group by SvcOrderCustomer.CustomerNo,isnull(SvcAccount.TranseferType,0),SvcAccount.Costcenter"
         Dim dt As DataTable = G_objService.DB_ExecSelectSQLTable(strsql, False)
         Return dt
     End Function

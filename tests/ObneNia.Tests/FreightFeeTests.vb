@@ -158,6 +158,21 @@ Public Class FreightFeeTests
     End Sub
 
     <Fact>
+    Public Sub FMSSXFeeRecChargesOneHandlingFeeForFeesWithAnEmptyAndANoughtTransferType()
+        Dim h As Integer = NewJob("JOBT" & Rnd.Next(100000, 999999).ToString(), "C86")
+        Dim aKeys As New List(Of String)
+        For Each strType As String In {"null", "0"}
+            Dim a As Integer = CInt(PageDriver.Scalar("insert into SvcAccount (HBillID, FeeTypeNo, FeeObjectNo, CreditDebitType, TotalFeeAmount, Costcenter, TranseferType) values (@p0, 'F86', 'C86', 1, 100, 'PC86', " & strType & ") returning AccountID", h))
+            PageDriver.Scalar("insert into SvcOrderFee (OrderFeeID, AccountID, HBillID) values (@p0, @p0, @p1)", a, h)
+            aKeys.Add(CStr(a))
+        Next
+        Dim d = Clerk()
+        d.Open("FMSSXFeeRec.aspx?HBillID=" & h & "&FeeIDs=" & String.Join(",", aKeys))
+        d.Post("BtnSave", PageDriver.Fields("mtFeeTypeNo", "SX86", "nmFeeTax", "2", "ctCurrencyType", "0"))
+        Assert.Equal("4", CStr(PageDriver.Scalar("select string_agg(TotalFeeAmount::float8::text, ',') from SvcAccount where HBillID=@p0 and SXFeeFlag=1", h)))
+    End Sub
+
+    <Fact>
     Public Sub FMSHBLFeeQuickGroupPricesAJobByAFeeGroupAndSavesTheFees()
         Dim n As String = Rnd.Next(100000, 999999).ToString()
         PageDriver.Scalar("insert into MTFeeGroup (FeeGroupNo, FeeGroupNameC, FeeGroupType, CustomerNo, ClassNo) values (@p0, '海运出口', 0, '', 'K1')", "G" & n)
