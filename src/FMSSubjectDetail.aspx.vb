@@ -74,7 +74,7 @@ Public Class FMSSubjectDetail
                 pos = strSQL.IndexOf("CloseFinItem")
                 If pos > 0 Then
                     pos = pos + 15
-                    CloseFinItem = strSQL.Substring(pos, 17)
+                    CloseFinItem = strSQL.Substring(Math.Min(pos, strSQL.Length), Math.Max(0, Math.Min(17, strSQL.Length - pos)))
                 End If
 
                 If CloseFinItem = "" Then

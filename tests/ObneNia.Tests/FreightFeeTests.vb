@@ -282,6 +282,14 @@ Public Class FreightFeeTests
     End Sub
 
     <Fact>
+    Public Sub FMSSubjectDetailAsksForThePeriodWhenOnlyTheSubjectIsGiven()
+        Dim d = Clerk()
+        d.Open("FMSSubjectDetail.aspx")
+        d.Post("", PageDriver.Fields("CtlQuery1$f860505", "1122"))
+        Assert.Contains("期初年月和本期年月为必选项", d.Html)
+    End Sub
+
+    <Fact>
     Public Sub FMSGuanZhangClosesAMonthInOrderCarriesItsBalancesClosesItAgainAndOpensIt()
         Dim y As Integer = Rnd.Next(1965, 2020)   ' never the year of FMSFinvoucherRec's voucher (before 1965)
         Dim strOld As String = CStr(PageDriver.Scalar("select SetValue from SystemSet where SetIndex=10801"))
