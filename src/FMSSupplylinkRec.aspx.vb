@@ -64,7 +64,11 @@ Partial Public Class FMSSupplylinkRec
 
         ' This uses the same page index, 70001, as the permission check in PrvCheck.
         CtlTabExt1.FormPageIndex = 70001
-        CtlTabExt1.TabPara(0) = CStr(oOMSCus.OMSOrderID)
+        If IsPostBack AndAlso lMainKey > 0 Then
+            CtlTabExt1.TabPara(0) = CStr(lMainKey)
+        Else
+            CtlTabExt1.TabPara(0) = CStr(oOMSCus.OMSOrderID)
+        End If
 
         m_lInputChkIdx = 5003
         PrvCheck()
@@ -81,6 +85,7 @@ Partial Public Class FMSSupplylinkRec
                 Me.PageLockForm()
             End If
         End If
+        rcdA.Close()
     End Sub
 
     Private Sub BtnSave_ServerClick(sender As Object, e As EventArgs) Handles BtnSave.ServerClick
@@ -128,6 +133,8 @@ Partial Public Class FMSSupplylinkRec
                     m_strErrorMsg = "Save Data Error!" & oOMSCus.ErrorMessage
                 End If
 
+            Else
+                m_strErrorMsg = "Load Data Error!" & oOMSCus.ErrorMessage
             End If
 
         Else
