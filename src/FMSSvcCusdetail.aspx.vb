@@ -98,7 +98,7 @@ Public Class FMSSvcCusdetail
             If oItem.SaveToDB Then
                 Response.Write("<script>alert('Save Successfully!');" &
                             "window.location.href='" & (Request.Url.GetLeftPart(UriPartial.Path)).ToString &
-                               "?MainKey=" & oItem.CusDetailID & "';</script>")
+                               "?MainKey=" & oItem.CusDetailID & "&Type=" & lType & "';</script>")
             Else
                 m_strErrorMsg = "Save Data Error!" & Me.oItem.ErrorMessage
             End If
