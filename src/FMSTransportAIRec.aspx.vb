@@ -77,6 +77,8 @@ Public Class FMSTransportAIRec
                 Else
                     m_strErrorMsg = "Save Data Error!" & oTruck.ErrorMessage
                 End If
+            Else
+                m_strErrorMsg = "Load Data Error!" & oTruck.ErrorMessage
             End If
         Else
 
