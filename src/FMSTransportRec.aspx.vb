@@ -55,7 +55,7 @@ Public Class FMSTransportRec
                         Me.ctAirSeaType.Value = oOBL.Obj_OrderBill.AirSeaType
                     End If
 
-                    If oHBill.OrderDangerID > 0 Then Me.ctCargoType.Value = 1
+                    If oHBill.LoadFromDB(lHBillID) AndAlso oHBill.OrderDangerID > 0 Then Me.ctCargoType.Value = 1
 
                     If oTruck.StatusTruckFlag <> 0 Then
                         PageLockForm()
@@ -100,6 +100,7 @@ Public Class FMSTransportRec
                 PageLockForm()
             End If
         End If
+        rs77.Close()
 
     End Sub
 
@@ -207,6 +208,8 @@ Public Class FMSTransportRec
         oTruck.WMSNote = Me.txtWMSNote.Value
         oTruck.TrkResultDoc = Me.txtTrkResultDoc.Value
         oTruck.TruckNote = Me.txtTruckNote.Value
+        oTruck.ActDepDate = Me.dtActDepDate.Value
+        oTruck.BadQty = Me.nmBadQty.Value
         oTruck.SendingAddress = Me.txtSendingAddress.Value
         oTruck.LoadingAddress = Me.txtLoadingAddress.Value
 

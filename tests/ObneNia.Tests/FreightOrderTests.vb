@@ -159,11 +159,12 @@ Public Class FreightOrderTests
         d.Open("FMSTransportRec.aspx?HBillID=" & h)
         Assert.Equal(j, d.Value("txtMasterCode"))
         c = d.Value("txtTruckBillCode")
-        d.Post("BtnSave", PageDriver.Fields("txtSendingAddress", "杨浦", "nmTrkQtyCount", "3"))
+        d.Post("BtnSave", PageDriver.Fields("txtSendingAddress", "杨浦", "nmTrkQtyCount", "3", "nmBadQty", "2"))
         k = CInt(Q("select TruckBillID from SvcTruckBill where HBillID=@p0 and TruckBillCode=@p1 and SendingAddress='杨浦'", h, c))
         Assert.Contains("MainKey=" & k, d.Url)
         Assert.Equal(j, d.Value("txtMasterCode"))
         Assert.Equal("3", d.Value("nmTrkQtyCount"))
+        Assert.Equal("2", d.Value("nmBadQty"))
     End Sub
 
     <Fact>
