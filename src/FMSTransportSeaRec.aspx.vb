@@ -311,6 +311,7 @@ Public Class FMSTransportSeaRec
         oTruck.TruckNote = txtTruckNote.Value
 
 
+        oTruck.ActDepDate = dtActDepDate.Value
         oTruck.LinkTel2 = txtLinkTel2.Value
         oTruck.LoadingAddress = txtLoadingAddress.Value
         oTruck.LinkFax2 = txtLinkFax2.Value

@@ -146,6 +146,15 @@ Public Class FreightOrderTests
     End Sub
 
     <Fact>
+    Public Sub FMSTransportSeaRecSavesTheActualDepartureItShows()
+        Dim d = PageDriver.Login()
+        Dim k = CInt(Q("insert into SvcTruckBill (TruckBillCode, TrkOpType, TruckWholeType) values ('TKSEA', 4, 7) returning TruckBillID"))
+        d.Open("FMSTransportSeaRec.aspx?MainKey=" & k)
+        d.Post("BtnSave", PageDriver.Fields("dtActDepDate", "2026-05-01 08:30"))
+        Assert.Equal(New Date(2026, 5, 1, 8, 30, 0), CDate(Q("select ActDepDate from SvcTruckBill where TruckBillID=@p0", k)))
+    End Sub
+
+    <Fact>
     Public Sub FMSTransportAIRecAndFMSTransportRecSaveTheTruckingOfAJobAndShowItAgain()
         Dim d = PageDriver.Login()
         d.Open("FMSTransportAIRec.aspx")
