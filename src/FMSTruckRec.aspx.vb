@@ -84,14 +84,15 @@ Public Class FMSTruckRec
 
             End If
         End If
+        recordset.Close()
 
     End Sub
 
     Private Sub BtnSave_ServerClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnSave.ServerClick
         '保存
-        DoSave()
-
-        Response.Write("<script>alert('Save Successfully!');</script>")
+        If DoSave() Then
+            Response.Write("<script>alert('Save Successfully!');</script>")
+        End If
 
     End Sub
     ''' <summary>
@@ -127,7 +128,10 @@ Public Class FMSTruckRec
                                 If oTruckBill.LoadFromDB(lTruckBillID) Then
 
                                     oTruckBill.SendBegDate = oTrkCB.CarPreDepartDate
-                                    oTruckBill.SaveToDB()
+                                    If oTruckBill.SaveToDB() = False Then
+                                        m_strErrorMsg = "Save Data Error!"
+                                        Exit Function
+                                    End If
                                 End If
 
                             Next
@@ -135,8 +139,11 @@ Public Class FMSTruckRec
                     End If
 
                     PageAfterSaveInit(CStr(oTrkCB.TrkCarBillID), "", 0)
+                    DoSave = True
                 End If
 
+            Else
+                m_strErrorMsg = "Load Data Error!" & oTrkCB.ErrorMessage
             End If
         Else  'add
 
@@ -155,6 +162,7 @@ Public Class FMSTruckRec
                 Exit Function
             Else
                 PageAfterSaveInit(CStr(oTrkCB.TrkCarBillID), "", 0)
+                DoSave = True
             End If
 
         End If
