@@ -233,8 +233,8 @@ Public Class FMSWMSInMainIm
         BLIDNEW = oInItem.SetItemHBLID(txtHBillCode.Value)
 
         If lInItemID > 0 Then
-            oInItem.ObjStatus = SysObjStatusConstants.SysObjStatus_Audited
             If oInItem.LoadFromDB(lInItemID) Then
+                oInItem.ObjStatus = SysObjStatusConstants.SysObjStatus_Audited
                 ' The old bill ID has to be read before SaveInItem replaces HBillCode with the
                 ' textbox value. After that the old code is gone.
                 BLIDOld = oInItem.SetItemHBLID(oInItem.HBillCode)
