@@ -364,7 +364,7 @@ Public Class FMSWMSInmainRec
         Dim tmpTable As DataTable = G_objService.DB_ExecSelectSQLTable(strSql, False)
 
         ' Exactly one master bill must match. No match or several matches stop with an alert.
-        If tmpTable Is Nothing Or tmpTable.Rows.Count = 0 Then
+        If tmpTable Is Nothing OrElse tmpTable.Rows.Count = 0 Then
             Response.Write("<script>alert('未找到相关主单！')</script>")
             Exit Sub
         End If
