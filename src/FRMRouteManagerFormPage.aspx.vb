@@ -93,13 +93,19 @@ Public Class FRMRouteManagerFormPage
         lProjectID = G_objService.SB_MyTrim(Request.Item("ProjectID"))
         oFRMProject.SetService(G_objService)
         If oFRMProject.LoadFromDB(lProjectID) Then
+            If oFRMProject.ProjectStatus <> 0 Then
+                m_strErrorMsg = "此项目已发布，无法继续操作！"
+                Response.Write("<script >alert('" + System.Web.HttpUtility.JavaScriptStringEncode(m_strErrorMsg) + "');</script>")
+                Return False
+            End If
             ' ProjectID and ExpirationTime are taken from the project on every save. The
             ' expiration is the project's EndDate.
             oFRMRoute.ProjectID = Convert.ToInt32(lProjectID)
             oFRMRoute.ExpirationTime = oFRMProject.EndDate
         Else
-            m_strErrorMsg = "Load Data Error!" + oFRMRoute.ErrorMessage
-            Response.Write(oFRMRoute.ErrorMessage)
+            m_strErrorMsg = "加载数据失败！"
+            Response.Write("<script >alert('" + System.Web.HttpUtility.JavaScriptStringEncode(m_strErrorMsg) + "');</script>")
+            Return False
         End If
         If lRouteID.Length > 0 Then
             If oFRMRoute.LoadFromDB(lRouteID) = True Then

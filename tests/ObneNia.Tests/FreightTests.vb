@@ -26,6 +26,15 @@ Public Class FreightTests
     End Sub
 
     <Fact>
+    Public Sub FRMRouteManagerFormPageAddsNoRouteToAPublishedProject()
+        Dim d = PageDriver.Login()
+        Dim k As Integer = CInt(PageDriver.Scalar("insert into FRMProject (ProjectTitle, ProjectStatus, EndDate) values ('已发布项目', 1, '2026-03-31') returning ProjectID"))
+        d.Open("FRMRouteManagerFormPage.aspx?ProjectID=" & k)
+        d.Post("BtnSave", PageDriver.Fields("txtDeparture", "上海", "txtDestination", "汉堡"))
+        Assert.Equal(0L, CLng(PageDriver.Scalar("select count(*) from FRMRoute where ProjectID=@p0", k)))
+    End Sub
+
+    <Fact>
     Public Sub FMSMBLDangerRecAddsADangerLineUnderTheHouseBillAndEditsIt()
         Dim d = PageDriver.Login()
         Dim h As Integer = Rnd.Next(100000, 999999)
