@@ -246,8 +246,7 @@ Partial Class FinAutomaticLessenRec
                             ' Once the entered amount is used up, the remaining charges are left
                             ' untouched.
                             If ToOverAmount = 0 Then
-                                Response.Write("<script>alert('销账成功！'); parent.G_DialogClose(1); </script>")
-                                Return True
+                                Exit For
                             End If
                             execotherok = True
                             ' Each charge takes its whole open amount unless what is left to
@@ -279,7 +278,8 @@ Partial Class FinAutomaticLessenRec
                         End If
                     End If
                 Else
-
+                    Response.Write("<script>alert('凭证保存失败，请联系管理员！'); </script>")
+                    Return False
                 End If
             End If
         ElseIf linvoID > 0 Then
@@ -345,8 +345,7 @@ Partial Class FinAutomaticLessenRec
                         ToOverAmount = CType(nmOverFeeAmount.Value, Decimal)
                         For i As Integer = 0 To dtAcount.Rows.Count - 1
                             If ToOverAmount = 0 Then
-                                Response.Write("<script>alert('销账成功！');parent.G_DialogClose(1); </script>")
-                                Return True
+                                Exit For
                             End If
                             execotherok = True
                             Dim NewOverAmount As Decimal = CDec(Val(dtAcount.Rows(i).Item("moneys").ToString))
@@ -371,7 +370,8 @@ Partial Class FinAutomaticLessenRec
                         End If
                     End If
                 Else
-
+                    Response.Write("<script>alert('凭证保存失败，请联系管理员！'); </script>")
+                    Return False
                 End If
             End If
 
