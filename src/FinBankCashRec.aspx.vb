@@ -79,6 +79,7 @@ Public Class FinBankCashRec
         If rsT.EOF() Then
             PageLockForm()
         End If
+        rsT.Close()
         mtCdtDbtObjectNo.SelPara = "ObjectNo"
         Me.CtlTabExt1.FormPageIndex = 1000
         CtlTabExt1.TabPara(0) = Me.m_lKeyID
@@ -92,7 +93,7 @@ Public Class FinBankCashRec
     ''' <summary>
     ''' On edit, the stored record is reloaded and then overwritten from the form. SaveToObj never
     ''' sets the maker fields, so they keep their stored values. If the load fails, nothing is saved
-    ''' and no message is set.
+    ''' and a load error message is set.
     ''' </summary>
     Private Function DoSave() As Boolean
         lMainKey = G_objService.SB_MyVal(Me.Request("MainKey"))
@@ -119,6 +120,8 @@ Public Class FinBankCashRec
                 Else
                     m_strErrorMsg = "Save Data Error!" & finBank.ErrorMessage
                 End If
+            Else
+                m_strErrorMsg = "Load Data Error!" & finBank.ErrorMessage
             End If
         Else
             finBank.SetService(Me.G_objService)
