@@ -21,6 +21,7 @@ Inherits AWWebSvrCtl.SysPageBase
         ' HSSFWorkbook loads the whole .xls template into memory. Every cell write below changes
         ' only this copy; the template file on disk is never written.
         Dim resHssfwk As New NPOI.HSSF.UserModel.HSSFWorkbook(stream)
+        stream.Close()
         ' Request checks the query string, form, cookies and server variables in that order. The
         ' value is expected as year then month, as in "201902".
         lSql = Request("MatchSQL")
@@ -46,6 +47,8 @@ Inherits AWWebSvrCtl.SysPageBase
                 ' Serialises the whole workbook, including the cells filled above, into the
                 ' response body.
                 resHssfwk.Write(Response.OutputStream)
+                Response.Flush()
+                Response.SuppressContent = True
                 Response.Write("<script>parent.G_DialogClose();</script>")
             Catch expe As Exception
                 ' The message goes to Sys_WriteDebug under the tag "ex" and is not rethrown, so a
@@ -58,8 +61,8 @@ Inherits AWWebSvrCtl.SysPageBase
     End Sub
     ''' <summary>
     ''' Writes one month's revenue (row 5) and cost (row 10) for cost centre '051' into the third
-    ''' tab. Preconditions: strAttSQL holds year then month; the sheet has rows 5 and 10; the query
-    ''' returns at least one row. Only that month's column changes; other columns keep the
+    ''' tab. Preconditions: strAttSQL holds year then month; the sheet has rows 5 and 10. If the
+    ''' query returns no row, nothing is written. Only that month's column changes; other columns keep the
     ''' template's values.
     ''' </summary>
     Private Sub ImPortExcel(ByVal strAttSQL As String, ByRef oWork As NPOI.HSSF.UserModel.HSSFWorkbook)
@@ -69,7 +72,7 @@ Inherits AWWebSvrCtl.SysPageBase
         ' GetSheetAt is zero-based, so index 2 is the third tab. If a sheet is inserted or moved
         ' in the template, the figures go to a different tab and no error is raised.
         Dim iSheet As NPOI.SS.UserModel.ISheet = oWork.GetSheetAt(2)
-        Dim dataRow As NPOI.SS.UserModel.IRow = iSheet.CreateRow(0)
+        Dim dataRow As NPOI.SS.UserModel.IRow = iSheet.GetRow(0)
         Dim StyleAlignment As NPOI.SS.UserModel.ICellStyle = oWork.CreateCellStyle()
         Dim Fontsize As NPOI.SS.UserModel.IFont = oWork.CreateFont()
         StyleAlignment.BorderTop = NPOI.SS.UserModel.BorderStyle.DOTTED
@@ -129,11 +132,7 @@ Inherits AWWebSvrCtl.SysPageBase
             End If
         End If
         Dim lsql, strWhere As String
-        ' CDate parses strEndDate and throws InvalidCastException when the text is not a date. For
-        ' example, MatchSQL "201913" gives "2019-13-28 23:59:59.999", and a missing MatchSQL gives
-        ' "--29 23:59:59.999". This throw happens before the query runs, so the request ends with
-        ' no download.
-        strWhere = " and finvoucher.voucherdate>='" & strBeginDate & "'  " + "and finvoucher.voucherdate<='" + CDate(strEndDate) + "' "
+        strWhere = " and finvoucher.voucherdate>='" & strBeginDate & "'  " + "and finvoucher.voucherdate<='" + strEndDate + "' "
 
         ' One aggregate row per profit-centre name. 主收 and 主收拟 sum credit minus debit for fee
         ' types containing 5101 and 5102. 主成 and 主成拟 sum debit minus credit for 5401 and 5402.
@@ -158,9 +157,10 @@ Inherits AWWebSvrCtl.SysPageBase
         ' too.
         lsql += " and ProfitCenterNameC <> '' and  VouCostCenterNo='051' and year(finvoucher.voucherdate)='" & Val(strPYear) & "'  and month(finvoucher.voucherdate)='" & Val(strPMonth1) & "'  group by ProfitCenterNameC"
         ' Returns one row per distinct ProfitCenterNameC that has matching fee lines. If no posted
-        ' line matches the cost centre and month, the table has no rows. dt1.Rows(0) below then
-        ' throws, Page_Load does not catch it, and no workbook is sent.
+        ' line matches the cost centre and month, the table has no rows, nothing is written and
+        ' the template's values are kept.
         dt1 = G_objService.DB_ExecSelectSQLTable(lsql, False)
+        If dt1.Rows.Count = 0 Then Exit Sub
         ' The month chooses the column, always month + 2: January writes column index 3 (Excel
         ' column D), June index 8 (I), December index 14 (O). Row index 5 is the sixth Excel row
         ' and row index 10 the eleventh. A month outside 1 to 12 matches no branch and writes
@@ -174,62 +174,62 @@ Inherits AWWebSvrCtl.SysPageBase
             ' had there. Only Rows(0) is read, so if the query returns more than one profit-centre
             ' name, the other rows are ignored. Val turns the column text into a Double: an empty
             ' value counts as 0, and only the leading numeric part of the text is read.
-            dataRow.CreateCell(3).SetCellValue(Val(dt1.Rows(0).Item("主收").ToString) + Val(dt1.Rows(0).Item("主收").ToString) - Val(dt1.Rows(0).Item("主收拟").ToString))
+            dataRow.CreateCell(3).SetCellValue(Val(dt1.Rows(0).Item("主收").ToString) - Val(dt1.Rows(0).Item("主收拟").ToString))
             dataRow = iSheet.GetRow(10)
             dataRow.CreateCell(3).SetCellValue(Val(dt1.Rows(0).Item("主成").ToString))
         ElseIf Val(strPMonth1) = 2 Then
             dataRow = iSheet.GetRow(5)
-            dataRow.CreateCell(4).SetCellValue(Val(dt1.Rows(0).Item("主收").ToString) + Val(dt1.Rows(0).Item("主收").ToString) - Val(dt1.Rows(0).Item("主收拟").ToString))
+            dataRow.CreateCell(4).SetCellValue(Val(dt1.Rows(0).Item("主收").ToString) - Val(dt1.Rows(0).Item("主收拟").ToString))
             dataRow = iSheet.GetRow(10)
             dataRow.CreateCell(4).SetCellValue(Val(dt1.Rows(0).Item("主成").ToString))
         ElseIf Val(strPMonth1) = 3 Then
             dataRow = iSheet.GetRow(5)
-            dataRow.CreateCell(5).SetCellValue(Val(dt1.Rows(0).Item("主收").ToString) + Val(dt1.Rows(0).Item("主收").ToString) - Val(dt1.Rows(0).Item("主收拟").ToString))
+            dataRow.CreateCell(5).SetCellValue(Val(dt1.Rows(0).Item("主收").ToString) - Val(dt1.Rows(0).Item("主收拟").ToString))
             dataRow = iSheet.GetRow(10)
             dataRow.CreateCell(5).SetCellValue(Val(dt1.Rows(0).Item("主成").ToString))
         ElseIf Val(strPMonth1) = 4 Then
             dataRow = iSheet.GetRow(5)
-            dataRow.CreateCell(6).SetCellValue(Val(dt1.Rows(0).Item("主收").ToString) + Val(dt1.Rows(0).Item("主收").ToString) - Val(dt1.Rows(0).Item("主收拟").ToString))
+            dataRow.CreateCell(6).SetCellValue(Val(dt1.Rows(0).Item("主收").ToString) - Val(dt1.Rows(0).Item("主收拟").ToString))
             dataRow = iSheet.GetRow(10)
             dataRow.CreateCell(6).SetCellValue(Val(dt1.Rows(0).Item("主成").ToString))
         ElseIf Val(strPMonth1) = 5 Then
             dataRow = iSheet.GetRow(5)
-            dataRow.CreateCell(7).SetCellValue(Val(dt1.Rows(0).Item("主收").ToString) + Val(dt1.Rows(0).Item("主收").ToString) - Val(dt1.Rows(0).Item("主收拟").ToString))
+            dataRow.CreateCell(7).SetCellValue(Val(dt1.Rows(0).Item("主收").ToString) - Val(dt1.Rows(0).Item("主收拟").ToString))
             dataRow = iSheet.GetRow(10)
             dataRow.CreateCell(7).SetCellValue(Val(dt1.Rows(0).Item("主成").ToString))
         ElseIf Val(strPMonth1) = 6 Then
             dataRow = iSheet.GetRow(5)
-            dataRow.CreateCell(8).SetCellValue(Val(dt1.Rows(0).Item("主收").ToString) + Val(dt1.Rows(0).Item("主收").ToString) - Val(dt1.Rows(0).Item("主收拟").ToString))
+            dataRow.CreateCell(8).SetCellValue(Val(dt1.Rows(0).Item("主收").ToString) - Val(dt1.Rows(0).Item("主收拟").ToString))
             dataRow = iSheet.GetRow(10)
             dataRow.CreateCell(8).SetCellValue(Val(dt1.Rows(0).Item("主成").ToString))
         ElseIf Val(strPMonth1) = 7 Then
             dataRow = iSheet.GetRow(5)
-            dataRow.CreateCell(9).SetCellValue(Val(dt1.Rows(0).Item("主收").ToString) + Val(dt1.Rows(0).Item("主收").ToString) - Val(dt1.Rows(0).Item("主收拟").ToString))
+            dataRow.CreateCell(9).SetCellValue(Val(dt1.Rows(0).Item("主收").ToString) - Val(dt1.Rows(0).Item("主收拟").ToString))
             dataRow = iSheet.GetRow(10)
             dataRow.CreateCell(9).SetCellValue(Val(dt1.Rows(0).Item("主成").ToString))
         ElseIf Val(strPMonth1) = 8 Then
             dataRow = iSheet.GetRow(5)
-            dataRow.CreateCell(10).SetCellValue(Val(dt1.Rows(0).Item("主收").ToString) + Val(dt1.Rows(0).Item("主收").ToString) - Val(dt1.Rows(0).Item("主收拟").ToString))
+            dataRow.CreateCell(10).SetCellValue(Val(dt1.Rows(0).Item("主收").ToString) - Val(dt1.Rows(0).Item("主收拟").ToString))
             dataRow = iSheet.GetRow(10)
             dataRow.CreateCell(10).SetCellValue(Val(dt1.Rows(0).Item("主成").ToString))
         ElseIf Val(strPMonth1) = 9 Then
             dataRow = iSheet.GetRow(5)
-            dataRow.CreateCell(11).SetCellValue(Val(dt1.Rows(0).Item("主收").ToString) + Val(dt1.Rows(0).Item("主收").ToString) - Val(dt1.Rows(0).Item("主收拟").ToString))
+            dataRow.CreateCell(11).SetCellValue(Val(dt1.Rows(0).Item("主收").ToString) - Val(dt1.Rows(0).Item("主收拟").ToString))
             dataRow = iSheet.GetRow(10)
             dataRow.CreateCell(11).SetCellValue(Val(dt1.Rows(0).Item("主成").ToString))
         ElseIf Val(strPMonth1) = 10 Then
             dataRow = iSheet.GetRow(5)
-            dataRow.CreateCell(12).SetCellValue(Val(dt1.Rows(0).Item("主收").ToString) + Val(dt1.Rows(0).Item("主收").ToString) - Val(dt1.Rows(0).Item("主收拟").ToString))
+            dataRow.CreateCell(12).SetCellValue(Val(dt1.Rows(0).Item("主收").ToString) - Val(dt1.Rows(0).Item("主收拟").ToString))
             dataRow = iSheet.GetRow(10)
             dataRow.CreateCell(12).SetCellValue(Val(dt1.Rows(0).Item("主成").ToString))
         ElseIf Val(strPMonth1) = 11 Then
             dataRow = iSheet.GetRow(5)
-            dataRow.CreateCell(13).SetCellValue(Val(dt1.Rows(0).Item("主收").ToString) + Val(dt1.Rows(0).Item("主收").ToString) - Val(dt1.Rows(0).Item("主收拟").ToString))
+            dataRow.CreateCell(13).SetCellValue(Val(dt1.Rows(0).Item("主收").ToString) - Val(dt1.Rows(0).Item("主收拟").ToString))
             dataRow = iSheet.GetRow(10)
             dataRow.CreateCell(13).SetCellValue(Val(dt1.Rows(0).Item("主成").ToString))
         ElseIf Val(strPMonth1) = 12 Then
             dataRow = iSheet.GetRow(5)
-            dataRow.CreateCell(14).SetCellValue(Val(dt1.Rows(0).Item("主收").ToString) + Val(dt1.Rows(0).Item("主收").ToString) - Val(dt1.Rows(0).Item("主收拟").ToString))
+            dataRow.CreateCell(14).SetCellValue(Val(dt1.Rows(0).Item("主收").ToString) - Val(dt1.Rows(0).Item("主收拟").ToString))
             dataRow = iSheet.GetRow(10)
             dataRow.CreateCell(14).SetCellValue(Val(dt1.Rows(0).Item("主成").ToString))
         End If
@@ -299,7 +299,7 @@ Inherits AWWebSvrCtl.SysPageBase
             End If
         End If
         Dim lsql, strWhere As String
-        strWhere = " and finvoucher.voucherdate>='" & strBeginDate & "'  " + "and finvoucher.voucherdate<='" + CDate(strEndDate) + "' "
+        strWhere = " and finvoucher.voucherdate>='" & strBeginDate & "'  " + "and finvoucher.voucherdate<='" + strEndDate + "' "
 
         lsql = "select  MTProfitCenter.ProfitCenterNameC," +
         "sum(case when FinFeeTypeNo like '%5101%' then VouCreditFee-VouDebitFee else 0 end) '主收'," +
@@ -439,7 +439,7 @@ Inherits AWWebSvrCtl.SysPageBase
             End If
         End If
         Dim lsql, strWhere As String
-        strWhere = " and finvoucher.voucherdate>='" & strBeginDate & "'  " + "and finvoucher.voucherdate<='" + CDate(strEndDate) + "' "
+        strWhere = " and finvoucher.voucherdate>='" & strBeginDate & "'  " + "and finvoucher.voucherdate<='" + strEndDate + "' "
         lsql = "select  MTProfitCenter.ProfitCenterNameC," +
         "sum(case when FinFeeTypeNo like '%5101%' then VouCreditFee-VouDebitFee else 0 end) '主收'," +
         "sum(case when FinFeeTypeNo like '%5102%' then VouCreditFee-VouDebitFee else 0 end) '主收拟',"
@@ -582,7 +582,7 @@ Inherits AWWebSvrCtl.SysPageBase
             End If
         End If
         Dim lsql, strWhere As String
-        strWhere = " and finvoucher.voucherdate>='" & strBeginDate & "'  " + "and finvoucher.voucherdate<='" + CDate(strEndDate) + "' "
+        strWhere = " and finvoucher.voucherdate>='" & strBeginDate & "'  " + "and finvoucher.voucherdate<='" + strEndDate + "' "
         lsql = "select  MTProfitCenter.ProfitCenterNameC," +
         "sum(case when FinFeeTypeNo like '%5101%' then VouCreditFee-VouDebitFee else 0 end) '主收'," +
         "sum(case when FinFeeTypeNo like '%5102%' then VouCreditFee-VouDebitFee else 0 end) '主收拟',"
@@ -797,7 +797,7 @@ Inherits AWWebSvrCtl.SysPageBase
             End If
         End If
         Dim lsql, strWhere As String
-        strWhere = " and finvoucher.voucherdate>='" & strBeginDate & "'  " + "and finvoucher.voucherdate<='" + CDate(strEndDate) + "' "
+        strWhere = " and finvoucher.voucherdate>='" & strBeginDate & "'  " + "and finvoucher.voucherdate<='" + strEndDate + "' "
         lsql = "select  MTProfitCenter.ProfitCenterNameC," +
         "sum(case when FinFeeTypeNo like '%5101%' then VouCreditFee-VouDebitFee else 0 end) '主收'," +
         "sum(case when FinFeeTypeNo like '%5102%' then VouCreditFee-VouDebitFee else 0 end) '主收拟',"
@@ -1011,7 +1011,7 @@ Inherits AWWebSvrCtl.SysPageBase
             End If
         End If
         Dim lsql, strWhere As String
-        strWhere = " and finvoucher.voucherdate>='" & strBeginDate & "'  " + "and finvoucher.voucherdate<='" + CDate(strEndDate) + "' "
+        strWhere = " and finvoucher.voucherdate>='" & strBeginDate & "'  " + "and finvoucher.voucherdate<='" + strEndDate + "' "
         lsql = "select  MTProfitCenter.ProfitCenterNameC," +
         "sum(case when FinFeeTypeNo like '%5101%' then VouCreditFee-VouDebitFee else 0 end) '主收'," +
         "sum(case when FinFeeTypeNo like '%5102%' then VouCreditFee-VouDebitFee else 0 end) '主收拟',"
@@ -1150,7 +1150,7 @@ Inherits AWWebSvrCtl.SysPageBase
             End If
         End If
         Dim lsql, strWhere As String
-        strWhere = " and finvoucher.voucherdate>='" & strBeginDate & "'  " + "and finvoucher.voucherdate<='" + CDate(strEndDate) + "' "
+        strWhere = " and finvoucher.voucherdate>='" & strBeginDate & "'  " + "and finvoucher.voucherdate<='" + strEndDate + "' "
         lsql = "select  MTProfitCenter.ProfitCenterNameC," +
         "sum(case when FinFeeTypeNo like '%5101%' then VouCreditFee-VouDebitFee else 0 end) '主收'," +
         "sum(case when FinFeeTypeNo like '%5102%' then VouCreditFee-VouDebitFee else 0 end) '主收拟',"
@@ -1287,7 +1287,7 @@ Inherits AWWebSvrCtl.SysPageBase
             End If
         End If
         Dim lsql, strWhere As String
-        strWhere = " and finvoucher.voucherdate>='" & strBeginDate & "'  " + "and finvoucher.voucherdate<='" + CDate(strEndDate) + "' "
+        strWhere = " and finvoucher.voucherdate>='" & strBeginDate & "'  " + "and finvoucher.voucherdate<='" + strEndDate + "' "
         lsql = "select  MTProfitCenter.ProfitCenterNameC," +
         "sum(case when FinFeeTypeNo like '%5101%' then VouCreditFee-VouDebitFee else 0 end) '主收'," +
         "sum(case when FinFeeTypeNo like '%5102%' then VouCreditFee-VouDebitFee else 0 end) '主收拟',"
@@ -1426,7 +1426,7 @@ Inherits AWWebSvrCtl.SysPageBase
             End If
         End If
         Dim lsql, strWhere As String
-        strWhere = " and finvoucher.voucherdate>='" & strBeginDate & "'  " + "and finvoucher.voucherdate<='" + CDate(strEndDate) + "' "
+        strWhere = " and finvoucher.voucherdate>='" & strBeginDate & "'  " + "and finvoucher.voucherdate<='" + strEndDate + "' "
         lsql = "select  MTProfitCenter.ProfitCenterNameC," +
         "sum(case when FinFeeTypeNo like '%5101%' then VouCreditFee-VouDebitFee else 0 end) '主收'," +
         "sum(case when FinFeeTypeNo like '%5102%' then VouCreditFee-VouDebitFee else 0 end) '主收拟',"
@@ -1565,7 +1565,7 @@ Inherits AWWebSvrCtl.SysPageBase
             End If
         End If
         Dim lsql, strWhere As String
-        strWhere = " and finvoucher.voucherdate>='" & strBeginDate & "'  " + "and finvoucher.voucherdate<='" + CDate(strEndDate) + "' "
+        strWhere = " and finvoucher.voucherdate>='" & strBeginDate & "'  " + "and finvoucher.voucherdate<='" + strEndDate + "' "
         lsql = "select  MTProfitCenter.ProfitCenterNameC," +
         "sum(case when FinFeeTypeNo like '%5101%' then VouCreditFee-VouDebitFee else 0 end) '主收'," +
         "sum(case when FinFeeTypeNo like '%5102%' then VouCreditFee-VouDebitFee else 0 end) '主收拟',"

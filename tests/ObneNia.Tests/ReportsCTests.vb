@@ -99,7 +99,7 @@ Public Class ReportsCTests
     Public Sub TemplateReportsFillTheMonth()
         Dim d = PageDriver.Login()
         Dim dept = Book(d, "FinLogisticsDepartmentFee.aspx?MatchSQL=2024-05").GetSheetAt(2)   ' cost centre 051, May = column 7
-        Assert.Equal(2000.0, dept.GetRow(5).GetCell(7).NumericCellValue)
+        Assert.Equal(1000.0, dept.GetRow(5).GetCell(7).NumericCellValue)
         Assert.Equal(600.0, dept.GetRow(10).GetCell(7).NumericCellValue)
         Assert.Equal(750.0, Book(d, "FinancialReports.aspx?MatchSQL=2024-03").GetSheetAt(0).GetRow(3).GetCell(1).NumericCellValue)
         Assert.Equal(800.0, Book(d, "NoteCostExl.aspx?MatchSQL=2024-03").GetSheetAt(0).GetRow(2).GetCell(3).NumericCellValue)   ' salaries 55020101
