@@ -117,9 +117,14 @@ Partial Public Class FinOtherVoucherFeeRec
                 Else
                     Dim objVoucher As New Fennoza.AWFinMain.FinVoucher
                     objVoucher.SetService(G_objService)
-                    objVoucher.SetVoucherCreditDebitAmount(oVoucherFee.VoucherID)
+                    If Not objVoucher.SetVoucherCreditDebitAmount(oVoucherFee.VoucherID) Then
+                        m_strErrorMsg = "Save Data Error!" & objVoucher.ErrorMessage
+                        Exit Function
+                    End If
                     Response.Write("<script>alert('Save Successfully!');parent.G_DialogClose();</script>")
                 End If
+            Else
+                m_strErrorMsg = "Load Data Error!" & oVoucherFee.ErrorMessage
             End If
         Else
             SaveToObj()
@@ -135,7 +140,10 @@ Partial Public Class FinOtherVoucherFeeRec
             Else
                 Dim objVoucher As New Fennoza.AWFinMain.FinVoucher
                 objVoucher.SetService(G_objService)
-                objVoucher.SetVoucherCreditDebitAmount(oVoucherFee.VoucherID)
+                If Not objVoucher.SetVoucherCreditDebitAmount(oVoucherFee.VoucherID) Then
+                    m_strErrorMsg = "Save Data Error!" & objVoucher.ErrorMessage
+                    Exit Function
+                End If
                 Response.Write("<script>alert('Save Successfully!');parent.G_DialogClose();</script>")
             End If
         End If
