@@ -14,6 +14,7 @@ Partial Public Class FinProfitassetsliabilities
         Response.Write("<script>window.close();</script>")
         Dim fsread As System.IO.FileStream = System.IO.File.OpenRead(System.AppDomain.CurrentDomain.SetupInformation.ApplicationBase.ToString & "SysExclTemple\资产负债利润表.xls")
         Dim hssfworkbook As HSSFWorkbook = New HSSFWorkbook(fsread)
+        fsread.Close()
         lSql = Request("MatchSQL")
         ImPortExcel(lSql, hssfworkbook)
         ImPortExcel1(lSql, hssfworkbook)
@@ -29,7 +30,9 @@ Partial Public Class FinProfitassetsliabilities
             Response.ContentEncoding = Encoding.GetEncoding("GB2312")
             Response.AddHeader("Content-Disposition", "attachment;filename=" & System.Web.HttpUtility.UrlEncode(filename, Encoding.UTF8))
             hssfworkbook.Write(Response.OutputStream)
-            Response.Write("<script>parent.G_DialogClose();</script>")
+            Response.Flush()
+            Response.SuppressContent = True
+            Context.ApplicationInstance.CompleteRequest()
         Catch ex As Exception
             G_objService.Sys_WriteDebug("ex", ex.Message)
         End Try
