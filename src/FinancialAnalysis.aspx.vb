@@ -61,7 +61,10 @@ Public Class FinancialAnalysis
             ' Work.Write.
             Response.AddHeader("Content-Disposition", "attachment;filename=" + System.Web.HttpUtility.UrlEncode(strFileName, System.Text.Encoding.UTF8))
             Work.Write(Response.OutputStream)
+            Response.Flush()
+            Response.SuppressContent = True
             Response.Write("<script>parent.G_DialogClose();</script>")
+            HttpContext.Current.ApplicationInstance.CompleteRequest()
         Catch ex As Exception
             ' Only failures while writing the response are caught here, and only the message is
             ' logged.
