@@ -44,7 +44,8 @@ Public Class FinancialReports
             Response.ContentEncoding = System.Text.Encoding.GetEncoding("GB2312")
             Response.AddHeader("Content-Disposition", "attachment;filename=" & HttpUtility.UrlEncode(strName, System.Text.Encoding.UTF8))
             wk.Write(Response.OutputStream)
-            Response.Write("<script>parent.G_DialogClose();</script>")
+            Response.Flush()
+            Response.SuppressContent = True
         Catch ex As Exception
             G_objService.Sys_WriteDebug("ex", ex.Message)
         End Try
