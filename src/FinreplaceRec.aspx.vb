@@ -35,8 +35,10 @@ Partial Public Class FinreplaceRec
             Dim sql As String = "update FinVoucherFee  set Feenote=replace(Feenote,'" & Replace(txtOldcode.Value, "'", "''") & "','" & Replace(txtNewcode.Value, "'", "''") & "') where voucherID=" & voucherID & " and voucherfeeID in(" & lMainKey & ")"
             DoSave = G_objService.DB_ExecUpdateSQL(sql, False)
         End If
-        ' This runs on every save click, even when the guard skipped the update.
-        Response.Write("<script>alert('替换成功！');parent.G_DialogClose(0);</script>")
+        ' This runs only when the update statement actually ran.
+        If DoSave Then
+            Response.Write("<script>alert('替换成功！');parent.G_DialogClose(0);</script>")
+        End If
 
 
     End Function
