@@ -63,6 +63,7 @@ Public Class FormLCStatus
         Dim conn As New OdbcConnection(sConnString)
 
         conn.Open()
+        Try
 
         Dim get_DataTable As New DataTable()
         Dim temp_count As Double
@@ -86,9 +87,10 @@ Public Class FormLCStatus
         Next
         temp_SerColl.Add(temp_Ser)
 
-        conn.Close()
-
         Return temp_SerColl
+        Finally
+            conn.Close()
+        End Try
     End Function
 
     Function PrcLCStatusPre(ByVal oConn_pre As OdbcConnection, ByVal addsql_pre As String, ByVal lType As Integer) As DataTable
@@ -110,6 +112,7 @@ Public Class FormLCStatus
         Dim get_DataReader As OdbcDataReader
 
         get_DataReader = ds_cmd.ExecuteReader()
+        Try
 
         Dim new_DataRow As DataRow
         ' One zeroed row is always added, so Rows(0) exists even when no location matches.
@@ -138,15 +141,18 @@ Public Class FormLCStatus
                 liIdx = 4
             ElseIf sutat = 100 Then
                 liIdx = 2
+            Else
+                Continue While
             End If
             new_DataRow(liIdx) = new_DataRow(liIdx) + 1
         End While
 
         temp_DataTable.Rows.Add(new_DataRow)
 
-        get_DataReader.Close()
-
         Return temp_DataTable
+        Finally
+            get_DataReader.Close()
+        End Try
     End Function
 
     Sub SetColor(ByVal set_element As Element, ByVal set_int As Integer)
