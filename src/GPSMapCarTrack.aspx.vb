@@ -14,7 +14,7 @@ Public Class GPSMapCarTrack
     
 
     Private Sub Page_Init(sender As Object, e As System.EventArgs) Handles MyBase.Init
-        m_bCheckLogin = False
+        m_bCheckLogin = True
     End Sub
 
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
@@ -48,7 +48,7 @@ Public Class GPSMapCarTrack
             For I = 0 To 299
                 lTmpMod = CInt(Math.Round(lTmpDouble * I, 0))
                 lTmpElseMove = lTmpMod - lTmpUsed
-                If lTmpElseMove >= 1 Then
+                If lTmpElseMove >= 1 Or I = 0 Then
                     For lTmpJ As Integer = 0 To lTmpElseMove - 1
                         If (lTmpMod + lTmpJ) < adoGPSRecord.RecordCount Then adoGPSRecord.MoveNext()
                     Next

@@ -224,6 +224,15 @@ Public Class TransportSmallTests
     End Sub
 
     <Fact>
+    Public Sub GPSMapCarTrackStartsALongTrackAtItsFirstPoint()
+        Dim drv As String = Code("D")
+        PageDriver.Scalar("insert into SysGPS (Driver, Direction, Longitude, Latitude, GPSTime, Speed) select @p0, 90, 121.5, 31.2, timestamp '2020-01-01 08:00' + n * interval '1 minute', 60 from generate_series(0, 599) n", drv)
+        Dim d = PageDriver.Login()
+        d.Open("TMS/GPSMapCarTrack.aspx?Driver=" & drv & "&MinTime=2020-01-01&MaxTime=2020-01-02")
+        Assert.Contains("'2020-01-01 08:00:00']", d.Html)
+    End Sub
+
+    <Fact>
     Public Sub SwitchSiteChangesTheBranchOfTheLogin()
         Dim d = PageDriver.Login()
         d.Open("TMS/TMSSwitchSite.aspx")
