@@ -51,7 +51,7 @@ Public Class GetDataPrint
 
         Dim objSysPrintXML As New SysPrintXML
         objSysPrintXML.SetService(G_objService)
-        Dim strData As String = "<?xml version=""1.0"" encoding=""" + "" + """ ?>" + objSysPrintXML.GetXMLPrint(nPrtType, nPrtTempletIdx, nPrtMainKey, strPrtAttSQL, nPrtOtherInt, strPrtOtherStr)
+        Dim strData As String = "<?xml version=""1.0"" encoding=""" + [Page].Response.ContentEncoding.WebName + """ ?>" + objSysPrintXML.GetXMLPrint(nPrtType, nPrtTempletIdx, nPrtMainKey, strPrtAttSQL, nPrtOtherInt, strPrtOtherStr)
         [Page].Response.ContentType = "text/xml"
         [Page].Response.Expires = 0
         [Page].Response.Buffer = False
