@@ -60,13 +60,16 @@ Public Class HandleUploadRecv
             Dim fileByte(1024) As Byte
 
             Dim i_count As Integer = 0
-            Dim count As Integer = Request.InputStream.Read(fileByte, 0, 1024)
-            While count > 0
-                i_count += 1
-                destFile.Write(fileByte, 0, count)
-                count = Request.InputStream.Read(fileByte, 0, 1024)
-            End While
-            destFile.Close()
+            Try
+                Dim count As Integer = Request.InputStream.Read(fileByte, 0, 1024)
+                While count > 0
+                    i_count += 1
+                    destFile.Write(fileByte, 0, count)
+                    count = Request.InputStream.Read(fileByte, 0, 1024)
+                End While
+            Finally
+                destFile.Close()
+            End Try
             Dim oOrderPic As New AWSvcMain.SvcOrderPic
             oOrderPic.SetService(G_objService)
             oOrderPic.PicSize = CStr(i_count)
@@ -131,7 +134,7 @@ Public Class HandleUploadRecv
     Private Function GetRandom() As String
         Dim obj As Random = New Random()
         Dim Rnd As Integer = obj.Next(0, 99)
-        Return "_" + Format(Rnd, "00") + "_"
+        Return "_" + Format(Rnd, "00") + Guid.NewGuid().ToString("N") + "_"
     End Function
     Private Function GetXmlRetBase(ByRef oXML As System.Xml.XmlDocument, ByRef oRoot As System.Xml.XmlElement, ByVal bResult As Boolean, ByVal strShowError As String)
 
