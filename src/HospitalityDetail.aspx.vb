@@ -25,7 +25,9 @@ Partial Public Class HospitalityDetail
             ' header.
             Response.AddHeader("Content-Disposition", "attachment;filename=" & System.Web.HttpUtility.UrlEncode(fileName, System.Text.Encoding.UTF8))
             oWork.Write(Response.OutputStream)
+            Response.Flush()
             Me.Response.Write("<script>parent.G_DialogClose();</script>")
+            Response.SuppressContent = True
         Catch ex As Exception
             ' A failure while writing is only logged; the exception does not leave this handler.
             G_objService.Sys_WriteDebug("ex", ex.Message)
@@ -96,8 +98,8 @@ Partial Public Class HospitalityDetail
         ' The title in row 0 spans columns 0 to 3, the four columns every later row fills.
         oSheet.AddMergedRegion(New CellRangeAddress(0, 0, 0, 3))
         oCell = oRow.CreateCell(0)
-        oRow.CreateCell(0).SetCellValue("财务报告附注")
-        oRow.CreateCell(0).CellStyle = oStyle
+        oCell.SetCellValue("财务报告附注")
+        oCell.CellStyle = oStyle
         ' Widths are in 1/256 of a character, so 22500 gives the FeeNote column about 88
         ' characters.
         oSheet.SetColumnWidth(0, 2250)
@@ -136,9 +138,7 @@ Partial Public Class HospitalityDetail
         Dim j As Integer
         Dim lstrSQL As String
         ' This is the year-to-date range, from 1 January through the end of the chosen month.
-        ' CDate throws if lEnd is not a valid date, so a month outside 01 to 12 ends the export
-        ' with an exception.
-        lMainSQL = " and finvoucher.voucherdate>='" + lStart + "'  and finvoucher.voucherdate<='" + CStr(CDate(lEnd)) + "' "
+        lMainSQL = " and finvoucher.voucherdate>='" + lStart + "'  and finvoucher.voucherdate<='" + lEnd + "' "
         lstrSQL = "select FeeNote,MTSection.SectionNameC,VouDebitFee-VouCreditFee moneys from FinVoucherFee,FinVoucher,MTSection "
         lstrSQL = lstrSQL + " where FinVoucherFee.VoucherID=FinVoucher.VoucherID and MTSection.SectionNo=VouSessionNo"
         ' Ordering by SectionNameC keeps each department's entries together. The loop finds a
@@ -196,6 +196,40 @@ Partial Public Class HospitalityDetail
                 ' amount.
                 oCell.SetCellValue(Val((ldt.Rows(j).Item("moneys").ToString)))
                 oCell.CellStyle = numstyle
+                If j = ldt.Rows.Count - 1 Then
+                    lNextDT = G_objService.DB_ExecSelectSQLTable(lstrSQLnew + " and SectionNameC='" +
+                  ldt.Rows(j).Item("SectionNameC").ToString.Replace("'", "''") + "' " + lstrSQLnewleft, False)
+                    lnewDT = G_objService.DB_ExecSelectSQLTable(lstrSQLnext + " and SectionNameC='" +
+              ldt.Rows(j).Item("SectionNameC").ToString.Replace("'", "''") + "' " + lstrSQLnewleft, False)
+                    oRow = oSheet.CreateRow(j + 3 + (rowcount - 1) * 3)
+                    oCell = Nothing
+                    oCell = oRow.CreateCell(0)
+                    oCell.SetCellValue("")
+                    oCell = Nothing
+                    oCell = oRow.CreateCell(1)
+                    oCell.SetCellValue("当月合计")
+                    oCell = Nothing
+                    oCell = oRow.CreateCell(2)
+                    oCell.SetCellValue("")
+                    oCell = Nothing
+                    oCell = oRow.CreateCell(3)
+                    oCell.SetCellValue(Val((lNextDT.Rows(0).Item("moneys").ToString)))
+                    oCell.CellStyle = numstyle
+                    oRow = oSheet.CreateRow(j + 4 + (rowcount - 1) * 3)
+                    oCell = Nothing
+                    oCell = oRow.CreateCell(0)
+                    oCell.SetCellValue("")
+                    oCell = Nothing
+                    oCell = oRow.CreateCell(1)
+                    oCell.SetCellValue("本年合计")
+                    oCell = Nothing
+                    oCell = oRow.CreateCell(2)
+                    oCell.SetCellValue("")
+                    oCell = Nothing
+                    oCell = oRow.CreateCell(3)
+                    oCell.SetCellValue(Val((lnewDT.Rows(0).Item("moneys").ToString)))
+                    oCell.CellStyle = numstyle
+                End If
             Else
                 ' Trim is applied only to this comparison; the total queries filter on the
                 ' untrimmed name.

@@ -42,6 +42,7 @@ Public Class ReportsCTests
     ' voucher reports of March 2024: sheet, row, cell and what it shows from the seeded voucher
     <Theory>
     <InlineData("HospitalityDetail", 2, 3, "300.00")>
+    <InlineData("HospitalityDetail", 3, 3, "300.00")>
     <InlineData("HospitalityDetailcopy", 4, 3, "300.00")>
     <InlineData("NonoperatingRsAndEs", 3, 2, "70.00")>
     <InlineData("OtherReceivables", 3, 4, "200.0000")>
