@@ -22,6 +22,8 @@ Public Class HospitalityDetailNew
             Me.Response.ContentEncoding = System.Text.Encoding.GetEncoding("GB2312")
             Me.Response.AddHeader("Content-Disposition", "attachment;filename=" & System.Web.HttpUtility.UrlEncode(sFileName, System.Text.Encoding.UTF8))
             Oworkbook.Write(Me.Response.OutputStream)
+            Me.Response.Flush()
+            Me.Response.SuppressContent = True
             Me.Response.Write("<script>parent.G_DialogClose();</script>")
         Catch Exp As Exception
             G_objService.Sys_WriteDebug("ex", Exp.Message)
@@ -102,7 +104,7 @@ Public Class HospitalityDetailNew
         Dim tbSqlQuery As DataTable
         Dim tbDataNote As DataTable
         Dim tbPO As DataTable
-        strWhere = " and finvoucher.voucherdate>='" & strCYearFrist & "'  and finvoucher.voucherdate<='" & CStr(CDate(strCMonthEnd)) & "' "
+        strWhere = " and finvoucher.voucherdate>='" & strCYearFrist & "'  and finvoucher.voucherdate<='" & strCMonthEnd & "' "
 
         strSqlQuery = "select FeeNote,MTSection.SectionNameC,VouDebitFee-VouCreditFee moneys from FinVoucherFee,FinVoucher,MTSection "
         strSqlQuery = strSqlQuery & " where FinVoucherFee.VoucherID=FinVoucher.VoucherID and MTSection.SectionNo=VouSessionNo" & " and FinFeeTypeNo='550208'   and finvoucher.VOverFlag=1  and year(finvoucher.voucherdate)='" & strYear & "' and month(finvoucher.voucherdate)='" & strMonth & "' "
@@ -2054,7 +2056,7 @@ Public Class HospitalityDetailNew
         End If
 
         '管理部门
-        tbSqlQuery = G_objService.DB_ExecSelectSQLTable(strSqlQuery & " and (vousessionNo='005' or vousessionNo='006' or vousessionNo='011'or vousessionNo='012' or vousessionNo='013' or vousessionNo='72') ", False)
+        tbSqlQuery = G_objService.DB_ExecSelectSQLTable(strSqlQuery & " and (vousessionNo='005' or vousessionNo='006' or vousessionNo='011'or vousessionNo='012' or vousessionNo='013' or vousessionNo='072') ", False)
         oRow = oSheet.CreateRow(j + 1)
 
         oCell = Nothing
@@ -2099,8 +2101,8 @@ Public Class HospitalityDetailNew
 
         If tbSqlQuery.Rows.Count > 0 Then
             j = tbSqlQuery.Rows.Count + j
-            tbDataNote = G_objService.DB_ExecSelectSQLTable(strSqlNote & "    and (vousessionNo='005' or vousessionNo='006' or vousessionNo='011' or vousessionNo='012' or vousessionNo='013' or vousessionNo='72') " & strOrder, False)
-            tbPO = G_objService.DB_ExecSelectSQLTable(strSqlPo & "  and (vousessionNo='005' or vousessionNo='006' or vousessionNo='011' or vousessionNo='012' or vousessionNo='013' or vousessionNo='72') " & strOrder, False)
+            tbDataNote = G_objService.DB_ExecSelectSQLTable(strSqlNote & "    and (vousessionNo='005' or vousessionNo='006' or vousessionNo='011' or vousessionNo='012' or vousessionNo='013' or vousessionNo='072') " & strOrder, False)
+            tbPO = G_objService.DB_ExecSelectSQLTable(strSqlPo & "  and (vousessionNo='005' or vousessionNo='006' or vousessionNo='011' or vousessionNo='012' or vousessionNo='013' or vousessionNo='072') " & strOrder, False)
             oRow = oSheet.CreateRow(j + 2)
 
             oCell = Nothing
@@ -2138,7 +2140,7 @@ Public Class HospitalityDetailNew
             oCell.SetCellValue(Val(tbPO.Rows(0)("moneys").ToString))
             oCell.CellStyle = cellStyleNum
         Else
-            tbPO = G_objService.DB_ExecSelectSQLTable(strSqlPo & "  and (vousessionNo='005' or vousessionNo='006' or vousessionNo='011' or vousessionNo='012' or vousessionNo='013' or vousessionNo='72') " & strOrder, False)
+            tbPO = G_objService.DB_ExecSelectSQLTable(strSqlPo & "  and (vousessionNo='005' or vousessionNo='006' or vousessionNo='011' or vousessionNo='012' or vousessionNo='013' or vousessionNo='072') " & strOrder, False)
             oRow = oSheet.CreateRow(j + 2)
             oCell = Nothing
             oCell = oRow.CreateCell(0)

@@ -54,6 +54,16 @@ Public Class ReportsCTests
     End Sub
 
     <Fact>
+    Public Sub HospitalityDetailNewListsSection072UnderManagement()
+        PageDriver.Scalar("insert into MTSection (SectionNo, SectionNameC) values ('072', 'RC管理072') on conflict do nothing; " &
+            "insert into FinVoucher (VoucherID, VoucherDate, VOverFlag) values (920072, '2023-02-10', 1) on conflict do nothing; " &
+            "insert into FinVoucherFee (VoucherFeeID, VoucherID, FinFeeTypeNo, FeeNote, VouDebitFee, VouCreditFee, VouSessionNo) values (920072, 920072, '550208', 'RC管理招待', 120, 0, '072') on conflict do nothing")
+        Dim s = Book(PageDriver.Login(), "HospitalityDetailNew.aspx?MatchSQL=202302").GetSheetAt(0)
+        Dim r = Enumerable.Range(0, s.LastRowNum + 1).First(Function(i) s.GetRow(i)?.GetCell(1)?.ToString() = "管理部门")
+        Assert.Equal("RC管理招待", s.GetRow(r + 1).GetCell(1).ToString())
+    End Sub
+
+    <Fact>
     Public Sub InternalCheckListsOnlyInternalPartiesInLocalCurrency()
         Dim m As String = "RC" & Rnd.Next(1000000, 9999999)
         PageDriver.Scalar("with h as (insert into SvcHBill (MasterCode, DeleteFlag) values (@p0, 0) returning HBillID) " &
