@@ -41,6 +41,8 @@ Public Class HospitalityDetailcopy
             ' ASCII header.
             Response.AddHeader("Content-Disposition", "attachment;filename=" + System.Web.HttpUtility.UrlEncode(ltitle, System.Text.Encoding.UTF8))
             oWork.Write(Me.Response.OutputStream)
+            Response.Flush()
+            Response.SuppressContent = True
             Response.Write("<script>parent.G_DialogClose();</script>")
         Catch ex As Exception
             ' Only the exception message is logged and the exception is not rethrown. A failure
@@ -1872,7 +1874,7 @@ Public Class HospitalityDetailcopy
             intInx += 3
         End If
 
-        dtTable = G_objService.DB_ExecSelectSQLTable(lsql1 & " and (vousessionNo='005' or vousessionNo='006' or vousessionNo='011'or vousessionNo='012' or vousessionNo='013' or vousessionNo='72') ", False)
+        dtTable = G_objService.DB_ExecSelectSQLTable(lsql1 & " and (vousessionNo='005' or vousessionNo='006' or vousessionNo='011'or vousessionNo='012' or vousessionNo='013' or vousessionNo='072') ", False)
         lrow = workSheet1.CreateRow(intInx + 1)
 
         oCell = Nothing
@@ -1920,8 +1922,8 @@ Public Class HospitalityDetailcopy
         ' This is the last fixed block, so intInx is not advanced afterwards.
         If dtTable.Rows.Count > 0 Then
             intInx = dtTable.Rows.Count + intInx
-            dtTable1 = G_objService.DB_ExecSelectSQLTable(lsql2 & "    and (vousessionNo='005' or vousessionNo='006' or vousessionNo='011' or vousessionNo='012' or vousessionNo='013' or vousessionNo='72') " & lsql6, False)
-            dtTable2 = G_objService.DB_ExecSelectSQLTable(lsql3 & "  and (vousessionNo='005' or vousessionNo='006' or vousessionNo='011' or vousessionNo='012' or vousessionNo='013' or vousessionNo='72') " & lsql6, False)
+            dtTable1 = G_objService.DB_ExecSelectSQLTable(lsql2 & "    and (vousessionNo='005' or vousessionNo='006' or vousessionNo='011' or vousessionNo='012' or vousessionNo='013' or vousessionNo='072') " & lsql6, False)
+            dtTable2 = G_objService.DB_ExecSelectSQLTable(lsql3 & "  and (vousessionNo='005' or vousessionNo='006' or vousessionNo='011' or vousessionNo='012' or vousessionNo='013' or vousessionNo='072') " & lsql6, False)
 
             lrow = workSheet1.CreateRow(intInx + 2)
             oCell = Nothing
@@ -2068,7 +2070,7 @@ Public Class HospitalityDetailcopy
         ' Year-to-date range runs from January 1 of the chosen year to the last moment of the
         ' chosen month. For example, 202307 gives 2023-01-01 00:00:00.000 to 2023-07-31
         ' 23:59:59.999.
-        lsql4 = " and finvoucher.voucherdate>='" & lsql & "' " & " and finvoucher.voucherdate<='" & CDate(lsql5) & "' "
+        lsql4 = " and finvoucher.voucherdate>='" & lsql & "' " & " and finvoucher.voucherdate<='" & lsql5 & "' "
 
 
         ' Amounts are debit minus credit, so a line with only a credit shows as a negative expense
