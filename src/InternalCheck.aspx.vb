@@ -32,6 +32,9 @@ Public Class InternalCheck
                 Response.ContentEncoding = Encoding.GetEncoding("GB2312")
                 Response.AddHeader("Content-Disposition", "attachment;filename=" & HttpUtility.UrlEncode(lFileName, Encoding.UTF8))
                 workb.Write(Response.OutputStream) '重点
+                Response.End()
+            Catch ex As System.Threading.ThreadAbortException
+                Throw
             Catch ex As Exception
                 G_objService.Sys_WriteDebug("ex", ex.Message)
             End Try
@@ -141,7 +144,7 @@ Public Class InternalCheck
 
                 lCell = Nothing
                 lCell = row.CreateCell(1)
-                lCell.SetCellValue(ndt.Rows(nRow).Item(1).ToString)
+                If Not IsDBNull(ndt.Rows(nRow).Item(1)) Then lCell.SetCellValue(Convert.ToDouble(ndt.Rows(nRow).Item(1)))
                 lCell.CellStyle = nCreditStyle
 
                 lCell = Nothing

@@ -77,6 +77,16 @@ Public Class ReportsCTests
     End Sub
 
     <Fact>
+    Public Sub InternalCheckWritesTheAmountAsANumber()
+        Dim m As String = "RC" & Rnd.Next(1000000, 9999999)
+        PageDriver.Scalar("with h as (insert into SvcHBill (MasterCode, DeleteFlag) values (@p0, 0) returning HBillID) " &
+            "insert into SvcAccount (HBillID, CreditDebitType, AccountType, InnerFeeType, ExchangeRate, TotalFeeAmount, Costcenter, FeeObjectNo) " &
+            "select HBillID, 1, 0, 0, 7, 100, 'RC01', 'RCINT01' from h", m)
+        Dim s = Book(PageDriver.Login(), "InternalCheck.aspx?StrSQL=" & Uri.EscapeDataString(" and SvcHBill.MasterCode='" & m & "'")).GetSheetAt(0)
+        Assert.Equal(700.0, s.GetRow(2).GetCell(1).NumericCellValue)
+    End Sub
+
+    <Fact>
     Public Sub BusinessAnalysisShowsWhatIsLeftOfCollectedForPaymentAccounts()
         Dim m As String = "RC" & Rnd.Next(1000000, 9999999)
         PageDriver.Scalar("with h as (insert into SvcHBill (MasterCode, OrderCustomerID, ImExType, ETDDate, MBLCloseFlag, DeleteFlag) values (@p0, 920001, 0, '2024-03-06', 1, 0) returning HBillID), " &
