@@ -40,7 +40,9 @@ Partial Class JXCInMainRec
 
             End If
         Else
-
+            If m_lKeyID > 0 Then
+                oInMain.LoadFromDB(m_lKeyID)
+            End If
         End If
 
         CtlTabExt1.FormPageIndex = FormPageIdxConst.WMSInMainRec
@@ -58,8 +60,8 @@ Partial Class JXCInMainRec
         '20150128 changed
         m_lInputChkIdx = FormPageIdxConst.InStkInMainRec
 
-        ' On postback this runs during Load, before BtnSave_ServerClick, and nothing in Load reads
-        ' the record from the database on a postback.
+        ' On postback this runs during Load, before BtnSave_ServerClick, and Load reads the stored
+        ' record first so that its flags are known.
         PrvCheck()
 
     End Sub
@@ -78,7 +80,7 @@ Partial Class JXCInMainRec
             ' as InMainID, the flags and the totals, keep their saved values.
             If oInMain.LoadFromDB(m_lKeyID) Then
                 SaveToObj()
-                If oInMain.SaveToDB() Then
+                If Not (oInMain.CommitFlag > 0 Or oInMain.ConfirmFlag > 0) AndAlso oInMain.SaveToDB() Then
                     ' After a successful update the page status in ViewState becomes read-only.
                     Me.ViewState("VS_ObjStatus") = SysConst.SysObjStatusConstants.ReadOnly
                 Else

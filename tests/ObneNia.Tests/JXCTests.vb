@@ -33,6 +33,16 @@ Public Class JXCTests
     End Sub
 
     <Fact>
+    Public Sub JXCInMainRecDoesNotSaveOverAReceiptConfirmedWhileItWasOpen()
+        Dim d = PageDriver.Login()
+        Dim k As Integer = NewMain("MMSInMain", "InMainID")
+        d.Open("JXCInMainRec.aspx?MainKey=" & k)
+        PageDriver.Scalar("update MMSInMain set ConfirmFlag=1, InMainNote='A' where InMainID=@p0", k)
+        d.Post("BtnSave", PageDriver.Fields("txtInMainNote", "B"))
+        Assert.Equal("A", CStr(PageDriver.Scalar("select InMainNote from MMSInMain where InMainID=@p0", k)))
+    End Sub
+
+    <Fact>
     Public Sub JXCInItemRecItemsMakeTheReceiptTotals()
         Dim d = PageDriver.Login()
         Dim m As Integer = NewMain("MMSInMain", "InMainID")
