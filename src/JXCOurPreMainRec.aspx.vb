@@ -37,6 +37,8 @@ Public Class WMSJXCOurPreMainRec
                 Me.oOutPreMain.PreOutCustomerNo = Me.G_objService.DB_GetSystemValue(21500)
                 Me.ShowFrObj()
             End If
+        ElseIf m_lKeyID > 0 Then
+            Me.oOutPreMain.LoadFromDB(m_lKeyID)
         End If
         ' Captions and selector parameters are set on every request, not only the first, so they
         ' are in place after a postback.
@@ -64,6 +66,10 @@ Public Class WMSJXCOurPreMainRec
             ' The record is reloaded before the form values are applied, so fields that SaveToObj
             ' never sets keep their stored values.
             If Me.oOutPreMain.LoadFromDB(m_lKeyID) Then
+                If Me.oOutPreMain.OutMainID > 0 Then
+                    m_strErrorMsg = "Data Locked!"
+                    Return False
+                End If
                 Me.SaveToObj()
                 If Me.oOutPreMain.SaveToDB() Then
                     ' Both the edit and the new path hand the saved record's ID to

@@ -82,6 +82,16 @@ Public Class JXCTests
     End Sub
 
     <Fact>
+    Public Sub JXCOurPreMainRecDoesNotSaveOverAnOrderTakenOutWhileItWasOpen()
+        Dim d = PageDriver.Login()
+        Dim k As Integer = NewMain("MMSOutPreMain", "OutPreMainID")
+        d.Open("JXCOurPreMainRec.aspx?MainKey=" & k)
+        PageDriver.Scalar("update MMSOutPreMain set OutMainID=7, OutPreMainNote='A' where OutPreMainID=@p0", k)
+        d.Post("BtnSave", PageDriver.Fields("txtOutPreMainNote", "B"))
+        Assert.Equal("A", CStr(PageDriver.Scalar("select OutPreMainNote from MMSOutPreMain where OutPreMainID=@p0", k)))
+    End Sub
+
+    <Fact>
     Public Sub JXCOutPreItemRecItemsMakeTheOrderTotalsAndAPreparedOneIsLocked()
         Dim d = PageDriver.Login()
         Dim m As Integer = NewMain("MMSOutPreMain", "OutPreMainID")
