@@ -34,9 +34,11 @@ Public Class JobCostCenterExl
             oWB.Write(Response.OutputStream)
         Catch ex As Exception
             G_objService.Sys_WriteDebug("ex", ex.Message)
+            Throw
         End Try
 
         oWB = Nothing
+        Response.End()
 
         Response.Write("<script>parent.G_DialogClose();</script>")
     End Sub

@@ -39,6 +39,14 @@ Public Class ReportsCTests
         Assert.Equal(m, detail.GetRow(2).GetCell(0).StringCellValue)
     End Sub
 
+    ' the download is the workbook alone: no script or page markup after it
+    <Theory>
+    <InlineData("JobCostCenterExl")>
+    Public Sub JobExportsSendTheWorkbookAlone(page As String)
+        Dim b = PageDriver.Login().Download(page & ".aspx?StrSQL=" & Uri.EscapeDataString(" and SvcHBill.MasterCode='RCJOB001'"))
+        Assert.DoesNotContain("</html>", Text.Encoding.ASCII.GetString(b))
+    End Sub
+
     ' voucher reports of March 2024: sheet, row, cell and what it shows from the seeded voucher
     <Theory>
     <InlineData("HospitalityDetail", 2, 3, "300.00")>
