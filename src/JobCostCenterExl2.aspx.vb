@@ -29,6 +29,8 @@ Partial Class JobCostCenterExl2
                 Response.ContentEncoding = System.Text.Encoding.GetEncoding("GB2312")
                 Response.AddHeader("Content-Disposition", "attachment;filename=" + System.Web.HttpUtility.UrlEncode(filename, System.Text.Encoding.UTF8))
                 oWork.Write(Response.OutputStream)
+                Response.Flush()
+                Response.SuppressContent = True
             Catch exx As Exception
                 G_objService.Sys_WriteDebug("ex", exx.Message)
             End Try
@@ -258,8 +260,8 @@ Partial Class JobCostCenterExl2
         styleHigh9.VerticalAlignment = NPOI.SS.UserModel.VerticalAlignment.Center
         msSheet.AddMergedRegion(New NPOI.SS.Util.CellRangeAddress(0, 0, 0, 6))
         HighColCel9 = Row.CreateCell(0)
-        Row.CreateCell(0).SetCellValue("费用数据明细表")
-        Row.CreateCell(0).CellStyle = styleHigh9
+        HighColCel9.SetCellValue("费用数据明细表")
+        HighColCel9.CellStyle = styleHigh9
 
         msSheet.SetColumnWidth(0, 4500)
         msSheet.SetColumnWidth(1, 4500)

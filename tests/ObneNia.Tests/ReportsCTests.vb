@@ -42,9 +42,18 @@ Public Class ReportsCTests
     ' the download is the workbook alone: no script or page markup after it
     <Theory>
     <InlineData("JobCostCenterExl")>
+    <InlineData("JobCostCenterExl2")>
     Public Sub JobExportsSendTheWorkbookAlone(page As String)
         Dim b = PageDriver.Login().Download(page & ".aspx?StrSQL=" & Uri.EscapeDataString(" and SvcHBill.MasterCode='RCJOB001'"))
         Assert.DoesNotContain("</html>", Text.Encoding.ASCII.GetString(b))
+    End Sub
+
+    ' the detail sheet shows its title
+    <Theory>
+    <InlineData("JobCostCenterExl2")>
+    Public Sub JobExportsTitleTheDetailSheet(page As String)
+        Dim wb = Book(PageDriver.Login(), page & ".aspx?StrSQL=" & Uri.EscapeDataString(" and SvcHBill.MasterCode='RCJOB001'"))
+        Assert.Equal("费用数据明细表", wb.GetSheet("费用详情表").GetRow(0).GetCell(0).StringCellValue)
     End Sub
 
     ' voucher reports of March 2024: sheet, row, cell and what it shows from the seeded voucher
