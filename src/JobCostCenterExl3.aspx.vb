@@ -27,6 +27,8 @@ Public Class JobCostCenterExl3
             Response.ContentEncoding = System.Text.Encoding.GetEncoding("GB2312")
             Response.AddHeader("Content-Disposition", "attachment;filename=" + System.Web.HttpUtility.UrlEncode(fileName, System.Text.Encoding.UTF8))
             workBook.Write(Response.OutputStream)
+            Response.Flush()
+            Response.SuppressContent = True
         Catch ex As System.Exception
             G_objService.Sys_WriteDebug("ex", ex.Message)
         End Try
@@ -235,8 +237,8 @@ Public Class JobCostCenterExl3
         oty.VerticalAlignment = VerticalAlignment.CENTER
         oSheet.AddMergedRegion(New CellRangeAddress(0, 0, 0, 6))
         m_Cell0 = oRow.CreateCell(0) 'excel 第一列第一行
-        oRow.CreateCell(0).SetCellValue("费用数据明细表")
-        oRow.CreateCell(0).CellStyle = oty
+        m_Cell0.SetCellValue("费用数据明细表")
+        m_Cell0.CellStyle = oty
 
         oSheet.SetColumnWidth(0, 20 * 225)
         oSheet.SetColumnWidth(1, 20 * 225)
@@ -657,7 +659,7 @@ Public Class JobCostCenterExl3
                 End If
                 m_Cell0 = Nothing
                 m_Cell0 = oRow.CreateCell(dtYM.Rows.Count + 1)
-                m_Cell0.SetCellValue(G_objService.SB_MyVal(Replace(dtAcc.Rows(g).Item(dtYM.Rows.Count + 1).ToString, "-", " ")))
+                m_Cell0.SetCellValue(G_objService.SB_MyVal(dtAcc.Rows(g).Item(dtYM.Rows.Count + 1).ToString))
                 m_Cell0.CellStyle = oNumberty
                 If g = dtAcc.Rows.Count - 1 Then
                     oRow = oSheet.CreateRow(g + 3)
@@ -677,7 +679,7 @@ Public Class JobCostCenterExl3
                     End If
                     m_Cell0 = Nothing
                     m_Cell0 = oRow.CreateCell(dtYM.Rows.Count + 1)
-                    m_Cell0.SetCellValue(G_objService.SB_MyVal(Replace(dtSettleAcc1.Rows(0).Item(dtYM.Rows.Count + 1).ToString, "-", " ")))
+                    m_Cell0.SetCellValue(G_objService.SB_MyVal(dtSettleAcc1.Rows(0).Item(dtYM.Rows.Count + 1).ToString))
                     m_Cell0.CellStyle = oNumberty
                 End If
             Next

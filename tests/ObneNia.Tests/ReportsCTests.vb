@@ -43,6 +43,7 @@ Public Class ReportsCTests
     <Theory>
     <InlineData("JobCostCenterExl")>
     <InlineData("JobCostCenterExl2")>
+    <InlineData("JobCostCenterExl3")>
     Public Sub JobExportsSendTheWorkbookAlone(page As String)
         Dim b = PageDriver.Login().Download(page & ".aspx?StrSQL=" & Uri.EscapeDataString(" and SvcHBill.MasterCode='RCJOB001'"))
         Assert.DoesNotContain("</html>", Text.Encoding.ASCII.GetString(b))
@@ -51,9 +52,23 @@ Public Class ReportsCTests
     ' the detail sheet shows its title
     <Theory>
     <InlineData("JobCostCenterExl2")>
+    <InlineData("JobCostCenterExl3")>
     Public Sub JobExportsTitleTheDetailSheet(page As String)
         Dim wb = Book(PageDriver.Login(), page & ".aspx?StrSQL=" & Uri.EscapeDataString(" and SvcHBill.MasterCode='RCJOB001'"))
         Assert.Equal("费用数据明细表", wb.GetSheet("费用详情表").GetRow(0).GetCell(0).StringCellValue)
+    End Sub
+
+    ' in local currency a credit (negative) amount keeps its sign in the total and the grand total
+    <Theory>
+    <InlineData("JobCostCenterExl3", 1)>
+    Public Sub JobExportsKeepTheSignOfANegativeTotal(page As String, cdt As Integer)
+        Dim m As String = "RC" & Rnd.Next(1000000, 9999999)
+        PageDriver.Scalar("with h as (insert into SvcHBill (MasterCode, OrderCustomerID, ImExType, MakingDate, ETDDate, MBLCloseFlag, MBLCloseDate, DeleteFlag) values (@p0, 920001, 0, '2024-03-05', '2024-03-06', 1, '2024-03-20', 0) returning HBillID) " &
+            "insert into SvcAccount (HBillID, FeeTypeNo, CreditDebitType, ConfirmFlag, AccountType, InnerFeeType, CurrencyType, ExchangeRate, TotalFeeAmount, OverFeeAmount, OverFlag, LockFeeDate, Costcenter, FeeObjectNo) " &
+            "select HBillID, 'RCF', @p1, 1, 0, 0, 1, 7, -1000, -400, 2, '1900-01-01', 'RC01', 'RCOBJ01' from h", m, cdt)
+        Dim s = Book(PageDriver.Login(), page & ".aspx?StrSQL=" & Uri.EscapeDataString(" and SvcHBill.MasterCode='" & m & "'")).GetSheet("本位币")
+        Assert.Equal(-2800.0, s.GetRow(2).GetCell(s.GetRow(2).LastCellNum - 1).NumericCellValue)
+        Assert.Equal(-2800.0, s.GetRow(3).GetCell(s.GetRow(3).LastCellNum - 1).NumericCellValue)   ' 合计
     End Sub
 
     ' voucher reports of March 2024: sheet, row, cell and what it shows from the seeded voucher
