@@ -34,6 +34,8 @@ Public Class JobCostCenterExl4
                 Response.ContentEncoding = System.Text.Encoding.GetEncoding("GB2312")
                 Response.AddHeader("Content-Disposition", "attachment;filename=" & System.Web.HttpUtility.UrlEncode(lFileName, Encoding.UTF8))
                 oWork.Write(Response.OutputStream)
+                Response.Flush()
+                Response.SuppressContent = True
             Catch ex As Exception
                 G_objService.Sys_WriteDebug("ex", ex.Message)
             End Try
@@ -774,7 +776,7 @@ Public Class JobCostCenterExl4
                 End If
                 cell1 = Nothing
                 cell1 = rowtitle.CreateCell(colCount.Rows.Count + 1)
-                cell1.SetCellValue(G_objService.SB_MyVal(Replace(dtTotal.Rows(i).Item(colCount.Rows.Count + 1).ToString, "-", " ")))
+                cell1.SetCellValue(G_objService.SB_MyVal(dtTotal.Rows(i).Item(colCount.Rows.Count + 1).ToString))
                 cell1.CellStyle = CcellstyleFormat
 
                 If i = dtTotal.Rows.Count - 1 Then
@@ -796,7 +798,7 @@ Public Class JobCostCenterExl4
                     End If
                     cell1 = Nothing
                     cell1 = rowtitle.CreateCell(colCount.Rows.Count + 1)
-                    cell1.SetCellValue(G_objService.SB_MyVal(Replace(dtSUm.Rows(0).Item(colCount.Rows.Count + 1).ToString, "-", " ")))
+                    cell1.SetCellValue(G_objService.SB_MyVal(dtSUm.Rows(0).Item(colCount.Rows.Count + 1).ToString))
                     cell1.CellStyle = CcellstyleFormat
 
                 End If

@@ -44,6 +44,7 @@ Public Class ReportsCTests
     <InlineData("JobCostCenterExl")>
     <InlineData("JobCostCenterExl2")>
     <InlineData("JobCostCenterExl3")>
+    <InlineData("JobCostCenterExl4")>
     Public Sub JobExportsSendTheWorkbookAlone(page As String)
         Dim b = PageDriver.Login().Download(page & ".aspx?StrSQL=" & Uri.EscapeDataString(" and SvcHBill.MasterCode='RCJOB001'"))
         Assert.DoesNotContain("</html>", Text.Encoding.ASCII.GetString(b))
@@ -61,6 +62,7 @@ Public Class ReportsCTests
     ' in local currency a credit (negative) amount keeps its sign in the total and the grand total
     <Theory>
     <InlineData("JobCostCenterExl3", 1)>
+    <InlineData("JobCostCenterExl4", 0)>
     Public Sub JobExportsKeepTheSignOfANegativeTotal(page As String, cdt As Integer)
         Dim m As String = "RC" & Rnd.Next(1000000, 9999999)
         PageDriver.Scalar("with h as (insert into SvcHBill (MasterCode, OrderCustomerID, ImExType, MakingDate, ETDDate, MBLCloseFlag, MBLCloseDate, DeleteFlag) values (@p0, 920001, 0, '2024-03-05', '2024-03-06', 1, '2024-03-20', 0) returning HBillID) " &
