@@ -59,6 +59,8 @@ Partial Class JobCostCenterExl5
             Response.ContentEncoding = System.Text.Encoding.GetEncoding("GB2312")
             Response.AddHeader("Content-Disposition", "attachment;filename=" + HttpUtility.UrlEncode(filename, System.Text.Encoding.UTF8))
             oWork.Write(Response.OutputStream)
+            Response.Flush()
+            Response.SuppressContent = True
         Catch ex As Exception
             G_objService.Sys_WriteDebug("ex", ex.Message)
         End Try
@@ -309,8 +311,8 @@ Partial Class JobCostCenterExl5
         titletyyyStyle.VerticalAlignment = VerticalAlignment.Center
         oSheet.AddMergedRegion(New CellRangeAddress(0, 0, 0, 6))
         title = oRow.CreateCell(0)
-        oRow.CreateCell(0).SetCellValue("费用数据明细表")
-        oRow.CreateCell(0).CellStyle = titletyyyStyle
+        title.SetCellValue("费用数据明细表")
+        title.CellStyle = titletyyyStyle
         oSheet.SetColumnWidth(0, 4500)
         oSheet.SetColumnWidth(1, 4500)
         oSheet.SetColumnWidth(2, 4500)

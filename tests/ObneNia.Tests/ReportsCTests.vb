@@ -45,6 +45,7 @@ Public Class ReportsCTests
     <InlineData("JobCostCenterExl2")>
     <InlineData("JobCostCenterExl3")>
     <InlineData("JobCostCenterExl4")>
+    <InlineData("JobCostCenterExl5")>
     Public Sub JobExportsSendTheWorkbookAlone(page As String)
         Dim b = PageDriver.Login().Download(page & ".aspx?StrSQL=" & Uri.EscapeDataString(" and SvcHBill.MasterCode='RCJOB001'"))
         Assert.DoesNotContain("</html>", Text.Encoding.ASCII.GetString(b))
@@ -54,6 +55,7 @@ Public Class ReportsCTests
     <Theory>
     <InlineData("JobCostCenterExl2")>
     <InlineData("JobCostCenterExl3")>
+    <InlineData("JobCostCenterExl5")>
     Public Sub JobExportsTitleTheDetailSheet(page As String)
         Dim wb = Book(PageDriver.Login(), page & ".aspx?StrSQL=" & Uri.EscapeDataString(" and SvcHBill.MasterCode='RCJOB001'"))
         Assert.Equal("费用数据明细表", wb.GetSheet("费用详情表").GetRow(0).GetCell(0).StringCellValue)
