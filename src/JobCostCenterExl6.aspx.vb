@@ -32,6 +32,9 @@ Partial Public Class JobCostCenterExl6
             Response.ContentEncoding = System.Text.Encoding.GetEncoding("GB2312")
             Response.AddHeader("Content-Disposition", "attachment;filename=" & System.Web.HttpUtility.UrlEncode(strName, System.Text.Encoding.UTF8))
             oWork.Write(Response.OutputStream)
+            Response.End()
+        Catch ex As System.Threading.ThreadAbortException
+            Throw
         Catch ex As Exception
             G_objService.Sys_WriteDebug("ex", ex.Message)
         End Try
@@ -140,7 +143,7 @@ Partial Public Class JobCostCenterExl6
                 Dim lsql1 As String
                 lsql1 = "select obj.ObjectNameC,SvcAccount.CurrencyType," + colSql
                 lsql1 += "sum(SvcAccount.OverFeeAmount) from svchbill left join SvcAccount on SvcAccount.HBillID=SvcHBill.HBillID  left join MTObject obj on obj.ObjectNo=svcaccount.FeeObjectNo"
-                lsql1 += "  left join MTObject on SvcAccount.FeeObjectNo =MTObject.ObjectNo where  SvcHBill.MakingDate>'2018-10-01' "
+                lsql1 += "  left join MTObject on SvcAccount.FeeObjectNo =MTObject.ObjectNo where  SvcHBill.MakingDate>='2018-10-01' "
                 lsql1 += "  and  SvcAccount.CreditDebitType=1   and SvcAccount.OverFlag<>0  "
                 lsql1 += "  and SvcAccount.InnerFeeType<>2 and SvcAccount.AccountType=2    and svcaccount.CurrencyType='" + dt.Rows(i)(0).ToString + "'"
                 lsql1 += "And SvcAccount.lockfeedate < '2000-01-01'"
@@ -167,7 +170,7 @@ Partial Public Class JobCostCenterExl6
                     totalsql += "SUM(SvcAccount.OverFeeAmount) from SvcHBill  left join SvcAccount on SvcAccount.HBillID=SvcHBill.HBillID left join MTSection on MTSection.SectionNo =svchbill.OPSessionNo  "
                     totalsql += " left join MTObject on SvcAccount.FeeObjectNo =MTObject.ObjectNo where   SvcAccount.CreditDebitType=1 "
                     totalsql += "    and SvcAccount.InnerFeeType<>2 and SvcAccount.AccountType=2 "
-                    totalsql += " and SvcHBill.MakingDate>'2018-10-01' and SvcAccount.OverFlag<>0 and svcaccount.CurrencyType='" + dt.Rows(i)(0).ToString + "'"
+                    totalsql += " and SvcHBill.MakingDate>='2018-10-01' and SvcAccount.OverFlag<>0 and svcaccount.CurrencyType='" + dt.Rows(i)(0).ToString + "'"
                     totalsql += "And SvcAccount.lockfeedate < '2000-01-01'"
                     totalsql += strAttSQL
 

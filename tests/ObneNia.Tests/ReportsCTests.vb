@@ -46,6 +46,7 @@ Public Class ReportsCTests
     <InlineData("JobCostCenterExl3")>
     <InlineData("JobCostCenterExl4")>
     <InlineData("JobCostCenterExl5")>
+    <InlineData("JobCostCenterExl6")>
     Public Sub JobExportsSendTheWorkbookAlone(page As String)
         Dim b = PageDriver.Login().Download(page & ".aspx?StrSQL=" & Uri.EscapeDataString(" and SvcHBill.MasterCode='RCJOB001'"))
         Assert.DoesNotContain("</html>", Text.Encoding.ASCII.GetString(b))
