@@ -30,11 +30,16 @@ Public Class JobUncollectedExl
             Response.ContentEncoding = System.Text.Encoding.GetEncoding("GB2312")
             Response.AddHeader("Content-Disposition", "attachment;filename=" + HttpUtility.UrlEncode(FileName, System.Text.Encoding.UTF8))
             oWorkbook.Write(Response.OutputStream)
+            Response.Flush()
+            Response.SuppressContent = True
         Catch ex As Exception
             G_objService.Sys_WriteDebug("ex", ex.Message)
+            Response.Clear()
+            Response.ClearHeaders()
+            Response.ContentType = "text/html"
+            Response.Write("<script>parent.G_DialogClose();</script>")
         End Try
         oWorkbook = Nothing
-        Response.Write("<script>parent.G_DialogClose();</script>")
     End Sub
     Private Sub ImPortExcel(ByVal strAttSQL As String, ByRef oWork As NPOI.HSSF.UserModel.HSSFWorkbook)
         Dim strCurSQL As String = " select distinct SvcAccount.CurrencyType from svchbill left join SvcAccount on SvcAccount.HBillID=SvcHBill.HBillID left join MTObject on SvcAccount.FeeObjectNo =MTObject.ObjectNo where SvcHBill.MBLCloseFlag=1"
@@ -156,8 +161,8 @@ Public Class JobUncollectedExl
                     Dim oDtSVC As DataTable = G_objService.DB_ExecSelectSQLTable(strSQL, False)
                     Dim intsvc As Integer = 0
                     Dim strcur As String = "select '',SvcAccount.CurrencyType," + strAtt
-                    strcur = strcur & "SUM(SvcAccount.TotalFeeAmount) from SvcHBill  left join SvcAccount on SvcAccount.HBillID=SvcHBill.HBillID left join MTSection on MTSection.SectionNo =svchbill.OPSessionNo  "
-                    strcur = strcur + " left join MTObject on SvcAccount.FeeObjectNo =MTObject.ObjectNo where SvcHBill.MBLCloseFlag=1 and SvcAccount.CreditDebitType=1 and SvcAccount.ConfirmFlag=1 and (SvcAccount.TotalFeeAmount-SvcAccount.OverFeeAmount)>0 and SvcAccount.InnerFeeType<>2 and SvcAccount.AccountType<>3 and (MTObject.ObjTypeIdx  & Power(2,13))=0   and svcaccount.CurrencyType='" + tdt.Rows(i)(0).ToString() + "'"
+                    strcur = strcur & "SUM(SvcAccount.TotalFeeAmount-SvcAccount.OverFeeAmount) from SvcHBill  left join SvcAccount on SvcAccount.HBillID=SvcHBill.HBillID left join MTSection on MTSection.SectionNo =svchbill.OPSessionNo  "
+                    strcur = strcur + " left join MTObject on SvcAccount.FeeObjectNo =MTObject.ObjectNo where SvcHBill.MBLCloseFlag=1 and SvcAccount.CreditDebitType=1 and SvcAccount.ConfirmFlag=1 and SvcAccount.OverFlag<>1  and (SvcAccount.TotalFeeAmount-SvcAccount.OverFeeAmount)>0 and SvcAccount.InnerFeeType<>2 and SvcAccount.AccountType<>3 and (MTObject.ObjTypeIdx  & Power(2,13))=0   and svcaccount.CurrencyType='" + tdt.Rows(i)(0).ToString() + "'"
                     strcur = strcur + strAttSQL
                     strcur = strcur + " group by SvcAccount.CurrencyType"
                     Dim oDtSVC1 As DataTable = G_objService.DB_ExecSelectSQLTable(strcur, False)
@@ -231,8 +236,8 @@ Public Class JobUncollectedExl
         oSheetsdfsdf.AddMergedRegion(New CellRangeAddress(0, 0, 0, 6))             '合并单元格
 
         oCellsadf = oRow.CreateCell(0)
-        oRow.CreateCell(0).SetCellValue("费用数据明细表")
-        oRow.CreateCell(0).CellStyle = oCellSytlesfd
+        oCellsadf.SetCellValue("费用数据明细表")
+        oCellsadf.CellStyle = oCellSytlesfd
 
         oSheetsdfsdf.SetColumnWidth(0, 75 * 60)
         oSheetsdfsdf.SetColumnWidth(1, 75 * 60)

@@ -48,6 +48,7 @@ Public Class ReportsCTests
     <InlineData("JobCostCenterExl5")>
     <InlineData("JobCostCenterExl6")>
     <InlineData("JobCostCenterExl7")>
+    <InlineData("JobUncollectedExl")>
     Public Sub JobExportsSendTheWorkbookAlone(page As String)
         Dim b = PageDriver.Login().Download(page & ".aspx?StrSQL=" & Uri.EscapeDataString(" and SvcHBill.MasterCode='RCJOB001'"))
         Assert.DoesNotContain("</html>", Text.Encoding.ASCII.GetString(b))
@@ -59,6 +60,7 @@ Public Class ReportsCTests
     <InlineData("JobCostCenterExl3")>
     <InlineData("JobCostCenterExl5")>
     <InlineData("JobCostCenterExl7")>
+    <InlineData("JobUncollectedExl")>
     Public Sub JobExportsTitleTheDetailSheet(page As String)
         Dim wb = Book(PageDriver.Login(), page & ".aspx?StrSQL=" & Uri.EscapeDataString(" and SvcHBill.MasterCode='RCJOB001'"))
         Assert.Equal("费用数据明细表", wb.GetSheet("费用详情表").GetRow(0).GetCell(0).StringCellValue)
@@ -76,6 +78,17 @@ Public Class ReportsCTests
         Dim head = detail.GetRow(1).Cells.Select(Function(c) c.ToString()).ToList()
         Assert.Equal(0.0, Val(detail.GetRow(2).GetCell(head.IndexOf("应收")).ToString()))
         Assert.Equal(1000.0, Val(detail.GetRow(2).GetCell(head.IndexOf("应付")).ToString()))
+    End Sub
+
+    <Fact>
+    Public Sub JobUncollectedExlTotalsWhatIsLeftToCollect()
+        Dim m As String = "RC" & Rnd.Next(1000000, 9999999)
+        PageDriver.Scalar("with h as (insert into SvcHBill (MasterCode, OrderCustomerID, ImExType, MakingDate, ETDDate, MBLCloseFlag, MBLCloseDate, DeleteFlag) values (@p0, 920001, 0, '2024-03-05', '2024-03-06', 1, '2024-03-20', 0) returning HBillID) " &
+            "insert into SvcAccount (HBillID, FeeTypeNo, CreditDebitType, ConfirmFlag, AccountType, InnerFeeType, CurrencyType, ExchangeRate, TotalFeeAmount, OverFeeAmount, OverFlag, LockFeeDate, Costcenter, FeeObjectNo) " &
+            "select HBillID, 'RCF', 1, 1, 0, 0, 1, 7, 1000, 400, 0, '2024-03-10', 'RC01', 'RCOBJ01' from h", m)
+        Dim s = Book(PageDriver.Login(), "JobUncollectedExl.aspx?StrSQL=" & Uri.EscapeDataString(" and SvcHBill.MasterCode='" & m & "'")).GetSheetAt(0)
+        Assert.Equal(600.0, s.GetRow(2).GetCell(s.GetRow(2).LastCellNum - 1).NumericCellValue)
+        Assert.Equal(600.0, s.GetRow(3).GetCell(s.GetRow(3).LastCellNum - 1).NumericCellValue)   ' 合计
     End Sub
 
     ' in local currency a credit (negative) amount keeps its sign in the total and the grand total
