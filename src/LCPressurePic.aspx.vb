@@ -67,6 +67,7 @@ Public Class LCPressurePic
         Dim conn As New OdbcConnection(sConnString)
 
         conn.Open()
+        Try
 
         Dim get_DataTable As New DataTable()
         Dim temp_count As Double
@@ -114,9 +115,10 @@ Public Class LCPressurePic
 
         temp_SerColl.Add(temp_Ser)
 
-        conn.Close()
-
         Return temp_SerColl
+        Finally
+        conn.Close()
+        End Try
     End Function
 
     ''' <summary>
@@ -150,6 +152,7 @@ Public Class LCPressurePic
         Dim get_DataReader As OdbcDataReader
 
         get_DataReader = ds_cmd.ExecuteReader()
+        Try
 
         Dim new_DataRow As DataRow
         ' One zeroed row is always added, so Rows(0) exists even when no location matches.
@@ -178,13 +181,17 @@ Public Class LCPressurePic
                 liIdx = 4
             ElseIf sutat = 100 Then
                 liIdx = 2
+            Else
+                Continue While
             End If
             new_DataRow(liIdx) = new_DataRow(liIdx) + 1
         End While
 
         temp_DataTable.Rows.Add(new_DataRow)
 
+        Finally
         get_DataReader.Close()
+        End Try
 
         Return temp_DataTable
     End Function
