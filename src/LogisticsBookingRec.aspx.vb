@@ -70,11 +70,11 @@ Partial Class LogisticsBookingRec
 
                     oOMSLS.LSOrderCode = ""
                     oOMSLS.POSONo = ""
-                    isTruck.Checked = False
-                    isAbroadTruck.Checked = False
-                    isStock.Checked = False
-                    isDanger.Checked = False
-                    isCon.Checked = False
+                    oOMSLS.isTruck = 0
+                    oOMSLS.isAbroadTruck = 0
+                    oOMSLS.isStock = 0
+                    oOMSLS.isDanger = 0
+                    oOMSLS.isCon = 0
                     ShowFrObj()
 
                 End If
@@ -113,6 +113,7 @@ Partial Class LogisticsBookingRec
                 Me.PageLockForm()
             End If
         End If
+        rsUG.Close()
     End Sub
 
     Private Sub BtnSave_ServerClick(sender As Object, e As System.EventArgs) Handles BtnSave.ServerClick
@@ -138,6 +139,8 @@ Partial Class LogisticsBookingRec
                     m_strErrorMsg = "Save Data Error!" & oOMSLS.ErrorMessage
                 End If
 
+            Else
+                m_strErrorMsg = "Load Data Error!" & oOMSLS.ErrorMessage
             End If
         Else
             oOMSLS.SetService(G_objService)

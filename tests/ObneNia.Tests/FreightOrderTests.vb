@@ -213,6 +213,17 @@ Public Class FreightOrderTests
     End Sub
 
     <Fact>
+    Public Sub LogisticsBookingRecCopiesABookingWithItsFlagsCleared()
+        Dim n = Code("SR")
+        Dim k = CInt(Q("insert into OMSLSOrder (ShiprevotionNo, isTruck, isStock) values (@p0, 1, 1) returning OMSLSOrderID", n))
+        Dim d = PageDriver.Login()
+        d.Open("LogisticsBookingRec.aspx?OldKey=" & k)
+        Assert.Equal(n, d.Value("txtShiprevotionNo"))
+        Assert.DoesNotMatch("name=""isTruck""[^>]*checked", d.Html)
+        Assert.DoesNotMatch("name=""isStock""[^>]*checked", d.Html)
+    End Sub
+
+    <Fact>
     Public Sub FMSSupplylinkRecKeepsOnePOAndMakesItsBookingOnOMSBokingRec()
         Dim d = PageDriver.Login()
         Dim po = Code("PO")
