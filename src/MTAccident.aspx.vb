@@ -119,6 +119,7 @@ Public Class MTAccident : Inherits AWWebSvrCtl.SysPageBase
                         Else
                             oMTAccident.AccidentNo = G_objService.SB_GetNextIndex("MTAccident", "AccidentNo", "substring(AccidentNo,1,2)='" & Replace(oMTAccident.FatherNo, "'", "''") & "' and len(AccidentNo)=4", "01")
                         End If
+                        repm.Close()
                     ElseIf oMTAccident.FatherNo.Length = 4 Then
                         Dim strsql As String = "Select * from  MTAccident where substring(AccidentNo,1,4)='" & Replace(oMTAccident.FatherNo, "'", "''") & "' and len(AccidentNo)=6"
                         Dim repm As New ADODB.Recordset
@@ -128,6 +129,7 @@ Public Class MTAccident : Inherits AWWebSvrCtl.SysPageBase
                         Else
                             oMTAccident.AccidentNo = G_objService.SB_GetNextIndex("MTAccident", "AccidentNo", "substring(AccidentNo,1,4)='" & Replace(oMTAccident.FatherNo, "'", "''") & "' and len(AccidentNo)=6", "01")
                         End If
+                        repm.Close()
                     End If
                 End If
             End If
