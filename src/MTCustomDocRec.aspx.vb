@@ -60,8 +60,10 @@ Public Class MTCustomDocRec
                 m_strErrorMsg = "Save Data But Load Error!" & oCustomDoc.ErrorMessage & "Key=" & Convert.ToString(strMainKey)
             End If
         Else
-            ' An empty key means a new record. Only the fields copied from the form are set here,
-            ' because this object is created fresh on each request.
+            ' An empty key means a new record. This object is created fresh on each request, so
+            ' the making date and person are set here along with the fields copied from the form.
+            oCustomDoc.MakingDate = Today
+            oCustomDoc.MakingPersonNo = G_objService.LG_GetParaStr(101)
             Call SaveToObj()
             If oCustomDoc.SaveToDB Then
                 Call PageAfterSaveInit(oCustomDoc.CustomDocNo, "", 0)

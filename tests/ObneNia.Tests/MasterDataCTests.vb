@@ -83,6 +83,14 @@ Public Class MasterDataCTests
     End Sub
 
     <Fact>
+    Public Sub MTCustomDocRecRecordsWhoMadeANewDocument()
+        Dim d = PageDriver.Login(), no = K("D")
+        d.Open("MTCustomDocRec.aspx")
+        d.Post("BtnSave", PageDriver.Fields("txtCustomDocNo", no, "txtCustomDocNameC", "发票"))
+        Assert.Equal("admin", CStr(PageDriver.Scalar("select MakingPersonNo from MTCustomDoc where CustomDocNo=@p0", no)))
+    End Sub
+
+    <Fact>
     Public Sub MTInvoNoterulSavesARule()
         Dim d = PageDriver.Login(), name = K("R")
         d.Open("MTInvoNoterul.aspx")
