@@ -47,7 +47,7 @@ Partial Public Class MTDSVEmployeeRec
     End Sub
 
     Protected Overrides Sub OnInit(ByVal e As EventArgs)
-
+        MyBase.OnInit(e)
     End Sub
 
     Private Sub BtnSave_ServerClick(sender As Object, e As EventArgs) Handles BtnSave.ServerClick
