@@ -56,7 +56,8 @@ Public Class MTFeeGroupTMS
                 UnitCode = ""
                 strsql = "select MTObject.ObjectNo from CRMBase left join MTObject on MTObject.ObjectNo=CRMBase.ObjectNo where CRMBase.CRMBaseNo='" & Replace(strCRMBaseNo, "'", "''") & "'"
                 dtData = G_objService.DB_ExecSelectSQLTable(strsql, False)
-                Dim CustomerNo As String = G_objService.SB_MyTrim(dtData.Rows(0)("ObjectNo"))
+                Dim CustomerNo As String = ""
+                If dtData.Rows.Count > 0 Then CustomerNo = G_objService.SB_MyTrim(dtData.Rows(0)("ObjectNo"))
 
                 oMT.FeeGroupNo = G_objService.SB_GetNextIndex(G_objService.MT_GetMaintainFieldName(AWSysBase.SysConst.MaintainTypeConstants.MTFeeGroup_TYPE, 0), _
                                                        G_objService.MT_GetMaintainFieldName(AWSysBase.SysConst.MaintainTypeConstants.MTFeeGroup_TYPE, 1), "", "000001")

@@ -35,6 +35,14 @@ Public Class MasterDataDTests
     End Sub
 
     <Fact>
+    Public Sub MTFeeGroupTMSOpensANewGroupWithoutACustomer()
+        Dim d = PageDriver.Login()
+        d.Open("MTFeeGroupTMS.aspx")
+        Assert.Equal("", d.Value("mtCustomerNo"))
+        Assert.Contains("id=""BtnSave""", d.Html)
+    End Sub
+
+    <Fact>
     Public Sub MTFeeGroupWMSPricesACustomerAsReceivable()
         Dim d = PageDriver.Login()
         Dim o = NewObject(1), n As String = "组" & Rnd.Next(100000, 999999)
