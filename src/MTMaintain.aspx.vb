@@ -68,7 +68,9 @@ Public Class MTMaintain
         End If
 
         ConvertCaption()
-        txtMainNo.Locked = True
+        If strIDKey.Length > 0 Then
+            txtMainNo.Locked = True
+        End If
 
         m_lInputChkIdx = 45841
         PrvCheck()

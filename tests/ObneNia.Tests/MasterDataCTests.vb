@@ -124,6 +124,14 @@ Public Class MasterDataCTests
     End Sub
 
     <Fact>
+    Public Sub MTMaintainTakesATypedNumberForATransportNature()
+        Dim d = PageDriver.Login(), name = K("N"), no = K("T")
+        d.Open("MTMaintain.aspx?MTType=610")
+        d.Post("BtnSave", PageDriver.Fields("txtMainNo", no, "txtMainName", name))
+        Assert.Equal(name, CStr(PageDriver.Scalar("select MainName from MTTranNature where MainNo=@p0", no)))
+    End Sub
+
+    <Fact>
     Public Sub TsObjAddressRecRefusesATwinAndTakesItsContact()
         Dim d = PageDriver.Login(), name = K("A"), obj = K("O")
         d.Open("TsObjAddressRec.aspx?ObjNo=" & obj)
