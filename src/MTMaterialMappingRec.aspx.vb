@@ -48,6 +48,7 @@ Partial Public Class MTMaterialMappingRec
                 dtMakingDate.Value = Now  '获取当前时间
                 mtMaterialNo.Value = strMaterialNo
             End If
+            PrvCheck()
         Else
         End If
         BtnSave.Value = G_objService.DB_GetFieldCaption(7004008)
@@ -67,6 +68,7 @@ Partial Public Class MTMaterialMappingRec
         oMTMaterialMapping.SetService(G_objService) '设置服务实例
         If m_lKeyID > 0 Then
             If oMTMaterialMapping.LoadFromDB(CInt(strMappingID)) Then
+                PrvCheck()
                 SaveToObj()
                 If oMTMaterialMapping.SaveToDB Then
                     ViewState("VS_ObjStatus") = SysObjStatusConstants.E_OBJSTATUS_OLD
@@ -79,6 +81,7 @@ Partial Public Class MTMaterialMappingRec
             End If
         Else
             oMTMaterialMapping.MaterialNo = strMaterialNo
+            PrvCheck()
             SaveToObj()
             If oMTMaterialMapping.SaveToDB Then
                 PageAfterSaveInit(CStr(oMTMaterialMapping.MaterialMappingID), "", 0)
