@@ -11,6 +11,7 @@ Partial Class MTObjectRecWH
     End Sub
 
     Protected Overrides Sub OnInit(ByVal e As EventArgs)
+        MyBase.OnInit(e)
     End Sub
 
 #End Region
@@ -129,6 +130,8 @@ Partial Class MTObjectRecWH
             SaveToObj()
             ' ObjInnerType is set only when a new record is created.
             oMT.ObjInnerType = 1
+            oMT.MakingDate = Now()
+            oMT.MakingPersonNo = G_objService.LG_GetParaStr(101)
             ' Only new records are checked for an existing ObjectNameC. Renaming an existing
             ' record to a taken name is not stopped here.
             If CheckObjectExist(oMT.ObjectNameC) = True Then

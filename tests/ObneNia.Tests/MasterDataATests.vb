@@ -46,6 +46,15 @@ Public Class MasterDataATests
     End Sub
 
     <Fact>
+    Public Sub MTObjectRecWHRecordsWhoMadeANewWarehouse()
+        Dim d = PageDriver.Login()
+        Dim n As String = Code("仓库")
+        d.Open("MTObjectRecWH.aspx?MTType=7")
+        d.Post("BtnSave", PageDriver.Fields("txtObjectNameC", n))
+        Assert.Equal("admin", CStr(PageDriver.Scalar("select MakingPersonNo from MTObject where ObjectNameC=@p0", n)))
+    End Sub
+
+    <Fact>
     Public Sub MTObjectMappingRecAddsAMappingAndThenUpdatesIt()
         Dim d = PageDriver.Login()
         Dim o As String = Code("O")
