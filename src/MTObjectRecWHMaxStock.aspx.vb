@@ -52,6 +52,7 @@ Public Class MTObjectRecWHMaxStock
         If strMainKey.Length > 0 Then
             '修改
             If oMT.LoadFromDB(strMainKey) = True Then
+                Call PrvCheck()
                 Call SaveToObj()
                 '保存
                 If oMT.SaveToDB() = True Then
