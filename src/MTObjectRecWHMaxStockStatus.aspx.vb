@@ -54,6 +54,7 @@ Public Class MTObjectRecWHMaxStockStatus
         If strMainKey.Length > 0 Then
             '修改
             If oMT.LoadFromDB(strMainKey) = True Then
+                Call PrvCheck()
                 Call SaveToObj()
                 '保存
                 If oMT.SaveToDB() = True Then
