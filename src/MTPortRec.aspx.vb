@@ -86,7 +86,7 @@ Partial Class MTProfitCenter
             SaveToObj()
             If oMT.SaveToDB() = True Then
                 ' Only a new record is redirected, with its new number and the same MTType.
-                MyBase.PageAfterSaveInit(oMT.ProfitCenterNo, "&MTType=" & lMaintainType.ToString(), 1)
+                MyBase.PageAfterSaveInit(oMT.ProfitCenterNo, "&MTType=" & lMaintainType.ToString("D"), 1)
             Else
                 m_strErrorMsg = "Save Data Error!" & oMT.ErrorMessage
             End If
