@@ -89,11 +89,12 @@ Partial Public Class MTRepairItemRec
         Else
             ' Without a key, the form values alone make up the new record.
             Call SaveToObj()
+            oRepairItem.DepartmentNo = G_objService.LG_GetParaStr(100)
 
             If oRepairItem.SaveToDB() Then
                 ' After a new item is saved, the page is reinitialised with the new number and the
                 ' same MTType.
-                Call PageAfterSaveInit(oRepairItem.RepairItemNo, "&MTType=" + lMaintainType.ToString(), 1)
+                Call PageAfterSaveInit(oRepairItem.RepairItemNo, "&MTType=" + CInt(lMaintainType).ToString(), 1)
             Else
                 m_strErrorMsg = "Save Data Error!" + oRepairItem.ErrorMessage
             End If

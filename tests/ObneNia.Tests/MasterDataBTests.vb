@@ -70,6 +70,15 @@ Public Class MasterDataBTests
     End Sub
 
     <Fact>
+    Public Sub MTRepairItemRecSavesANewItemUnderTheDepartmentOfTheLogin()
+        Dim d = PageDriver.Login()
+        Dim k As String = Code("R")
+        d.Open("MTRepairItemRec.aspx")
+        d.Post("BtnSave", PageDriver.Fields("txtRepairItemNo", k, "txtRepairItemNameC", "补胎"))
+        Assert.Equal("101", CStr(PageDriver.Scalar("select DepartmentNo from MTRepairItem where RepairItemNo=@p0", k)))
+    End Sub
+
+    <Fact>
     Public Sub MTPalletRecSavesAPallet()
         Dim d = PageDriver.Login()
         Dim k As String = Code("PLT")
