@@ -56,13 +56,14 @@ Public Class MTSubListAttach
         If Not rsTemp.EOF Then
             mtPicDocumentNo.Value = G_objService.SB_MyTrim(rsTemp.Fields("DocumentNo").Value)
         End If
+        rsTemp.Close()
 
         '加载授权，看是否可以添加和删除...................
         Ctllistview1.AttSQL = strSQL
         Ctllistview1.AddBtn("btnUploadGrp", G_objService.DB_GetFieldCaption(50510401), "UploadGrp()", True, 90, False)
         Ctllistview1.AddBtn("btnShowPic", "预览图片", "ShowPic()", False, 70, False)
         Ctllistview1.AddBtn("btnDownFile", G_objService.DB_GetFieldCaption(7002222) & "," & G_objService.DB_GetFieldCaption(7002223), "DownPicFile(0)", False, 90, False)
-        Ctllistview1.AddBtn("btnShowPic", "多选打包下载", "DownPicFile(1)", False, 90, False)
+        Ctllistview1.AddBtn("btnDownPack", "多选打包下载", "DownPicFile(1)", False, 90, False)
         Ctllistview1.DoNewUpdate = 276
 
         PrvCheck()
