@@ -49,6 +49,7 @@ Partial Public Class MTWareHouse
             End If
         Else
         End If
+        Call PrvCheck()
         ' Locked on every request, so the making person and date are never edited by hand.
         mtMakingPersonNo.Locked = True : dtMakingDate.Locked = True
         ' Set again on every request, postbacks included.
@@ -57,7 +58,7 @@ Partial Public Class MTWareHouse
 
         ''定义从外面Call 的共享参数象：
 
-        mtWSObjectNo.Value = strObjNo '从外面导入仓库基本信息：
+        If strObjNo.Length > 0 Then mtWSObjectNo.Value = strObjNo '从外面导入仓库基本信息：
         'Send Para：
         m_lInputChkIdx = 50103 '定义仓库信息对应的数据导入变量ID
 
@@ -99,7 +100,7 @@ Partial Public Class MTWareHouse
             If oMT.SaveToDB = True Then
                 ' Passes the new warehouse number and the current maintain type to the page shown
                 ' after the save.
-                Call PageAfterSaveInit(oMT.WareHouseNo, "&MTType=" & lMaintainType.ToString, 1)
+                Call PageAfterSaveInit(oMT.WareHouseNo, "&MTType=" & CInt(lMaintainType).ToString, 1)
                 Exit Function
             Else
                 m_strErrorMsg = "Save Data Error!" & oMT.ErrorMessage

@@ -103,6 +103,19 @@ Public Class MasterDataBTests
     End Sub
 
     <Fact>
+    Public Sub MTWareHouseKeepsItsStorerOnSave()
+        Dim d = PageDriver.Login()
+        Dim n As String = Code("仓"), w As String = Code("WS")
+        d.Open("MTWareHouse.aspx")
+        d.Post("BtnSave", PageDriver.Fields("txtWareHouseNameC", n, "ctWareHouseType", "1", "mtWSObjectNo", w))
+        Dim k = CStr(PageDriver.Scalar("select WareHouseNo from MTWareHouse where WareHouseNameC=@p0", n))
+        d.Open("MTWareHouse.aspx?MainKey=" & k)
+        Assert.Equal(w, d.Value("mtWSObjectNo"))
+        d.Post("BtnSave", PageDriver.Fields("txtNote", "改过"))
+        Assert.Equal(w, CStr(PageDriver.Scalar("select WSObjectNo from MTWareHouse where WareHouseNo=@p0 and Note='改过'", k)))
+    End Sub
+
+    <Fact>
     Public Sub MTWorkerGroupRecSavesAGroupWithItsWorkersTab()
         Dim d = PageDriver.Login()
         Dim k As String = Code("G")
