@@ -30,8 +30,6 @@ Public Class MTWorkerGroupRec
             If strKey.Length > 0 Then
                 '给定关键字
                 If oMTWorkerGroup.LoadFromDB(strKey) Then
-                    oMTWorkerGroup.ValidFlag = SysConst.SysValidFlagConstants.N7S_VALID : oMTWorkerGroup.DeleteFlag = SysConst.SysDeleteFlagConstants.N7S_NOT_DELETE
-                    oMTWorkerGroup.SectionNo = G_objService.LG_GetParaStr(SysConst.SysParaConstants.LG_CURRENT_SECTIONNO)
                     ShowFrObj()
                 Else
                     m_strErrorMsg = "Load Data Error!" & oMTWorkerGroup.ErrorMessage : Response.Write(oMTWorkerGroup.ErrorMessage)

@@ -127,6 +127,17 @@ Public Class MasterDataBTests
     End Sub
 
     <Fact>
+    Public Sub MTWorkerGroupRecKeepsTheStoredFlagsOfAGroup()
+        Dim d = PageDriver.Login()
+        Dim k As String = Code("G")
+        PageDriver.Scalar("insert into MTWorkerGroup (WorkerGroupNo, WorkerGroupNameC, ValidFlag, DeleteFlag, SectionNo) values (@p0, '停用组', 0, 1, 'RCS01')", k)
+        d.Open("MTWorkerGroupRec.aspx?MainKey=" & k & "&KeyNo=" & k)
+        Assert.Equal("0", d.Value("ctValidFlag"))
+        d.Post("BtnSave", PageDriver.Fields("txtNote", "改过"))
+        Assert.Equal(1L, CLng(PageDriver.Scalar("select count(*) from MTWorkerGroup where WorkerGroupNo=@p0 and ValidFlag=0 and SectionNo='RCS01' and Note='改过'", k)))
+    End Sub
+
+    <Fact>
     Public Sub TsUseWorkerRecAddsAWorkerToTheGroupOfTheAddress()
         Dim d = PageDriver.Login()
         Dim k As String = Code("G")
