@@ -42,7 +42,11 @@ Partial Class MTPortRec
             End If
 
         Else
-
+            ' On postback the stored record is loaded so its rights are checked below; the
+            ' fields still keep the values the user posted.
+            If strKey.Length > 0 Then
+                oMT.LoadFromDB(strKey)
+            End If
         End If
         ' Locked on every request, so the key of a stored port cannot be changed from the form.
         If strKey.Length > 0 Then
@@ -78,7 +82,7 @@ Partial Class MTPortRec
             SaveToObj()
             If oMT.SaveToDB() = True Then
                 ' Only a new record is redirected, with its new port number and the same MTType.
-                MyBase.PageAfterSaveInit(oMT.PortNo, "&MTType=" & lMaintainType.ToString(), 1)
+                MyBase.PageAfterSaveInit(oMT.PortNo, "&MTType=" & lMaintainType.ToString("D"), 1)
             Else
                 m_strErrorMsg = "Save Data Error!" & oMT.ErrorMessage
             End If
