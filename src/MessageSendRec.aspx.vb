@@ -61,6 +61,8 @@ Public Class MessageSendRec
 
                 ShowFrObj()
             End If
+        ElseIf m_lKeyID > 0 Then
+            oMsgMessage.LoadFromDB(m_lKeyID)
         End If
 
         CtlListView1.DoNewUpdate = 257
@@ -105,8 +107,10 @@ Public Class MessageSendRec
             rsPer = G_objService.DB_ExecSelectSQL("Select ToPersonID From MsgToPerson Where MessageID=" & m_lKeyID.ToString, False)
             If rsPer.EOF Then
                 m_strErrorMsg = "请选择至少一个发送人!"
+                rsPer.Close()
                 Exit Sub
             End If
+            rsPer.Close()
         End If
         If m_lKeyID > 0 Then
             If oMsgMessage.LoadFromDB(m_lKeyID) = True Then

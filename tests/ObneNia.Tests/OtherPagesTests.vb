@@ -46,6 +46,17 @@ Public Class OtherPagesTests
     End Sub
 
     <Fact>
+    Public Sub MessageSendRecStillListsTheRecipientsAfterASave()
+        Dim d = PageDriver.Login(), n = "通知" & Rnd.Next(100000, 999999)
+        Dim id = CInt(PageDriver.Scalar("insert into MsgMessage (MakingPersonNo, MakingDate, Substract, Content) values ('admin', now(), @p0, '正文') returning MessageID", n))
+        PageDriver.Scalar("insert into MsgToPerson (MessageID, ToPersonNo) values (@p0, 'admin')", id)
+        d.Open("MessageSendRec.aspx?MainKey=" & id)
+        d.Post("BtnSave", PageDriver.Fields("txtContent", "改过"))
+        Assert.Matches("CtlListView1\$chk"" value=""\d+"" /></td><td>admin</td>", d.Html)
+        Assert.Contains("onclick=""OnAdd()""", d.Html)
+    End Sub
+
+    <Fact>
     Public Sub ChartsCountTheLocationsOfTheWarehouseByStatus()
         Dim k = Rnd.Next(100000, 999999).ToString(), wh = CStr(PageDriver.Scalar("select coalesce(WareHouseNo, '') from MTEmployee where EmployeeNo='admin'"))
         Dim d = PageDriver.Login()
