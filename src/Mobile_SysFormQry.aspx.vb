@@ -78,7 +78,7 @@ Public Class SysFormSetQry
             strRows &= InitQryCbo(CInt(G_objService.SB_MyVal(oDT.Rows(iRow)("DataType"))), CInt(G_objService.SB_MyVal(oDT.Rows(iRow)("SQLOperator")))) & vbCrLf
             strRows &= "        </select>" & vbCrLf
             strRows &= "    </td>" & vbCrLf
-            strRows &= "    <td><input type='text' class='defval-width' value='" & G_objService.SB_MyTrim(oDT.Rows(iRow)("DefaultSet")) & "'/></td>" & vbCrLf
+            strRows &= "    <td><input type='text' class='defval-width' value='" & Replace(System.Web.HttpUtility.HtmlEncode(G_objService.SB_MyTrim(oDT.Rows(iRow)("DefaultSet"))), "'", "&#39;") & "'/></td>" & vbCrLf
             strRows &= "    <td class='trid-hide'>" & G_objService.SB_MyTrim(oDT.Rows(iRow)("ListDetailID")) & "</td>" & vbCrLf
             strRows &= "</tr>" & vbCrLf
         Next
@@ -94,7 +94,7 @@ Public Class SysFormSetQry
         Dim i, j As Integer
         Dim bFound As Boolean
 
-        strSql = "Select ListDetailID,SysDBField.DBFieldIndex,OrderIndex,SQLOperator,DefaultSet,SysDBField.DBFieldIndex  From "
+        strSql = "Select ListDetailID,SysDBField.DBFieldIndex,OrderIndex,SQLOperator,DefaultSet,SysDBField.DBFieldIndex,SysDBField.DataType  From "
         strSql &= " SysListDetail Inner Join SysDBField ON SysListDetail.DBFieldIndex=SysDBField.DBFieldIndex"
         strSql &= " Where SysListDetail.FormListIndex = " & lFormIndex & " Order By OrderIndex"
         oDT = G_objService.DB_ExecSelectSQLTable(strSql, False)
@@ -122,6 +122,7 @@ Public Class SysFormSetQry
                 oRow("SQLOperator") = oDT.Rows(i)("SQLOperator")
                 oRow("DefaultSet") = oDT.Rows(i)("DefaultSet")
                 oRow("DBFieldIndex") = oDT.Rows(i)("DBFieldIndex")
+                oRow("DataType") = oDT.Rows(i)("DataType")
 
                 oTable.Rows.Add(oRow)
 
