@@ -12,8 +12,8 @@ Partial Public Class NonoperatingRsAndEs
 
     ''' <summary>
     ''' Builds the workbook from the MatchSQL request value and sends it as an .xls attachment.
-    ''' Output written before Response.Clear is discarded from the buffer, so only the workbook and
-    ''' the script after it reach the client.
+    ''' Output written before Response.Clear is discarded from the buffer, so only the workbook
+    ''' reaches the client.
     ''' </summary>
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         Response.Write("<script>window.close();</script>") '关闭窗口
@@ -32,11 +32,11 @@ Partial Public Class NonoperatingRsAndEs
             ' The file name is URL-encoded as UTF-8 so the Chinese name survives in the header.
             Response.AddHeader("Content-Disposition", "attachment;filename=" & System.Web.HttpUtility.UrlEncode(sFileText, System.Text.Encoding.UTF8))
             ExcelWorkbook.Write(Response.OutputStream)
-            Response.Write("<script>parent.G_DialogClose();</script>")
         Catch ex As Exception
             G_objService.Sys_WriteDebug("ex", ex.Message)
         End Try
         ExcelWorkbook = Nothing
+        Response.End()
 
     End Sub
     ''' <summary>
@@ -90,9 +90,9 @@ Partial Public Class NonoperatingRsAndEs
 
         oSheet.AddMergedRegion(New CellRangeAddress(0, 0, 0, 3))
         strCell = oRow.CreateCell(0)
-        oRow.CreateCell(0).SetCellValue("财务报告附注")
+        strCell.SetCellValue("财务报告附注")
 
-        oRow.CreateCell(0).CellStyle = CellStyle
+        strCell.CellStyle = CellStyle
 
         ' Widths are in 1/256 of a character: 3000 is about 11.7 characters and 22500 about 88.
         oSheet.SetColumnWidth(0, 3000)
@@ -308,10 +308,12 @@ Partial Public Class NonoperatingRsAndEs
 
         ' Expenses are debit minus credit, so they show as positive amounts.
         lSQL21 = " select  FeeNote,SUM(VouDebitFee-VouCreditFee) money from  FinVoucher ,FinVoucherFee where FinVoucher.VoucherID =FinVoucherFee.VoucherID and FinFeeTypeNo like '%5601%'" & _
+                "  and finvoucher.VOverFlag=1 " & _
                 "  and year(finvoucher.voucherdate)='" & intYearNo & "'  and month(finvoucher.voucherdate)='" & intMonthNo & "' " & _
                 "  group by FeeNote "
         tbl1 = G_objService.DB_ExecSelectSQLTable(lSQL21, False)
-        lSQL31 = " select SUM(VouDebitFee-VouCreditFee) money from  FinVoucher ,FinVoucherFee where FinVoucher.VoucherID =FinVoucherFee.VoucherID and FinFeeTypeNo like '%5601%'  " & strTime & " "
+        lSQL31 = " select SUM(VouDebitFee-VouCreditFee) money from  FinVoucher ,FinVoucherFee where FinVoucher.VoucherID =FinVoucherFee.VoucherID and FinFeeTypeNo like '%5601%'  " & _
+                 " and finvoucher.VOverFlag=1 " & strTime & " "
         tbl3 = G_objService.DB_ExecSelectSQLTable(lSQL31, False)
 
         If tbl1.Rows.Count > 0 Then

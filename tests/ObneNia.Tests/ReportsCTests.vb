@@ -130,6 +130,15 @@ Public Class ReportsCTests
     End Sub
 
     <Fact>
+    Public Sub NonoperatingRsAndEsLeavesOutUnpostedExpenses()
+        PageDriver.Scalar("insert into FinVoucher (VoucherID, VoucherDate, VOverFlag) values (920010, '2019-06-10', 0) on conflict do nothing; " &
+            "insert into FinVoucherFee (VoucherFeeID, VoucherID, FinFeeTypeNo, FeeNote, VouDebitFee, VouCreditFee) values (920010, 920010, '5601', 'RC未过账', 90, 0) on conflict do nothing")
+        Dim s = Book(PageDriver.Login(), "NonoperatingRsAndEs.aspx?MatchSQL=201906").GetSheetAt(0)
+        Assert.Equal("本月合计", s.GetRow(7).GetCell(1).StringCellValue)
+        Assert.Equal(0.0, s.GetRow(8).GetCell(2).NumericCellValue)
+    End Sub
+
+    <Fact>
     Public Sub InternalCheckListsOnlyInternalPartiesInLocalCurrency()
         Dim m As String = "RC" & Rnd.Next(1000000, 9999999)
         PageDriver.Scalar("with h as (insert into SvcHBill (MasterCode, DeleteFlag) values (@p0, 0) returning HBillID) " &
