@@ -35,13 +35,13 @@ Partial Public Class NoteCostExl
                 ' header.
                 Response.AddHeader("Content-Disposition", "attachment;filename=" & System.Web.HttpUtility.UrlEncode(strFileName, System.Text.Encoding.UTF8))
                 myWorkBook.Write(Response.OutputStream)
-                Response.Write("<script>parent.G_DialogClose();</script>")
             Catch ex As Exception
                 ' The exception is only logged and not rethrown, so the response ends with
                 ' whatever had been written before the failure.
                 G_objService.Sys_WriteDebug("ex", ex.Message)
             End Try
             myWorkBook = Nothing
+            Response.End()
         End If
 
     End Sub
@@ -58,7 +58,7 @@ Partial Public Class NoteCostExl
 
         mySheet = oWork.GetSheetAt(0)
 
-        myRow = mySheet.CreateRow(0)
+        myRow = mySheet.GetRow(0)
 
         Dim newStyle As ICellStyle = oWork.CreateCellStyle()
         Dim font2 As IFont = oWork.CreateFont()
