@@ -133,6 +133,10 @@ Partial Public Class OMSBokingRec
 
             oOMSLS.ObjStatus = 2
             If oOMSLS.LoadFromDB(lMainKey) = True Then      '获取原有数据, 防止变化的数据丢失
+                If Not oOMSLS.ChkJOBVisiable(lMainKey) Then
+                    m_strErrorMsg = "Save Data Error!"
+                    Exit Function
+                End If
                 SaveToObj()
                 oOMSLS.LatestDate = Now()
                 oOMSLS.LatestPersonNo = G_objService.LG_GetParaStr(101)
@@ -141,6 +145,8 @@ Partial Public Class OMSBokingRec
                 Else
                     m_strErrorMsg = "Save Data Error!" & oOMSLS.ErrorMessage
                 End If
+            Else
+                m_strErrorMsg = "Load Data Error!" & oOMSLS.ErrorMessage
             End If
         Else
             oOMSLS.SetService(G_objService)
