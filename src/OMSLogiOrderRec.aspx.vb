@@ -25,9 +25,9 @@ Public Class OMSLogiOrderRec
                 End If
             Else
                 ' A new order starts with the booking date set to now and ShipmentType 0.
-                dtReceiveBKGDate.Value = Now
                 oSvcReport.ShipmentType = 0
                 ShowFrObj()
+                dtReceiveBKGDate.Value = Now
             End If
         Else
 

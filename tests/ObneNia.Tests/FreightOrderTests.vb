@@ -302,6 +302,12 @@ Public Class FreightOrderTests
         Assert.Equal(1300D, CDec(Q("select GW from SvcReport where ReportID=@p0", k)))
     End Sub
     <Fact>
+    Public Sub OMSLogiOrderRecStartsANewOrderBookedToday()
+        Dim d = PageDriver.Login()
+        d.Open("OMSLogiOrderRec.aspx")
+        Assert.StartsWith(Date.Today.ToString("yyyy-MM-dd"), d.Value("dtReceiveBKGDate"))
+    End Sub
+    <Fact>
     Public Sub OBLAERecSavesAnAirExportMasterBillWithItsPartsAndRefusesARepeatedOrStaleOne()
         Dim d = PageDriver.Login()
         Dim dr = (Rnd.Next(1000000, 9999999) * 10).ToString()
