@@ -44,7 +44,6 @@ Partial Class OtherReceivables
                 ' survive inside the header value.
                 Response.AddHeader("Content-Disposition", "attachment;filename=" + System.Web.HttpUtility.UrlEncode(lstrExcelName, System.Text.Encoding.UTF8))
                 oWorkBook.Write(Response.OutputStream)
-                Response.Write("<script>parent.G_DialogClose();</script>")
             Catch ex As Exception
                 ' Only the message is logged and the exception is swallowed; whatever was already
                 ' written to the response stays as it is.
@@ -52,6 +51,7 @@ Partial Class OtherReceivables
             Finally
                 oWorkBook = Nothing
             End Try
+            Response.End()
             Exit Sub
         End If
     End Sub
@@ -191,9 +191,9 @@ Partial Class OtherReceivables
         Dim oData As DataTable
         Dim i As Integer
 
-        ' A month outside 1–12 reaches the February branch and produces a string that CDate cannot
-        ' convert, so the cast throws here.
-        lTSQLRe = " and finvoucher.voucherdate>='" & stimeCu & "'  and finvoucher.voucherdate<='" & CDate(etimeCu) & "' "
+        ' A month outside 1–12 reaches the February branch; the string is used here as built, with
+        ' no date conversion.
+        lTSQLRe = " and finvoucher.voucherdate>='" & stimeCu & "'  and finvoucher.voucherdate<='" & etimeCu & "' "
 
         ' Account 113301 rows carry the employee's name. The inner join on VouUserNo drops any
         ' voucher line whose user has no MTEmployee row. Every query requires VOverFlag=1 and
@@ -232,7 +232,7 @@ Partial Class OtherReceivables
                 oCell.CellStyle = cellStyleBC
                 oCell = Nothing
                 oCell = oRow.CreateCell(4)
-                oCell.SetCellValue(oData.Rows(i)("money").ToString())
+                oCell.SetCellValue(Val(oData.Rows(i)("money").ToString()))
                 oCell.CellStyle = cellStyleBC
                 oCell = Nothing
             Next
@@ -273,7 +273,7 @@ Partial Class OtherReceivables
                 oCell.CellStyle = cellStyleBC
                 oCell = Nothing
                 oCell = oRow.CreateCell(4)
-                oCell.SetCellValue(oData.Rows(i)("money").ToString())
+                oCell.SetCellValue(Val(oData.Rows(i)("money").ToString()))
                 oCell.CellStyle = cellStyleBC
                 oCell = Nothing
             Next
@@ -306,7 +306,7 @@ Partial Class OtherReceivables
                 oCell.CellStyle = cellStyleBC
                 oCell = Nothing
                 oCell = oRow.CreateCell(4)
-                oCell.SetCellValue(oData.Rows(i)("money").ToString())
+                oCell.SetCellValue(Val(oData.Rows(i)("money").ToString()))
                 oCell.CellStyle = cellStyleBC
                 oCell = Nothing
             Next
@@ -339,7 +339,7 @@ Partial Class OtherReceivables
                 oCell.CellStyle = cellStyleBC
                 oCell = Nothing
                 oCell = oRow.CreateCell(4)
-                oCell.SetCellValue(oData.Rows(i)("money").ToString())
+                oCell.SetCellValue(Val(oData.Rows(i)("money").ToString()))
                 oCell.CellStyle = cellStyleBC
                 oCell = Nothing
             Next
@@ -372,7 +372,7 @@ Partial Class OtherReceivables
                 oCell.CellStyle = cellStyleBC
                 oCell = Nothing
                 oCell = oRow.CreateCell(4)
-                oCell.SetCellValue(oData.Rows(i)("money").ToString())
+                oCell.SetCellValue(Val(oData.Rows(i)("money").ToString()))
                 oCell.CellStyle = cellStyleBC
                 oCell = Nothing
             Next
@@ -405,7 +405,7 @@ Partial Class OtherReceivables
                 oCell.CellStyle = cellStyleBC
                 oCell = Nothing
                 oCell = oRow.CreateCell(4)
-                oCell.SetCellValue(oData.Rows(i)("money").ToString())
+                oCell.SetCellValue(Val(oData.Rows(i)("money").ToString()))
                 oCell.CellStyle = cellStyleBC
                 oCell = Nothing
             Next
@@ -437,7 +437,7 @@ Partial Class OtherReceivables
                 oCell.CellStyle = cellStyleBC
                 oCell = Nothing
                 oCell = oRow.CreateCell(4)
-                oCell.SetCellValue(oData.Rows(i)("money").ToString())
+                oCell.SetCellValue(Val(oData.Rows(i)("money").ToString()))
                 oCell.CellStyle = cellStyleBC
                 oCell = Nothing
             Next

@@ -111,7 +111,7 @@ Public Class ReportsCTests
     <InlineData("HospitalityDetail", 3, 3, "300.00")>
     <InlineData("HospitalityDetailcopy", 4, 3, "300.00")>
     <InlineData("NonoperatingRsAndEs", 3, 2, "70.00")>
-    <InlineData("OtherReceivables", 3, 4, "200.0000")>
+    <InlineData("OtherReceivables", 3, 4, "200")>
     <InlineData("RevenueReport", 2, 3, "5000.00")>
     <InlineData("HospitalityDetailNew", 4, 3, "500.00", "202404")>
     Public Sub VoucherReportsShowTheMonth(page As String, row As Integer, cell As Integer, shown As String, Optional period As String = "202403")
@@ -136,6 +136,17 @@ Public Class ReportsCTests
         Dim s = Book(PageDriver.Login(), "NonoperatingRsAndEs.aspx?MatchSQL=201906").GetSheetAt(0)
         Assert.Equal("本月合计", s.GetRow(7).GetCell(1).StringCellValue)
         Assert.Equal(0.0, s.GetRow(8).GetCell(2).NumericCellValue)
+    End Sub
+
+    <Fact>
+    Public Sub OtherReceivablesSubtotalAddsTheReceivables()
+        Dim s = Book(PageDriver.Login(), "OtherReceivables.aspx?MatchSQL=202403").GetSheetAt(0)
+        Dim r = 3, sum = 0.0
+        While s.GetRow(r) IsNot Nothing
+            sum += s.GetRow(r).GetCell(4).NumericCellValue : r += 1
+        End While
+        Assert.Equal("小计", s.GetRow(r + 1).GetCell(1).StringCellValue)
+        Assert.Equal(sum, New HSSFFormulaEvaluator(s.Workbook).Evaluate(s.GetRow(r + 1).GetCell(4)).NumberValue)
     End Sub
 
     <Fact>
