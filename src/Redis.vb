@@ -30,7 +30,7 @@ Public Class Redis
 
     End Sub
     Private Shared Function GetDB(Optional redisDBType As Integer = 0) As IDatabase
-        Return DB0
+        Return Conn.GetDatabase(redisDBType)
 
 
     End Function
