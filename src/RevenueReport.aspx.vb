@@ -31,7 +31,8 @@ Partial Public Class RevenueReport
             ' header.
             Response.AddHeader("Content-Disposition", "attachment;filename=" & System.Web.HttpUtility.UrlEncode(filename, System.Text.Encoding.UTF8))
             workbook.Write(Response.OutputStream)
-            Response.Write("<script>parent.G_DialogClose();</script>")
+            Response.Flush()
+            Response.SuppressContent = True
         Catch ex As Exception
             G_objService.Sys_WriteDebug("ex", ex.Message)
         End Try
@@ -95,8 +96,8 @@ Partial Public Class RevenueReport
         '设置第一行内容
         cell = row.CreateCell(0)
         '为单元格赋值
-        row.CreateCell(0).SetCellValue("财务报告附注")
-        row.CreateCell(0).CellStyle = headStyle
+        cell.SetCellValue("财务报告附注")
+        cell.CellStyle = headStyle
 
         '设置宽度---------------
         sheetl.SetColumnWidth(0, 6000)
