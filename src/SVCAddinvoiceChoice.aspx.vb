@@ -112,7 +112,7 @@ Public Class SVCAddinvoiceChoice
             Else
                 token = Json(SubMakeInKeyWord("message")) 'message
                 If Not token Is Nothing Then
-                    ErrorMessage = G_objService.DB_MyDate(token.ToString)
+                    ErrorMessage = token.ToString
                     Return False
                 Else
                     ErrorMessage = "接口调用失败"
