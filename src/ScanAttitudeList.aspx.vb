@@ -32,7 +32,8 @@ Public Class ScanAttitudeList
         Else
         End If
         Dim strCmd As String
-        Dim strURLParams As String = strUrl & "/WMSHandle/ScanAttitudeRec.aspx?OrderProcessID=@COL(0)@&OrderBillID=@COL(1)@&UID=" & strUID & ""
+        ' A javascript: link is URL-decoded once before it runs, so the UID is encoded twice.
+        Dim strURLParams As String = strUrl & "/WMSHandle/ScanAttitudeRec.aspx?OrderProcessID=@COL(0)@&OrderBillID=@COL(1)@&UID=" & HttpUtility.UrlEncode(strUID).Replace("%", "%25") & ""
         strCmd = "javascript:CargoWebAgent.AndroidShowPage(48,""" & strURLParams & ""","""")"
         Ctllistview1.ImageColAdd(7, "../SysBase/Images/WareHouse/InsertBarCode.png", strCmd, "添加条形码", "", "_blank")
     End Sub
