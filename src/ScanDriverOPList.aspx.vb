@@ -33,7 +33,8 @@ Public Class ScanDriverOPList
         Else
 
         End If
-        Dim strurlphoto As String = strDomain & "/WMSHandle/ScanDriverOPRec.aspx?OrderProcessID=@COL(0)@&OrderBillID=@COL(1)@&UID=" & strUID & ""
+        ' A javascript: link is URL-decoded once before it runs, so the UID is encoded twice.
+        Dim strurlphoto As String = strDomain & "/WMSHandle/ScanDriverOPRec.aspx?OrderProcessID=@COL(0)@&OrderBillID=@COL(1)@&UID=" & Uri.EscapeDataString(strUID).Replace("%", "%25") & ""
         Dim strJavaScriptPhoto As String = "javascript:CargoWebAgent.AndroidShowPage(46,""" & strurlphoto & ""","""")"
         Me.Ctllistview1.ImageColAdd(7, "../SysBase/Images/WareHouse/InsertBarCode.png", strJavaScriptPhoto, "添加条形码", "", "_blank")
 
