@@ -36,7 +36,7 @@ Public Class ScanDriverOPRec
                 Me.dtBeginDate.Value = oPrc.BeginDate
                 Me.txtWorkCode.Value = oPrc.WorkCode
                 Me.txtProcessNote.Value = oPrc.ProcessNote
-                Me.txtSubWorkCode.Value = oPrc.WorkCode
+                Me.txtSubWorkCode.Value = oPrc.SubWorkCode
                 Me.dtOverDate.Value = oPrc.OverDate
                 Me.txtOverNote.Value = oPrc.OverNote
                 Me.txtPrcContact.Value = oPrc.PrcContact

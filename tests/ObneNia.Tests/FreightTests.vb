@@ -211,6 +211,15 @@ Public Class FreightTests
         Assert.DoesNotContain("<td>P" & k & "</td>", d.Open("WMSHandle/ScanAttitudeList.aspx?UID=D3"))
     End Sub
     <Fact>
+    Public Sub DriverArrivalKeepsTheSubWorkCodeOfTheStep()
+        Dim k As Integer = CInt(PageDriver.Scalar("insert into SvcOrderProcess (WorkCode, SubWorkCode) values ('W3', 'W3-1') returning OrderProcessID"))
+        Dim d = PageDriver.Login()
+        d.Open("WMSHandle/ScanDriverOPRec.aspx?UID=D2&OrderProcessID=" & k)
+        Assert.Equal("W3-1", d.Value("txtSubWorkCode"))
+        d.Post("", PageDriver.Fields("txtArriveNote", "到了", "ImageButton1.x", "1", "ImageButton1.y", "1"))
+        Assert.Equal("W3-1", CStr(PageDriver.Scalar("select SubWorkCode from SvcOrderProcess where OrderProcessID=@p0 and ArriveNote='到了'", k)))
+    End Sub
+    <Fact>
     Public Sub NewLogisticsOrderOpensThePageOfItsKind()
         Dim d = PageDriver.Login()
         d.Open("OMSLogiOrderNew.aspx?ImExType=1")
