@@ -33,7 +33,9 @@ Public Class ScanMessageReplyRec
             oMsgMessage.SetService(G_objService)
 
             If oMsgMessage.LoadFromDB(lMessageID) Then
-                txtSubstract.Value = "Re:" & oMsgMessage.Substract
+                If Not IsPostBack Then
+                    txtSubstract.Value = "Re:" & oMsgMessage.Substract
+                End If
 
                 strToPersonNos = oMsgMessage.MakingPersonNo
 

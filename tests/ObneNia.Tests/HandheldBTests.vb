@@ -33,6 +33,15 @@ Public Class HandheldBTests
     End Sub
 
     <Fact>
+    Public Sub ReplyKeepsTheSubjectTheUserWrites()
+        Dim u = "U" & Rnd.Next(100000, 999999), n = Notice("S" & u, "admin", u)
+        Dim d As New PageDriver()
+        d.Open($"WMSHandle/ScanMessageReplyRec.aspx?MessageID={n(0)}&UID={u}")
+        d.Post("", PageDriver.Fields("txtSubstract", "T" & u, "txtContent", "B" & u, "ImageButton1.x", "3", "ImageButton1.y", "3"))
+        Assert.Equal("T" & u, CStr(PageDriver.Scalar("select Substract from MsgMessage where Content=@p0 and MakingPersonNo=@p1", "B" & u, u)))
+    End Sub
+
+    <Fact>
     Public Sub LocationScanListsTheScannedLocationOnly()
         Dim k = "L" & Rnd.Next(100000, 999999)
         PageDriver.Scalar("insert into MTLocation (LocationNo, WareHouseNo) values (@p0, 'W1'), (@p1, 'W2')", k, k & "X")
