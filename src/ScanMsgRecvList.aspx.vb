@@ -27,7 +27,8 @@ Public Class ScanMsgRecvList
         Dim strURL As String
         Dim strJS As String
 
-        strURL = strBase & "/WMSHandle/ScanMsgRecvRec.aspx?ToPersonID=@COL(0)@&MessageID=@COL(1)@&UID=" & strUID & ""
+        ' A javascript: link is URL-decoded once before it runs, so the UID is encoded twice.
+        strURL = strBase & "/WMSHandle/ScanMsgRecvRec.aspx?ToPersonID=@COL(0)@&MessageID=@COL(1)@&UID=" & Server.UrlEncode(strUID).Replace("%", "%25") & ""
         strJS = "javascript:CargoWebAgent.AndroidShowPage(53,""" & strURL & ""","""")"
 
         Ctllistview1.ImageColAdd(2, "../SysBase/Images/WareHouse/yuedu.png", strJS, "添加条形码", "", "_blank")
