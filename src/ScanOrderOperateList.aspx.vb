@@ -37,7 +37,8 @@ Public Class ScanOrderOperateList
         Dim strURL As String
         Dim strJS As String
 
-        strURL = strBase & "/WMSHandle/ScanOrderOperateRec.aspx?OrderOperateID=@COL(0)@&OrderBillID=" & lOrderBillID & "&UID=" & strUID & ""
+        ' A javascript: link is URL-decoded once before it runs, so the UID is encoded twice.
+        strURL = strBase & "/WMSHandle/ScanOrderOperateRec.aspx?OrderOperateID=@COL(0)@&OrderBillID=" & lOrderBillID & "&UID=" & Server.UrlEncode(strUID).Replace("%", "%25") & ""
         strJS = "javascript:CargoWebAgent.AndroidShowPage(55,""" & strURL & ""","""")"
 
         Ctllistview1.ImageColAdd(2, "../SysBase/Images/WareHouse/InsertBarCode.png", strJS, "添加条形码", "", "_blank")
