@@ -42,10 +42,11 @@ Partial Public Class ScanOrderProcess
 
         End If
 
-        Dim strURL As String = strBase + "/WMSHandle/ScanOrderProcessRec.aspx?OrderProcessID=@COL(0)@&OrderBillID=" & lOrderBillID & "&UID=" & strUID & ""
+        ' A javascript: link is URL-decoded once before it runs, so the UID is encoded twice.
+        Dim strURL As String = strBase + "/WMSHandle/ScanOrderProcessRec.aspx?OrderProcessID=@COL(0)@&OrderBillID=" & lOrderBillID & "&UID=" & Uri.EscapeDataString(strUID).Replace("%", "%25") & ""
         Dim strJS As String
         If modGlobal.GetLoginType(G_objService, strUID) = 10 Then
-            strJS = "javascript:window.location=" + Chr(34) & "/CargoWebAgent.AndroidShowPage(43," + Chr(34) + strURL + ""","""")" & Chr(34)
+            strJS = "javascript:window.location=" + Chr(34) & "/CargoWebAgent.AndroidShowPage(43,\" + Chr(34) + strURL + "\"",\""\"")" & Chr(34)
         Else
             strJS = "javascript:CargoWebAgent.AndroidShowPage(43,""" + strURL + ""","""")"
         End If
