@@ -45,6 +45,10 @@ Public Class TMSSetCompNum
                 m_strErrorMsg = "保存失败!" & oRailWay.ErrorMessage
                 Return
             End If
+        Else
+            lOK = 2
+            m_strErrorMsg = "保存失败!" & oRailWay.ErrorMessage
+            Return
         End If
 
         lOK = 1
