@@ -36,8 +36,8 @@ Public Class StandingBookReport
             sqlquery = sqlquery & " (case when isnull(SUM(b.TotalFeeAmount),0)=isnull(SUM(b.OverFeeAmount),0)and isnull(SUM(b.TotalFeeAmount),0)>0 then '已付' when isnull(SUM(b.TotalFeeAmount),0)=0 then '' when isnull(SUM(b.OverFeeAmount),0)<>0 then '部分付' else '未付' end) "
             sqlquery = sqlquery & " from (select   left(convert(varchar,svcaccount.MakingDate,21),7) RQ,OrderBillID,FeeTypeNo,SvcAccount.FeeObjectNo,SvcAccount.TotalFeeAmount,"
             sqlquery = sqlquery & " SvcAccount.TaxAmount,OverFeeAmount from  SvcAccount   where InnerType=100 and SvcAccount.CreditDebitType=1 " & Sqlstring & ")a"
-            sqlquery = sqlquery & " left join (select   left(convert(varchar,svcaccount.MakingDate,21),7) RQ,OrderBillID,FeeTypeNo,SvcAccount.FeeObjectNo,SvcAccount.TotalFeeAmount,"
-            sqlquery = sqlquery & "SvcAccount.TaxAmount,OverFeeAmount from  SvcAccount   where InnerType=100 and SvcAccount.CreditDebitType=0 " & Sqlstring & ")b"
+            sqlquery = sqlquery & " left join (select   left(convert(varchar,svcaccount.MakingDate,21),7) RQ,OrderBillID,FeeTypeNo,max(SvcAccount.FeeObjectNo) FeeObjectNo,sum(SvcAccount.TotalFeeAmount) TotalFeeAmount,"
+            sqlquery = sqlquery & "sum(SvcAccount.TaxAmount) TaxAmount,sum(OverFeeAmount) OverFeeAmount from  SvcAccount   where InnerType=100 and SvcAccount.CreditDebitType=0 " & Sqlstring & " group by left(convert(varchar,svcaccount.MakingDate,21),7),OrderBillID,FeeTypeNo)b"
             sqlquery = sqlquery & " on a.OrderBillID=b.OrderBillID and a.FeeTypeNo =b.FeeTypeNo and a.RQ =b.RQ left join MTObject obj1 on obj1.ObjectNo=a.FeeObjectNo left join MTObject obj2 on obj2.ObjectNo=b.FeeObjectNo left join MTFeeType on MTFeeType.FeeTypeNo=a.FeeTypeNo"
             sqlquery = sqlquery & " group  by a.rq,obj1.ObjectNameC,obj2.ObjectNameC,MTFeeType.FeeTypeNameC"
             Dim dt As DataTable = G_objService.DB_ExecSelectSQLTable(sqlquery, False)

@@ -73,6 +73,16 @@ Public Class ReportsATests
     End Sub
 
     <Fact>
+    Public Sub StandingBookReportCountsAnIncomeOnceAgainstTwoCostsOfItsFee()
+        Dim d = PageDriver.Login(), c = NewObject(), s = NewObject(), o = -Rnd.Next(1000, 999999)
+        PageDriver.Scalar("insert into SvcAccount (OrderBillID, FeeTypeNo, FeeObjectNo, CreditDebitType, InnerType, TotalFeeAmount, TaxAmount, OverFeeAmount, MakingDate) values (@p1, 'F1', @p0, 1, 100, 300, 30, 0, '2026-04-05')", c, o)
+        PageDriver.Scalar("insert into SvcAccount (OrderBillID, FeeTypeNo, FeeObjectNo, CreditDebitType, InnerType, TotalFeeAmount, TaxAmount, OverFeeAmount, MakingDate) values (@p1, 'F1', @p0, 0, 100, 100, 10, 0, '2026-04-20'), (@p1, 'F1', @p0, 0, 100, 50, 5, 0, '2026-04-21')", s, o)
+        d.Open("StandingBookReport.aspx")
+        d.Post()
+        Assert.Matches("<td>" & c & "</td><td>" & s & "</td><td>[^<]*</td><td>300</td><td>150</td><td>150</td>", d.Html)
+    End Sub
+
+    <Fact>
     Public Sub DepartmentAndCarrierStatisticsCountAnOrderAndTotalEveryColumn()
         Dim d = PageDriver.Login(), sec = "RS" & Rnd.Next(1000000, 9999999), car = NewObject()
         PageDriver.Scalar("insert into MTSection (SectionNo, SectionNameC) values (@p0, @p0)", sec)
