@@ -91,7 +91,7 @@ Public Class SvcBreakRateInvChkAcc
         oInvo.SetService(G_objService)
         '出错情况
         Dim sql As String = "  select  SVCACCOUNT.* from SvcCheckNote inner join  SVCCHECKNOTEDETAIL  on SvcCheckNote.CheckNoteID =SvcCheckNoteDetail.CheckNoteID  "
-        sql &= vbCrLf & "  inner JOIN SVCACCOUNT ON SVCCHECKNOTEDETAIL.ACCOUNTID = SVCACCOUNT.ACCOUNTID where SVCACCOUNT.TaxRateType=' " & SqlLiteralText(ctTaxRate.Value) & "' and  SvcCheckNote.CheckNoteID=" & lChkAccID
+        sql &= vbCrLf & "  inner JOIN SVCACCOUNT ON SVCCHECKNOTEDETAIL.ACCOUNTID = SVCACCOUNT.ACCOUNTID where SVCACCOUNT.TaxRateType='" & SqlLiteralText(ctTaxRate.Value) & "' and  SvcCheckNote.CheckNoteID=" & lChkAccID
         Dim tbList As DataTable
         tbList = G_objService.DB_ExecSelectSQLTable(sql, False)
         ' Stops before any invoice is built when the query fails or finds no fee at this rate. lOK
