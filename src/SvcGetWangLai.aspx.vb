@@ -23,7 +23,7 @@ Imports Tatium.SysInterface
 Partial Public Class SvcGetWangLai
     Inherits AWWebSvrCtl.SysPageBase
     Private Sub SvcGetWangLai_Init(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Init
-        m_bCheckLogin = False
+        m_bCheckLogin = True
     End Sub
 
     ''' <summary>
