@@ -73,7 +73,11 @@ Public Class SvcIPDFPicView
         odbAdpTable.SelectCommand = oCmd
         Dim ds As New DataSet()
 
-        odbAdpTable.Fill(ds, "PicPath")
+        Try
+            odbAdpTable.Fill(ds, "PicPath")
+        Finally
+            oConn.Dispose()
+        End Try
 
 
         Me.DataList1.DataSource = ds
