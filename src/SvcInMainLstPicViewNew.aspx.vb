@@ -72,8 +72,12 @@ Public Class SvcInMainLstPicViewNew
         '创建数据集
         Dim ds As DataSet = New DataSet
 
-        da.Fill(ds, "PicPath")
-        da.Fill(ds, "PicFromType")
+        Try
+            da.Fill(ds, "PicPath")
+            da.Fill(ds, "PicFromType")
+        Finally
+            Conn.Close()
+        End Try
 
         DataList1.DataSource = ds
         DataList1.DataBind()
