@@ -34,6 +34,7 @@ Public Class SvcInvoChooice
                 ' Quotes are doubled so the customer number stays one SQL string literal.
                 mtInvoRullNo.AttSQL = " And ObjectNo='" & Replace(G_objService.SB_MyTrim(rsTemp.Fields("CustomerNo").Value), "'", "''") & "'"
             End If
+            rsTemp.Close()
             If lCheckID > 0 Then
                 ctChoiceType.Locked = True
             End If
