@@ -106,9 +106,12 @@ Public Class SvcInvoiceinfoChkAcc
         If oInvo.SaveToDB() = True Then
             If oInvo.MakInvoiceNew(strFeeIDs, oInvo.InvoiceID, lCDType) = True Then
                 lOK = 1
+                ' Runs only once the fees are linked to the saved invoice.
+                oInvo.ChangeAppFlag(oInvo.InvoiceID, 1)
+            Else
+                m_strErrorMsg = oInvo.ErrorMessage
+                lOK = 0
             End If
-            ' Runs whenever the save succeeds, whether or not the fees were linked.
-            oInvo.ChangeAppFlag(oInvo.InvoiceID, 1)
         End If
     End Sub
 End Class
