@@ -12,7 +12,7 @@ Public Class SvcInvoiceinfoChkAccNew
     Public lChkAccID As Integer
     Public lCDType As Integer
     ''账单财务费用ids
-    Public strFeeIDs As String
+    Public strFeeIDs As String = ""
     ''' <summary>
     ''' Starts at -1, then the checks and saves set it to 0 or 1.
     ''' </summary>
@@ -23,7 +23,7 @@ Public Class SvcInvoiceinfoChkAccNew
         strChkAccID = G_objService.SB_MyTrim(Request("ChkID")) '此处为账单id
         ' Only the first statement in the list is used to prefill the page and for the
         ' regular-invoice path.
-        lChkAccID = strChkAccID.Split(",")(0)
+        lChkAccID = Val(strChkAccID.Split(",")(0))
         If strChkAccID <> "" Then
             ' Turns the raw id list into quoted SQL literals for the IN clauses below, doubling
             ' any quote first: "12,15" becomes "'12','15'".
@@ -46,7 +46,7 @@ Public Class SvcInvoiceinfoChkAccNew
         Dim strSql As String = "select distinct FinishFlag,TaxCode from SvcCheckNote left join MTObject on SvcCheckNote.CheckObjectNo=MTObject.ObjectNo where CheckNoteID in(" + strChkAccID + ")"
         Dim t_dt As DataTable = Nothing
         t_dt = G_objService.DB_ExecSelectSQLTable(strSql, False)
-        If Not t_dt Is Nothing And t_dt.Rows.Count > 0 Then
+        If Not t_dt Is Nothing AndAlso t_dt.Rows.Count > 0 Then
             If t_dt.Rows.Count > 1 Then
                 ' With several rows, any unfinished statement takes precedence. Otherwise the rows
                 ' can only differ by TaxCode.
@@ -129,10 +129,9 @@ Public Class SvcInvoiceinfoChkAccNew
             ' Accounts are linked to statements through CHKNumber = CheckNoteFlowCode.
             Dim strSql2 As String = "select TaxRateType from SvcAccount left join SvcCheckNote on SvcAccount.CHKNumber=SvcCheckNote.CheckNoteFlowCode where SvcCheckNote.CheckNoteID in(" + strChkAccID + ")"
             Dim t_dt2 As DataTable = G_objService.DB_ExecSelectSQLTable(strSql2, False)
-            If Not t_dt2 Is Nothing And t_dt2.Rows.Count > 0 Then
-                ' The flags are set only when more than one account row comes back. With a single
-                ' row all three stay False, and the red-invoice defaults below are not changed.
-                If t_dt2.Rows.Count > 1 Then
+            If Not t_dt2 Is Nothing AndAlso t_dt2.Rows.Count > 0 Then
+                ' The flags are set whenever at least one account row comes back.
+                If t_dt2.Rows.Count > 0 Then
                     If t_dt2.Select("TaxRateType=1000").Length > 0 Then
                         blnTaxRateSub = True
                     End If
@@ -175,6 +174,7 @@ Public Class SvcInvoiceinfoChkAccNew
     ''' advance invoice, and anything else gives one regular invoice.
     ''' </summary>
     Private Sub BtnSave_ServerClick(sender As Object, e As EventArgs) Handles BtnSave.ServerClick
+        If lOK = 0 Then Exit Sub
         oHBL.SetService(G_objService)
         oInvo.SetService(G_objService)
         If strFeeIDs = "" Then
@@ -428,18 +428,27 @@ Public Class SvcInvoiceinfoChkAccNew
                         If (oInvoBase.ChangecheckInvo(lChkAccID.ToString(), oChkAcc.ChkCdtDbtType, lInvoID)) Then
                             If (oInvo.SaveToDB) Then
                                 ''匹配订单
+                                Dim blnMatched As Boolean = False
                                 If (oInvo.CreditDebitType = 1) Then
                                     If (oInvoBase.MakVerfiyInvoice(strFeeIDs, oInvo.InvoiceID, lCDType)) Then
+                                        blnMatched = True
+                                    Else
+                                        m_strErrorMsg = oInvoBase.ErrorMessage
                                     End If
                                 Else
                                     If (oInvo.MakInvoiceNew(strFeeIDs, oInvo.InvoiceID, lCDType)) Then
+                                        blnMatched = True
+                                    Else
+                                        m_strErrorMsg = oInvo.ErrorMessage
                                     End If
                                 End If
 
-                                ' The approval flag is reset whether or not the fee matching above
+                                ' The approval flag is reset only when the fee matching above
                                 ' returned True.
-                                oInvo.ChangeAppFlag(oInvo.InvoiceID, 0)
-                                Response.Write("<script>alert('发起发票成功');</script>")
+                                If blnMatched Then
+                                    oInvo.ChangeAppFlag(oInvo.InvoiceID, 0)
+                                    Response.Write("<script>alert('发起发票成功');</script>")
+                                End If
                                 lOK = 0
                             End If
                         Else

@@ -160,6 +160,18 @@ Public Class ServiceInvoiceTests
         Assert.Equal("22.0000", Invoice(l3, "TotalFeeAmount"))
         Assert.Matches("^YP\d{8}$", Invoice(l3, "InvoiceCode"))
     End Sub
+
+    <Fact>
+    Public Sub SvcInvoiceinfoChkAccNewMakesNoInvoiceWithAnUnfinishedStatement()
+        Dim strCust = NewCustomer()
+        Dim f1 = NewFee(strCust, 10D, 1060), f2 = NewFee(strCust, 20D, 1060)
+        Dim c1 = NewStatement(strCust, f1), c2 = NewStatement(strCust, f2)
+        PageDriver.Scalar("update SvcCheckNote set FinishFlag=0 where CheckNoteID=@p0", c2)
+        Dim d = PageDriver.Login()
+        Assert.Contains("存在未完成的对账单", d.Open("SvcInvoiceinfoChkAccNew.aspx?CreditDebitType=1&ChkID=" & c1 & "," & c2))
+        d.Post("BtnSave", PageDriver.Fields("ctInvoiceSpecies", "2"))
+        Assert.Equal({-1, -1}, {InvoiceOf(f1), InvoiceOf(f2)})
+    End Sub
     <Fact>
     Public Sub SvcJobInvoRecInvoicesTheBillsOpenFeesInTheLinesTyped()
         Dim strCust = NewCustomer()
