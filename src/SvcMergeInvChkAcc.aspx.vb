@@ -53,11 +53,11 @@ Public Class SvcMergeInvChkAcc
                     End If
                     ' Each row is compared only with the row before it. These checks set lOK but
                     ' do not exit, so one row can write both alerts.
+                    If dt.Rows(i).Item("CheckObjectNo").ToString = "" Or (i > 0 AndAlso dt.Rows(i).Item("CheckObjectNo").ToString <> dt.Rows(i - 1).Item("CheckObjectNo").ToString) Then
+                        Response.Write("<script>alert('对账单：" + dt.Rows(i).Item("CheckNoteFlowCode").ToString + "无有效客户，不可进行开票动作');</script>")
+                        lOK = 0
+                    End If
                     If i > 0 Then
-                        If dt.Rows(i).Item("CheckObjectNo").ToString = "" Or dt.Rows(i).Item("CheckObjectNo").ToString <> dt.Rows(i - 1).Item("CheckObjectNo").ToString Then
-                            Response.Write("<script>alert('对账单：" + dt.Rows(i).Item("CheckNoteFlowCode").ToString + "无有效客户，不可进行开票动作');</script>")
-                            lOK = 0
-                        End If
                         If dt.Rows(i).Item("CheckObjectNo").ToString <> dt.Rows(i - 1).Item("CheckObjectNo").ToString Then
                             Response.Write("<script>alert('选择对账客户不一致，不可进行开票动作');</script>")
                             lOK = 0
@@ -106,6 +106,7 @@ Public Class SvcMergeInvChkAcc
     End Sub
 
     Private Sub BtnSave_ServerClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnSave.ServerClick
+        If lOK = 0 Then Exit Sub
         oHBL.SetService(G_objService)
         oInvo.SetService(G_objService)
         oInvo.ClearData(False)

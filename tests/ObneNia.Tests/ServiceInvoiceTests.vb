@@ -134,6 +134,16 @@ Public Class ServiceInvoiceTests
     End Sub
 
     <Fact>
+    Public Sub SvcMergeInvChkAccMakesNoInvoiceForAStatementWithoutCustomer()
+        Dim f = NewFee(NewCustomer(), 7D, 1060)
+        Dim c = NewStatement("", f)
+        Dim d = PageDriver.Login()
+        Assert.Contains("无有效客户", d.Open("SvcMergeInvChkAcc.aspx?CreditDebitType=1&ChkID=" & c))
+        d.Post("BtnSave")
+        Assert.Equal(-1, InvoiceOf(f))
+    End Sub
+
+    <Fact>
     Public Sub SvcInvoiceinfoChkAccNewMakesAnAdvanceInvoiceOrOnePerTaxRate()
         Dim strCust = NewCustomer()
         Dim f1 = NewFee(strCust, 10D, 1060), f2 = NewFee(strCust, 40D, 1090)
