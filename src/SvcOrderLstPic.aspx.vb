@@ -58,12 +58,13 @@ Public Class SvcOrderLstPic
         If Not oRst2.EOF Then
             mtPicDocumentNo.Value = G_objService.SB_MyTrim(oRst2.Fields("DocumentNo").Value)    '获取单号
         End If
+        oRst2.Close()
 
         Ctllistview1.AttSQL = strAttSQL
         Ctllistview1.AddBtn("btnUploadGrp", G_objService.DB_GetFieldCaption(50510401), "UploadGrp()", True, 90, False)
         Ctllistview1.AddBtn("btnShowPic", "预览图片", "ShowPic()", False, 70, False)
         Ctllistview1.AddBtn("btnDownFile", G_objService.DB_GetFieldCaption(7002222) + "," + G_objService.DB_GetFieldCaption(7002223), "DownPicFile(0)", False, 90, False)
-        Ctllistview1.AddBtn("btnShowPic", "多选打包下载", "DownPicFile(1)", False, 90, False)
+        Ctllistview1.AddBtn("btnDownPack", "多选打包下载", "DownPicFile(1)", False, 90, False)
         Ctllistview1.DoNewUpdate = 276
         PrvCheck()
     End Sub
