@@ -39,14 +39,14 @@ Partial Public Class SvcSysOperate
                 ' The package text goes into TruckCode, with quotes doubled for SQL.
                 strSql = "Update SvcConBill Set TruckCode='" & Replace(Me.G_objService.SB_MyTrim(objRS!Package), "'", "''") & "' Where ConBillID=" & lConBillID
                 Me.G_objService.DB_ExecSelectSQL(strSql)
+
+
+                ' This update covers every container bill of the same order bill, not just the new
+                ' one.
+                strSql = "Update SvcConBill Set TruckCode='" & Replace(Me.G_objService.SB_MyTrim(objRS!Package), "'", "''") &
+                    "' Where SvcConBill.OrderBIllID=" & obj.OrderBillID
+                Me.G_objService.DB_ExecSelectSQL(strSql)
             End If
-
-
-            ' This update covers every container bill of the same order bill, not just the new
-            ' one.
-            strSql = "Update SvcConBill Set TruckCode='" & Replace(Me.G_objService.SB_MyTrim(objRS!Package), "'", "''") &
-                "' Where SvcConBill.OrderBIllID=" & obj.OrderBillID
-            Me.G_objService.DB_ExecSelectSQL(strSql)
 
             bRet = True
             Me.GetXmlRetBase(oXMLRet, oRootRet, True, "Successfully!")
@@ -71,13 +71,15 @@ Partial Public Class SvcSysOperate
 
         lConBillID = Me.G_objService.SB_MyVal(Me.GetOtherPara(oXMLPara, oRootPara, 1))
         strTmp = Me.G_objService.SB_MyTrim(Me.GetOtherPara(oXMLPara, oRootPara, 2))
-        bRet = False
+        bRet = True
 
         ' Parameter 2 is a comma list of order bill IDs. Each is added to the container bill with
         ' flag True and zero van, volume and weight.
         Dim nCount As Integer = G_objService.SB_SeperateGetCount(strTmp, ",")
         For i = 1 To nCount
-            obj.VanAddHBill(lConBillID, True, G_objService.SB_MyVal(G_objService.SB_SeperateGetItem(strTmp, i, ",")), 0, 0, 0)
+            If Not obj.VanAddHBill(lConBillID, True, G_objService.SB_MyVal(G_objService.SB_SeperateGetItem(strTmp, i, ",")), 0, 0, 0) Then
+                bRet = False
+            End If
         Next
 
         Return bRet
@@ -165,7 +167,7 @@ Partial Public Class SvcSysOperate
         Dim nCount As Integer = G_objService.SB_SeperateGetCount(strSourceCode, ",")
         For i = 1 To nCount
             If objOrderCon.LoadFromDB(G_objService.SB_SeperateGetItem(strSourceCode, i, ",")) Then
-                If G_objService.SB_MyTrim(objOrderCon.ContainerCode) = "" Then
+                If G_objService.SB_MyTrim(objOrderCon.ContainerCode) = "" AndAlso Len(strCode2) > 0 Then
                     Dim strCodeType As String
                     strCodeType = objOrderCon.ContainerTypeNo
                     ' Only codes from the candidate list whose type matches the order container

@@ -343,6 +343,15 @@ Public Class ServiceInvoiceTests
     End Sub
 
     <Fact>
+    Public Sub SvcSysOperateAnswersThatItPackedTheWholeOrders()
+        Dim lQty = CInt(PageDriver.Scalar("insert into SvcOrderQuantity (Package, QuantityCount, WeightCount, VolumnCount) values ('CTN', 2, 50, 1) returning OrderQuantityID"))
+        Dim o = CInt(PageDriver.Scalar("insert into SvcOrderBill (OrderQuantityID) values (@p0) returning OrderBillID", lQty))
+        Dim oc = CInt(PageDriver.Scalar("insert into SvcOrderContainer (OrderBillID, ContainerTypeNo) values (@p0, '20GP') returning OrderContainerID", o))
+        Dim c = CInt(Operate("MakeConBill", oc).<ConBillID>.Value)
+        Assert.Equal("1", CStr(Operate("VanHBLAll", c, o).<Result>.Value))
+    End Sub
+
+    <Fact>
     Public Sub SvcSysOperateGivesYardContainersToOrdersAndTakesThemOut()
         Dim n = Rnd.Next(1000000, 9999999)
         Dim strA = "TA" & n, strB = "TB" & n, strC = "TC" & n
