@@ -118,7 +118,7 @@ Public Class SysAllUploadSvrObject
         NowRandom = New Random() '新建随机数对象
         rdpwd = NowRandom.Next(0, 99) '产生一个0-98之间的随机数
         Dim strRandom As String
-        strRandom = "_" & Format(rdpwd, "00") & "_"
+        strRandom = "_" & Format(rdpwd, "00") & Guid.NewGuid().ToString("N") & "_"
         Return strRandom
     End Function
 End Class
