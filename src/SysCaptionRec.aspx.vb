@@ -7,7 +7,7 @@ Public Class SysCaptionRec
     Dim strSQL As String
 
     Protected Overrides Sub OnInit(ByVal e As System.EventArgs)
-
+        MyBase.OnInit(e)
     End Sub
 
 #Region "变量定义"
@@ -33,11 +33,13 @@ Public Class SysCaptionRec
 
                 ' The index shown comes from the request, not from the loaded record.
                 nmCaptionIndex.Value = captionIndex
+                If Not srdData.EOF Then
                 txtCaption0.Value = G_objService.SB_MyTrim(srdData.Fields.Item("Caption0").Value)
                 txtCaption1.Value = G_objService.SB_MyTrim(srdData.Fields.Item("Caption1").Value)
                 txtCaption2.Value = G_objService.SB_MyTrim(srdData.Fields.Item("Caption2").Value)
                 txtCaption3.Value = G_objService.SB_MyTrim(srdData.Fields.Item("Caption3").Value)
                 txtCaption4.Value = G_objService.SB_MyTrim(srdData.Fields.Item("Caption4").Value)
+                End If
 
             Else
                 ' 初始化默认键ID
