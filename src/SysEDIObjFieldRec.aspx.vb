@@ -42,7 +42,10 @@ Public Class SysEDIObjFieldRec
             ' SaveToObj does not set at its stored value when SaveToDB runs.
             If oSysEDIObject.LoadFromDB(Me.lKey) Then
                 Call SaveToObj()
-                oSysEDIObject.SaveToDB()
+                If oSysEDIObject.SaveToDB() Then
+                Else
+                    m_strErrorMsg = "Save Data Error!" & oSysEDIObject.ErrorMessage
+                End If
             Else
                 m_strErrorMsg = "objStatus=" & CInt(oSysEDIObject.ObjStatus) & "Save Data Error!" & oSysEDIObject.ErrorMessage
             End If
@@ -80,6 +83,7 @@ Public Class SysEDIObjFieldRec
         oSysEDIObject.MTMatchSQL = Me.txtMTMatchSQL.Value
         oSysEDIObject.FieldCvtScript = Me.txtFieldCvtScript.Value
         oSysEDIObject.FieldDefValue = Me.txtFieldDefValue.Value
+        oSysEDIObject.MustFlag = Me.ctMustFlag.Value
         oSysEDIObject.ObjPropertyName = Me.txtObjPropertyName.Value
         oSysEDIObject.ValidFlag = Me.ctValidFlag.Value
         oSysEDIObject.FieldName = Me.txtFieldName.Value

@@ -71,6 +71,16 @@ Public Class SetupPagesBTests
     End Sub
 
     <Fact>
+    Public Sub SysEDIObjFieldRecSavesTheMustFlag()
+        Dim d = PageDriver.Login(), n = "F" & Rnd.Next(100000, 999999)
+        d.Open("SysEDIObjFieldRec.aspx")
+        d.Post("BtnSave", PageDriver.Fields("nmEDIObjectID", "5", "txtFieldName", n, "ctMustFlag", "1"))
+        Dim id = PageDriver.Scalar("select EDIObjFieldID from SysEDIObjField where FieldName=@p0", n)
+        d.Open("SysEDIObjFieldRec.aspx?MainKey=" & id.ToString())
+        Assert.Equal("1", d.Value("ctMustFlag"))
+    End Sub
+
+    <Fact>
     Public Sub SysPrvQryItemAndDetailRecSaveAConditionOnAnItem()
         Dim d = PageDriver.Login(), k = Rnd.Next(500000, 999999).ToString()
         d.Open("SysPrvQryItemRec.aspx")
