@@ -35,7 +35,9 @@ Partial Public Class SysEDIObjectRec
             ' values through the update.
             If oSysEDIObject.LoadFromDB(lKey) Then
                 SaveToObj()
-                oSysEDIObject.SaveToDB()
+                If Not oSysEDIObject.SaveToDB() Then
+                    m_strErrorMsg = "Save Data Error!" & oSysEDIObject.ErrorMessage
+                End If
 
             Else
                 m_strErrorMsg = "objStatus=" & Convert.ToString(oSysEDIObject.ObjStatus) & "Save Data Error!" & oSysEDIObject.ErrorMessage
