@@ -82,7 +82,7 @@ Partial Public Class BMSOperatingStatementNew
         ' column name.
         strAttSQL = LCase(strAttSQL)
 
-        objAtt = strAttSQL.Split(New String() {"and"}, StringSplitOptions.RemoveEmptyEntries)
+        objAtt = System.Text.RegularExpressions.Regex.Split(strAttSQL, "\band\b")
 
         For Each strwhere In objAtt
             i = strwhere.LastIndexOf("<>")
