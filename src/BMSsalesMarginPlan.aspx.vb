@@ -63,8 +63,8 @@ Partial Public Class BMSsalesMarginPlan
         End If
         Dim aryQryEle() As String
         strAttSQL = LCase(strAttSQL)
-        ' The separator is "and" with no surrounding spaces, matched after lowercasing.
-        aryQryEle = strAttSQL.Split(New String() {"and"}, StringSplitOptions.RemoveEmptyEntries)
+        ' The separator is the word "and", matched after lowercasing.
+        aryQryEle = System.Text.RegularExpressions.Regex.Split(strAttSQL, "\band\b")
 
         For Each strGetSQL In aryQryEle
             ' LastIndexOf with two-character operators ahead of one-character ones keeps "<>" from
