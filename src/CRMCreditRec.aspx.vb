@@ -82,8 +82,8 @@ Public Class CRMCreditRec
                     ' Rows whose AssociateID points at this record get the same limit and
                     ' deadline. This runs only after this record saved successfully.
                     G_objService.DB_ExecUpdateSQL("update CRMCreditTB set CreditLimit=" & G_objService.SB_MyVal(nmCreditLimit.Value) & ",CreditDeadline='" & G_objService.SB_FormatSQLString(dtCreditDeadline.Value) & "' where DeleteFlag=0 and AssociateID=" & strTaskID & "", False)
-                    ' The old values come from ViewState set when the record was first shown, so
-                    ' the change is measured against what was loaded. A log entry is written only
+                    ' The old values come from ViewState set when the record was shown or last
+                    ' saved, so the change is measured against what was stored. A log entry is written only
                     ' when the limit changed. A deadline-only change writes no log.
                     If oCRMCredit.CreditLimit <> G_objService.SB_MyVal(ViewState("CreditLimit")) Then
                         Dim strLog As String = "授信额度修改记录! 授信额度从：" & G_objService.SB_MyVal(ViewState("CreditLimit")) & "修改为：" & oCRMCredit.CreditLimit & "；"
@@ -93,6 +93,8 @@ Public Class CRMCreditRec
                         Dim strLogSQL As String = GetAccLogSQL(0, -1, strLog, oCRMCredit.CreditLimit, strTaskID, 4)
                         G_objService.DB_ExecUpdateSQL(strLogSQL, False)
                     End If
+                    ViewState("CreditLimit") = oCRMCredit.CreditLimit
+                    ViewState("CreditDeadline") = oCRMCredit.CreditDeadline
 
                 Else
                     m_strErrorMsg = "objStatus=" & Convert.ToString(oCRMCredit.ObjStatus) & "Save Data Error!" & oCRMCredit.ErrorMessage
