@@ -302,7 +302,7 @@ Public Class TMSOrderRec
                     mReceive.Method = "TMS.OrderBill"
                     mReceive.ClientNo = "EDI"
                     If Not mInterface.EDIExecMethod(mReceive, mResult) Then
-                        Response.Write("<script >alert('受理成功，未成功推送至瑞澜：" & mInterface.ErrorMessage & "');</script>")
+                        Response.Write("<script >alert('受理成功，未成功推送至瑞澜：" & System.Web.HttpUtility.JavaScriptStringEncode(mInterface.ErrorMessage) & "');</script>")
                     Else
                         ' Even on success, mResult.ErrorMessage is written to the debug log.
                         G_objService.Sys_WriteDebug("", mResult.ErrorMessage)
@@ -337,7 +337,7 @@ Public Class TMSOrderRec
             mReceive.Method = "TMS.OrderBill"
             mReceive.ClientNo = "EDI"
             If Not mInterface.EDIExecMethod(mReceive, mResult) Then
-                Response.Write("<script >alert('未推送至瑞澜：" & mInterface.ErrorMessage & "');</script>")
+                Response.Write("<script >alert('未推送至瑞澜：" & System.Web.HttpUtility.JavaScriptStringEncode(mInterface.ErrorMessage) & "');</script>")
                 Exit Sub
             Else
                 Response.Write("<script >alert('订单推送成功！');</script>")
