@@ -112,7 +112,7 @@ Public Class TMSInvoiceRec
         If Not IsPostBack Then
             If lMainKey > 0 Then
                 If oInvo.LoadFromDB(lMainKey) Then
-                    If (oInvo.InvoiceDate = CDate("1900-01-01") Or oInvo.FirstSHFlag = 0) And (G_objService.SB_MyTrim(rs.Fields("UserGroupNo").Value) = "BMS-01" Or G_objService.LG_GetParaStr(101) = "XX") Then
+                    If (oInvo.InvoiceDate = CDate("1900-01-01") Or oInvo.FirstSHFlag = 0) And ((rs.EOF = False AndAlso G_objService.SB_MyTrim(rs.Fields("UserGroupNo").Value) = "BMS-01") Or G_objService.LG_GetParaStr(101) = "XX") Then
                         oInvo.InvoiceDate = Now
                     End If
                     ShowFrObj()
@@ -135,7 +135,11 @@ Public Class TMSInvoiceRec
                 ShowFrObj()
             End If
         Else
-
+            If lMainKey > 0 Then
+                If Not oInvo.LoadFromDB(lMainKey) Then
+                    m_strErrorMsg = "Load Data Error!" & oInvo.ErrorMessage
+                End If
+            End If
         End If
         If oInvo.ApplyFlag <> 0 Or oInvo.PrintFlag <> 0 Or oInvo.DeleteFlag <> 0 Or oInvo.ReceiveFlag <> 0 Or oInvo.TransFlag <> 0 Then
             PageLockForm()
@@ -187,7 +191,7 @@ Public Class TMSInvoiceRec
                 PageUnLockCtrl(txtAccountCode)
                 PageUnLockCtrl(BtnSave)
             End If
-            If (oInvo.InvoiceDate = CDate("1900-01-01") Or oInvo.FirstSHFlag = 0) And (G_objService.SB_MyTrim(rs.Fields("UserGroupNo").Value) = "BMS-01" Or G_objService.LG_GetParaStr(101) = "XX") Then
+            If (oInvo.InvoiceDate = CDate("1900-01-01") Or oInvo.FirstSHFlag = 0) And ((rs.EOF = False AndAlso G_objService.SB_MyTrim(rs.Fields("UserGroupNo").Value) = "BMS-01") Or G_objService.LG_GetParaStr(101) = "XX") Then
                 PageUnLockCtrl(dtInvoiceDate)
                 PageUnLockCtrl(BtnSave)
 
@@ -227,6 +231,8 @@ Public Class TMSInvoiceRec
                     End If
                 End If
 
+            Else
+                m_strErrorMsg = "Load Data Error!" & oInvo.ErrorMessage
             End If
         Else
             oInvo.SetService(G_objService)
