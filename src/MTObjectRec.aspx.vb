@@ -11,6 +11,7 @@ Public Class MTObjectRec
     End Sub
 
     Protected Overrides Sub OnInit(e As EventArgs)
+        MyBase.OnInit(e)
     End Sub
 
     Private Sub Page_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
@@ -148,7 +149,7 @@ Public Class MTObjectRec
             If oMT.SaveToDB() Then
                 SaveToContact()
                 ' Runs only after a successful insert, with the ObjectNo that was saved.
-                PageAfterSaveInit(oMT.ObjectNo, "&MTType=" & lMaintainType.ToString)
+                PageAfterSaveInit(oMT.ObjectNo, "&MTType=" & CInt(lMaintainType).ToString)
             Else
                 m_strErrorMsg = "Save Data Error!" & oMT.ErrorMessage
             End If
