@@ -65,7 +65,7 @@ Public Class MTSection
         Else
             SaveToObj()
             If oMT.SaveToDB() = True Then
-                Me.PageAfterSaveInit(oMT.SectionNo, "&MTType=" & lMaintainType.ToString, 1)
+                Me.PageAfterSaveInit(oMT.SectionNo, "&MTType=" & CInt(lMaintainType).ToString, 1)
             Else
                 Me.m_strErrorMsg = "Save Data Error!" & oMT.ErrorMessage
             End If
