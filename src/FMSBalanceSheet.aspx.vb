@@ -58,7 +58,7 @@ Public Class FMSBalanceSheet
                     oldmonth = strAttSQL.Substring(oldmonthindex, 2).Trim()
                     ' Pads a single-digit month, e.g. 7 becomes 07, so CloseMonth compares as
                     ' two-digit text.
-                    If Val(oldmonth) < 10 Then
+                    If Val(oldmonth) < 10 AndAlso Not oldmonth.StartsWith("0") Then
                         oldmonth = "0" & oldmonth
                     End If
                 End If
@@ -71,7 +71,7 @@ Public Class FMSBalanceSheet
                 If newmonthindex > 0 Then
                     newmonthindex = newmonthindex + 11
                     newmonth = strAttSQL.Substring(newmonthindex, 2).Trim()
-                    If Val(newmonth) < 10 Then
+                    If Val(newmonth) < 10 AndAlso Not newmonth.StartsWith("0") Then
                         newmonth = "0" & newmonth
                     End If
                 End If
