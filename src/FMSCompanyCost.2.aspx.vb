@@ -32,7 +32,7 @@ Partial Public Class FMSCompanyCost
         Dim oStylex As ICellStyle
         Dim ocellFontx As IFont
         Dim ocellFont As IFont
-        oRow = oSheet.CreateRow(0)
+        oRow = If(oSheet.GetRow(0), oSheet.CreateRow(0))
         oStylexboder = oWork.CreateCellStyle
         ocellFont = oWork.CreateFont
         oStylexboder.BorderTop = BorderStyle.Dotted
@@ -204,7 +204,7 @@ Partial Public Class FMSCompanyCost
         Dim oStylex As ICellStyle
         Dim ocellFontx As IFont
         Dim ocellFont As IFont
-        oRow = oSheet.CreateRow(0)
+        oRow = If(oSheet.GetRow(0), oSheet.CreateRow(0))
         oStylexboder = oWork.CreateCellStyle
         ocellFont = oWork.CreateFont
         oStylexboder.BorderTop = BorderStyle.Dotted
