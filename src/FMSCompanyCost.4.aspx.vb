@@ -47,7 +47,7 @@ Partial Public Class FMSCompanyCost
         oSheet = oWork.GetSheetAt(8)
 
         '创建行0
-        oRow = oSheet.CreateRow(0)
+        oRow = If(oSheet.GetRow(0), oSheet.CreateRow(0))
 
         ''创建单元格格式
         CellStyle_Content = oWork.CreateCellStyle
@@ -145,7 +145,7 @@ Partial Public Class FMSCompanyCost
         recDataTable = G_objService.DB_ExecSelectSQLTable(strSqlMain & " and year(finvoucher.voucherdate)='" & Val(strYear) & "' and month(finvoucher.voucherdate)='" & Val(strMonth) & "' ", False)
         ' Each month has its own block five rows apart on the template: row = 2 + 5 × (month − 1).
         ' For example, May gives row 22, which is row 23 in Excel. If the month is not 1–12, oRow
-        ' stays on the row 0 created above. GetRow returns Nothing for a row the template does not
+        ' stays on the row 0 taken above. GetRow returns Nothing for a row the template does not
         ' define.
         If Val(strMonth) = 1 Then
             oRow = oSheet.GetRow(2)
@@ -231,7 +231,7 @@ Partial Public Class FMSCompanyCost
         oSheet = oWork.GetSheetAt(9)
 
         '创建行0
-        oRow = oSheet.CreateRow(0)
+        oRow = If(oSheet.GetRow(0), oSheet.CreateRow(0))
 
         ''创建单元格格式
         CellStyle_Content = oWork.CreateCellStyle
