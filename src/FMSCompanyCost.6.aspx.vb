@@ -55,7 +55,7 @@ Partial Public Class FMSCompanyCost
         ' GetSheetAt fails if the workbook has fewer than thirteen sheets, so the template has to
         ' supply index 12.
         Dim sheet1 As NPOI.SS.UserModel.ISheet = oWork.GetSheetAt(12)
-        row1 = sheet1.CreateRow(0)
+        row1 = If(sheet1.GetRow(0), sheet1.CreateRow(0))
 
         '设置单元格格式
         styleTitale = oWork.CreateCellStyle
@@ -154,7 +154,7 @@ Partial Public Class FMSCompanyCost
         ' Each month takes a block of five template rows, starting at zero-based row 2. The row is
         ' 2 + 5 * (month - 1), so March lands on row 12, which Excel shows as row 13. GetRow
         ' returns Nothing for a row the template never defined, and the CreateCell calls would
-        ' then fail. A month outside 1 to 12 leaves row1 on the row 0 created above.
+        ' then fail. A month outside 1 to 12 leaves row1 on the row 0 taken above.
         If Val(tmmonth) = 1 Then
             row1 = sheet1.GetRow(2)
 
@@ -247,7 +247,7 @@ Partial Public Class FMSCompanyCost
         Dim row1 As NPOI.SS.UserModel.IRow
 
         Dim sheet1 As NPOI.SS.UserModel.ISheet = oWork.GetSheetAt(13)
-        row1 = sheet1.CreateRow(0)
+        row1 = If(sheet1.GetRow(0), sheet1.CreateRow(0))
 
         '设置单元格格式
         styleTitale = oWork.CreateCellStyle
