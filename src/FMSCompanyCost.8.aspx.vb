@@ -30,7 +30,7 @@ Partial Public Class FMSCompanyCost
         ' GetSheetAt is zero-based, so this is the seventeenth sheet.
         Dim oSheet As NPOI.SS.UserModel.ISheet = oWork.GetSheetAt(16)
 
-        oRowInsert = oSheet.CreateRow(0)
+        oRowInsert = If(oSheet.GetRow(0), oSheet.CreateRow(0))
 
         Dim tsStyle As NPOI.SS.UserModel.ICellStyle = oWork.CreateCellStyle()
         Dim tsFont As NPOI.SS.UserModel.IFont = oWork.CreateFont
@@ -230,7 +230,7 @@ Partial Public Class FMSCompanyCost
 
         Dim oSheet As NPOI.SS.UserModel.ISheet = oWork.GetSheetAt(17)
 
-        oRowInsert = oSheet.CreateRow(0)
+        oRowInsert = If(oSheet.GetRow(0), oSheet.CreateRow(0))
 
         Dim tsStyle As NPOI.SS.UserModel.ICellStyle = oWork.CreateCellStyle()
         Dim tsFont As NPOI.SS.UserModel.IFont = oWork.CreateFont
