@@ -35,6 +35,8 @@ Public Class UnlockedJobExl
                                         System.Web.HttpUtility.UrlEncode(newfilename,
                                          System.Text.Encoding.UTF8))
             oWork.Write(Response.OutputStream)
+            Response.Flush()
+            Response.SuppressContent = True
         Catch ex As Exception
             G_objService.Sys_WriteDebug("ex", ex.Message)
         End Try

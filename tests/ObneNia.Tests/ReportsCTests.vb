@@ -49,6 +49,7 @@ Public Class ReportsCTests
     <InlineData("JobCostCenterExl6")>
     <InlineData("JobCostCenterExl7")>
     <InlineData("JobUncollectedExl")>
+    <InlineData("UnlockedJobExl")>
     Public Sub JobExportsSendTheWorkbookAlone(page As String)
         Dim b = PageDriver.Login().Download(page & ".aspx?StrSQL=" & Uri.EscapeDataString(" and SvcHBill.MasterCode='RCJOB001'"))
         Assert.DoesNotContain("</html>", Text.Encoding.ASCII.GetString(b))
