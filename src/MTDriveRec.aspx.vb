@@ -67,7 +67,7 @@ Partial Public Class MTDriveRec
             SaveToObj()
             If oMT.SaveToDB() Then
 
-                PageAfterSaveInit(oMT.DriverNo, "&MTType=" & lMaintainType.ToString, 1)
+                PageAfterSaveInit(oMT.DriverNo, "&MTType=" & CInt(lMaintainType).ToString, 1)
 
             Else
 
