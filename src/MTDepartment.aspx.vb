@@ -98,7 +98,7 @@ Public Class MTDepartment
             End If
             SaveToObj()
             If oMT.SaveToDB() Then
-                Call Me.PageAfterSaveInit(oMT.DepartmentNo, "&MTType=" & Me.lMaintainType.ToString, 1)
+                Call Me.PageAfterSaveInit(oMT.DepartmentNo, "&MTType=" & CInt(Me.lMaintainType).ToString, 1)
                 Me.ViewState("VS_ObjStatus") = SysConst.SysObjStatusConstants.E_OS_NEWBYLOAD
             Else
                 m_strErrorMsg = "Save Data Error!" & oMT.ErrorMessage
