@@ -198,6 +198,7 @@ Public Class TMSHBLFeeQuickGroup
     ''' </summary>
     Private Sub SaveFeeToDB()
         Dim i As Integer
+        Dim bSaveFailed As Boolean = False
         Dim oFin As New FinFee
         oFin.SetService(G_objService)
         For i = 0 To Me.CtlGridEdit1.Rows - 1
@@ -281,6 +282,7 @@ Public Class TMSHBLFeeQuickGroup
                 If oFin.SaveToDBNew Then
                 Else
                     G_objService.Sys_WriteDebug("", oFin.ErrorMessage)
+                    bSaveFailed = True
                 End If
 
             Else
@@ -302,17 +304,22 @@ Public Class TMSHBLFeeQuickGroup
                         ' existing if it were saved again.
                         Me.CtlGridEdit1.CellData(i, 0) = CType(oFin.Obj_Fee, SvcOrderFee).OrderFeeID
                     Else
-                        ' A failed save is only written to the debug log. The loop goes on with
-                        ' the next row.
+                        ' A failed save is written to the debug log and recorded. The loop goes on
+                        ' with the next row.
                         G_objService.Sys_WriteDebug("", oFin.ErrorMessage)
+                        bSaveFailed = True
                     End If
 
                 End If
 
             End If
         Next
-        ' The success message and the dialog close run after the loop, even if some rows failed to
-        ' save. The page expects to run inside a parent dialog that defines G_DialogClose.
+        ' The success message and the dialog close run only when no row failed to save. The page
+        ' expects to run inside a parent dialog that defines G_DialogClose.
+        If bSaveFailed Then
+            Me.Response.Write("<script>alert('Save Failed!');</script>")
+            Exit Sub
+        End If
         Me.Response.Write("<script>alert('Save Successfully!'); parent.G_DialogClose(1);</script>")
 
         ' The grid is emptied after saving, which also clears the ids written back above.
