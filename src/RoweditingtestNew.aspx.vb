@@ -230,7 +230,7 @@ Partial Public Class RoweditingtestNew
             If Not FinVoucherFee.ChangeLoad(oService, oLine.FinFeeTypeNo, oLine.VouDepartmentNo, oLine.VouSessionNo, oLine.VouUserNo, oLine.VouCostCenterNo, oLine.VouObjectNo, oLine.FinItemProjectType, strMsg) Then Exit For
             If Not oLine.SaveToDB() Then strMsg = "Save Data Error!" & oLine.ErrorMessage : Exit For
         Next
-        If aRows.Count > 0 Then oVoucher.SetVoucherCreditDebitAmount(lVoucherID)
+        If aRows.Count > 0 AndAlso Not oVoucher.SetVoucherCreditDebitAmount(lVoucherID) Then strMsg &= "Save Data Error!" & oVoucher.ErrorMessage
         If strMsg <> "" Then
             oPage.Response.Write("<script>alert('" & HttpUtility.JavaScriptStringEncode(strMsg) & "');</script>")
             Return False
