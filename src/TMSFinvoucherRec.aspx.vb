@@ -33,7 +33,9 @@ Public Class TMSFinvoucherRec
                 ShowFrObj()
             End If
         Else
-
+            If lMainKey > 0 Then
+                oVoucher.LoadFromDB(lMainKey)
+            End If
         End If
 
         ctVInitCurrType.AttEvents = "onchange|GetExchRate()"
@@ -78,7 +80,7 @@ Public Class TMSFinvoucherRec
             If oVoucher.SetVoucherFinish(lMainKey) Then
                 Response.Write("<script>alert('Save Successfully!');window.location.href='" & Request.Url.GetLeftPart(System.UriPartial.Path).ToString & "?MainKey=" & oVoucher.VoucherID & "';</script>")
             Else
-                Response.Write("<script>alert('Save Data Error! " & oVoucher.ErrorMessage & "');window.location.href='" & Request.Url.GetLeftPart(System.UriPartial.Path).ToString & "?MainKey=" & oVoucher.VoucherID & "';</script>")
+                Response.Write("<script>alert('Save Data Error! " & System.Web.HttpUtility.JavaScriptStringEncode(oVoucher.ErrorMessage) & "');window.location.href='" & Request.Url.GetLeftPart(System.UriPartial.Path).ToString & "?MainKey=" & oVoucher.VoucherID & "';</script>")
             End If
         End If
     End Function
@@ -90,17 +92,19 @@ Public Class TMSFinvoucherRec
             If oVoucher.LoadFromDB(lMainKey) Then
                 SaveToObj()
                 If oVoucher.SaveToDB Then
-                    Response.Write("<script>alert('Save Successfully!');window.location.href='" & Request.Url.GetLeftPart(System.UriPartial.Path).ToString & "?MainKey=" & oVoucher.VoucherID & "';</script>")
-                    If Not oVoucher.SetVoucherCreditDebitAmount(lMainKey) Then G_objService.Sys_WriteDebug("错误提示：", oVoucher.ErrorMessage)
+                    If Not oVoucher.SetVoucherCreditDebitAmount(lMainKey) Then G_objService.Sys_WriteDebug("错误提示：", oVoucher.ErrorMessage) : m_strErrorMsg = "Save Data Error!" & oVoucher.ErrorMessage : Exit Function
 
                     ' V2保存
                     Dim oTsMain As New Fennoza.AWFinMain.FinTsVoucherMain
                     oTsMain.SetService(G_objService)
                     oTsMain.MakeVoucher(lMainKey)
+                    Response.Write("<script>alert('Save Successfully!');window.location.href='" & Request.Url.GetLeftPart(System.UriPartial.Path).ToString & "?MainKey=" & oVoucher.VoucherID & "';</script>")
 
                 Else
                     m_strErrorMsg = "Save Data Error!" & oVoucher.ErrorMessage
                 End If
+            Else
+                m_strErrorMsg = "Load Data Error!" & oVoucher.ErrorMessage
             End If
         Else
             oVoucher.SetService(G_objService)
