@@ -48,6 +48,7 @@ Public Class ReportsCTests
     <InlineData("JobCostCenterExl5")>
     <InlineData("JobCostCenterExl6")>
     <InlineData("JobCostCenterExl7")>
+    <InlineData("JobCostCenterExl8")>
     <InlineData("JobUncollectedExl")>
     <InlineData("UnlockedJobExl")>
     Public Sub JobExportsSendTheWorkbookAlone(page As String)
@@ -61,6 +62,7 @@ Public Class ReportsCTests
     <InlineData("JobCostCenterExl3")>
     <InlineData("JobCostCenterExl5")>
     <InlineData("JobCostCenterExl7")>
+    <InlineData("JobCostCenterExl8")>
     <InlineData("JobUncollectedExl")>
     Public Sub JobExportsTitleTheDetailSheet(page As String)
         Dim wb = Book(PageDriver.Login(), page & ".aspx?StrSQL=" & Uri.EscapeDataString(" and SvcHBill.MasterCode='RCJOB001'"))
@@ -70,6 +72,7 @@ Public Class ReportsCTests
     ' a payable shows in the payable columns of the detail sheet, not in the receivable ones
     <Theory>
     <InlineData("JobCostCenterExl7", 0, "2024-03-10")>
+    <InlineData("JobCostCenterExl8", 2, "1900-01-01")>
     Public Sub JobExportsShowAPayableOnlyAsPayable(page As String, overFlag As Integer, lockDate As String)
         Dim m As String = "RC" & Rnd.Next(1000000, 9999999)
         PageDriver.Scalar("with h as (insert into SvcHBill (MasterCode, OrderCustomerID, ImExType, MakingDate, ETDDate, MBLCloseFlag, MBLCloseDate, DeleteFlag) values (@p0, 920001, 0, '2024-03-05', '2024-03-06', 1, '2024-03-20', 0) returning HBillID) " &
