@@ -30,6 +30,8 @@ Public Class TsManagementExl
                 Response.ContentEncoding = Encoding.GetEncoding("GB2312")
                 Response.AddHeader("Content-Disposition", "attachment;filename=" & UrlEncode(strFileName, System.Text.Encoding.UTF8))
                 oHSSFWorkbook.Write(Response.OutputStream)
+                Response.Flush()
+                Response.SuppressContent = True
             Catch ex As Exception
                 G_objService.Sys_WriteDebug("ex", ex.Message)
             End Try
@@ -159,8 +161,8 @@ Public Class TsManagementExl
         style.VerticalAlignment = VerticalAlignment.Center
         sheet.AddMergedRegion(New CellRangeAddress(0, 0, 0, 6))
         Dim cell = row.CreateCell(0)
-        row.CreateCell(0).SetCellValue("费用数据明细表")
-        row.CreateCell(0).CellStyle = style
+        cell.SetCellValue("费用数据明细表")
+        cell.CellStyle = style
         '设置列宽
         sheet.SetColumnWidth(0, 45 * 100)
         sheet.SetColumnWidth(1, 45 * 100)
