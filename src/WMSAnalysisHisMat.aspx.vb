@@ -197,6 +197,8 @@ Public Class WMSExcelCheckNote
         ' HttpUtility.UrlEncode uses UTF-8 by default, not the GB2312 set on the response.
         Response.AddHeader("Content-Disposition", String.Format("attachment; filename=" + System.Web.HttpUtility.UrlEncode(strFileName)))  '转码
         wb.Write(Response.OutputStream)
+        Response.Flush()
+        Response.SuppressContent = True
         wb = Nothing
     End Sub
 End Class
@@ -227,6 +229,8 @@ Public Class WMSExcelDownInvo
         Response.ContentEncoding = System.Text.Encoding.GetEncoding("GB2312")
         Response.AddHeader("Content-Disposition", String.Format("attachment; filename=" + System.Web.HttpUtility.UrlEncode(strFileName)))  '转码
         wb.Write(Response.OutputStream)
+        Response.Flush()
+        Response.SuppressContent = True
         wb = Nothing
     End Sub
 End Class
