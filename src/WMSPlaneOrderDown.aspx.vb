@@ -32,6 +32,8 @@ Partial Public Class WMSPlaneOrderDown
         Response.AddHeader("Content-Disposition", String.Format("attachment; filename=" & System.Web.HttpUtility.UrlEncode(strOutFileName)))
 
         bk.Write(Response.OutputStream)
+        Response.Flush()
+        Response.SuppressContent = True
         bk = Nothing
 
     End Sub
