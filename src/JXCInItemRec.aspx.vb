@@ -26,6 +26,9 @@ Public Class JXCInItemRec
                 ShowFrObj()
             End If
         Else
+            If m_lKeyID > 0 Then
+                oMMSInItem.LoadFromDB(m_lKeyID)
+            End If
         End If
 
         BtnSave.Value = G_objService.DB_GetFieldCaption(7004008)
@@ -44,6 +47,8 @@ Public Class JXCInItemRec
 
     Private Sub BtnSave_ServerClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles BtnSave.ServerClick
         If m_lKeyID > 0 Then '修改
+            ' PrvCheck locked the form in Load: the receipt is confirmed.
+            If BtnSave.Disabled Then Exit Sub
             ' On postback oMMSInItem is a new object, so the stored record is reloaded before form
             ' values are copied onto it.
             If oMMSInItem.LoadFromDB(m_lKeyID) = True Then '加载

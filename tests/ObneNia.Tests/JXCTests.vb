@@ -67,6 +67,17 @@ Public Class JXCTests
     End Sub
 
     <Fact>
+    Public Sub JXCInItemRecDoesNotSaveAnItemOfAReceiptConfirmedWhileItWasOpen()
+        Dim d = PageDriver.Login()
+        Dim m As Integer = NewMain("MMSInMain", "InMainID")
+        Dim k As Integer = CInt(PageDriver.Scalar("insert into MMSInItem (InMainID, InItemCargoNo, InItemQty) values (@p0, 'M1', 2) returning InItemID", m))
+        d.Open("JXCInItemRec.aspx?MainKey=" & k)
+        PageDriver.Scalar("update MMSInMain set ConfirmFlag=1 where InMainID=@p0", m)
+        d.Post("BtnSave", PageDriver.Fields("nmInItemQty", "5"))
+        Assert.Equal(2D, CDec(PageDriver.Scalar("select InItemQty from MMSInItem where InItemID=@p0", k)))
+    End Sub
+
+    <Fact>
     Public Sub JXCOurPreMainRecSavesAnOrderAndLocksOneTakenOut()
         Dim d = PageDriver.Login()
         Dim c As String = Code("OP")
