@@ -27,6 +27,9 @@ Public Class JXCOutPreItemRec
                 ShowFrObj()
             End If
         Else
+            If m_lKeyID > 0 Then
+                oMMSOutPreItem.LoadFromDB(m_lKeyID)
+            End If
         End If
 
         BtnSave.Value = G_objService.DB_GetFieldCaption(7004008)
@@ -48,6 +51,8 @@ Public Class JXCOutPreItemRec
         ' An existing line is reloaded before the form values are copied over, so fields not on
         ' the form keep their stored values.
         If m_lKeyID > 0 Then
+            ' PrvCheck locked the form in Load: the order is confirmed.
+            If BtnSave.Disabled Then Exit Sub
             If oMMSOutPreItem.LoadFromDB(m_lKeyID) Then
                 SaveToObj()
                 If oMMSOutPreItem.SaveToDB() Then

@@ -117,4 +117,15 @@ Public Class JXCTests
         Assert.Equal("M1", d.Value("mtOutPreItemCargoNo"))
         Assert.Matches("id=""BtnSave""[^>]*disabled", d.Html)
     End Sub
+
+    <Fact>
+    Public Sub JXCOutPreItemRecDoesNotSaveAnItemOfAnOrderConfirmedWhileItWasOpen()
+        Dim d = PageDriver.Login()
+        Dim m As Integer = NewMain("MMSOutPreMain", "OutPreMainID")
+        Dim k As Integer = CInt(PageDriver.Scalar("insert into MMSOutPreItem (OutPreMainID, OutPreItemCargoNo, OutPreItemQty) values (@p0, 'M1', 2) returning OutPreItemID", m))
+        d.Open("JXCOutPreItemRec.aspx?MainKey=" & k)
+        PageDriver.Scalar("update MMSOutPreMain set PreConfirmFlag=1 where OutPreMainID=@p0", m)
+        d.Post("BtnSave", PageDriver.Fields("nmOutPreItemQty", "5"))
+        Assert.Equal(2D, CDec(PageDriver.Scalar("select OutPreItemQty from MMSOutPreItem where OutPreItemID=@p0", k)))
+    End Sub
 End Class
