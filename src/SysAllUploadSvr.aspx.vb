@@ -131,7 +131,7 @@ Public Class SysAllUploadSvr
     Private Function GetRandom() As String
         Dim Generator As System.Random = New System.Random()
         Dim i As Integer = Generator.Next(0, 99)
-        Return "_" & Format(i, "00") & "_"
+        Return "_" & Format(i, "00") & Guid.NewGuid().ToString("N") & "_"
     End Function
 
 
