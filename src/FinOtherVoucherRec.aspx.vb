@@ -102,6 +102,8 @@ Public Class FinOtherVoucherRec
                     If oVoucher.SaveToDB() Then '保存成功
                         If Not oVoucher.SetVoucherCreditDebitAmount(lMainKey) Then
                             G_objService.Sys_WriteDebug("错误提示：", oVoucher.ErrorMessage)
+                            m_strErrorMsg = "Save Data Error!" & oVoucher.ErrorMessage
+                            Exit Function
                         End If
                         Response.Write("<script>alert('Save Successfully!');window.location.href='" & Me.Request.Url.GetLeftPart(UriPartial.Path).ToString & "?MainKey=" & oVoucher.VoucherID & "';</script>")
                     Else
