@@ -196,40 +196,6 @@ Partial Public Class HospitalityDetail
                 ' amount.
                 oCell.SetCellValue(Val((ldt.Rows(j).Item("moneys").ToString)))
                 oCell.CellStyle = numstyle
-                If j = ldt.Rows.Count - 1 Then
-                    lNextDT = G_objService.DB_ExecSelectSQLTable(lstrSQLnew + " and SectionNameC='" +
-                  ldt.Rows(j).Item("SectionNameC").ToString.Replace("'", "''") + "' " + lstrSQLnewleft, False)
-                    lnewDT = G_objService.DB_ExecSelectSQLTable(lstrSQLnext + " and SectionNameC='" +
-              ldt.Rows(j).Item("SectionNameC").ToString.Replace("'", "''") + "' " + lstrSQLnewleft, False)
-                    oRow = oSheet.CreateRow(j + 3 + (rowcount - 1) * 3)
-                    oCell = Nothing
-                    oCell = oRow.CreateCell(0)
-                    oCell.SetCellValue("")
-                    oCell = Nothing
-                    oCell = oRow.CreateCell(1)
-                    oCell.SetCellValue("当月合计")
-                    oCell = Nothing
-                    oCell = oRow.CreateCell(2)
-                    oCell.SetCellValue("")
-                    oCell = Nothing
-                    oCell = oRow.CreateCell(3)
-                    oCell.SetCellValue(Val((lNextDT.Rows(0).Item("moneys").ToString)))
-                    oCell.CellStyle = numstyle
-                    oRow = oSheet.CreateRow(j + 4 + (rowcount - 1) * 3)
-                    oCell = Nothing
-                    oCell = oRow.CreateCell(0)
-                    oCell.SetCellValue("")
-                    oCell = Nothing
-                    oCell = oRow.CreateCell(1)
-                    oCell.SetCellValue("本年合计")
-                    oCell = Nothing
-                    oCell = oRow.CreateCell(2)
-                    oCell.SetCellValue("")
-                    oCell = Nothing
-                    oCell = oRow.CreateCell(3)
-                    oCell.SetCellValue(Val((lnewDT.Rows(0).Item("moneys").ToString)))
-                    oCell.CellStyle = numstyle
-                End If
             Else
                 ' Trim is applied only to this comparison; the total queries filter on the
                 ' untrimmed name.
@@ -309,42 +275,6 @@ Partial Public Class HospitalityDetail
                     oCell = oRow.CreateCell(3)
                     oCell.SetCellValue(Val((ldt.Rows(j).Item("moneys").ToString)))
                     oCell.CellStyle = numstyle
-                    If j = ldt.Rows.Count - 1 Then
-                        lNextDT = G_objService.DB_ExecSelectSQLTable(lstrSQLnew + " and SectionNameC='" +
-                  ldt.Rows(j).Item("SectionNameC").ToString.Replace("'", "''") + "' " + lstrSQLnewleft, False)
-                        lnewDT = G_objService.DB_ExecSelectSQLTable(lstrSQLnext + " and SectionNameC='" +
-              ldt.Rows(j).Item("SectionNameC").ToString.Replace("'", "''") + "' " + lstrSQLnewleft, False)
-                        ' The last department's totals go on the two rows right after its final
-                        ' entry, one and two rows past j + 2 + (k - 1) * 3.
-                        oRow = oSheet.CreateRow(j + (rowcount - 1) * 3 + 3)
-                        oCell = Nothing
-                        oCell = oRow.CreateCell(0)
-                        oCell.SetCellValue("")
-                        oCell = Nothing
-                        oCell = oRow.CreateCell(1)
-                        oCell.SetCellValue("当月合计")
-                        oCell = Nothing
-                        oCell = oRow.CreateCell(2)
-                        oCell.SetCellValue("")
-                        oCell = Nothing
-                        oCell = oRow.CreateCell(3)
-                        oCell.SetCellValue(Val((lNextDT.Rows(0).Item("moneys").ToString)))
-                        oCell.CellStyle = numstyle
-                        oRow = oSheet.CreateRow(j + (rowcount - 1) * 3 + 4)
-                        oCell = Nothing
-                        oCell = oRow.CreateCell(0)
-                        oCell.SetCellValue("")
-                        oCell = Nothing
-                        oCell = oRow.CreateCell(1)
-                        oCell.SetCellValue("本年合计")
-                        oCell = Nothing
-                        oCell = oRow.CreateCell(2)
-                        oCell.SetCellValue("")
-                        oCell = Nothing
-                        oCell = oRow.CreateCell(3)
-                        oCell.SetCellValue(Val((lnewDT.Rows(0).Item("moneys").ToString)))
-                        oCell.CellStyle = numstyle
-                    End If
                 Else
                     oRow = oSheet.CreateRow(j + 2 + (rowcount - 1) * 3)
                     oCell = Nothing
@@ -360,43 +290,43 @@ Partial Public Class HospitalityDetail
                     oCell = oRow.CreateCell(3)
                     oCell.SetCellValue(Val((ldt.Rows(j).Item("moneys").ToString)))
                     oCell.CellStyle = numstyle
-                    If j = ldt.Rows.Count - 1 Then
-                        lNextDT = G_objService.DB_ExecSelectSQLTable(lstrSQLnew + " and SectionNameC='" +
-                    ldt.Rows(j).Item("SectionNameC").ToString.Replace("'", "''") + "' " + lstrSQLnewleft, False)
-                        lnewDT = G_objService.DB_ExecSelectSQLTable(lstrSQLnext + " and SectionNameC='" +
-                ldt.Rows(j).Item("SectionNameC").ToString.Replace("'", "''") + "' " + lstrSQLnewleft, False)
-                        ' Same placement as the other closing totals: one and two rows below this
-                        ' final entry.
-                        oRow = oSheet.CreateRow(j + 3 + (rowcount - 1) * 3)
-                        oCell = Nothing
-                        oCell = oRow.CreateCell(0)
-                        oCell.SetCellValue("")
-                        oCell = Nothing
-                        oCell = oRow.CreateCell(1)
-                        oCell.SetCellValue("当月合计")
-                        oCell = Nothing
-                        oCell = oRow.CreateCell(2)
-                        oCell.SetCellValue("")
-                        oCell = Nothing
-                        oCell = oRow.CreateCell(3)
-                        oCell.SetCellValue(Val((lNextDT.Rows(0).Item("moneys").ToString)))
-                        oCell.CellStyle = numstyle
-                        oRow = oSheet.CreateRow(j + 4 + (rowcount - 1) * 3)
-                        oCell = Nothing
-                        oCell = oRow.CreateCell(0)
-                        oCell.SetCellValue("")
-                        oCell = Nothing
-                        oCell = oRow.CreateCell(1)
-                        oCell.SetCellValue("本年合计")
-                        oCell = Nothing
-                        oCell = oRow.CreateCell(2)
-                        oCell.SetCellValue("")
-                        oCell = Nothing
-                        oCell = oRow.CreateCell(3)
-                        oCell.SetCellValue(Val((lnewDT.Rows(0).Item("moneys").ToString)))
-                        oCell.CellStyle = numstyle
-                    End If
                 End If
+            End If
+            If j = ldt.Rows.Count - 1 Then
+                lNextDT = G_objService.DB_ExecSelectSQLTable(lstrSQLnew + " and SectionNameC='" +
+                  ldt.Rows(j).Item("SectionNameC").ToString.Replace("'", "''") + "' " + lstrSQLnewleft, False)
+                lnewDT = G_objService.DB_ExecSelectSQLTable(lstrSQLnext + " and SectionNameC='" +
+              ldt.Rows(j).Item("SectionNameC").ToString.Replace("'", "''") + "' " + lstrSQLnewleft, False)
+                ' The last department's totals go on the two rows right after its final
+                ' entry, one and two rows past j + 2 + (k - 1) * 3.
+                oRow = oSheet.CreateRow(j + (rowcount - 1) * 3 + 3)
+                oCell = Nothing
+                oCell = oRow.CreateCell(0)
+                oCell.SetCellValue("")
+                oCell = Nothing
+                oCell = oRow.CreateCell(1)
+                oCell.SetCellValue("当月合计")
+                oCell = Nothing
+                oCell = oRow.CreateCell(2)
+                oCell.SetCellValue("")
+                oCell = Nothing
+                oCell = oRow.CreateCell(3)
+                oCell.SetCellValue(Val((lNextDT.Rows(0).Item("moneys").ToString)))
+                oCell.CellStyle = numstyle
+                oRow = oSheet.CreateRow(j + (rowcount - 1) * 3 + 4)
+                oCell = Nothing
+                oCell = oRow.CreateCell(0)
+                oCell.SetCellValue("")
+                oCell = Nothing
+                oCell = oRow.CreateCell(1)
+                oCell.SetCellValue("本年合计")
+                oCell = Nothing
+                oCell = oRow.CreateCell(2)
+                oCell.SetCellValue("")
+                oCell = Nothing
+                oCell = oRow.CreateCell(3)
+                oCell.SetCellValue(Val((lnewDT.Rows(0).Item("moneys").ToString)))
+                oCell.CellStyle = numstyle
             End If
         Next
         oSheet = Nothing
