@@ -192,6 +192,7 @@ Partial Public Class SysFlowNoRec
         If Not rs.EOF Then
             strBiztype = rs.Fields(0).Value
         End If
+        rs.Close()
         Return strBiztype
     End Function
 End Class
