@@ -119,6 +119,7 @@ Public Class SysFormSetList
                     oNewRow("SQLOperator") = oTable2.Rows(ii)("SQLOperator")
                     oNewRow("DefaultSet") = oTable2.Rows(ii)("DefaultSet")
                     oNewRow("DBFieldIndex") = oTable2.Rows(ii)("DBFieldIndex")
+                    oNewRow("DeleteFlag") = oTable2.Rows(ii)("DeleteFlag")
                     oTable.Rows.Add(oNewRow)
                 End If
             Next

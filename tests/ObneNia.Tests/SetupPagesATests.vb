@@ -87,6 +87,18 @@ Public Class SetupPagesATests
     End Sub
 
     <Fact>
+    Public Sub SysFormSetListDisablesADeletedFieldMissingFromTheUsersSettings()
+        Dim f As Integer = Rnd.Next(800000, 899999)
+        Dim a = PageDriver.Scalar("insert into SysListDetail (FormListIndex, DBFieldIndex, OrderIndex) values (@p0, 900101, 1) returning ListDetailID", f)
+        Dim b = PageDriver.Scalar("insert into SysListDetail (FormListIndex, DBFieldIndex, OrderIndex) values (@p0, 900102, 2) returning ListDetailID", f)
+        Dim c = PageDriver.Scalar("insert into SysListDetail (FormListIndex, DBFieldIndex, OrderIndex, DeleteFlag) values (@p0, 900103, 3, 1) returning ListDetailID", f)
+        PageDriver.Scalar("insert into SysListUser (EmployeeNo, ListDetailID, OrderIndex) values ('admin', @p0, 1), ('admin', @p1, 2)", a, b)
+        Dim d = PageDriver.Login()
+        d.Open("SysFormSetList.aspx?MainKey=" & f)
+        Assert.Contains("disabled", Regex.Match(d.Html, "<input id='Chk" & c.ToString() & "'[^>]*>").Value)
+    End Sub
+
+    <Fact>
     Public Sub SysDeskTopItemRecSavesAnItemAndChecksItsName()
         Dim d = PageDriver.Login()
         Dim n As String = "item" & Rnd.Next(100000, 999999)
