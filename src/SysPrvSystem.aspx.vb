@@ -33,12 +33,17 @@ Public Class SysPrvSystem
         If lPrvID <= 0 Then Exit Sub
         ' Reload first so that only the object type coverage changes and the other stored fields
         ' keep their values.
-        If oPrv.LoadFromDB(lPrvID) = False Then Exit Sub
+        If oPrv.LoadFromDB(lPrvID) = False Then
+            m_strErrorMsg = "Load Data Error!"
+            Exit Sub
+        End If
 
         oPrv.ObjTypePrv = chkObjTypeIdx.Value
 
         If oPrv.SaveToDB() Then
             chkObjTypeIdx.Value = oPrv.ObjTypePrv
+        Else
+            m_strErrorMsg = "Save Data Error!"
         End If
 
 
