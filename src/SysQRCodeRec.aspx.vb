@@ -113,7 +113,8 @@ Public Class SysQRCodeRec
                     Me.ViewState("VS_ObjStatus") = SysConst.SysObjStatusConstants.sysStSearchLoad
                     Me.ViewState("VS_IDKey") = oQRCode.QRCodeID
                     PageAfterSaveInit(CStr(oQRCode.QRCodeID), "", 0)
-
+                Else
+                    m_strErrorMsg = "objStatus=" & Convert.ToString(CInt(oQRCode.ObjStatus)) & "Save Data Error!" & oQRCode.ErrorMessage
                 End If
             Case SysConst.SysObjStatusConstants.sysStSearchLoad
                 Dim lKey As Integer
