@@ -49,7 +49,7 @@ Public Class SysTreeTrkCarDate
     End Sub
 
     Private Sub BtnSave_ServerClick(sender As Object, e As EventArgs) Handles BtnSave.ServerClick
-        DoSave()
+        If DoSave() = False Then Exit Sub
 
         Response.Write("<script>alert('Save Successfully!');G_DialogRefresh();G_DialogClose();</script>")
     End Sub

@@ -71,6 +71,17 @@ Public Class SystemMorePagesTests
     End Sub
 
     <Fact>
+    Public Sub SysTreeTrkCarDateSaysWhenABillIsNotFound()
+        Dim a = PageDriver.Scalar("insert into TrkCarBill (CarBillStatus) values (0) returning TrkCarBillID")
+        Dim d = PageDriver.Login()
+        d.Open($"SysTreeTrkCarDate.aspx?TrkCarBillID={a},-1")
+        d.Post("BtnSave", PageDriver.Fields("dtCarActDepartDate", "2026-03-04 05:06"))
+        Assert.DoesNotContain("Save Successfully!", d.Html)
+        Assert.Contains("未找到车辆信息", d.Html)
+        Assert.Contains("id=""lOK"" value=""0""", d.Html)
+    End Sub
+
+    <Fact>
     Public Sub SysTreeTruckBillListFindsTheTruckBillsByCode()
         Dim code = "TBQ" & Rnd.Next(100000, 999999)
         PageDriver.Scalar("insert into SvcTruckBill (TruckBillCode) values (@p0), ('other')", code)
