@@ -84,7 +84,11 @@ Public Class TMSAccOver
             oFin.SetService(G_objService)
             ' On postback, Page_Load does not load the voucher. Its currency, rate and direction
             ' are needed below, so it is loaded here.
-            oFin.LoadFromDB(lVoucherID)
+            If Not oFin.LoadFromDB(lVoucherID) Then
+                m_strErrorMsg = "Load Data Error!" & oFin.ErrorMessage
+                Response.Write(oFin.ErrorMessage)
+                Return False
+            End If
             Dim dMy As Decimal = nmOverFeeAmount.Value
             oSvcAccount.LoadFromDB(G_objService.SB_MyVal(strAccIDs))
 
