@@ -156,6 +156,9 @@ Public Class TMSCarBillRec
             End If
         Else
             '---从WEB屏幕获取当前数据到对象中(回发时自动获取)
+            If m_lKeyID > 0 Then
+                oTrkCarBill.LoadFromDB(m_lKeyID)
+            End If
 
         End If
         If Cartype = 0 Then
@@ -238,8 +241,8 @@ Public Class TMSCarBillRec
         '若隐藏tab页签需重新编辑strTabInvisible'的值
         CtlTabExt1.set_TabPara(0, Me.m_lKeyID)
         CtlTabExt1.TabInvisible = strTabInvisible
-        ' Tab parameter 1 carries the status of the object as it stands here, which is unloaded on
-        ' a postback.
+        ' Tab parameter 1 carries the status of the object as it stands here, loaded from the
+        ' database for a saved bill.
         CtlTabExt1.set_TabPara(1, oTrkCarBill.CarBillStatus)
         CtlTabExt1.set_TabPara(2, 1) 'isDateForm('是否是DateForm) 1yes 0no
 
@@ -674,11 +677,14 @@ Public Class TMSCarBillRec
                 End If
             End If
             oTrkCarBill.CarBillCode = ""
-            oTrkCarBill.SaveToDB()
-            ShowFrObj()
-            Me.PageLockForm()
-            ' Any booking error set above is appended after the success text.
-            m_strErrorMsg = " 废弃推送成功" & m_strErrorMsg
+            If oTrkCarBill.SaveToDB() Then
+                ShowFrObj()
+                Me.PageLockForm()
+                ' Any booking error set above is appended after the success text.
+                m_strErrorMsg = " 废弃推送成功" & m_strErrorMsg
+            Else
+                m_strErrorMsg = "Save Data Error!" & oTrkCarBill.ErrorMessage & m_strErrorMsg
+            End If
 
         End If
 

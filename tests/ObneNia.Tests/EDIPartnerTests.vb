@@ -67,6 +67,15 @@ Public Class EDIPartnerTests
     End Sub
 
     <Fact>
+    Public Sub CarBillRecLocksTheBillOnThePostbackAfterItsPush()
+        Dim d = PageDriver.Login()
+        PushedCarBill(d, Guid.NewGuid().ToString("N").Substring(0, 6))
+        d.Post("BtnGetCBL")
+        Assert.Contains("送货单已推送，请勿重复推送", d.Html)
+        Assert.Contains("readonly", Regex.Match(d.Html, "<input[^>]*name=""txtCarCode""[^>]*>").Value)
+    End Sub
+
+    <Fact>
     Public Sub GetSignNumSyncsTheDeliveriesThePartnerTookInTheRange()
         Dim d = PageDriver.Login()
         PushedCarBill(d, Guid.NewGuid().ToString("N").Substring(0, 6))
