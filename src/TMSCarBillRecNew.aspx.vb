@@ -51,6 +51,8 @@ Public Class TMSCarBillRecNew
                     ' On failure the message carries the object status as an integer.
                     m_strErrorMsg = "objStatus=" & System.Convert.ToString(CInt(oTrkCarBill.ObjStatus)) & "Save Data Error!" & oTrkCarBill.ErrorMessage
                 End If
+            Else
+                m_strErrorMsg = "Load Data Error!" & oTrkCarBill.ErrorMessage
             End If
         Else
         End If
