@@ -68,15 +68,15 @@ Partial Public Class TMSCarDepart
                     m_strErrorMsg = "状态不为装车，无法保存"
                     Exit Sub
                 End If
-                ' Order statuses move to 50 before the node stamps and the bill update, so they
-                ' stay at 50 even if the bill update below returns False.
-                oTrkCarBill_Status.UpDateOrderStatus(m_lKeyID, 50)
-                '各个节点
-                oOBLNode.MakeEachSave(-1, m_lKeyID, 4, dtOrderNode3Date.Value, "")
-                oOBLNode.MakeEachSave(-1, m_lKeyID, 5, dtOrderNode3Date.Value, "")
+                ' Order statuses move to 50 and the node stamps are written only after the bill
+                ' update below returns True.
                 ' StowageDate takes the picked time, while CarActDepartDate takes the database
                 ' server clock. The per-order stamps run only when this update returns True.
                 If G_objService.DB_ExecUpdateSQL("Update TrkCarBill Set CarBillStatus=50,StowageFlag=1,StowageDate='" & CStr(dtOrderNode3Date.Value) & "',StowagePersonNo='" & G_objService.LG_GetParaStr(101).Replace("'", "''") & "',CarActDepartDate=GETDATE() Where TrkCarBillID =" & oTrkCarBill.TrkCarBillID, False) Then
+                    oTrkCarBill_Status.UpDateOrderStatus(m_lKeyID, 50)
+                    '各个节点
+                    oOBLNode.MakeEachSave(-1, m_lKeyID, 4, dtOrderNode3Date.Value, "")
+                    oOBLNode.MakeEachSave(-1, m_lKeyID, 5, dtOrderNode3Date.Value, "")
                     '没有开单并且防止开单
                     strSql = ""
                     strSql += vbCrLf + "Select"
@@ -94,6 +94,9 @@ Partial Public Class TMSCarDepart
                             oOBLNode.MakeEachSave(CInt(G_objService.SB_MyVal(dtData.Rows(i).Item("OrderBillID"))), -1, 5, dtOrderNode3Date.Value, "")
                         Next
                     End If
+                Else
+                    m_strErrorMsg = "发车失败！"
+                    Exit Sub
                 End If
                 '自动生成LOG
                 If oTrkCarBill.CarBillType = 1 Then
@@ -107,8 +110,8 @@ Partial Public Class TMSCarDepart
 
                 End If
 
-                ' The trace is saved and lok set to 1 even when the bill update above returned
-                ' False.
+                ' The trace is saved and lok set to 1 only when the bill update above returned
+                ' True.
                 oTrace.TrkCarBillID = m_lKeyID
                 oTrace.MakingDate = Now()
                 oTrace.ShowDate = Now()
