@@ -82,8 +82,8 @@ Public Class TMSCarFeeRec
 
                     End If
                 Else
-                    Me.m_strErrorMsg = "Load Data Error!" & oFinFee.ErrorMessage
-                    Response.Write(oFinFee.ErrorMessage)
+                    Me.m_strErrorMsg = "Load Data Error!" & oTrkCarBill.ErrorMessage
+                    Response.Write(oTrkCarBill.ErrorMessage)
                 End If
             End If
         End If
@@ -189,7 +189,7 @@ Public Class TMSCarFeeRec
                                 dblFpFee = dblFpFee + (dblTotalAmount - dblTotalFpAmount)
                             End If
 
-                            If Not DblAllFpUnit = dblFpUnit Then
+                            If Not DblAllFpUnit + dblFpUnit = nmUnit.Value Then
                                 ' The last order's unit count becomes whatever the earlier rows
                                 ' left of the entered count.
                                 dblFpUnit = nmUnit.Value - DblAllFpUnit
@@ -229,6 +229,7 @@ Public Class TMSCarFeeRec
                         ' dialog close are skipped.
                         If Not oFinFee.SaveToDBNew() Then
                             strMsgList = "费用分摊保存失败"
+                            Me.m_strErrorMsg = strMsgList & oFinFee.ErrorMessage
                             Return
                         End If
 

@@ -31,6 +31,19 @@ Public Class TruckFeeTests
     End Sub
 
     <Fact>
+    Public Sub CarFeeRecGivesTheLastOrderTheRestOfAnEditedUnitCount()
+        Dim b As Integer = NewId("insert into TrkCarBill (TruckCarrierNo) values (@p0) returning TrkCarBillID", Code("CR"))
+        For Each w In {100D, 100D, 200D}
+            PageDriver.Scalar("insert into TrkTransBill (TrkCarBillID, OrderBillID, TransBillWT, TansBillBadWT) values (@p0, @p1, @p2, 0)", b, NewId("insert into SvcOrderBill (OBLInnerType) values (182) returning OrderBillID"), w)
+        Next
+        Dim d = PageDriver.Login()
+        d.Open("TMS/TMSCarFeeRec.aspx?CarBillID=" & b)
+        d.Post("BtnSave", PageDriver.Fields("mtFeeTypeNo", "TF1", "nmUnit", "500", "nmTotalFeeAmount", "100", "ctCurrencyType", "0"))
+        Assert.Contains("Save data successfully", d.Html)
+        Assert.Equal("100,100,300", CStr(PageDriver.Scalar("select string_agg(a.Unit::float8::text, ',' order by a.OrderBillID) from SvcAccount a join SvcOrderFee f on f.AccountID=a.AccountID where f.TrkCarBillID=@p0 and a.InnerType=100", b)))
+    End Sub
+
+    <Fact>
     Public Sub FeeVoucherRecNumbersANewReceiptVoucherAndSavesItOverOnReopening()
         Dim strObj As String = Code("CU")
         Dim d = PageDriver.Login()
