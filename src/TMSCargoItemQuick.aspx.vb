@@ -143,6 +143,7 @@ Partial Class TMSCargoItemQuick
                 oDtl.SaveToDB()
                 oDtl.ClearData(False)
             Next
+            Return True
 
 
         End If
