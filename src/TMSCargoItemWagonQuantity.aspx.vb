@@ -85,7 +85,7 @@ Partial Public Class TMSCargoItemWagonQuantity
             strScriptSmall = "onkeyup|OnGridTotalSmallQty(%ROW%," & CtlGridEdit1.CvtColNameToIdx("CargoItemSmallQty") & "," & CtlGridEdit1.CvtColNameToIdx("CargoItemSmallWT") & "," & CtlGridEdit1.CvtColNameToIdx("CargoItemPerWT") & ")"
             CtlGridEdit1.ColAttScript(CtlGridEdit1.CvtColNameToIdx("CargoItemSmallQty")) = strScriptSmall
             CtlGridEdit1.ColAttScript(CtlGridEdit1.CvtColNameToIdx("CargoItemSmallWT")) = strScriptSmall
-            CtlGridEdit1.ColAttScript(CtlGridEdit1.CvtColNameToIdx("CargoItemPerWT")) = strScriptSmall
+            CtlGridEdit1.ColAttScript(CtlGridEdit1.CvtColNameToIdx("CargoItemPerWT")) = strScript & ";" & strScriptSmall.Substring(strScriptSmall.IndexOf("|") + 1)
         End If
     End Sub
 

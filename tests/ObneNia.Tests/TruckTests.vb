@@ -154,6 +154,13 @@ Public Class TruckTests
         Assert.DoesNotContain("WQ-1", d.Html)
     End Sub
     <Fact>
+    Public Sub CargoItemWagonQuantityRecountsBothWeightsWhenThePieceWeightChanges()
+        Dim c As Integer = NewId("insert into TrkCargoItem(OrderBillID,TrkCargoNo) values (@p0,'WQ-2') returning TrkCargoItemID", NewId("insert into SvcOrderBill default values returning OrderBillID"))
+        Dim d = PageDriver.Login()
+        d.Open("TMS/TMSCargoItemWagonQuantity.aspx?TrkStockItemID=" & NewId("insert into TrkStockItem(TrkCargoItemID) values (@p0) returning TrkStockItemID", c))
+        Assert.Matches("name=""CtlGridEdit1\$0_16""[^>]*onkeyup=""OnGridTotalBadQty\(0,7,8,16\);OnGridTotalSmallQty\(0,10,11,16\)""", d.Html)
+    End Sub
+    <Fact>
     Public Sub TraceOrderBillRecSavesTheEntryAndMovesTheOrderStatusForward()
         Dim o As Integer = NewId("insert into SvcOrderBill(OrderBillCode,StatusOrderBillType) values ('TO-1',5) returning OrderBillID")
         Dim d = PageDriver.Login()
