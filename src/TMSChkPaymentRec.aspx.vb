@@ -28,7 +28,9 @@ Public Class TMSChkPaymentRec
             End If
 
         Else
-
+            If lMainKey > 0 Then
+                oChk.LoadFromDB(lMainKey)
+            End If
         End If
         If (oChk.DeleteFlag <> 0 Or oChk.FinishFlag <> 0 Or oChk.PrintFlag <> 0 Or oChk.CheckOverFlag <> 0) Then
             PageLockForm()
@@ -101,6 +103,8 @@ Public Class TMSChkPaymentRec
                 Else
                     m_strErrorMsg = "Save Data Error!" + oChk.ErrorMessage
                 End If
+            Else
+                m_strErrorMsg = "Load Data Error!" + oChk.ErrorMessage
             End If
 
         Else
