@@ -51,8 +51,8 @@ Partial Class TMSCustomerProfit
         sSQL = sSQL & vbCrLf & "    ,SvcOrderBill.VANtype" & vbTab & vbTab & vbTab & vbTab & "业务类型"
         sSQL = sSQL & vbCrLf & "    ,SvcOrderBill.SubPayModeType" & vbTab & vbTab & "普货危险品"
         sSQL = sSQL & vbCrLf & "    ,SvcOrderQuantity.QuantityCount" & vbTab & vbTab & "件数"
-        sSQL = sSQL & vbCrLf & "    ,SvcOrderQuantity.VolumnCount" & vbTab & vbTab & "重量"
-        sSQL = sSQL & vbCrLf & "    ,SvcOrderQuantity.WeightCount" & vbTab & vbTab & "体积"
+        sSQL = sSQL & vbCrLf & "    ,SvcOrderQuantity.WeightCount" & vbTab & vbTab & "重量"
+        sSQL = sSQL & vbCrLf & "    ,SvcOrderQuantity.VolumnCount" & vbTab & vbTab & "体积"
         sSQL = sSQL & vbCrLf & "    ,SvcOrderBill.WebMBLFlag" & vbTab & vbTab & vbTab & "是否回单"
         sSQL = sSQL & vbCrLf & "    ,SvcOrderCustomer.FixShippingDate" & vbTab & "发货时间"
         sSQL = sSQL & vbCrLf & "    ,SvcOrderCustomer.FixArriveDate" & vbTab & vbTab & "收货时间"
@@ -131,9 +131,9 @@ Partial Class TMSCustomerProfit
         sSQL = sSQL & vbCrLf & "    ,a.合计" & vbTab
         sSQL = sSQL & vbCrLf & vbTab & ",ShortBarge_Car.DriverNo    短驳司机"
         sSQL = sSQL & vbCrLf & vbTab & ",ShortBarge_Car.CarCode     短驳车辆"
-        sSQL = sSQL & vbCrLf & vbTab & ",LongDistance_CarrierNo.ObjectNameC 短驳承运商"
+        sSQL = sSQL & vbCrLf & vbTab & ",ShortBarge_CarrierNo.ObjectNameC 短驳承运商"
         sSQL = sSQL & vbCrLf & "    ,a.短驳费" & vbTab
-        sSQL = sSQL & vbCrLf & vbTab & ",ShortBarge_CarrierNo.ObjectNameC 承运单位"
+        sSQL = sSQL & vbCrLf & vbTab & ",LongDistance_CarrierNo.ObjectNameC 承运单位"
         sSQL = sSQL & vbCrLf & "    ,a.成本合计"
         sSQL = sSQL & vbCrLf & "    ,a.利润"
         sSQL = sSQL & vbCrLf & "    ,a.客服" & vbTab

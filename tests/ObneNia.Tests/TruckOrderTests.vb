@@ -91,6 +91,23 @@ Public Class TruckOrderTests
     End Sub
 
     <Fact>
+    Public Sub CustomerProfitShowsTheWeightVolumeAndEachCarrierInTheirOwnColumns()
+        Dim g As String = "CQ" & Guid.NewGuid().ToString("N").Substring(0, 6)
+        Dim o As Integer = NewOrder(g, New Date(2026, 3, 2), 4)
+        PageDriver.Scalar("update SvcOrderQuantity set VolumnCount=2 where OrderQuantityID=(select OrderQuantityID from SvcOrderBill where OrderBillID=@p0)", o)
+        PageDriver.Scalar("insert into MTObject(ObjectNo,ObjectNameC) values (@p0||'S','短驳'||@p0),(@p0||'L','干线'||@p0)", g)
+        For Each t In {10, 12}
+            Dim b As Integer = NewId("insert into TrkCarBill(TruckCarrierNo) values (@p0||@p1) returning TrkCarBillID", g, If(t = 10, "S", "L"))
+            PageDriver.Scalar("insert into TrkTransBill(TrkCarBillID,OrderBillID,TransBillType) values (@p0,@p1,@p2)", b, o, t)
+        Next
+        Dim d = PageDriver.Login()
+        d.Open("TMS/TMSCustomerProfit.aspx?MonthGrpIdx=88001")
+        d.Post()
+        Dim aCells = Regex.Matches(Regex.Match(d.Html, "<tr><td>" & o & "</td>.*?</tr>").Value, "<td[^>]*>([^<]*)</td>").Select(Function(m) m.Groups(1).Value).ToArray()
+        Assert.Equal("4|2|短驳" & g & "|干线" & g, aCells(8).Split("."c)(0) & "|" & aCells(9).Split("."c)(0) & "|" & aCells(27) & "|" & aCells(29))
+    End Sub
+
+    <Fact>
     Public Sub OrderRecAcceptsANewOrderOnceAndPushesOnlyThroughItsEDIMethod()
         Dim o As Integer = NewOrder("C-ACCEPT", New Date(2026, 3, 4), 1)
         Dim d = PageDriver.Login()
