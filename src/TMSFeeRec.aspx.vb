@@ -83,7 +83,8 @@ Public Class TMSFeeRec
         If IsPostBack = False Then
             If lMainKey > 0 Then
 
-                If oFinFee.LoadFromDB(lMainKey) = True Then
+                Dim bLoaded As Boolean = oFinFee.LoadFromDB(lMainKey)
+                If bLoaded = True Then
                     lOrdetBillID = DirectCast(oFinFee.Obj_Acc, AWFMSMainBase.SvcAccount).OrderBillID
                     ShowFrObj()
                 Else
@@ -91,7 +92,7 @@ Public Class TMSFeeRec
                     Response.Write(oFinFee.ErrorMessage)
                 End If
 
-                If G_objService.LG_GetParaStr(101) <> DirectCast(oFinFee.Obj_Acc, AWFMSMainBase.SvcAccount).MakingPersonNo And DirectCast(oFinFee.Obj_Acc, AWFMSMainBase.SvcAccount).MakingPersonNo <> "System" And DirectCast(oFinFee.Obj_Acc, AWFMSMainBase.SvcAccount).MakingPersonNo <> "SYSTEM" Then
+                If bLoaded AndAlso G_objService.LG_GetParaStr(101) <> DirectCast(oFinFee.Obj_Acc, AWFMSMainBase.SvcAccount).MakingPersonNo And DirectCast(oFinFee.Obj_Acc, AWFMSMainBase.SvcAccount).MakingPersonNo <> "System" And DirectCast(oFinFee.Obj_Acc, AWFMSMainBase.SvcAccount).MakingPersonNo <> "SYSTEM" Then
                     Dim strSQL_1 As String = ""
                     Dim rd_1 As DataTable = Nothing
                     strSQL_1 = ""
@@ -131,7 +132,7 @@ Public Class TMSFeeRec
                 Else
                     DirectCast(oFinFee.Obj_Acc, AWFMSMainBase.SvcAccount).FeeObjectNo = DirectCast(oOBill.Obj_Customer, AWFMSMainBase.SvcOrderCustomer).FixCarrierNo
                 End If
-                mtSectionNo.AttSQL = "And Innertype=2 And DepartmentNo='" & Replace(mtFeeObjectNo.Value, "'", "''") & "'"
+                mtSectionNo.AttSQL = "And Innertype=2 And DepartmentNo='" & Replace(DirectCast(oFinFee.Obj_Acc, AWFMSMainBase.SvcAccount).FeeObjectNo, "'", "''") & "'"
 
                 ShowFrObj()
             End If
@@ -215,7 +216,7 @@ Public Class TMSFeeRec
                 End If
                 If oFinFee.SaveToDBNew = False Then
                     m_strErrorMsg = "Save Data Error!" + oFinFee.ErrorMessage
-                    Response.Write("<script>alert('" & m_strErrorMsg & "')</script>")
+                    Response.Write("<script>alert('" & System.Web.HttpUtility.JavaScriptStringEncode(m_strErrorMsg) & "')</script>")
                 Else
                     PageAfterSaveInit(DirectCast(oFinFee.Obj_Fee, AWFMSMainBase.SvcOrderFee).OrderFeeID, "", 0)
                 End If
@@ -231,7 +232,7 @@ Public Class TMSFeeRec
             DirectCast(oFinFee.Obj_Acc, AWFMSMainBase.SvcAccount).InnerType = 100
             If oFinFee.SaveToDBNew = False Then
                 m_strErrorMsg = "Save Data Error!" + oFinFee.ErrorMessage
-                Response.Write("<script>alert('" & m_strErrorMsg & "')</script>")
+                Response.Write("<script>alert('" & System.Web.HttpUtility.JavaScriptStringEncode(m_strErrorMsg) & "')</script>")
             Else
                 PageAfterSaveInit(DirectCast(oFinFee.Obj_Fee, AWFMSMainBase.SvcOrderFee).OrderFeeID, "", 0)
             End If
