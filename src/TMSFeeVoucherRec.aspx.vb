@@ -66,6 +66,9 @@ Public Class TMSFeeVoucherRec
             ' On postback the key comes from ViewState, not the query string. After a first save
             ' it holds the new VoucherID.
             lKey = G_GetFormIDKeyInt(Me.ViewState("VS_IDKey"))
+            If lKey > 0 Then
+                oVoucher.LoadFromDB(lKey)
+            End If
         End If
         Me.CtlTabExt1.FormPageIndex = SysConst.CtlTabExtFormPageIndex.CRM_Account_RecDetail
         Me.CtlTabExt1.TabPara(0) = lKey
@@ -134,9 +137,10 @@ Public Class TMSFeeVoucherRec
 
                     '按用户标准，自动产生编号
                     If Not oVoucher.VoucherCode.Length > 0 Then
-                        ' Unlike the new-voucher path, the text box is not refreshed with this
+                        ' As in the new-voucher path, the text box is refreshed with this
                         ' number.
                         oVoucher.VoucherCode = G_objService.FL_GenerateFlowNo(SysConst.SysFlowNoConstants.VoucherCode, "")
+                        txtVoucherCode.Value = oVoucher.VoucherCode
                     End If
 
 

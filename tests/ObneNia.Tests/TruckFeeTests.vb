@@ -58,6 +58,18 @@ Public Class TruckFeeTests
         Assert.Equal("260|运费|4|1", CStr(PageDriver.Scalar("select VInitFeeAmount::float8||'|'||VoucherNote||'|'||VoucherType||'|'||count(*) over () from FinVoucher where VoucherObjNo=@p0", strObj)))
     End Sub
 
+    <Fact>
+    Public Sub FeeVoucherRecKeepsTheNumberItGivesAStoredVoucherWithoutACode()
+        Dim v As Integer = NewId("insert into FinVoucher (VoucherObjNo, VoucherCode, VoucherType) values (@p0, '', 4) returning VoucherID", Code("CU"))
+        Dim d = PageDriver.Login()
+        d.Open("TMS/TMSFeeVoucherRec.aspx?MainKey=" & v)
+        d.Post("BtnSave")
+        Dim strCode As String = CStr(PageDriver.Scalar("select VoucherCode from FinVoucher where VoucherID=@p0", v))
+        Assert.Matches("^PZ\d{8}$", strCode)
+        d.Post("BtnSave")
+        Assert.Equal(strCode, CStr(PageDriver.Scalar("select VoucherCode from FinVoucher where VoucherID=@p0", v)))
+    End Sub
+
     ''' <summary>A truck order of customer strCustomer (carrier strCarrier) with one cargo item of 10 pieces and dWT kg in stock; returns the order and its stock item.</summary>
     Private Shared Function NewStockedOrder(ByVal strCustomer As String, ByVal strCarrier As String, ByVal dWT As Decimal) As Integer()
         PageDriver.Scalar("insert into MTObject (ObjectNo, ObjectNameC) values (@p0, @p0||'公司'), (@p1, @p1||'物流') on conflict do nothing", strCustomer, strCarrier)
