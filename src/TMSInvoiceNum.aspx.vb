@@ -58,10 +58,10 @@ Public Class TMSInvoiceNum
 
         strAccountCode = txtAccountCode.Value
 
-        Dim intCnt As Integer = 0
-        Dim intCnt1 As Integer = 0
+        Dim intCnt As Integer = -1
+        Dim intCnt1 As Integer = -1
 
-        Dim intCnt2 As Integer = 0
+        Dim intCnt2 As Integer = -1
         If intInvoiceFrom > 0 And nminvoiceTo > 0 Then
             intCnt = nminvoiceTo - intInvoiceFrom
         End If
@@ -73,7 +73,7 @@ Public Class TMSInvoiceNum
         If intInvoiceFrom2 > 0 And nminvoiceTo2 > 0 Then
             intCnt2 = nminvoiceTo2 - intInvoiceFrom2
         End If
-        If intCnt > 0 Then
+        If intCnt >= 0 Then
 
             For i As Integer = 0 To intCnt
                 If strAccountCode.Length <= 0 Then
@@ -91,7 +91,7 @@ Public Class TMSInvoiceNum
         End If
 
 
-        If intCnt1 > 0 Then
+        If intCnt1 >= 0 Then
             For i As Integer = 0 To intCnt1
                 If strAccountCode.Length <= 0 Then
                     If i = 0 Then
@@ -107,17 +107,12 @@ Public Class TMSInvoiceNum
             Next
         End If
 
-        If intCnt2 > 0 Then
+        If intCnt2 >= 0 Then
             For i As Integer = 0 To intCnt2
                 If strAccountCode.Length <= 0 Then
-                    strAccountCode = intInvoiceFrom2 & "/" & strAccountCode
+                    strAccountCode = intInvoiceFrom2
                 Else
-                    If i = 0 Then
-                        strAccountCode = strAccountCode
-                    Else
-                        strAccountCode = intInvoiceFrom2 & "/" & strAccountCode
-                    End If
-
+                    strAccountCode = strAccountCode & "/" & intInvoiceFrom2
                 End If
                 intInvoiceFrom2 = intInvoiceFrom2 + 1
 

@@ -205,6 +205,14 @@ Public Class FinanceTests
         Assert.Equal("7/100/101/102", CStr(PageDriver.Scalar("select AccountCode from SvcInvoice where InvoiceID=@p0", k)))
     End Sub
     <Fact>
+    Public Sub TMSInvoiceNumAppendsARangeOfOneNumberAndTheThirdRangeInOrder()
+        Dim k As Integer = CInt(PageDriver.Scalar("insert into SvcInvoice (AccountCode) values ('7') returning InvoiceID"))
+        Dim d = PageDriver.Login()
+        d.Open("TMSInvoiceNum.aspx?MainKey=" & k)
+        d.Post("BtnSave", PageDriver.Fields("nmInvoiceFrom", "200", "numInvoiceTo", "200", "nmInvoiceFrom2", "300", "numInvoiceTo2", "301"))
+        Assert.Equal("7/200/300/301", CStr(PageDriver.Scalar("select AccountCode from SvcInvoice where InvoiceID=@p0", k)))
+    End Sub
+    <Fact>
     Public Sub BMSInvoiceServiceDetailRecNamesThePlacesFromProvinceCityAndArea()
         Dim g As String = Guid.NewGuid().ToString("N").Substring(0, 6)
         PageDriver.Scalar("insert into MTProvince (ProvinceNo, ProvinceNameE, SubLevel) values ('P' || @p0, '江苏', 0), ('Q' || @p0, '上海', 1)", g)
