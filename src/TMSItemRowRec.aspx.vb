@@ -30,8 +30,6 @@ Public Class TMSItemRowRec
                     txtItemID.Value = G_objService.SB_MyVal(mDataTable.Rows(0)("TrkCargoItemID"))
                 Else
                     m_strErrorMsg = "数据查询失败！"
-                    ' Leaving here also skips the button captions below.
-                    Exit Sub
                 End If
             End If
         End If
@@ -47,8 +45,8 @@ Public Class TMSItemRowRec
         If Long.TryParse(Convert.ToString(txtItemID.Value, CultureInfo.InvariantCulture), NumberStyles.Integer, CultureInfo.InvariantCulture, lItemID) AndAlso lItemID > 0 Then
             Dim decItemRow As Decimal
             ' Invariant culture means "12.5" is the only accepted decimal form, and because
-            ' NumberStyles.Number allows group separators, "12,5" is read as 125.
-            If Not Decimal.TryParse(txtItemRow.Value, NumberStyles.Number, CultureInfo.InvariantCulture, decItemRow) Then
+            ' group separators are not allowed, "12,5" is rejected.
+            If Not Decimal.TryParse(txtItemRow.Value, NumberStyles.Number And Not NumberStyles.AllowThousands, CultureInfo.InvariantCulture, decItemRow) Then
                 m_strErrorMsg = "修改行号失败！"
                 Exit Sub
             End If

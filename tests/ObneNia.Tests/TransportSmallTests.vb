@@ -83,6 +83,17 @@ Public Class TransportSmallTests
     End Sub
 
     <Fact>
+    Public Sub ItemRowRecRefusesARowNumberWithACommaForItsDecimalMark()
+        Dim lCargo As Integer = CInt(PageDriver.Scalar("insert into TrkCargoItem (CargoItemRow) values (1) returning TrkCargoItemID"))
+        Dim lTrans As Integer = CInt(PageDriver.Scalar("insert into TrkTransItem (TrkCargoItemID) values (@p0) returning TrkTransItemID", lCargo))
+        Dim d = PageDriver.Login()
+        d.Open("TMS/TMSItemRowRec.aspx?MainKey=" & lTrans)
+        d.Post("BtnSave", PageDriver.Fields("txtItemRow", "12,5"))
+        Assert.Contains("修改行号失败", d.Html)
+        Assert.Equal(1D, CDec(PageDriver.Scalar("select CargoItemRow from TrkCargoItem where TrkCargoItemID=@p0", lCargo)))
+    End Sub
+
+    <Fact>
     Public Sub OpAccountOpensTheTruckOrderOnlyForATruckOrderFee()
         Dim lOrder As Integer = CInt(PageDriver.Scalar("insert into SvcOrderBill (OBLInnerType, OrderBillCode) values (182, 'TO-OPACC') returning OrderBillID"))
         Dim lAcc As Integer = CInt(PageDriver.Scalar("insert into SvcAccount (OrderBillID, InvoID) values (@p0, 1) returning AccountID", lOrder))
