@@ -153,6 +153,7 @@ Public Class TMSMTWorkBinRec
             ' With no stored rows, the grid still offers one row to enter.
             CtlGridEdit1.NewRowCount = 1
         End If
+        rdoTmp.Close()
     End Sub
 
     Private Sub SaveEditGridData()
