@@ -69,7 +69,7 @@ Public Class TMSOrderItemQuick
                 CtlGridEdit1.CellData(i, CtlGridEdit1.CvtColNameToIdx("CurrencyType")) = oMakeFee.PriceFeeItems.Item(i).CurrencyType
                 CtlGridEdit1.CellData(i, CtlGridEdit1.CvtColNameToIdx("UnitPrice")) = oMakeFee.PriceFeeItems.Item(i).UnitPrice
                 CtlGridEdit1.CellData(i, CtlGridEdit1.CvtColNameToIdx("Unit")) = oMakeFee.PriceFeeItems.Item(i).Unit
-                CtlGridEdit1.CellData(i, CtlGridEdit1.CvtColNameToIdx("TotalTaxAmount")) = oMakeFee.PriceFeeItems.Item(i).FeeAmount
+                CtlGridEdit1.CellData(i, CtlGridEdit1.CvtColNameToIdx("TotalFeeAmount")) = oMakeFee.PriceFeeItems.Item(i).FeeAmount
                 CtlGridEdit1.CellData(i, CtlGridEdit1.CvtColNameToIdx("TaxAmount")) = oMakeFee.PriceFeeItems.Item(i).TaxAmount
                 CtlGridEdit1.CellData(i, CtlGridEdit1.CvtColNameToIdx("ClassNo")) = oMakeFee.PriceFeeItems.Item(i).ClassNo
                 CtlGridEdit1.CellData(i, CtlGridEdit1.CvtColNameToIdx("FeeNote")) = oMakeFee.PriceFeeItems.Item(i).FeeNote
@@ -131,18 +131,20 @@ Public Class TMSOrderItemQuick
         strSQl = strSQl & vbCrLf & vbTab & "SvcOrderBill.OrderBillID= " & lOBL
         Dim stcun As String
         Dim orst As ADODB.Recordset
-        Dim i8 As Integer
         orst = G_objService.DB_ExecSelectSQL(strSQl, False)
 
 
         If Not orst.EOF Then
-            For i8 = 0 To orst.RecordCount - 1
+            Do While Not orst.EOF
 
                 ' Builds a comma-terminated list of quoted route names with quotes doubled. For
                 ' example, begin A and end B gives 'A-B',. The trailing comma is cut off by
                 ' Left(..., Length - 1) when the list is used.
                 stcun = stcun & "'" & Replace(orst.Fields("begin").Value & "", "'", "''") & "-" & Replace(orst.Fields("end").Value & "", "'", "''") & "',"
-            Next
+                orst.MoveNext()
+            Loop
+        Else
+            stcun = "'',"
         End If
 
 
@@ -181,12 +183,13 @@ Public Class TMSOrderItemQuick
 
     ''' <summary>
     ''' Saves every grid row with a key or with enough data. After the loop it reports success and
-    ''' closes the dialog, even if some rows failed and were only logged.
+    ''' closes the dialog only if no row failed; failed rows are logged and reported.
     ''' </summary>
     Private Sub SaveFeeToDB()
         Dim i As Integer
 
         Dim oFin As New FinFee
+        Dim bFailed As Boolean = False
         oFin.SetService(G_objService)
         For i = 0 To CtlGridEdit1.Rows - 1
             ' Column 0 holds the saved OrderFeeID. A positive value reloads that fee, and a fee
@@ -273,6 +276,7 @@ Public Class TMSOrderItemQuick
                     If oFin.SaveToDBNew() Then
                     Else
                         G_objService.Sys_WriteDebug("", oFin.ErrorMessage)
+                        bFailed = True
                     End If
                 Case Else
                     oFin.Obj_Acc.MakingDate = Now
@@ -290,15 +294,20 @@ Public Class TMSOrderItemQuick
                             CtlGridEdit1.CellData(i, 0) = oFin.Obj_Fee.OrderFeeID
                         Else
                             G_objService.Sys_WriteDebug("", oFin.ErrorMessage)
+                            bFailed = True
                         End If
                     End If
             End Select
 
 
         Next
-        ' The success message and the dialog close are written even when some saves failed.
-        Response.Write("<script>alert('" & "Save Successfully!" & "'); parent.G_DialogClose(" & 1 & ");</script>")
-        CtlGridEdit1.ClearGridCtl(0)
+        ' The success message and the dialog close are written only when every save succeeded.
+        If bFailed Then
+            Response.Write("<script>alert('" & "Save failed!" & "');</script>")
+        Else
+            Response.Write("<script>alert('" & "Save Successfully!" & "'); parent.G_DialogClose(" & 1 & ");</script>")
+            CtlGridEdit1.ClearGridCtl(0)
+        End If
 
 
     End Sub

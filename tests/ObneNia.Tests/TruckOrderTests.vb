@@ -437,4 +437,19 @@ Public Class TruckOrderTests
         Assert.Contains("Save Successfully!", d.Html)
         Assert.Equal("398|C-QUICK|1|70|10", Row("select a.FeeTypeNo||'|'||a.FeeObjectNo||'|'||a.CreditDebitType||'|'||a.TotalFeeAmount::float||'|'||a.UnitPrice::float from SvcAccount a join SvcOrderFee f on f.AccountID=a.AccountID where f.OrderBillID=@p0", o))
     End Sub
+
+    <Fact>
+    Public Sub OrderItemQuickOpensForAnOrderWithNoRouteAndSavesATemplatesFeeAmount()
+        Dim g As String = Guid.NewGuid().ToString("N").Substring(0, 6)
+        Dim o As Integer = NewOrder("C-QUICK", New Date(2026, 5, 7), 7)
+        PageDriver.Scalar("update SvcOrderBill set OrderPortID=null where OrderBillID=@p0", o)
+        PageDriver.Scalar("insert into MTFeeGroup(FeeGroupNo,FeeGroupNameC,FeeGroupType,CustomerNo) values ('QN'||@p0,'无线路运价',3,'C-QUICK'); insert into TsInputFee(FeeGroupNo,FeeTypeNo,CreditDebitType,UnitPrice,UnitType) values ('QN'||@p0,'398',1,10,12)", g)
+        Dim d = PageDriver.Login()
+        d.Open("TMS/TMSOrderItemQuick.aspx?OrderBillID=" & o & "&CreditDebitType=1&otype=1")
+        Assert.Equal("C-QUICK", d.Value("CtlGridEdit1$9_1"))
+        d.Post("", PageDriver.Fields("mtFeeGroupNo", "QN" & g))
+        d.Post("BtnSave")
+        Assert.Contains("Save Successfully!", d.Html)
+        Assert.Equal("398|70", Row("select a.FeeTypeNo||'|'||a.TotalFeeAmount::float from SvcAccount a join SvcOrderFee f on f.AccountID=a.AccountID where f.OrderBillID=@p0", o))
+    End Sub
 End Class
