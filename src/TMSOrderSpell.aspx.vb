@@ -45,6 +45,11 @@ Public Class TMSOrderSpell
             End If
         Next
 
+        If blnSave AndAlso strKeyList.Length = 0 Then
+            Response.Write("<script>alert('请先选择订单！');</script>")
+            blnSave = False
+        End If
+
         If blnSave Then
             Dim strUpdateSQL As String = ""
 
