@@ -83,7 +83,7 @@ Public Class TMSSpecialFeeRec
                 If lCreditDebitType = 1 Then
                     oFinFee.Obj_Acc.FeeObjectNo = oOBill.Obj_Customer.CustomerNo
                 End If
-                mtSectionNo.AttSQL = "And Innertype=2 And DepartmentNo='" & Replace(mtFeeObjectNo.Value, "'", "''") & "'"
+                mtSectionNo.AttSQL = "And Innertype=2 And DepartmentNo='" & Replace(oFinFee.Obj_Acc.FeeObjectNo, "'", "''") & "'"
                 ShowFrObj()
             End If
         Else
