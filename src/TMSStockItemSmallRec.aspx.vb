@@ -36,12 +36,12 @@ Public Class TMSStockItemSmallRec
                         nmCargoItemWT.Value = oTrkCargoItem.CargoItemWT
                         nmCargoItemVol.Value = oTrkCargoItem.CargoItemVol
                         lMyTrkStockID = oTrkStockItem.TrkStockID
-                        ' The site shown here comes from the railway's ArriveNo, but saving writes
-                        ' it to TrkStock.StockSiteNo instead.
-                        strSQL = "Select ArriveNo from WMSRailway where RailwayID=" & oTrkCargoItem.RailwayID
+                        ' The site shown here comes from TrkStock.StockSiteNo, the same field that
+                        ' saving writes to.
+                        strSQL = "Select StockSiteNo from TrkStock where TrkStockID=" & lMyTrkStockID
                         TTTt = G_objService.DB_ExecSelectSQLTable(strSQL, FALSE)
                         If TTTt.Rows.Count > 0 Then
-                            mtStockSiteNo.Value = G_objService.SB_MyTrim(TTTt.Rows(0)("ArriveNo"))
+                            mtStockSiteNo.Value = G_objService.SB_MyTrim(TTTt.Rows(0)("StockSiteNo"))
                         End If
                     End If
                 End If

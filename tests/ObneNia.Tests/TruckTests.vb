@@ -14,7 +14,7 @@ Public Class TruckTests
         Dim d = PageDriver.Login()
         d.Open("TMS/TMSStockItemSmallRec.aspx?TrkStockItemID=" & i)
         Assert.Equal("CODE-9", d.Value("txtCargoItemCodeNo"))
-        Assert.Equal("ST-A", d.Value("mtStockSiteNo"))
+        Assert.Equal("OLD", d.Value("mtStockSiteNo"))
         d.Post("BtnSave", PageDriver.Fields("nmCargoItemQty", "3", "nmCargoItemWT", "6.5", "mtStockSiteNo", "ST-B"))
         Assert.Equal(3D, CDec(PageDriver.Scalar("select StickDtlSmallQty from TrkStockDetail where TrkStockDetailID=@p0", dt)))
         Assert.Equal(6.5D, CDec(PageDriver.Scalar("select StockDtlSmallWT from TrkStockDetail where TrkStockDetailID=@p0", dt)))
