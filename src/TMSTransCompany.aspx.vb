@@ -55,6 +55,9 @@ Partial Public Class TMSTransCompany
             oTrkCarBill.SubMakeCarBillStatusChg(oTrkCarBill.TrkCarBillID, CType(5, AWSysBase.SysConst.TMSCarBillStatus), Now, False)
 
             lNewCarBillID = G_objService.SB_MyVal(oTrkCarBill.TrkCarBillID)
+        Else
+            Response.Write("<script>alert('" & System.Web.HttpUtility.JavaScriptStringEncode(oTrkCarBill.ErrorMessage) & "')</script>")
+            Exit Sub
         End If
 
         If lMyCarBillID > 0 Then
@@ -72,8 +75,6 @@ Partial Public Class TMSTransCompany
                 dtTemp = G_objService.DB_ExecSelectSQLTable(strSQL)
 
 
-                ' lNewCarBillID stays 0 when the new waybill failed to save, and then no rows are
-                ' moved.
                 If lNewCarBillID > 0 Then
                     G_objService.DB_ExecUpdateSQL("Update TrkTransBill set TrkCarBillID=" & lNewCarBillID & " Where TrkCarBillID=" & lMyCarBillID)
                     G_objService.DB_ExecUpdateSQL("Update TrkCarBill set CarBillStatus=5 Where TrkCarBillID=" & lNewCarBillID)
