@@ -282,6 +282,10 @@ Public Class TMSTransItemSignQuantity
                             If G_objService.DB_ExecUpdateSQL("Update TrkCargoItem Set CargoItemSignDate=GETDATE() Where TrkCargoItemID=" & lMyOrderCargoItem, False) = False Then
                                 Me.m_strErrorMsg = "运单签收数量登记错误!"
                             End If
+                        Else
+                            Me.m_strErrorMsg = "运单签收数量登记错误!"
+                            Me.lok = 1
+                            Exit Sub
                         End If
 
                     End If
