@@ -53,6 +53,8 @@ Partial Public Class TMSTruckBillRec : Inherits AWWebSvrCtl.SysPageBase
                 Else
                     m_strErrorMsg = "objStatus=" & CType(oTruckBill.ObjStatus, Integer) & "Save Data Error!" & oTruckBill.ErrorMessage
                 End If
+            Else
+                m_strErrorMsg = "Load Data Error!" & oTruckBill.ErrorMessage
             End If
         End If
     End Sub
