@@ -109,7 +109,7 @@ Public Class TMSTruckItemUnOpQuantity
         VolStr = "onkeyup|OnGridTotalVol(%ROW%," & CtlGridEdit1.CvtColNameToIdx("TransArriVol") & "," & CtlGridEdit1.CvtColNameToIdx("TransItemSmallVol") & "," & CtlGridEdit1.CvtColNameToIdx("CargoItemPerWT") & ")"
         CtlGridEdit1.ColAttScript(CtlGridEdit1.CvtColNameToIdx("Vol")) = VolStr
         CtlGridEdit1.ColAttScript(CtlGridEdit1.CvtColNameToIdx("TransItemSmallVol")) = VolStr
-        CtlGridEdit1.ColAttScript(CtlGridEdit1.CvtColNameToIdx("CargoItemPerWT")) = VolStr
+        CtlGridEdit1.ColAttScript(CtlGridEdit1.CvtColNameToIdx("CargoItemPerWT")) = NumStr & ";" & WtStr.Substring(WtStr.IndexOf("|") + 1) & ";" & VolStr.Substring(VolStr.IndexOf("|") + 1)
 
         ' The button caption and tooltip are read from stored captions on every request.
         BtnSave.Value = G_objService.DB_GetFieldCaption(7004008)
