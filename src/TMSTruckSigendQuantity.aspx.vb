@@ -100,11 +100,12 @@ Partial Public Class TMSTruckSigendQuantity
         CtlGridEdit1.ColAttScript(CtlGridEdit1.CvtColNameToIdx("TransItemBadQty")) = jScript
         CtlGridEdit1.ColAttScript(CtlGridEdit1.CvtColNameToIdx("TransItemBadWT")) = jScript
         CtlGridEdit1.ColAttScript(CtlGridEdit1.CvtColNameToIdx("CargoItemPerWT")) = jScript
+        Dim jBadScript As String = jScript
 
         jScript = "onkeyup|OnGridTotalSmallQty(%ROW%," & CtlGridEdit1.CvtColNameToIdx("TransItemSmallQty") & "," & CtlGridEdit1.CvtColNameToIdx("TransItemSmallWT") & "," & CtlGridEdit1.CvtColNameToIdx("CargoItemPerWT") & ")"
         CtlGridEdit1.ColAttScript(CtlGridEdit1.CvtColNameToIdx("TransItemSmallQty")) = jScript
         CtlGridEdit1.ColAttScript(CtlGridEdit1.CvtColNameToIdx("TransItemSmallWT")) = jScript
-        CtlGridEdit1.ColAttScript(CtlGridEdit1.CvtColNameToIdx("CargoItemPerWT")) = jScript
+        CtlGridEdit1.ColAttScript(CtlGridEdit1.CvtColNameToIdx("CargoItemPerWT")) = jBadScript & ";" & jScript.Replace("onkeyup|", "")
 
         BtnSave.Value = G_objService.DB_GetFieldCaption(7004008) '"保存"
         BtnSave.Attributes("title") = G_objService.DB_GetFieldCaption(7004009) '"保存修改的数据"
@@ -229,6 +230,9 @@ Partial Public Class TMSTruckSigendQuantity
                 oTrkCarBill_Status.PushCarBillnotification(lMyTrkCarBillID, 3, dtOrderNode9Date.Value.ToString("yyyy-MM-dd HH:mm:ss"))
             End If
 
+        Else
+            m_strErrorMsg = "车单状态更新失败!"
+            lok = 0
         End If
 
     End Sub
