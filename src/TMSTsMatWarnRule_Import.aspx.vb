@@ -114,16 +114,19 @@ Public Class TMSTsMatWarnRule_Import
         Next
 
         ' Row 0 is the header row, so data starts at row 1.
-        For rowIndex As Integer = 1 To ws.PhysicalNumberOfRows - 1
+        For rowIndex As Integer = 1 To ws.LastRowNum
             ' The header row supplies the column names for every data row.
             Dim myRow1 As XSSFRow = DirectCast(ws.GetRow(0), XSSFRow)
             Dim myRow2 As XSSFRow = DirectCast(ws.GetRow(rowIndex), XSSFRow)
+            If myRow2 Is Nothing Then
+                Continue For
+            End If
 
             Dim dr As DataRow = dt.NewRow
             dt.Rows.Add(dr)
-            ' The scan runs up to the data row's cell count. An index with no cell gives Nothing
+            ' The scan runs up to the data row's last cell. An index with no cell gives Nothing
             ' and is skipped below.
-            For cellIndex As Integer = 0 To myRow2.PhysicalNumberOfCells
+            For cellIndex As Integer = 0 To myRow2.LastCellNum - 1
                 Dim myCell1 As XSSFCell = DirectCast(myRow1.GetCell(cellIndex), XSSFCell)
                 Dim myCell2 As XSSFCell = DirectCast(myRow2.GetCell(cellIndex), XSSFCell)
                 ' A cell missing in either the header row or the data row leaves that column unset
@@ -159,6 +162,9 @@ Public Class TMSTsMatWarnRule_Import
             Case CellType.String
                 Return G_objService.SB_MyTrim(cell.StringCellValue)
             Case CellType.Formula
+                If cell.CachedFormulaResultType = CellType.Numeric Then
+                    Return G_objService.SB_MyTrim(cell.NumericCellValue)
+                End If
                 Return G_objService.SB_MyTrim(cell.StringCellValue)
             Case CellType.Blank
                 Return ""
@@ -214,9 +220,12 @@ Public Class TMSTsMatWarnRule_Import
             dt.Columns.Add(a, Type.GetType("System.String"))
         Next
 
-        For rowIndex As Integer = 1 To ws.PhysicalNumberOfRows - 1
+        For rowIndex As Integer = 1 To ws.LastRowNum
             Dim myRow1 As HSSFRow = DirectCast(ws.GetRow(0), HSSFRow)
             Dim myRow2 As HSSFRow = DirectCast(ws.GetRow(rowIndex), HSSFRow)
+            If myRow2 Is Nothing Then
+                Continue For
+            End If
 
             Dim dr As DataRow = dt.NewRow
             dt.Rows.Add(dr)
@@ -473,7 +482,7 @@ Public Class TMSTsMatWarnRule_Import
                 End If
                 strProfitCenterNo = oSet.Rows(0).Item("ProfitCenterNo")
             End If
-            If G_objService.SB_MyTrim(dr.Item("OrderType")) < 0 Then
+            If Me.G_objService.SB_MyVal(dr.Item("OrderType")) < 0 Then
                 Dim drt As DataRow = dt.NewRow()
                 dt.Rows.Add(drt)
                 For Each oDC As DataColumn In dataSource.Columns

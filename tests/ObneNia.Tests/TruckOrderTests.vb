@@ -407,6 +407,28 @@ Public Class TruckOrderTests
     End Sub
 
     <Fact>
+    Public Sub TsMatWarnRuleImportReadsTheRowsAfterABlankRowAndAnEmptyOrderType()
+        Dim g As String = Guid.NewGuid().ToString("N").Substring(0, 6)
+        PageDriver.Scalar("insert into MTObject(ObjectNo,ObjectNameC) values ('IC'||@p0,'导入客户'||@p0); insert into MTCity(CityNo,CityNameC) values ('IA'||@p0,'杭州'||@p0),('IB'||@p0,'宁波'||@p0); insert into MTFeeType(FeeTypeNo,FeeTypeNameC,InnerType) values ('IF'||@p0,'干线运费'||@p0,2)", g)
+        Dim aHead() As String = {"费用模板名称", "客户", "始发站点", "目的站点", "线路", "费用类型", "收付", "数量类型", "单价(主)", "订单类型"}
+        Dim wb As New NPOI.XSSF.UserModel.XSSFWorkbook()
+        Dim ws = wb.CreateSheet("模板")
+        For Each r As Integer In {0, 1, 3}
+            Dim oRow = ws.CreateRow(r)
+            For c As Integer = 0 To aHead.Length - 2
+                oRow.CreateCell(c).SetCellValue(If(r = 0, aHead(c), {"模板" & r & g, "导入客户" & g, "杭州" & g, "宁波" & g, "杭甬" & g, "干线运费" & g, "应收", "托单重量(吨)", "55"}(c)))
+            Next
+            If r = 0 Then oRow.CreateCell(aHead.Length - 1).SetCellValue(aHead(aHead.Length - 1))
+        Next
+        Dim ms As New IO.MemoryStream()
+        wb.Write(ms)
+        Dim d = PageDriver.Login()
+        d.Open("TMS/TMSTsMatWarnRule_Import.aspx")
+        d.PostFile("BtnSave", "SelectFile", "rates.xlsx", ms.ToArray())
+        Assert.Equal(2L, CLng(PageDriver.Scalar("select count(*) from MTFeeGroup where FeeGroupNameC in ('模板1'||@p0,'模板3'||@p0)", g)))
+    End Sub
+
+    <Fact>
     Public Sub GetSignNumRunsTheSignedDeliverySyncOnlyWhenItsEDIMethodIsSetUp()
         PageDriver.Scalar("update SysEDIOpMTType set ValidFlag=0 where EDIOpMethod='TMS.SignDeliverybill'")
         Dim d = PageDriver.Login()
