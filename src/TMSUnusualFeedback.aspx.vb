@@ -71,6 +71,9 @@ Partial Public Class TMSUnusualFeedback
                     oTrkAccident.AcdGeneralManagerDate = Now
                     oTrkAccident.AcdGeneralManagerPresonNo = G_objService.LG_GetParaStr(101)
             End Select
+        Else
+            Response.Write("<script >alert('提交意见失败！');parent.G_DialogClose();</script>")
+            Exit Sub
         End If
 
         If oTrkAccident.SaveToDB = False Then
