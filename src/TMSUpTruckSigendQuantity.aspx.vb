@@ -122,7 +122,7 @@ Public Class TMSUpTruckSigendQuantity
                 ' of 30, 10 already signed, bad 2, small 1 and 25 entered: 10 + 25 - 2 - 1 = 32,
                 ' which is over 30.
                 If oTrkCargoItem.CargoItemSignWT + CtlGridEdit1.CellData(ii, CtlGridEdit1.CvtColNameToIdx("TransItemSignWT")) - oTrkCargoItem.CargoItemBadWT - oTrkCargoItem.CargoItemSmallWT > oTrkCargoItem.CargoItemWT Then
-                    m_strErrorMsg &= vbCrLf & " 第 " & ii & "行，签收吨数已超出，请核实数据。"
+                    m_strErrorMsg &= vbCrLf & " 第 " & (ii + 1) & "行，签收吨数已超出，请核实数据。"
                 End If
             End If
         Next
@@ -179,7 +179,7 @@ Public Class TMSUpTruckSigendQuantity
                         End If
                     End If
                 Next
-                m_strErrorMsg = "运单签收成功!"
+                If m_strErrorMsg.Length = 0 Then m_strErrorMsg = "运单签收成功!"
             End If
         End If
     End Sub
