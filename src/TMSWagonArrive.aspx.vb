@@ -43,6 +43,7 @@ Public Class TMSWagonArrive
 
         ' Stops one short of the last split entry, so each list is expected to end with a comma.
         ' For example, "5,7," splits into three parts, and only 5 and 7 are processed.
+        Dim strFailMsg As String = ""
         For ii As Integer = 0 To arrKey.Length - 2
             ' Empty entries count as zero, so a blank amount means none.
             Dim StockItemID As Integer = IIf(arrKey(ii) = "", 0, G_objService.SB_MyVal(arrKey(ii)))
@@ -54,7 +55,7 @@ Public Class TMSWagonArrive
             Dim dItemBadWT As Decimal = IIf(arrStkItamBadInQWT(ii) = "", 0, G_objService.SB_MyVal(arrStkItamBadInQWT(ii)))
             Dim dItemBadVol As Decimal = IIf(arrStkItamBadInVol(ii) = "", 0, G_objService.SB_MyVal(arrStkItamBadInVol(ii)))
             If Not (StockItemID > 0) Then
-                m_strErrorMsg = "ID获取失败。"
+                strFailMsg &= "ID获取失败。"
             End If
             Dim oTrkStockItem As New Tatium.AWTruckMain.TrkStockItem
             oTrkStockItem.SetService(G_objService)
@@ -65,12 +66,15 @@ Public Class TMSWagonArrive
                     G_objService.DB_ExecUpdateSQL("Update TrkCargoItem Set RailWayStationDate='" & dtOrderNode3Date.Value & "' Where TrkCargoItemID=" & oTrkStockItem.TrkCargoItemID, False)
                     m_strErrorMsg = "操作成功！"
                 Else
-                    m_strErrorMsg = oTrkStockItem.ErrorMessage
+                    strFailMsg &= oTrkStockItem.ErrorMessage
                 End If
             Else
-                m_strErrorMsg = "ID加载数据失败。"
+                strFailMsg &= "ID加载数据失败。"
             End If
         Next
+        If strFailMsg <> "" Then
+            m_strErrorMsg = strFailMsg
+        End If
         ' lok is set after the loop whatever the result of each row.
         lok = 1
     End Sub

@@ -138,6 +138,22 @@ Public Class TruckTests
     End Sub
 
     <Fact>
+    Public Sub WagonArriveReportsAnItemThatFailsBeforeOneThatGoesIn()
+        Dim s As Integer = NewId("insert into TrkStock(StockSiteNo) values ('W2') returning TrkStockID")
+        Dim i1 As Integer = NewId("with c as (insert into TrkCargoItem(CargoItemQty) values (10) returning TrkCargoItemID) insert into TrkStockItem(TrkStockID,TrkCargoItemID) select @p0,TrkCargoItemID from c returning TrkStockItemID", s)
+        Dim i2 As Integer = NewId("with c as (insert into TrkCargoItem(CargoItemQty) values (10) returning TrkCargoItemID) insert into TrkStockItem(TrkStockID,TrkCargoItemID) select @p0,TrkCargoItemID from c returning TrkStockItemID", s)
+        Dim d = PageDriver.Login()
+        d.Open("TMS/TMSWagonArrive.aspx")
+        d.Post("BtnSave", PageDriver.Fields("lkey", i1 & ",", "ItemStkQty", "10,", "ItemStkWT", ",", "ItemStkVol", ",", "StockItemSmallQty", ",",
+                                            "StockItemBadInQty", ",", "StockItemBadInQWT", ",", "StockItemBadInVol", ",", "dtOrderNode3Date", "2026-12-02 10:00"))
+        d.Open("TMS/TMSWagonArrive.aspx")
+        d.Post("BtnSave", PageDriver.Fields("lkey", i1 & "," & i2 & ",", "ItemStkQty", "10,10,", "ItemStkWT", ",,", "ItemStkVol", ",,", "StockItemSmallQty", ",,",
+                                            "StockItemBadInQty", ",,", "StockItemBadInQWT", ",,", "StockItemBadInVol", ",,", "dtOrderNode3Date", "2026-12-02 10:00"))
+        Assert.Contains("已到站入库", d.Html)
+        Assert.Equal(1L, CLng(PageDriver.Scalar("select count(*) from TrkStockDetail where TrkStockItemID=@p0", i2)))
+    End Sub
+
+    <Fact>
     Public Sub CargoItemWagonQuantityShowsItemsNotYetInAndSavesDamagedAndSmallUnits()
         Dim o As Integer = NewId("insert into SvcOrderBill default values returning OrderBillID")
         Dim c As Integer = NewId("insert into TrkCargoItem(OrderBillID,TrkCargoNo,CargoItemQty) values (@p0,'WQ-1',10) returning TrkCargoItemID", o)
