@@ -84,7 +84,7 @@ Public Class TMSHBLFeeQuickGroup
                 Me.CtlGridEdit1.CellData(i, Me.CtlGridEdit1.CvtColNameToIdx("CurrencyType")) = oMakeFee.PriceFeeItems.Item(i).CurrencyType
                 Me.CtlGridEdit1.CellData(i, Me.CtlGridEdit1.CvtColNameToIdx("UnitPrice")) = oMakeFee.PriceFeeItems.Item(i).UnitPrice
                 Me.CtlGridEdit1.CellData(i, Me.CtlGridEdit1.CvtColNameToIdx("Unit")) = oMakeFee.PriceFeeItems.Item(i).Unit
-                Me.CtlGridEdit1.CellData(i, Me.CtlGridEdit1.CvtColNameToIdx("TotalTaxAmount")) = oMakeFee.PriceFeeItems.Item(i).FeeAmount
+                Me.CtlGridEdit1.CellData(i, Me.CtlGridEdit1.CvtColNameToIdx("TotalFeeAmount")) = oMakeFee.PriceFeeItems.Item(i).FeeAmount
                 Me.CtlGridEdit1.CellData(i, Me.CtlGridEdit1.CvtColNameToIdx("TaxAmount")) = oMakeFee.PriceFeeItems.Item(i).TaxAmount
                 Me.CtlGridEdit1.CellData(i, Me.CtlGridEdit1.CvtColNameToIdx("ClassNo")) = oMakeFee.PriceFeeItems.Item(i).ClassNo
                 Me.CtlGridEdit1.CellData(i, Me.CtlGridEdit1.CvtColNameToIdx("FeeNote")) = oMakeFee.PriceFeeItems.Item(i).FeeNote
@@ -162,6 +162,8 @@ Public Class TMSHBLFeeQuickGroup
                 ' cut off by Left(feeorder, Length - 1) where the list is used.
                 feeorder = feeorder & "'" & Replace(rorder.Fields.Item("begin").Value & "", "'", "''") & "-" & Replace(rorder.Fields.Item("end").Value & "", "'", "''") & "',"
             Next
+        Else
+            feeorder = "'',"
         End If
         '*****end
 
@@ -291,7 +293,7 @@ Public Class TMSHBLFeeQuickGroup
                 CType(oFin.Obj_Acc, SvcAccount).InnerType = 100
                 CType(oFin.Obj_Acc, SvcAccount).MakingDate = Now
                 CType(oFin.Obj_Acc, SvcAccount).MakingPersonNo = G_objService.LG_GetParaStr(101)
-                CType(oFin.Obj_Acc, SvcAccount).MakingDate = Now
+                CType(oFin.Obj_Fee, SvcOrderFee).MakingDate = Now
                 CType(oFin.Obj_Fee, SvcOrderFee).MakingPersonNo = G_objService.LG_GetParaStr(101)
                 CType(oFin.Obj_Fee, SvcOrderFee).DepartmentNo = G_objService.LG_GetParaStr(100)
 

@@ -111,7 +111,7 @@ Public Class TruckFeeTests
         PageDriver.Scalar("insert into TsInputFee (FeeGroupNo, FeeTypeNo, DefObjectNo, CreditDebitType, AccountType, CurrencyType, UnitPrice, UnitType, MinFee) values (@p0, 'TF2', @p1, 0, 0, 0, 80, 0, 0), (@p0, 'TF3', @p1, 0, 0, 0, 50, 0, 70)", g, strCarrier)
         d.Open("TMS/TMS_HBLFeeQuickGroup.aspx?CarBillID=" & b & "&CreditDebitType=0&otype=2")
         d.Post("", PageDriver.Fields("mtFeeGroupNo", g))
-        Assert.Equal("TF2|80|TF3|70|", d.Value("CtlGridEdit1$0_2") & "|" & d.Value("CtlGridEdit1$0_12") & "|" & d.Value("CtlGridEdit1$1_2") & "|" & d.Value("CtlGridEdit1$1_12") & "|" & d.Value("CtlGridEdit1$2_2"))
+        Assert.Equal("TF2|80|TF3|70|", d.Value("CtlGridEdit1$0_2") & "|" & d.Value("CtlGridEdit1$0_10") & "|" & d.Value("CtlGridEdit1$1_2") & "|" & d.Value("CtlGridEdit1$1_10") & "|" & d.Value("CtlGridEdit1$2_2"))
         d.Post("BtnSave", PageDriver.Fields("CtlGridEdit1$0_10", "80", "CtlGridEdit1$1_10", "70"))
         Assert.Equal(String.Format("TF2:80:{0}:{1},TF3:70:{0}:{1}", o800, b), CStr(PageDriver.Scalar("select string_agg(a.FeeTypeNo||':'||a.TotalFeeAmount::float8||':'||a.OrderBillID||':'||f.TrkCarBillID, ',' order by a.FeeTypeNo) from SvcAccount a join SvcOrderFee f on f.AccountID=a.AccountID where f.TrkCarBillID=@p0 and a.FeeTypeNo in ('TF2','TF3') and a.FeeObjectNo=@p1 and a.CreditDebitType=0", b, strCarrier)))
 
@@ -175,6 +175,14 @@ Public Class TruckFeeTests
         d.Open("TMS/TMSOpAccount.aspx?Type=4&AccountID=" & f2)
         Assert.EndsWith("TMS/TMSInvoiceRec.aspx?MainKey=" & k, d.Url)
         Assert.Equal("FP" & strCustomer, d.Value("txtAccountCode"))
+    End Sub
+
+    <Fact>
+    Public Sub HBLFeeQuickGroupOpensForAnOrderWithAnAgentButNoPort()
+        Dim o As Integer = NewId("insert into SvcOrderBill (AgentNo) values ('AG-HBL') returning OrderBillID")
+        Dim d = PageDriver.Login()
+        d.Open("TMS/TMS_HBLFeeQuickGroup.aspx?OrderBillID=" & o & "&CreditDebitType=0")
+        Assert.Equal("1", d.Value("CtlGridEdit1$0_7"))
     End Sub
 
     <Fact>
