@@ -25,7 +25,8 @@ Partial Public Class TMSOrderBook
                 End If
             Else '新增状态 m_lKeyID=0 
                 ' These defaults are applied only on the first request for a new order. ShowFrObj
-                ' copies them into the controls, and the save reads them back from there.
+                ' copies them into the controls, and the save reads them back from there; those
+                ' with no control are set again when the new order is saved.
                 oOBL.Obj_OrderBill.MakingDate = Now
                 oOBL.Obj_OrderBill.ShippingDate = Now
                 oOBL.Obj_OrderBill.MakingPersonNo = G_objService.LG_GetParaStr(101)
@@ -75,7 +76,10 @@ Partial Public Class TMSOrderBook
         m_lInputChkIdx = 40000
         CtlTabExt1.FormPageIndex = 30000
         CtlTabExt1.TabPara(0) = CStr(m_lKeyID)
-        CtlTabExt1.TabPara(1) = CStr(oOBL.Obj_OrderBill.StatusOrderBillType)
+        If Me.IsPostBack = False Then
+            Me.ViewState("VS_OrderStatus") = CStr(oOBL.Obj_OrderBill.StatusOrderBillType)
+        End If
+        CtlTabExt1.TabPara(1) = CStr(Me.ViewState("VS_OrderStatus"))
     End Sub
     Private Sub BtnSave_ServerClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles BtnSave.ServerClick
         ' Page_Load has already run by this point, so the lookup filters and tab parameters are in
@@ -89,6 +93,8 @@ Partial Public Class TMSOrderBook
                 If (oOBL.SaveToDB() = True) Then
                     ' The stored status is set again so later postbacks treat the page as an edit.
                     Me.ViewState("VS_ObjStatus") = SysObjStatusConstants.STATUS_CONSTRUCTED '修正状态
+                    Me.ViewState("VS_OrderStatus") = CStr(oOBL.Obj_OrderBill.StatusOrderBillType)
+                    CtlTabExt1.TabPara(1) = CStr(Me.ViewState("VS_OrderStatus"))
                 Else
                     m_strErrorMsg = "objStatus=" & Convert.ToString(CInt(oOBL.ObjStatus)) & "Save Data Error!" & oOBL.ErrorMessage
                 End If
@@ -97,6 +103,9 @@ Partial Public Class TMSOrderBook
             End If
         Else
             SaveToObj()
+            oOBL.Obj_OrderBill.MakingDate = Now
+            oOBL.Obj_OrderBill.SectionNo = G_objService.LG_GetParaStr(111)
+            oOBL.Obj_Stock.StockCompanyNo = G_objService.LG_GetParaStr(110)
             oOBL.Obj_OrderBill.OBLInnerType = OrderQuoteBillType.ORDER
             oOBL.Obj_OrderBill.WholePartType = SysClassWholePartTypeConstants.FULLSHIPING
             oOBL.Obj_OrderBill.AirSeaType = SysAirSeaTypeticketConstants.LAND_TRANSPORT
@@ -212,7 +221,9 @@ Partial Public Class TMSOrderBook
         oOBL.Obj_Customer.DebitCount = CDec(Me.nmDebitCount.Value)
         oOBL.Obj_Shipper.Consignee = Me.txtConsignee.Value
         oOBL.Obj_OrderBill.MBLNote = Me.txtMBLNote.Value
-
+        oOBL.Obj_Quantity.QuantityCount = CDec(Me.nmQuantityCount.Value)
+        oOBL.Obj_Quantity.WeightCount = CDec(Me.nmWeightCount.Value)
+        oOBL.Obj_Quantity.VolumnCount = CDec(Me.nmVolumnCount.Value)
         oOBL.Obj_Quantity.NewWtCount = CDec(Me.nmNewWtCount.Value)
         oOBL.Obj_OrderBill.OrderBillNote = Me.txtOrderBillNote.Value
         oOBL.Obj_OrderBill.MBarCode = Me.txtMBarCode.Value
