@@ -85,19 +85,22 @@ Partial Public Class TrkTraceCarBillRec
                     Me.ViewState("VS_ObjStatus") = AWSysBase.SysConst.SysObjStatusConstants.objStatusEdit
                 Else
                     m_strErrorMsg = "objStatus=" + Convert.ToString(CInt(oTrkTrace.ObjStatus)) + "Save Data Error!" + oTrkTrace.ErrorMessage
+                    Exit Sub
                 End If
             Else
                 m_strErrorMsg = "Save Data But Load Error!" + oTrkTrace.ErrorMessage + "Key=" + strKey
+                Exit Sub
             End If
         Else
             SaveToObj()
-            If (oTrkCarBill.LoadFromDB(CInt(lCarID))) Then
+            If lCarID.Length > 0 AndAlso oTrkCarBill.LoadFromDB(CInt(lCarID)) Then
                 oTrkTrace.TrkCarBillID = oTrkCarBill.TrkCarBillID
             End If
             If oTrkTrace.SaveToDB Then
                 m_strErrorMsg = "新增成功"
             Else
                 m_strErrorMsg = "Save Data Error!" + oTrkTrace.ErrorMessage
+                Exit Sub
             End If
 
         End If
@@ -106,7 +109,7 @@ Partial Public Class TrkTraceCarBillRec
         Dim dtOrderIDs As DataTable = Nothing
         Dim dt As DataTable = Nothing
         strSql = "Select TrkTransBill.OrderBillID " +
-                 " From TrkTransBill Where TrkTransBill.TrkCarBillID =" & oTrkCarBill.TrkCarBillID
+                 " From TrkTransBill Where TrkTransBill.TrkCarBillID =" & oTrkTrace.TrkCarBillID
         dtOrderIDs = G_objService.DB_ExecSelectSQLTable(strSql, False)
 
         If (dtOrderIDs.Rows.Count > 0) Then

@@ -98,6 +98,16 @@ Public Class TruckTests
     End Sub
 
     <Fact>
+    Public Sub TraceCarBillRecSavesATraceOnAPageOpenedWithoutACarBill()
+        Dim strAddress As String = "G60 金华段" & Guid.NewGuid().ToString("N").Substring(0, 6)
+        Dim d = PageDriver.Login()
+        d.Open("TMS/TrkTraceCarBillRec.aspx")
+        d.Post("BtnSave", PageDriver.Fields("txtTraceAddress", strAddress, "ctCurrCBLStatus", "50"))
+        Assert.Contains("新增成功", d.Html)
+        Assert.Equal(1L, CLng(PageDriver.Scalar("select count(*) from TrkTrace where TraceAddress=@p0", strAddress)))
+    End Sub
+
+    <Fact>
     Public Sub CarDepartNeedsALoadedCarAndSetsItAndItsOrdersOnTheWay()
         PageDriver.Scalar("insert into MTSite(SiteNo,SiteNameC) values ('TRK-S1','嘉兴仓') on conflict do nothing")
         Dim o As Integer = NewId("insert into SvcOrderBill(StatusOrderBillType) values (30) returning OrderBillID")
