@@ -74,8 +74,9 @@ Partial Public Class TrkTraceOrderBillRec
                 Call SaveToObj()
                 If (oTrkTrace.SaveToDB()) Then
 
-                    ' OrderBillID must be numeric here; an empty value makes CInt throw after the
-                    ' entry is already saved.
+                    ' When OrderBillID is not in the query string, the saved entry's order bill is
+                    ' used.
+                    If lOBLID.Length = 0 Then lOBLID = CStr(oTrkTrace.OrderBillID)
                     If Me.oOBL.LoadFromDB(CInt(lOBLID)) Then
                         Dim strVisType As String = CStr(oTrkTrace.TraceVisType)
                         Dim oStatusOBL As New Tatium.AWTruckMain.TrkOrderBill

@@ -199,6 +199,17 @@ Public Class TruckTests
         Assert.False(PageDriver.Scalar("select PortOverDate from SvcOrderBill where OrderBillID=@p0", o) Is DBNull.Value)
     End Sub
     <Fact>
+    Public Sub TraceOrderBillRecSavesAnEntryOpenedByItsKeyAlone()
+        Dim o As Integer = NewId("insert into SvcOrderBill(OrderBillCode,StatusOrderBillType) values ('TO-2',5) returning OrderBillID")
+        Dim t As Integer = NewId("insert into TrkTrace(OrderBillID,CurrOBLStatus,TraceVisType,TraceAddress) values (@p0,5,0,'Dock 1') returning TrkTraceID", o)
+        Dim d = PageDriver.Login()
+        d.Open("TMS/TrkTraceOrderBillRec.aspx?MainKey=" & t)
+        Assert.Equal("TO-2", d.Value("txtOrderBillCode"))
+        d.Post("BtnSave", PageDriver.Fields("txtTraceAddress", "Dock 4"))
+        Assert.Contains("修改成功", d.Html)
+        Assert.Equal("Dock 4", CStr(PageDriver.Scalar("select TraceAddress from TrkTrace where TrkTraceID=@p0", t)))
+    End Sub
+    <Fact>
     Public Sub PicOrderShowListsOnlyThePicturesOfTheOrderOrDateType()
         Dim o As Integer = NewId("insert into SvcOrderBill(OrderBillCode) values ('PIC') returning OrderBillID")
         PageDriver.Scalar("insert into SvcOrderPic(OrderBillID,PicFileName,PicPath,DateTypeNo) values (@p0,'p1.jpg','x\p1.jpg','DT9'),(@p0,'p2.txt','p2.txt','DT9')", o)
