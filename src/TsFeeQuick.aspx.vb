@@ -79,11 +79,13 @@ Public Class TsFeeQuick
                     ' The page key always overrides the group, so every saved line belongs to this
                     ' group.
                     oTsInputFee.FeeGroupNo = strKey
-                    ' A failed save does not stop the loop and is not reported.
+                    ' A failed save is reported and stops the loop, leaving the window open.
                     If oTsInputFee.SaveToDB() Then
                         'Save OK
                     Else
                         'save Error
+                        Response.Write("<script>alert('Save failed.');</script>")
+                        Exit Sub
                     End If
                 Else
                     'do not find this fee
@@ -120,12 +122,14 @@ Public Class TsFeeQuick
                         'Save OK
                     Else
                         'save Error
+                        Response.Write("<script>alert('Save failed.');</script>")
+                        Exit Sub
                     End If
 
                 End If
             End If
         Next
-        ' The window closes after the loop whatever the save results were.
+        ' The window closes after the loop once every row has saved.
         Response.Write("<script>window.close();</script>")
 
     End Sub
