@@ -57,6 +57,8 @@ Public Class TsObjAddressReccontact
                     m_strErrorMsg = "Save Data Error!" + oTsObjAddressContact.ErrorMessage
 
                 End If
+            Else
+                m_strErrorMsg = "Load Data Error!" + oTsObjAddressContact.ErrorMessage
             End If
         Else
             SaveToObj()
