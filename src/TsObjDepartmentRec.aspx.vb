@@ -8,6 +8,7 @@ Public Class TsObjDepartmentRec
 
     Protected Sub Page_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         oTsDep.SetService(G_objService)
+        PrvCheck()
         If Not IsPostBack Then
             strObjNo = G_objService.SB_MyTrim(Request("ObjNo"))
             If m_lKeyID > 0 Then
