@@ -50,7 +50,11 @@ Public Class UnlockedJobExl
         If mySql.Rows.Count > 0 Then
 
             For i = 0 To mySql.Rows.Count - 1
-                Dim osheet As ISheet = oWork.CreateSheet(mySql.Rows(i)(1).ToString)
+                Dim sheetName As String = mySql.Rows(i)(1).ToString
+                If sheetName.Trim() = "" OrElse oWork.GetSheet(sheetName) IsNot Nothing Then
+                    sheetName = sheetName & mySql.Rows(i)(0).ToString
+                End If
+                Dim osheet As ISheet = oWork.CreateSheet(sheetName)
 
                 Dim orow0 As IRow = osheet.CreateRow(0)
                 orow0.Height = 960
@@ -128,7 +132,7 @@ Public Class UnlockedJobExl
                 Sqlx = Sqlx & "SUM(SvcAccount.TotalFeeAmount*(case when SvcAccount.ExchangeRate>0 then SvcAccount.ExchangeRate else 1 end)) from SvcHBill  "
                 Sqlx = Sqlx & "  left join SvcAccount on SvcAccount.HBillID=SvcHBill.HBillID where SvcHBill.MBLCloseFlag=0 and SvcAccount.CreditDebitType=0 and SvcAccount.ConfirmFlag=1 and (SvcAccount.TotalFeeAmount-SvcAccount.OverFeeAmount)<=0 and SvcAccount.InnerFeeType<>2 and SvcAccount.AccountType<>3  and svcaccount.Costcenter='" & mySql.Rows(i)(0).ToString & "'"
                 Sqlx = Sqlx & strAttSQL
-                Sqlx = Sqlx & "  group by svcaccount.Costcenter,SvcAccount.MakingDate"
+                Sqlx = Sqlx & "  group by svcaccount.Costcenter,REPLACE( RIGHT( CONVERT(varchar(7),SvcAccount.MakingDate,120),5),'-','')"
                 Dim Fstyle As ICellStyle = oWork.CreateCellStyle()
                 Dim Ffont As NPOI.SS.UserModel.IFont = oWork.CreateFont()
                 Fstyle.Alignment = HorizontalAlignment.CENTER
@@ -368,7 +372,7 @@ Public Class UnlockedJobExl
         Dim pSql As String
         pSql = "select MasterCode,Convert(varchar(100),(case when svchbill.ImExType =0 then svchbill.ETDDate when svchbill.airseatype=3 then svchbill.MakingDate else svchbill. ETADate end),23),left(convert(varchar,(case when svchbill.ImExType =0 then svchbill.ETDDate when svchbill.airseatype=3 then svchbill.MakingDate else svchbill. ETADate end),21),7),obj.ObjectNameC, SvcAccount.CurrencyType, "
         pSql = pSql + " (SvcAccount.OverFeeAmount), (SvcAccount.TotalFeeAmount - SvcAccount.OverFeeAmount), depno.DepartmentNameC, opdepno.DepartmentNameC,cosse.SectionNameC, MTSection.SectionNameC,ses.SectionNameC, SvcAccount.InvoiceCode, SvcAccount.FinOverDate, SvcAccount.PrintDate, SvcAccount.OverDate,dbo.Fun_FMSFinvoercode(SvcAccount.AccountID) , MTFeeType.FeeTypeNameC, "
-        pSql = pSql + "(case when SvcAccount.CreditDebitType=1 then SvcAccount.TotalFeeAmount else 0 end),(case when SvcAccount.CreditDebitType=0 then SvcAccount.TotalFeeAmount else 0 end),(case when SvcAccount.CreditDebitType=1 then SvcAccount.TotalFeeAmount*(case when SvcAccount.ExchangeRate>0 then SvcAccount.ExchangeRate else 0 end) else 0 end),(case when SvcAccount.CreditDebitType=0 then SvcAccount.TotalFeeAmount*(case when SvcAccount.ExchangeRate>0 then SvcAccount.ExchangeRate else 0 end) else 0 end),"
+        pSql = pSql + "(case when SvcAccount.CreditDebitType=1 then SvcAccount.TotalFeeAmount else 0 end),(case when SvcAccount.CreditDebitType=0 then SvcAccount.TotalFeeAmount else 0 end),(case when SvcAccount.CreditDebitType=1 then SvcAccount.TotalFeeAmount*(case when SvcAccount.ExchangeRate>0 then SvcAccount.ExchangeRate else 1 end) else 0 end),(case when SvcAccount.CreditDebitType=0 then SvcAccount.TotalFeeAmount*(case when SvcAccount.ExchangeRate>0 then SvcAccount.ExchangeRate else 1 end) else 0 end),"
         pSql = pSql + " SvcHBill.MBLClosedate,SvcOrderFee.OrderFeeNote from  SvcHBill inner join SvcOrderCustomer on SvcOrderCustomer.OrderCustomerID =SvcHBill.OrderCustomerID inner join SvcAccount on SvcAccount.HBillID =SvcHBill.HBillID left join SvcOrderFee on SvcOrderFee.AccountID =SvcAccount.AccountID left join MTObject obj on obj.ObjectNo=svcaccount.FeeObjectNo "
         pSql = pSql + "left join MTDepartment depno  on depno.DepartmentNo=SvcHBill.DepartmentNo left join MTDepartment opdepno on opdepno.DepartmentNo =SvcHBill.OPDepNo left join MTSection on MTSection.SectionNo =SvcHBill.OPSessionNo left join MTFeeType on MTFeeType.FeeTypeNo =SvcAccount.FeeTypeNo  left join MTSection ses on ses.SectionNo =SvcHBill.SectionNo left join MTSection cosse on cosse.SectionNo=svcaccount.Costcenter"
         pSql = pSql + " where  SvcHBill.DeleteFlag<>1 and SvcHBill.HBillID>0 and SvcAccount.CreditDebitType=0 and SvcAccount.ConfirmFlag=1 and (SvcAccount.TotalFeeAmount-SvcAccount.OverFeeAmount)<=0 and SvcAccount.InnerFeeType<>2 "

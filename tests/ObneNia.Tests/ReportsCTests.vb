@@ -39,6 +39,18 @@ Public Class ReportsCTests
         Assert.Equal(m, detail.GetRow(2).GetCell(0).StringCellValue)
     End Sub
 
+    ' a cost centre with no profit centre still gets a sheet, with one row for a month of accounts
+    <Fact>
+    Public Sub UnlockedJobExlNamesASheetWithoutAProfitCentreAndSumsAMonthOnOneRow()
+        Dim m As String = "RC" & Rnd.Next(1000000, 9999999)
+        PageDriver.Scalar("with h as (insert into SvcHBill (MasterCode, OrderCustomerID, ImExType, MakingDate, ETDDate, MBLCloseFlag, DeleteFlag) values (@p0, 920001, 0, '2024-03-05', '2024-03-06', 0, 0) returning HBillID) " &
+            "insert into SvcAccount (HBillID, FeeTypeNo, CreditDebitType, ConfirmFlag, AccountType, InnerFeeType, CurrencyType, ExchangeRate, TotalFeeAmount, OverFeeAmount, Costcenter, FeeObjectNo, MakingDate) " &
+            "select HBillID, 'RCF', 0, 1, 0, 0, 1, 7, 1000, 1000, @p0, 'RCOBJ01', v.d from h, (values (timestamp '2024-03-05'), (timestamp '2024-03-20')) v(d)", m)
+        Dim s = Book(PageDriver.Login(), "UnlockedJobExl.aspx?StrSQL=" & Uri.EscapeDataString(" and SvcHBill.MasterCode='" & m & "'")).GetSheet(m)
+        Assert.Equal("2403", s.GetRow(2).GetCell(0).StringCellValue)
+        Assert.Equal("合计：", s.GetRow(3).GetCell(0).StringCellValue)
+    End Sub
+
     ' the download is the workbook alone: no script or page markup after it
     <Theory>
     <InlineData("JobCostCenterExl")>
