@@ -135,7 +135,7 @@ Partial Public Class WMSInItemMultiQuickGroup
         ' Qty 0 and stay blank rows.
         strSQL = "Select oInMain.Fun_CanAddToPalletItem(WMSInItem.InItemID) as Qty,WMSInItem.* From WMSInItem Where WMSInItem.InItemID  in (" & strInItemIDs & ") "
         rs = G_objService.DB_ExecSelectSQL(strSQL, False)
-        If Not rs Is Nothing Then
+        If Not rs Is Nothing AndAlso Not rs.EOF Then
             ' The grid is cleared first so the reload replaces the rows instead of appending to
             ' them.
             CtlGridEdit1.ClearGridCtl(0)
