@@ -130,12 +130,12 @@ Partial Public Class WMSInItemQuickGroup
 
         For i As Integer = 0 To CtlGridEdit1.Rows - 1
 
-            ' Before each row the remaining quantity is read again, and only row 0's quantity is
-            ' lowered to it, so row 0 never asks for more than is still left on the line.
+            ' Before each row the remaining quantity is read again, and the current row's quantity is
+            ' lowered to it, so no row asks for more than is still left on the line.
             rsTemp = G_objService.DB_ExecSelectSQL("Select oInMain.Fun_CanAddToPalletItem(WMSInItem.InItemID) as Qty,WMSInItem.* from  WMSInItem where InItemID='" & lInItemID & "'", False)
             If rsTemp.EOF = False Then
-                If CtlGridEdit1.CellData(0, CtlGridEdit1.CvtColNameToIdx("InItemQty")) > G_objService.SB_MyVal(rsTemp.Fields("Qty").Value) Then
-                    CtlGridEdit1.CellData(0, CtlGridEdit1.CvtColNameToIdx("InItemQty")) = G_objService.SB_MyVal(rsTemp.Fields("Qty").Value)
+                If G_objService.SB_MyVal(CtlGridEdit1.CellData(i, CtlGridEdit1.CvtColNameToIdx("InItemQty"))) > G_objService.SB_MyVal(rsTemp.Fields("Qty").Value) Then
+                    CtlGridEdit1.CellData(i, CtlGridEdit1.CvtColNameToIdx("InItemQty")) = G_objService.SB_MyVal(rsTemp.Fields("Qty").Value)
                 End If
             End If
 
@@ -153,8 +153,8 @@ Partial Public Class WMSInItemQuickGroup
                 objPallet.PalletCargoNames = objCurInItem.InItemCargoName
                 objPallet.MakingDate = Now
                 objPallet.MakingPersonNo = G_objService.LG_GetParaStr(101)
-                ' Every pallet takes the freeze flag from row 0, not from its own row.
-                objPallet.PltFreezeFlag = G_objService.SB_MyVal(CtlGridEdit1.CellData(0, CtlGridEdit1.CvtColNameToIdx("PltFreezeFlag")))
+                ' Every pallet takes the freeze flag from its own row.
+                objPallet.PltFreezeFlag = G_objService.SB_MyVal(CtlGridEdit1.CellData(i, CtlGridEdit1.CvtColNameToIdx("PltFreezeFlag")))
                 objPallet.LocationNo = G_objService.SB_MyTrim(CtlGridEdit1.CellData(i, CtlGridEdit1.CvtColNameToIdx("LocationNo")))
 
                 If objPallet.SaveToDB(1) = True Then

@@ -291,6 +291,17 @@ Public Class WarehouseBillTests
     End Sub
 
     <Fact>
+    Public Sub ReceivedLineSplitOverTwoRowsPutsNoMoreThanIsLeftWithEachRowsFreezeFlag()
+        Dim a = MakeGoods(), d = PageDriver.Login()
+        Dim m = Id("insert into WMSInMain (InCustomerNo, WareHouseNo, ConfirmFlag) values (@p0, @p1, 1) returning InMainID", a(2), a(1))
+        Dim i = Id("insert into WMSInItem (InMainID, InItemCargoNo, InItemMatch1No, InItemStyleNo, InItemCodeNo, InItemQty, InQtyPerPackage, ConfirmFlag) values (@p0, @p1, '', '', '', 10, 3, 1) returning InItemID", m, a(0))
+        d.Open("WMSInItemQuickGroup.aspx?InItemID=" & i)
+        d.Post("BtnSave", PageDriver.Fields("CtlGridEdit1$0_4", "4", "CtlGridEdit1$0_6", "LA" & a(0), "CtlGridEdit1$new", "1", "CtlGridEdit1$1_4", "8", "CtlGridEdit1$1_5", "1", "CtlGridEdit1$1_6", "LB" & a(0)))
+        Assert.Equal(10, Id("select sum(PalletInCount) from WMSPalletDtl where InItemID=@p0", i))
+        Assert.Equal(1, Id("select p.PltFreezeFlag from WMSPalletDtl d join WMSPallet p on p.PalletID=d.PalletID where d.InItemID=@p0 and p.LocationNo=@p1 and d.PalletInCount=6", i, "LB" & a(0)))
+    End Sub
+
+    <Fact>
     Public Sub ReceivedLinesArePutEachOnAPalletAtTheLocationWithTheirExpiry()
         Dim a = MakeGoods(), loc = K("L"), d = PageDriver.Login()
         PageDriver.Scalar("update MTMaterial set KeepDay=30 where MaterialNo=@p0", a(0))
