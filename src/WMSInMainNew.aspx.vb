@@ -7,6 +7,7 @@ Partial Public Class WMSInMainRec
 
     Public lOBLID As Integer = -1
     Public lHBLID As Integer = -1
+    Private bInMainCodeChanged As Boolean = False
     Private Sub Page_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Both IDs are read on every request, postbacks included, because SaveToObj copies them
         ' into OrderBillID during a save.
@@ -85,6 +86,9 @@ Partial Public Class WMSInMainRec
             If oInMain.LoadFromDB(m_lKeyID) Then
                 SaveToObj()
                 If oInMain.SaveToDB(-1) Then
+                    If bInMainCodeChanged Then
+                        G_objService.DB_ExecSelectSQL("exec AW_WMSInItem 3," & Me.oInMain.InMainID, False) 'del
+                    End If
                     ' After a successful save, the page state is marked as loaded from the
                     ' database and the page is set up again around the saved InMainID.
                     ViewState("VS_ObjStatus") = SysObjStatusConstants.VS_OBJ_LOAD_FROM_DB
@@ -187,10 +191,10 @@ Partial Public Class WMSInMainRec
     Private Sub SaveToObj()
         If (oInMain.InMainCode <> (txtInMainCode.Value)) Then
 
-            ' When the receipt code differs from the stored one, the receipt's item rows are
-            ' removed first. This runs before InMainCode is overwritten below, so the comparison
-            ' sees the loaded code and not the form's.
-            G_objService.DB_ExecSelectSQL("exec AW_WMSInItem 3," & Me.oInMain.InMainID, False) 'del
+            ' When the receipt code differs from the stored one, this is noted so the receipt's
+            ' item rows are removed once the save succeeds. This runs before InMainCode is
+            ' overwritten below, so the comparison sees the loaded code and not the form's.
+            bInMainCodeChanged = True
         End If
 
         oInMain.InMainStatus = ctInMainStatus.Value
