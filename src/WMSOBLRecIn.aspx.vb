@@ -116,7 +116,9 @@ Public Class WMSOBLRecIn
 
             End If
         Else
-
+            If lMainKey > 0 Then
+                oOBL.LoadFromDB(lMainKey)
+            End If
         End If
 
 
@@ -150,7 +152,7 @@ Public Class WMSOBLRecIn
             Return False
         End If
         If lMainKey > 0 Then
-            ' The bill is reloaded because oOBL is empty on a postback. Fields not bound to a
+            ' The bill is reloaded here so the save starts from the stored values. Fields not bound to a
             ' control keep their stored values, and SaveToObj then overwrites only the bound ones.
             If (oOBL.LoadFromDB(lMainKey)) Then
                 SaveToObj()
@@ -188,6 +190,8 @@ Public Class WMSOBLRecIn
             SaveToObj()
             If oOBL.SaveToDB Then
                 PageAfterSaveInit(oOBL.Obj_OrderBill.OrderBillID, "", 0)
+            Else
+                m_strErrorMsg = "Save Data Error!" + oOBL.ErrorMessage
             End If
         End If
     End Function
@@ -286,6 +290,7 @@ Public Class WMSOBLRecIn
         oOBL.Obj_OrderBill.MakingDate = dtMakingDate.Value  '制单日期
         oOBL.Obj_Air.FreightPayType = ctFreightPayType.Value   '费用重量类型
         oOBL.Obj_Air.To2 = mtTo2.Value   '目的地(城市)
+        oOBL.Obj_OrderBill.MBarCode = txtMBarCode.Value  '铁箱号
         oOBL.Obj_Port.PreCarriage = txtPreCarriage.Value   '前程运输
         oOBL.Obj_OrderBill.VessleName = txtVessleName.Value   '船名
         oOBL.Obj_OrderBill.ShippingDate = dtShippingDate.Value   '离\到港
