@@ -1,7 +1,7 @@
 Imports AWSvcMain.SVCMainAidBase
 ''' <summary>
 ''' Page for creating or editing one outbound order held in an SvcCBWholeBill. The order is loaded
-''' on the first request and saved from the button.
+''' on every request and saved from the button.
 ''' </summary>
 Public Class WMSOBLRecOut
     Inherits AWWebSvrCtl.SysPageBase
@@ -60,6 +60,10 @@ Public Class WMSOBLRecOut
                 oOBL.Obj_Stock.StockCompanyNo = G_objService.LG_GetParaStr(110)
                 oOBL.Obj_Customer.CustomerNo = G_objService.DB_GetSystemValue(21070)
                 ShowFrObj()
+            End If
+        Else
+            If lMainKey > 0 Then
+                oOBL.LoadFromDB(lMainKey)
             End If
         End If
         ' Captions and client events are set on every request, not only the first.
@@ -148,8 +152,8 @@ Public Class WMSOBLRecOut
             oOBL.Obj_OrderBill.OrderBillCode = G_objService.FL_GenerateFlowNo(1020)
             txtOrderBillCode.Value = oOBL.Obj_OrderBill.OrderBillCode
             oOBL.Obj_OrderBill.Voyage = ""
-            ' SaveToObj then replaces ImExType, MakingDate and MakingPersonNo with the values in
-            ' the form.
+            ' SaveToObj then replaces ImExType, DepartmentNo, MakingDate and MakingPersonNo with the
+            ' values in the form.
             SaveToObj()
             If oOBL.SaveToDB() = True Then
                 PageAfterSaveInit(oOBL.Obj_OrderBill.OrderBillID)
@@ -230,6 +234,7 @@ Public Class WMSOBLRecOut
 
         oOBL.Obj_OrderBill.OrderBillCode = txtOrderBillCode.Value
         oOBL.Obj_OrderBill.DRCode = txtDRCode.Value
+        oOBL.Obj_OrderBill.DepartmentNo = mtDepartmentNo.Value
 
         oOBL.Obj_OrderBill.MBLNote = txtMBLNote.Value
         oOBL.Obj_OrderBill.ImExType = ctImExType.Value
@@ -284,6 +289,12 @@ Public Class WMSOBLRecOut
         oOBL.Obj_Custom.CustomDestType = ctCustomDestType.Value
         oOBL.Obj_Custom.OverPortDate = dtOverPortDate.Value
         oOBL.Obj_Custom.DocGetContactor = txtDocGetContactor.Value
+        oOBL.Obj_Quantity.QuantityCount = nmQuantityCount.Value
+        oOBL.Obj_Quantity.WeightCount = nmWeightCount.Value
+        oOBL.Obj_Quantity.VolumnCount = nmVolumnCount.Value
+        oOBL.Obj_SubQty.QuantityCount = nmSubQtyQuantityCount.Value
+        oOBL.Obj_SubQty.WeightCount = nmSubQtyWeightCount.Value
+        oOBL.Obj_SubQty.VolumnCount = nmSubQtyVolumnCount.Value
         '实重量
         oOBL.Obj_Quantity.NewWtCount = nmNewWtCount.Value
         oOBL.Obj_Quantity.FeeWeightCount = nmFeeWeightCount.Value

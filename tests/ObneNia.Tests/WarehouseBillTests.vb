@@ -134,6 +134,18 @@ Public Class WarehouseBillTests
     End Sub
 
     <Fact>
+    Public Sub WarehouseOutBillKeepsTheQuantitiesAndDepartmentEntered()
+        Dim a = MakeGoods(), dep = K("DP"), d = PageDriver.Login()
+        PageDriver.Scalar("insert into MTDepartment (DepartmentNo, DepartmentNameC) values (@p0, @p0)", dep)
+        d.Open("WMSOBLRecOut.aspx")
+        d.Post("BtnSave", PageDriver.Fields("mtCustomerNo", a(2), "mtStockCompanyNo", a(1), "mtDepartmentNo", dep, "nmQuantityCount", "5", "nmSubQtyWeightCount", "2.5"))
+        d.Open("WMSOBLRecOut.aspx?MainKey=" & KeyOf(d))
+        Assert.Equal("5", d.Value("nmQuantityCount"))
+        Assert.Equal("2.5", d.Value("nmSubQtyWeightCount"))
+        Assert.Equal(dep, d.Value("mtDepartmentNo"))
+    End Sub
+
+    <Fact>
     Public Sub WarehouseInBillKeepsItsTruckAndShowsOnTheHandheld()
         Dim a = MakeGoods(), drv = K("D"), d = PageDriver.Login()
         d.Open("WMSOBLRecIn.aspx")
