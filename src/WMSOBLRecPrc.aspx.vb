@@ -67,6 +67,9 @@ Public Class WMSOBLRecPrc
                 mtStockCompanyNo.Value = G_objService.LG_GetParaStr(110)
             End If
         Else
+            If lMainKey > 0 Then
+                oOBL.LoadFromDB(lMainKey)
+            End If
         End If
         m_lInputChkIdx = 45220
         CtlTabExt1.FormPageIndex = 10239
@@ -120,6 +123,8 @@ Public Class WMSOBLRecPrc
             SaveToObj()
             If oOBL.SaveToDB() = True Then
                 PageAfterSaveInit(oOBL.Obj_OrderBill.OrderBillID, "", 0)
+            Else
+                m_strErrorMsg = "Save Data Error!" & oOBL.ErrorMessage
             End If
         End If
     End Function
@@ -168,6 +173,9 @@ Public Class WMSOBLRecPrc
         oOBL.Obj_OrderBill.DepartmentNo = mtDepartmentNo.Value
         oOBL.Obj_OrderBill.SectionNo = mtSectionNo.Value
         oOBL.Obj_OrderBill.ShippingDate = dtShippingDate.Value
+        oOBL.Obj_Quantity.QuantityCount = nmQuantityCount.Value
+        oOBL.Obj_Quantity.WeightCount = nmWeightCount.Value
+        oOBL.Obj_Quantity.VolumnCount = nmVolumnCount.Value
         oOBL.Obj_OrderBill.MBLNote = txtMBLNote.Value
         oOBL.Obj_OrderBill.MakingPersonNo = mtMakingPersonNo.Value
         oOBL.Obj_OrderBill.MakingDate = dtMakingDate.Value

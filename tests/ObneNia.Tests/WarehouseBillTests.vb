@@ -178,6 +178,17 @@ Public Class WarehouseBillTests
         d.Open($"WMSSubTruckBillRec.aspx?MainKey={t}&OrderBillID={o}")
         Assert.Equal("3", d.Value("nmTrkQtyCount"))
     End Sub
+
+    <Fact>
+    Public Sub ProcessBillKeepsTheQuantitiesEntered()
+        Dim a = MakeGoods(), d = PageDriver.Login()
+        d.Open("WMSOBLRecPrc.aspx")
+        d.Post("BtnSave", PageDriver.Fields("mtCustomerNo", a(2), "mtStockCompanyNo", a(1), "nmQuantityCount", "4", "nmWeightCount", "8.5"))
+        Dim o = KeyOf(d)
+        Assert.Equal(4, Id("select TrkQtyCount from SvcTruckBill where OrderBillID=@p0", o))
+        d.Open("WMSOBLRecPrc.aspx?MainKey=" & o)
+        Assert.Equal("8.5", d.Value("nmWeightCount"))
+    End Sub
     <Fact>
     Public Sub WarehouseBusinessBillIsSavedWithItsHouseBillAndReopened()
         Dim a = MakeGoods(), bl = K("HB"), d = PageDriver.Login()
