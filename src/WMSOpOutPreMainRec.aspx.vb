@@ -22,11 +22,13 @@ Public Class WMSOpOutPreMainRec
 			If oOutPreMain.LoadFromDB(rstBarCode.Fields(0).Value) Then
 				VisibleTrue()
 				ShowFrObj()
+				SetDataByCustomer(oOutPreMain.OutPreMainID)
 			Else
+				VisibleFalse()
 				Me.m_strErrorMsg = "Load Data Error!" & oOutPreMain.ErrorMessage
-				Response.Write(oOutPreMain.ErrorMessage)
+				Response.Write(Server.HtmlEncode(oOutPreMain.ErrorMessage))
+				SetDataByCustomer(-1)
 			End If
-			SetDataByCustomer(oOutPreMain.OutPreMainID)
 		Else
 			VisibleFalse()
 			SetDataByCustomer(-1)
@@ -53,7 +55,11 @@ Public Class WMSOpOutPreMainRec
 		Dim adapter As New System.Data.Odbc.OdbcDataAdapter
 		adapter.SelectCommand = myCommand
 		Dim myDataSet As New DataSet
-		adapter.Fill(myDataSet, "PicPath")
+		Try
+			adapter.Fill(myDataSet, "PicPath")
+		Finally
+			myConnection.Dispose()
+		End Try
 		Me.grdMessage.DataSource = myDataSet
 		Me.grdMessage.DataBind()
 	End Sub
