@@ -231,6 +231,7 @@ Public Class WMSOrderSubFee
             If Not oRs.EOF Then
                 oFee.FeeObjectNo = G_objService.SB_MyTrim(oRs.Fields("FeeObjNo").Value)
             End If
+            oRs.Close()
         End If
 
     End Sub
