@@ -56,8 +56,9 @@ Public Class WMSOutMainRec
             End If
 
         Else
-
-
+            If m_lKeyID > 0 Then
+                oOutMain.LoadFromDB(m_lKeyID)
+            End If
         End If
         BtnSave.Value = G_objService.DB_GetFieldCaption(7004008)
         BtnSave.Attributes("title") = G_objService.DB_GetFieldCaption(7004009)
