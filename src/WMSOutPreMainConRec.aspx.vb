@@ -14,8 +14,8 @@ Partial Public Class WMSOutPreMainConRec
         ' decides whether the customer field is locked below.
         lOutPreMainID = G_objService.SB_MyVal(Request("MainKey"))
         If Not IsPostBack Then
-            ' Loading and defaults happen only on the first request. On postback the controls keep
-            ' their own posted values.
+            ' Filling the controls and setting defaults happen only on the first request. On
+            ' postback the controls keep their own posted values.
             If Me.m_lKeyID > 0 Then
                 If (oOutPreMain.LoadFromDB(Me.m_lKeyID)) Then
                     ' Single quotes are doubled before the value is put inside the quoted SQL
@@ -44,6 +44,9 @@ Partial Public Class WMSOutPreMainConRec
                 ShowFrObj()
             End If
         Else
+            If Me.m_lKeyID > 0 Then
+                oOutPreMain.LoadFromDB(Me.m_lKeyID)
+            End If
         End If
 
         Me.BtnSave.Value = G_objService.DB_GetFieldCaption(Fennoza.SysInterface.BaseSvrConst.sysWMSTruckOutPreBasic_DOptButton_btnSave)
@@ -236,7 +239,7 @@ Partial Public Class WMSOutPreMainConRec
         oOutPreMain.OutPreMainDriverTel = txtOutPreMainDriverTel.Value
         oOutPreMain.PickingFlag = ctPickingFlag.Value
         oOutPreMain.PickingDate = dtPickingDate.Value
-        mtPickingPerson.Value = oOutPreMain.PickingPerson
+        oOutPreMain.PickingPerson = mtPickingPerson.Value
         oOutPreMain.OutFeePayType = ctOutFeePayType.Value
         oOutPreMain.OutFeeGrpNo = mtOutFeeGrpNo.Value
         ' This is set on every save, whatever the form shows.
