@@ -52,6 +52,9 @@ Public Class WMSOutPreMainRec
             End If
         Else
             '程序中已经处理
+            If m_lKeyID > 0 Then
+                oOutPreMain.LoadFromDB(m_lKeyID)
+            End If
         End If
 
         '保存按钮的初始化
@@ -83,7 +86,7 @@ Public Class WMSOutPreMainRec
         End If
 
         ' These tab parameters are set on every request from oOutPreMain. On a postback the object
-        ' has not been loaded yet at this point.
+        ' is loaded above for an existing key.
         CtlTabExt1.FormPageIndex = 10110
         CtlTabExt1.TabPara(0) = CStr(m_lKeyID)
         CtlTabExt1.TabPara(1) = CStr(oOutPreMain.OrderBillID)
@@ -266,7 +269,7 @@ Public Class WMSOutPreMainRec
         oOutPreMain.OutPreMainDriverTel = txtOutPreMainDriverTel.Value
         oOutPreMain.PickingFlag = ctPickingFlag.Value
         oOutPreMain.PickingDate = dtPickingDate.Value
-        mtPickingPerson.Value = oOutPreMain.PickingPerson
+        oOutPreMain.PickingPerson = mtPickingPerson.Value
         oOutPreMain.OutFeePayType = ctOutFeePayType.Value
         oOutPreMain.OutFeeGrpNo = mtOutFeeGrpNo.Value
         '增加内稻
@@ -275,9 +278,8 @@ Public Class WMSOutPreMainRec
     End Sub
 
     ''' <summary>
-    ''' Runs at the end of every Page_Load. On a postback the record is not loaded before this
-    ''' point, because the click handler runs after Load, so the lock only reflects what oOutPreMain
-    ''' holds at that moment.
+    ''' Runs at the end of every Page_Load. For an existing key the record is loaded in Page_Load
+    ''' before this point, so the lock reflects what oOutPreMain holds at that moment.
     ''' </summary>
     Private Sub PrvCheck()
 

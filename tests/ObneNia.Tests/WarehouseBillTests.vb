@@ -104,6 +104,16 @@ Public Class WarehouseBillTests
     End Sub
 
     <Fact>
+    Public Sub PreIssueKeepsThePickerEntered()
+        Dim p = Id("insert into WMSOutPreMain (OutPreMainCode) values (@p0) returning OutPreMainID", K("PK")), d = PageDriver.Login()
+        For Each pg In {"WMSOutPreMainRec", "WMSOutPreMainConRec"}
+            d.Open(pg & ".aspx?MainKey=" & p)
+            d.Post("BtnSave", PageDriver.Fields("mtPickingPerson", pg))
+            Assert.Equal(pg, Str("select PickingPerson from WMSOutPreMain where OutPreMainID=@p0", p))
+        Next
+    End Sub
+
+    <Fact>
     Public Sub ScannedPreIssueShowsItsGoods()
         Dim a = MakeGoods(), bar = K("B").Substring(0, 7), d As New PageDriver()
         Dim p = Id("insert into WMSOutPreMain (OutPreBarCode, PreOutCustomerNo, OutPreMainCode) values (@p0, @p1, 'SC1') returning OutPreMainID", bar, a(2))
