@@ -38,14 +38,17 @@ Partial Class WMSOutSaleRec
                 mtWarehouseFromNo.Value = G_objService.LG_GetParaStr(SysConst.GlobeParaConst.GPC_WAREHOUSENO)
             End If
         Else
-
+            If m_lKeyID > 0 Then
+                Call oWMSOPOutSale.LoadFromDB(m_lKeyID)
+            End If
         End If
 
         BtnSave.Value = G_objService.DB_GetFieldCaption(7004008)
         BtnSave.Attributes("title") = G_objService.DB_GetFieldCaption(7004009)
-        ' This runs after ShowFrObj, so the flag always shows 1 whatever was stored, and SaveToObj
-        ' writes 1 back.
-        ctIsPayFlag.Value = 1
+        ' A new record defaults the flag to 1; a stored record keeps the value ShowFrObj shows.
+        If Not IsPostBack AndAlso m_lKeyID <= 0 Then
+            ctIsPayFlag.Value = 1
+        End If
 
         mtCustomerFromNo.SelPara = "CustomerFromNo"
         mtCustomerToNo.SelPara = "CustomerToNo"
@@ -53,7 +56,7 @@ Partial Class WMSOutSaleRec
         m_lInputChkIdx = 45400
 
         CtlTabExt1.FormPageIndex = 10220            '关联制单页面编号
-        ' On a postback the object has not been loaded here, so these hold its unloaded values.
+        ' On a postback the object is loaded again above, so these hold its stored values.
         CtlTabExt1.TabPara(0) = oWMSOPOutSale.OutPreMainID
         CtlTabExt1.TabPara(1) = m_lKeyID
         CtlTabExt1.TabPara(2) = oWMSOPOutSale.OutSaleStatus
@@ -90,15 +93,20 @@ Partial Class WMSOutSaleRec
                     m_strErrorMsg = "Save Data Error!" & oWMSOPOutSale.ErrorMessage
                 End If
 
+            Else
+                m_strErrorMsg = "Load Data Error!" & oWMSOPOutSale.ErrorMessage
             End If
         Else
             '新增数据
             ViewState("VS_ObjStatus") = CType(0, SysConst.SysObjStatusConstants)
             Call SaveToObj()
             oWMSOPOutSale.OPType = 5
-            oWMSOPOutSale.SaveToDB()
-            ' This runs after SaveToDB, so the page is re-initialised with the new OutSaleID.
-            PageAfterSaveInit(oWMSOPOutSale.OutSaleID, "", 0)
+            If oWMSOPOutSale.SaveToDB() Then
+                ' This runs after SaveToDB, so the page is re-initialised with the new OutSaleID.
+                PageAfterSaveInit(oWMSOPOutSale.OutSaleID, "", 0)
+            Else
+                m_strErrorMsg = "Save Data Error!" & oWMSOPOutSale.ErrorMessage
+            End If
         End If
         Return bRet
     End Function

@@ -54,6 +54,16 @@ Public Class WarehouseTests
     End Sub
 
     <Fact>
+    Public Sub OutSaleEditedKeepsItsPayFlag()
+        Dim n = "OP" & New Random().Next(100000, 999999), d = PageDriver.Login()
+        Dim k = CInt(PageDriver.Scalar("insert into WMSOPOutSale (OutSaleNote, OPType, IsPayFlag) values (@p0, 5, 0) returning OutSaleID", n))
+        d.Open("WMSOutSaleRec.aspx?MainKey=" & k)
+        Assert.Equal("0", d.Value("ctIsPayFlag"))
+        d.Post("BtnSave", PageDriver.Fields("txtOutSaleNote", n & "b"))
+        Assert.Equal(0, CInt(PageDriver.Scalar("select IsPayFlag from WMSOPOutSale where OutSaleID=@p0 and OutSaleNote=@p1", k, n & "b")))
+    End Sub
+
+    <Fact>
     Public Sub PreOrderLineTotalsPiecesAndAmount()
         Dim n = "PI" & New Random().Next(100000, 999999), d = PageDriver.Login()
         d.Open("DRPOutPreItemRec.aspx?MyID=9&OrderBillID=8")
