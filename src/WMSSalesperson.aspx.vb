@@ -21,9 +21,12 @@ Public Class WMSSalesperson
                 ' Two or more rows means the orders disagree, so no current salesperson is shown.
                 If rsTmp.RecordCount > 1 Then
                     m_strErrorMsg = "无法修改！所选订单的销售员需要一致，请选择正确的数据！"
+                    ViewState("VS_Mixed") = True
+                    rsTmp.Close()
                     Exit Sub
                 End If
             End If
+            rsTmp.Close()
             If m_lKeyID > 0 Then
                 If oOBL.LoadFromDB(m_lKeyID) Then
                     mtSalesNo.Value = oOBL.Obj_OrderBill.SalesNo
@@ -41,6 +44,10 @@ Public Class WMSSalesperson
     Private Function DoSave() As Boolean
         If lMainKey > 0 Then
             If oOBL.LoadFromDB(lMainKey) Then
+                If ViewState("VS_Mixed") = True Then
+                    m_strErrorMsg = "无法修改！所选订单的销售员需要一致，请选择正确的数据！"
+                    Return False
+                End If
                 Dim lMS As String = mtSalesNo1.Value
                 ' Quotes are doubled so the typed name stays inside the SQL literal; Nothing
                 ' becomes an empty name.

@@ -119,6 +119,17 @@ Public Class FreightTests
     End Sub
 
     <Fact>
+    Public Sub WMSSalespersonLeavesOrdersOfDifferentSalesmenAsTheyAre()
+        Dim d = PageDriver.Login()
+        Dim a As Integer = CInt(PageDriver.Scalar("insert into SvcOrderBill (SalesNo) values ('S1') returning OrderBillID"))
+        Dim c As Integer = CInt(PageDriver.Scalar("insert into SvcOrderBill (SalesNo) values ('S2') returning OrderBillID"))
+        d.Open("WMSSalesperson.aspx?MainKey=" & a & "&ALLMainKey=" & a & "," & c)
+        d.Post("BtnSave", PageDriver.Fields("mtSalesNo1", "S9"))
+        Assert.Contains("销售员需要一致", d.Html)
+        Assert.Equal(0L, CLng(PageDriver.Scalar("select count(*) from SvcOrderBill where OrderBillID in (@p0,@p1) and SalesNo='S9'", a, c)))
+    End Sub
+
+    <Fact>
     Public Sub FMSJumpOpensTheHouseBillPageOfItsKind()
         Dim d = PageDriver.Login()
         Dim h As Integer = CInt(PageDriver.Scalar("insert into SvcHBill (AirSeaType, ImExType) values (1, 0) returning HBillID"))
