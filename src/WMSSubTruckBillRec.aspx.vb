@@ -145,6 +145,7 @@ Public Class WMSSubTruckBillRec
             decWeightCount = G_objService.SB_MyVal(rsTmp.Fields(1).Value)
             decVolumnCount = G_objService.SB_MyVal(rsTmp.Fields(2).Value)
         End If
+        rsTmp.Close()
         ' A stored total of zero is treated as unset and shown as the order total on every load.
         ' For example, TrkQtyCount 0 with an order quantity of 120 shows 120, and saving then
         ' stores 120.
