@@ -54,7 +54,10 @@ Partial Public Class WMSUseWorkerRec
             End If
         Else  '''''Add New
             ' The bill is saved first so its OrderBillID exists for the new record to link to.
-            oOBL.SaveToDB()
+            If Not oOBL.SaveToDB() Then
+                m_strErrorMsg = "Save Bill Data Error!"
+                Exit Sub
+            End If
             oWMSUseWorker.OrderBillID = oOBL.Obj_OrderBill.OrderBillID
             oWMSUseWorker.WKInnerType = eWKInnerType.eWKInnerTypeCheck
             Call SaveToObj()
@@ -84,8 +87,10 @@ Partial Public Class WMSUseWorkerRec
         oWMSUseWorker.WorkerNo = mtWorkerNo.Value
         oWMSUseWorker.WorkerNote = txtWorkerNote.Value
         oWMSUseWorker.RepairCode = txtRepairCode.Value
-        ' Only the date is kept, so the time set when a new record opens is dropped.
-        oWMSUseWorker.MakingDate = Now().Date
+        ' For a new record only the date is kept, so the time set when a new record opens is dropped.
+        If m_lKeyID <= 0 Then
+            oWMSUseWorker.MakingDate = Now().Date
+        End If
         oWMSUseWorker.UnitPrice = nmUnitPrice.Value
         oWMSUseWorker.TotalAmount = nmTotalAmount.Value
         oWMSUseWorker.TotalWorkerCount = nmTotalWorkerCount.Value

@@ -11,6 +11,17 @@ Public Class WarehouseTests
     End Sub
 
     <Fact>
+    Public Sub UseWorkerEditedKeepsTheDayItWasMade()
+        Dim n = "RD" & New Random().Next(100000, 999999), d = PageDriver.Login()
+        d.Open("WMSUseWorkerRec.aspx")
+        d.Post("BtnSave", PageDriver.Fields("txtRepairCode", n, "nmUnitPrice", "3"))
+        Dim w = CInt(PageDriver.Scalar("update WMSUseWorker set MakingDate='2020-05-06' where RepairCode=@p0 returning WorkerID", n))
+        d.Open("WMSUseWorkerRec.aspx?MainKey=" & w)
+        d.Post("BtnSave", PageDriver.Fields("nmUnitPrice", "4"))
+        Assert.Equal(New Date(2020, 5, 6), CDate(PageDriver.Scalar("select MakingDate from WMSUseWorker where WorkerID=@p0 and UnitPrice=4", w)))
+    End Sub
+
+    <Fact>
     Public Sub QueryOrderBillShowsReceipt328WithoutLogin()
         Dim n = "Q" & New Random().Next(100000, 999999)
         PageDriver.Scalar("insert into WMSInMain (InMainID, InMainFlowNo, InMainOrder) values (328, @p0, 'O') on conflict (InMainID) do update set InMainFlowNo=@p0", n)
