@@ -87,52 +87,52 @@ Partial Public Class BMSOperatingStatementNew
         For Each strwhere In objAtt
             i = strwhere.LastIndexOf("<>")
             If i >= 0 Then
-                di_Result.Add(G_objService.SB_MyTrim(strwhere.Substring(0, i)), G_objService.SB_MyTrim(strwhere.Substring(i)))
+                di_Result(G_objService.SB_MyTrim(strwhere.Substring(0, i))) = G_objService.SB_MyTrim(strwhere.Substring(i))
                 Continue For
             End If
             i = strwhere.LastIndexOf("!=")
             If i >= 0 Then
-                di_Result.Add(G_objService.SB_MyTrim(strwhere.Substring(0, i)), G_objService.SB_MyTrim(strwhere.Substring(i)))
+                di_Result(G_objService.SB_MyTrim(strwhere.Substring(0, i))) = G_objService.SB_MyTrim(strwhere.Substring(i))
                 Continue For
             End If
             i = strwhere.LastIndexOf("!>")
             If i >= 0 Then
-                di_Result.Add(G_objService.SB_MyTrim(strwhere.Substring(0, i)), G_objService.SB_MyTrim(strwhere.Substring(i)))
+                di_Result(G_objService.SB_MyTrim(strwhere.Substring(0, i))) = G_objService.SB_MyTrim(strwhere.Substring(i))
                 Continue For
             End If
             i = strwhere.LastIndexOf("!<")
             If i >= 0 Then
-                di_Result.Add(G_objService.SB_MyTrim(strwhere.Substring(0, i)), G_objService.SB_MyTrim(strwhere.Substring(i)))
+                di_Result(G_objService.SB_MyTrim(strwhere.Substring(0, i))) = G_objService.SB_MyTrim(strwhere.Substring(i))
                 Continue For
             End If
             i = strwhere.LastIndexOf(">=")
             If i >= 0 Then
-                di_Result.Add(G_objService.SB_MyTrim(strwhere.Substring(0, i)), G_objService.SB_MyTrim(strwhere.Substring(i)))
+                di_Result(G_objService.SB_MyTrim(strwhere.Substring(0, i))) = G_objService.SB_MyTrim(strwhere.Substring(i))
                 Continue For
             End If
             i = strwhere.LastIndexOf("<=")
             If i >= 0 Then
-                di_Result.Add(G_objService.SB_MyTrim(strwhere.Substring(0, i)), G_objService.SB_MyTrim(strwhere.Substring(i)))
+                di_Result(G_objService.SB_MyTrim(strwhere.Substring(0, i))) = G_objService.SB_MyTrim(strwhere.Substring(i))
                 Continue For
             End If
             i = strwhere.LastIndexOf(">")
             If i >= 0 Then
-                di_Result.Add(G_objService.SB_MyTrim(strwhere.Substring(0, i)), G_objService.SB_MyTrim(strwhere.Substring(i)))
+                di_Result(G_objService.SB_MyTrim(strwhere.Substring(0, i))) = G_objService.SB_MyTrim(strwhere.Substring(i))
                 Continue For
             End If
             i = strwhere.LastIndexOf("<")
             If i >= 0 Then
-                di_Result.Add(G_objService.SB_MyTrim(strwhere.Substring(0, i)), G_objService.SB_MyTrim(strwhere.Substring(i)))
+                di_Result(G_objService.SB_MyTrim(strwhere.Substring(0, i))) = G_objService.SB_MyTrim(strwhere.Substring(i))
                 Continue For
             End If
             i = strwhere.LastIndexOf("=")
             If i >= 0 Then
-                di_Result.Add(G_objService.SB_MyTrim(strwhere.Substring(0, i)), G_objService.SB_MyTrim(strwhere.Substring(i)))
+                di_Result(G_objService.SB_MyTrim(strwhere.Substring(0, i))) = G_objService.SB_MyTrim(strwhere.Substring(i))
                 Continue For
             End If
             i = strwhere.LastIndexOf("like")
             If i >= 0 Then
-                di_Result.Add(G_objService.SB_MyTrim(strwhere.Substring(0, i)), G_objService.SB_MyTrim(strwhere.Substring(i)))
+                di_Result(G_objService.SB_MyTrim(strwhere.Substring(0, i))) = G_objService.SB_MyTrim(strwhere.Substring(i))
                 Continue For
             End If
         Next

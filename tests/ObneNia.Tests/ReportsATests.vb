@@ -23,6 +23,19 @@ Public Class ReportsATests
     End Sub
 
     <Fact>
+    Public Sub ReportQueryMayBoundOneColumnFromBelowAndAbove()
+        PageDriver.Scalar("insert into SysFormList (FormListIndex, FormListName, ListSQL, KeyField, RecURL, OrderSQL) values (84090, '凭证日期区间', '', '', '', '') on conflict do nothing")
+        PageDriver.Scalar("insert into SysDBField (DBFieldIndex, TableName, FieldName, DataType, ConstTypeID) values (84090001, 'FinVoucher', 'FinVoucher.VoucherDate', 4, 0), (84090002, 'FinVoucher', 'FinVoucher.VoucherDate', 4, 0) on conflict do nothing")
+        PageDriver.Scalar("insert into SysListDetail (FormListIndex, DBFieldIndex, OrderIndex, Width, SQLOperator, DefaultSet) values (84090, 84090001, 1, 1500, 3, ''), (84090, 84090002, 2, 1500, 5, '') on conflict do nothing")
+        Dim d = PageDriver.Login()
+        For Each p In {"BMSOperatingStatementNew"}
+            d.Open(p & ".aspx?QueryIndex=84090")
+            d.Post("", PageDriver.Fields("CtlQuery1$f84090001", "2030-01-01", "CtlQuery1$f84090002", "2030-01-31"))
+            Assert.Contains("name=""CtlQuery1", d.Html)
+        Next
+    End Sub
+
+    <Fact>
     Public Sub BMSInvoiceFeeTaxRecShowsAndSavesTheTaxDifference()
         Dim d = PageDriver.Login()
         Dim id = PageDriver.Scalar("insert into SvcInvoiceFee (TaxDifference) values (1.5) returning InvoiceFeeID")
