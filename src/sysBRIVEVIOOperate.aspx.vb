@@ -36,7 +36,7 @@ Partial Public Class sysBRIVEVIOOperate
     ''' <remarks></remarks>
     Private Sub Page_Init(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Init
 
-        m_bCheckLogin = False
+        m_bCheckLogin = True
 
     End Sub
 
@@ -200,6 +200,7 @@ L0:
 
     Private Function GetOtherPara(ByRef oXML As XmlDocument, ByRef oRoot As XmlElement, ByVal lParaIdx As Integer) As Object
         Dim node As XmlNode
+        If oRoot Is Nothing Then Return ""
         node = oRoot.SelectSingleNode("Para" + lParaIdx.ToString)
         If Not node Is Nothing Then
             GetOtherPara = node.Attributes("Value").InnerText

@@ -31,6 +31,11 @@ Public Class PageDriver
         End Using
     End Function
 
+    ''' <summary>POSTs a body as it is (relative to site root) in this session; gives the answer.</summary>
+    Public Function PostBody(ByVal path As String, ByVal body As HttpContent) As String
+        Return Send(New HttpRequestMessage(HttpMethod.Post, New Uri(New Uri(BaseUrl), path.TrimStart("/"c))) With {.Content = body})
+    End Function
+
     ''' <summary>Posts the current form as a browser would; `fields` override what the form holds.</summary>
     Public Function Post(Optional ByVal eventTarget As String = "", Optional ByVal fields As IDictionary(Of String, String) = Nothing) As String
         Dim form = Regex.Match(_html, "<form\b([^>]*)>(.*?)</form>", RegexOptions.Singleline Or RegexOptions.IgnoreCase)

@@ -3,12 +3,9 @@
 Public Class ScriptPrintTests
     Private Shared ReadOnly Rnd As New Random()
 
-    ''' <summary>Posts an Ajax request (MethodPara XML) to sysBRIVEVIOOperate and gives its answer.</summary>
-    Friend Shared Function Ajax(ByVal strBody As String) As String
-        Using oClient As New HttpClient()
-            Dim strUrl As String = If(Environment.GetEnvironmentVariable("OBNENIA_URL"), "http://127.0.0.1:8080/") & "sysBRIVEVIOOperate.aspx"
-            Return oClient.PostAsync(strUrl, New StringContent(strBody, Text.Encoding.UTF8, "text/xml")).Result.Content.ReadAsStringAsync().Result
-        End Using
+    ''' <summary>Posts an Ajax request (MethodPara XML) to sysBRIVEVIOOperate, logged in as a page is unless d is given; gives its answer.</summary>
+    Friend Shared Function Ajax(ByVal strBody As String, Optional ByVal d As PageDriver = Nothing) As String
+        Return If(d, PageDriver.Login()).PostBody("sysBRIVEVIOOperate.aspx", New StringContent(strBody, Text.Encoding.UTF8, "text/xml"))
     End Function
 
     ''' <summary>Saves a list button with the given server code through SysFormListBtnRec; gives its FormListBtnID.</summary>
@@ -26,6 +23,7 @@ Public Class ScriptPrintTests
         Dim strAns = Ajax("<MethodPara><OPType>" & id & "</OPType><Para1 Value=""2.5""/><Para2 Value=""3""/><Para3 Value=""件""/></MethodPara>")
         Assert.Contains("<IsOK>1</IsOK>", strAns)
         Assert.Contains("<RetPara Name=""Total"" Value=""7.5件"" />", strAns)
+        Assert.DoesNotContain("7.5件", Ajax("<MethodPara><OPType>" & id & "</OPType><Para1 Value=""2.5""/><Para2 Value=""3""/><Para3 Value=""件""/></MethodPara>", New PageDriver()))
     End Sub
 
     <Fact>
