@@ -45,7 +45,9 @@ Public Class BMSChkPaymentRec
 
             End If
         Else
-
+            If lMainKey > 0 Then
+                oChk.LoadFromDB(lMainKey)
+            End If
         End If
 
         '锁定
@@ -167,6 +169,8 @@ Public Class BMSChkPaymentRec
 
                 End If
 
+            Else
+                m_strErrorMsg = "Load Data Error!" & oChk.ErrorMessage
             End If
         Else
 
