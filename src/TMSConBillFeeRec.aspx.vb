@@ -124,7 +124,7 @@ Partial Public Class TMSConBillFeeRec
                 End If
                 If oFinFee.SaveToDBNew() = False Then
                     m_strErrorMsg = "Save Data Error!" + oFinFee.ErrorMessage
-                    Response.Write("<script>alert('" + m_strErrorMsg + "')</script>")
+                    Response.Write("<script>alert('" + System.Web.HttpUtility.JavaScriptStringEncode(m_strErrorMsg) + "')</script>")
                 Else
 
                     '刷新本页面，刷新父页面
@@ -143,7 +143,7 @@ Partial Public Class TMSConBillFeeRec
             oFinFee.Obj_Acc.InnerType = 100
             If oFinFee.SaveToDBNew() = False Then
                 m_strErrorMsg = "Save Data Error!" + oFinFee.ErrorMessage
-                Response.Write("<script>alert('" & m_strErrorMsg & "')</script>")
+                Response.Write("<script>alert('" & System.Web.HttpUtility.JavaScriptStringEncode(m_strErrorMsg) & "')</script>")
             Else
                 '刷新本页面，刷新父页面
                 Call PageAfterSaveInit(oFinFee.Obj_Fee.OrderFeeID, "", 0)
