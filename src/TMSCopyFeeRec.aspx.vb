@@ -97,7 +97,7 @@ Partial Public Class TMSCopyFeeRec
         ' On failure the dialog stays open so the input can be corrected and saved again.
         If Not (oFinFee.SaveToDBNew) Then
             m_strErrorMsg = "Save Data Error!" + oFinFee.ErrorMessage
-            Response.Write("<script>alert('" + m_strErrorMsg + "')</script>")
+            Response.Write("<script>alert('" + System.Web.HttpUtility.JavaScriptStringEncode(m_strErrorMsg) + "')</script>")
         Else
             m_strErrorMsg = "保存成功！！"
             Response.Write("<script>alert('" & m_strErrorMsg & "');parent.G_DialogClose();</script>")
