@@ -183,7 +183,7 @@ Public Class FMSFeeRec
 
                 If oFinFee.SaveToDB() = False Then
                     m_strErrorMsg = "Save Data Error!" & oFinFee.ErrorMessage
-                    Response.Write("<script>alert('" & m_strErrorMsg & "')</script>")
+                    Response.Write("<script>alert('" & System.Web.HttpUtility.JavaScriptStringEncode(m_strErrorMsg) & "')</script>")
                 Else
                     PageAfterSaveInit(CStr(oFinFee.Obj_Fee.OrderFeeID), "", 0)
                 End If
@@ -197,7 +197,7 @@ Public Class FMSFeeRec
             oFinFee.Obj_Acc.HBillID = lHBillID
             If oFinFee.SaveToDB() = False Then
                 m_strErrorMsg = "Save Data Error!" & oFinFee.ErrorMessage
-                Response.Write("<script>alert('" & m_strErrorMsg & "')</script>")
+                Response.Write("<script>alert('" & System.Web.HttpUtility.JavaScriptStringEncode(m_strErrorMsg) & "')</script>")
             Else
                 PageAfterSaveInit(CStr(oFinFee.Obj_Fee.OrderFeeID), "", 0)
             End If
