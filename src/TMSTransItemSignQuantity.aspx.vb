@@ -223,7 +223,7 @@ Public Class TMSTransItemSignQuantity
             If oTrkCarBill.LoadFromDB(lMyTrkCarBillID) = True Then
                 If oTrkCarBill.CarBillStatus >= 200 Then
                     MakeSign(lMyTrkCarBillID)
-                    Me.m_strErrorMsg = "修改签收件数成功！"
+                    If Me.m_strErrorMsg.Length = 0 Then Me.m_strErrorMsg = "修改签收件数成功！"
                     Me.lok = 1
                     Exit Sub
                 ElseIf oTrkCarBill.CarBillStatus <> 100 And oTrkCarBill.CarBillStatus <> 80 Then
