@@ -176,6 +176,8 @@ Public Class TMSUpTruckSigendQuantity
                             If Not (G_objService.DB_ExecUpdateSQL("Update TrkCargoItem Set CargoItemSignDate='" & dtOrderNode9Date.Value & "' Where TrkCargoItemID=" & lCargoItemID, False)) Then
                                 m_strErrorMsg = "运单签收数量登记错误!"
                             End If
+                        Else
+                            m_strErrorMsg = "运单签收数量登记错误!"
                         End If
                     End If
                 Next
