@@ -315,7 +315,7 @@ Public Class TMSOrderRec
                 Response.Write("<script >alert('受理成功');</script>")
             End If
         Else
-            Response.Write("<script >alert('" & oOBL.ErrorMessage & "');</script>")
+            Response.Write("<script >alert('" & System.Web.HttpUtility.JavaScriptStringEncode(oOBL.ErrorMessage) & "');</script>")
         End If
     End Sub
 
@@ -487,15 +487,17 @@ Public Class TMSOrderRec
     End Sub
     ''' <summary>
     ''' This mirrors ShowFrObj for the order only. Node fields, OrderBillCode, CusAgentNo and the
-    ''' making fields are not written here. The status is written back from the control, so it
-    ''' round-trips the displayed value.
+    ''' making fields are not written here. The status is written back from the control only for
+    ''' a new order; an existing order keeps the status just loaded from the database.
     ''' </summary>
     Private Sub SaveToObj()
         oOBL.Obj_Customer.FixConsigneeNo = mtConsigneePNo.Value
         oOBL.Obj_OrderBill.SectionNo = mtSectionNo.Value
         oOBL.Obj_OrderBill.SubOrderBillCode = txtSubOderBillCode.Value
         oOBL.Obj_Customer.CustomerCode = txtCustomerCode.Value
-        oOBL.Obj_OrderBill.StatusOrderBillType = ctOrderBillStatusType.Value
+        If m_lKeyID <= 0 Then
+            oOBL.Obj_OrderBill.StatusOrderBillType = ctOrderBillStatusType.Value
+        End If
         oOBL.Obj_OrderBill.ClassNo = mtClassNo.Value
         oOBL.Obj_OrderBill.SubDepNo = mtSubDepNo.Value
         oOBL.Obj_OrderBill.DepartmentNo = mtDepartmentNo.Value

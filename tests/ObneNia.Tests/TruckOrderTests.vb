@@ -123,6 +123,16 @@ Public Class TruckOrderTests
     End Sub
 
     <Fact>
+    Public Sub OrderRecKeepsTheAcceptanceWhenTheSamePageIsSavedAfterIt()
+        Dim o As Integer = NewOrder("C-ACCSV", New Date(2026, 3, 4), 1)
+        Dim d = PageDriver.Login()
+        d.Open("TMS/TMSOrderRec.aspx?MainKey=" & o)
+        d.Post("BtnCommit")
+        d.Post("BtnSave", PageDriver.Fields("txtConsignee", "上海受理"))
+        Assert.Equal("5|上海受理", Row("select b.StatusOrderBillType||'|'||s.Consignee from SvcOrderBill b join SvcOrderShipper s on b.OrderShipperID=s.OrderShipperID where b.OrderBillID=@p0", o))
+    End Sub
+
+    <Fact>
     Public Sub OrderBookSavesANewOrderAndItsEdits()
         Dim d = PageDriver.Login()
         d.Open("TMS/TmsOrderBook3.aspx")
