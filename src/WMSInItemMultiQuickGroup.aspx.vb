@@ -114,8 +114,8 @@ Partial Public Class WMSInItemMultiQuickGroup
                     CtlGridEdit1.CellData(I, CtlGridEdit1.CvtColNameToIdx("InQtyPerPackage")) = G_objService.SB_MyVal(rs.Fields("InQtyPerPackage").Value)
                     ' Package count rounds up. For example, Qty 25 with 10 per package gives 3.
                     CtlGridEdit1.CellData(I, CtlGridEdit1.CvtColNameToIdx("InPackageQty")) = Math.Ceiling(G_objService.SB_MyVal(rs.Fields("Qty").Value) / G_objService.SB_MyVal(rs.Fields("InQtyPerPackage").Value))
-                    ' The freeze flag is kept only in row 0, and BtnSave_ServerClick reads it from
-                    ' row 0 for every pallet.
+                    ' The freeze flag is set only in row 0, and BtnSave_ServerClick reads each
+                    ' pallet's flag from its own row.
                     CtlGridEdit1.CellData(0, CtlGridEdit1.CvtColNameToIdx("PltFreezeFlag")) = 0
                 End If
                 rs.MoveNext()
@@ -194,7 +194,7 @@ Partial Public Class WMSInItemMultiQuickGroup
                     oPallet.PalletCargoNames = oInItem.InItemCodeNo
                     oPallet.MakingDate = Now()
                     oPallet.MakingPersonNo = G_objService.LG_GetParaStr(101)
-                    oPallet.PltFreezeFlag = CInt(G_objService.SB_MyVal(CtlGridEdit1.CellData(0, CtlGridEdit1.CvtColNameToIdx("PltFreezeFlag"))))
+                    oPallet.PltFreezeFlag = CInt(G_objService.SB_MyVal(CtlGridEdit1.CellData(Row, CtlGridEdit1.CvtColNameToIdx("PltFreezeFlag"))))
                     oPallet.LocationNo = mtLocationNo.Value
                     ' The detail is saved only after the pallet, because it needs the new
                     ' PalletID.

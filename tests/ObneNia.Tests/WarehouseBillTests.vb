@@ -352,6 +352,19 @@ Public Class WarehouseBillTests
     End Sub
 
     <Fact>
+    Public Sub ReceivedLinesPutTogetherGetEachTheirOwnFreezeFlag()
+        Dim a = MakeGoods(), loc = K("L"), d = PageDriver.Login()
+        Dim m = Id("insert into WMSInMain (InCustomerNo, WareHouseNo, ConfirmFlag) values (@p0, @p1, 1) returning InMainID", a(2), a(1))
+        Dim i1 = Id("insert into WMSInItem (InMainID, InItemCargoNo, InItemQty, InQtyPerPackage) values (@p0, @p1, 4, 4) returning InItemID", m, a(0))
+        Dim i2 = Id("insert into WMSInItem (InMainID, InItemCargoNo, InItemQty, InQtyPerPackage) values (@p0, @p1, 5, 5) returning InItemID", m, a(0))
+        d.Open($"WMSInItemMultiQuickGroup.aspx?InItemIDs={i1},{i2}")
+        Dim frozen = CInt(d.Value("CtlGridEdit1$1_1"))
+        d.Post("BtnSave", PageDriver.Fields("mtLocationNo", loc, "CtlGridEdit1$1_9", "1"))
+        Assert.Equal(1, Id("select p.PltFreezeFlag from WMSPalletDtl d join WMSPallet p on p.PalletID=d.PalletID where d.InItemID=@p0", frozen))
+        Assert.Equal(0, Id("select p.PltFreezeFlag from WMSPalletDtl d join WMSPallet p on p.PalletID=d.PalletID where d.InItemID=@p0", i1 + i2 - frozen))
+    End Sub
+
+    <Fact>
     Public Sub FeeGroupFeesOfAReceiptAreSavedAndBilledOnTheirOrder()
         Dim a = MakeGoods(), grp = K("FG"), d = PageDriver.Login()
         d.Open("WMSOBLRecIn.aspx")
