@@ -90,7 +90,11 @@ Public Class TMSPicOrderShow
         Dim sqlda As New System.Data.Odbc.OdbcDataAdapter
         sqlda.SelectCommand = sqlcom
         Dim dsq As New DataSet
-        sqlda.Fill(dsq, "PicPath")
+        Try
+            sqlda.Fill(dsq, "PicPath")
+        Finally
+            myconn.Dispose()
+        End Try
 
         Me.DataList1.DataSource = dsq
         Me.DataList1.DataBind()
