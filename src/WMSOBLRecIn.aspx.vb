@@ -301,6 +301,12 @@ Public Class WMSOBLRecIn
         oOBL.Obj_Custom.DocGetContactor = txtDocGetContactor.Value  '取单人
         oOBL.Obj_Custom.CustomAgentNo = mtCustomAgentNo.Value  '报关代理
         oOBL.Obj_Custom.CustomResultType = ctCustomResultType.Value     '清关方式
+        oOBL.Obj_Quantity.QuantityCount = nmQuantityCount.Value  '数量
+        oOBL.Obj_Quantity.WeightCount = nmWeightCount.Value  '物重÷
+        oOBL.Obj_Quantity.VolumnCount = nmVolumnCount.Value  '材积
+        oOBL.Obj_SubQty.QuantityCount = nmSubQtyQuantityCount.Value  '数量
+        oOBL.Obj_SubQty.WeightCount = nmSubQtyWeightCount.Value  '物重÷
+        oOBL.Obj_SubQty.VolumnCount = nmSubQtyVolumnCount.Value  '材积
         oOBL.Obj_Quantity.NewWtCount = nmNewWtCount.Value '已校对重量
         oOBL.Obj_Quantity.FeeWeightCount = nmFeeWeightCount.Value    '已核算重量
     End Sub

@@ -174,6 +174,16 @@ Public Class WarehouseBillTests
     End Sub
 
     <Fact>
+    Public Sub WarehouseInBillKeepsTheQuantitiesEntered()
+        Dim a = MakeGoods(), d = PageDriver.Login()
+        d.Open("WMSOBLRecIn.aspx")
+        d.Post("BtnSave", PageDriver.Fields("mtCustomerNo", a(2), "mtStockCompanyNo", a(1), "nmQuantityCount", "6", "nmSubQtyVolumnCount", "1.5"))
+        d.Open("WMSOBLRecIn.aspx?MainKey=" & KeyOf(d))
+        Assert.Equal("6", d.Value("nmQuantityCount"))
+        Assert.Equal("1.5", d.Value("nmSubQtyVolumnCount"))
+    End Sub
+
+    <Fact>
     Public Sub TruckingOrderOfABillShowsTheBillsQuantitiesUntilItHasItsOwn()
         Dim a = MakeGoods(), d = PageDriver.Login()
         d.Open("WMSOBLRecPrc.aspx")
