@@ -107,54 +107,53 @@ Partial Public Class BMSOperatingStatement
             ' gives key "x" and value ">= '5'". Parts with no operator are dropped.
             i = strEle.LastIndexOf("<>")
             If i >= 0 Then
-                ' Dictionary.Add throws ArgumentException if the same column appears twice in the
-                ' filter.
-                GET_QryEle.Add(G_objService.SB_MyTrim(strEle.Substring(0, i)), G_objService.SB_MyTrim(strEle.Substring(i)))
+                ' A column that appears twice in the filter keeps its last condition.
+                GET_QryEle.Item(G_objService.SB_MyTrim(strEle.Substring(0, i))) = G_objService.SB_MyTrim(strEle.Substring(i))
                 Continue For
             End If
             i = strEle.LastIndexOf("!=")
             If i >= 0 Then
-                GET_QryEle.Add(G_objService.SB_MyTrim(strEle.Substring(0, i)), G_objService.SB_MyTrim(strEle.Substring(i)))
+                GET_QryEle.Item(G_objService.SB_MyTrim(strEle.Substring(0, i))) = G_objService.SB_MyTrim(strEle.Substring(i))
                 Continue For
             End If
             i = strEle.LastIndexOf("!>")
             If i >= 0 Then
-                GET_QryEle.Add(G_objService.SB_MyTrim(strEle.Substring(0, i)), G_objService.SB_MyTrim(strEle.Substring(i)))
+                GET_QryEle.Item(G_objService.SB_MyTrim(strEle.Substring(0, i))) = G_objService.SB_MyTrim(strEle.Substring(i))
                 Continue For
             End If
             i = strEle.LastIndexOf("!<")
             If i >= 0 Then
-                GET_QryEle.Add(G_objService.SB_MyTrim(strEle.Substring(0, i)), G_objService.SB_MyTrim(strEle.Substring(i)))
+                GET_QryEle.Item(G_objService.SB_MyTrim(strEle.Substring(0, i))) = G_objService.SB_MyTrim(strEle.Substring(i))
                 Continue For
             End If
             i = strEle.LastIndexOf(">=")
             If i >= 0 Then
-                GET_QryEle.Add(G_objService.SB_MyTrim(strEle.Substring(0, i)), G_objService.SB_MyTrim(strEle.Substring(i)))
+                GET_QryEle.Item(G_objService.SB_MyTrim(strEle.Substring(0, i))) = G_objService.SB_MyTrim(strEle.Substring(i))
                 Continue For
             End If
             i = strEle.LastIndexOf("<=")
             If i >= 0 Then
-                GET_QryEle.Add(G_objService.SB_MyTrim(strEle.Substring(0, i)), G_objService.SB_MyTrim(strEle.Substring(i)))
+                GET_QryEle.Item(G_objService.SB_MyTrim(strEle.Substring(0, i))) = G_objService.SB_MyTrim(strEle.Substring(i))
                 Continue For
             End If
             i = strEle.LastIndexOf(">")
             If i >= 0 Then
-                GET_QryEle.Add(G_objService.SB_MyTrim(strEle.Substring(0, i)), G_objService.SB_MyTrim(strEle.Substring(i)))
+                GET_QryEle.Item(G_objService.SB_MyTrim(strEle.Substring(0, i))) = G_objService.SB_MyTrim(strEle.Substring(i))
                 Continue For
             End If
             i = strEle.LastIndexOf("<")
             If i >= 0 Then
-                GET_QryEle.Add(G_objService.SB_MyTrim(strEle.Substring(0, i)), G_objService.SB_MyTrim(strEle.Substring(i)))
+                GET_QryEle.Item(G_objService.SB_MyTrim(strEle.Substring(0, i))) = G_objService.SB_MyTrim(strEle.Substring(i))
                 Continue For
             End If
             i = strEle.LastIndexOf("=")
             If i >= 0 Then
-                GET_QryEle.Add(G_objService.SB_MyTrim(strEle.Substring(0, i)), G_objService.SB_MyTrim(strEle.Substring(i)))
+                GET_QryEle.Item(G_objService.SB_MyTrim(strEle.Substring(0, i))) = G_objService.SB_MyTrim(strEle.Substring(i))
                 Continue For
             End If
             i = strEle.LastIndexOf("like")
             If i >= 0 Then
-                GET_QryEle.Add(G_objService.SB_MyTrim(strEle.Substring(0, i)), G_objService.SB_MyTrim(strEle.Substring(i)))
+                GET_QryEle.Item(G_objService.SB_MyTrim(strEle.Substring(0, i))) = G_objService.SB_MyTrim(strEle.Substring(i))
                 Continue For
             End If
         Next
