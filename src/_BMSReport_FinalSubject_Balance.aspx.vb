@@ -52,7 +52,7 @@ Partial Public Class BMSReport_FinalSubject_Balance
     ''' Splits a WHERE fragment on " and " into column-to-condition pairs. For example, "a.no =
     ''' '051' and b.dt &gt;= '1'" gives "a.no" -&gt; "= '051'" and "b.dt" -&gt; "&gt;= '1'". The
     ''' value keeps its operator for Replace_Operator to strip. A part with no recognised operator
-    ''' is dropped, and a column that appears twice makes Add throw ArgumentException.
+    ''' is dropped, and a column that appears twice keeps its last condition.
     ''' </summary>
     Private Function GET_QryEle(ByVal strAttSQL As String) As Dictionary(Of String, String)
 
@@ -77,52 +77,52 @@ Partial Public Class BMSReport_FinalSubject_Balance
             ' instead of being split at its "=".
             i = strwhere.LastIndexOf("<>")
             If i >= 0 Then
-                di_Result.Add(G_objService.SB_MyTrim(strwhere.Substring(0, i)), G_objService.SB_MyTrim(strwhere.Substring(i)))
+                di_Result(G_objService.SB_MyTrim(strwhere.Substring(0, i))) = G_objService.SB_MyTrim(strwhere.Substring(i))
                 Continue For
             End If
             i = strwhere.LastIndexOf("!=")
             If i >= 0 Then
-                di_Result.Add(G_objService.SB_MyTrim(strwhere.Substring(0, i)), G_objService.SB_MyTrim(strwhere.Substring(i)))
+                di_Result(G_objService.SB_MyTrim(strwhere.Substring(0, i))) = G_objService.SB_MyTrim(strwhere.Substring(i))
                 Continue For
             End If
             i = strwhere.LastIndexOf("!>")
             If i >= 0 Then
-                di_Result.Add(G_objService.SB_MyTrim(strwhere.Substring(0, i)), G_objService.SB_MyTrim(strwhere.Substring(i)))
+                di_Result(G_objService.SB_MyTrim(strwhere.Substring(0, i))) = G_objService.SB_MyTrim(strwhere.Substring(i))
                 Continue For
             End If
             i = strwhere.LastIndexOf("!<")
             If i >= 0 Then
-                di_Result.Add(G_objService.SB_MyTrim(strwhere.Substring(0, i)), G_objService.SB_MyTrim(strwhere.Substring(i)))
+                di_Result(G_objService.SB_MyTrim(strwhere.Substring(0, i))) = G_objService.SB_MyTrim(strwhere.Substring(i))
                 Continue For
             End If
             i = strwhere.LastIndexOf(">=")
             If i >= 0 Then
-                di_Result.Add(G_objService.SB_MyTrim(strwhere.Substring(0, i)), G_objService.SB_MyTrim(strwhere.Substring(i)))
+                di_Result(G_objService.SB_MyTrim(strwhere.Substring(0, i))) = G_objService.SB_MyTrim(strwhere.Substring(i))
                 Continue For
             End If
             i = strwhere.LastIndexOf("<=")
             If i >= 0 Then
-                di_Result.Add(G_objService.SB_MyTrim(strwhere.Substring(0, i)), G_objService.SB_MyTrim(strwhere.Substring(i)))
+                di_Result(G_objService.SB_MyTrim(strwhere.Substring(0, i))) = G_objService.SB_MyTrim(strwhere.Substring(i))
                 Continue For
             End If
             i = strwhere.LastIndexOf(">")
             If i >= 0 Then
-                di_Result.Add(G_objService.SB_MyTrim(strwhere.Substring(0, i)), G_objService.SB_MyTrim(strwhere.Substring(i)))
+                di_Result(G_objService.SB_MyTrim(strwhere.Substring(0, i))) = G_objService.SB_MyTrim(strwhere.Substring(i))
                 Continue For
             End If
             i = strwhere.LastIndexOf("<")
             If i >= 0 Then
-                di_Result.Add(G_objService.SB_MyTrim(strwhere.Substring(0, i)), G_objService.SB_MyTrim(strwhere.Substring(i)))
+                di_Result(G_objService.SB_MyTrim(strwhere.Substring(0, i))) = G_objService.SB_MyTrim(strwhere.Substring(i))
                 Continue For
             End If
             i = strwhere.LastIndexOf("=")
             If i >= 0 Then
-                di_Result.Add(G_objService.SB_MyTrim(strwhere.Substring(0, i)), G_objService.SB_MyTrim(strwhere.Substring(i)))
+                di_Result(G_objService.SB_MyTrim(strwhere.Substring(0, i))) = G_objService.SB_MyTrim(strwhere.Substring(i))
                 Continue For
             End If
             i = strwhere.LastIndexOf("like")
             If i >= 0 Then
-                di_Result.Add(G_objService.SB_MyTrim(strwhere.Substring(0, i)), G_objService.SB_MyTrim(strwhere.Substring(i)))
+                di_Result(G_objService.SB_MyTrim(strwhere.Substring(0, i))) = G_objService.SB_MyTrim(strwhere.Substring(i))
                 Continue For
             End If
         Next
