@@ -55,8 +55,8 @@ Partial Public Class BMSReport_FinalSubject_Balance_New1
     ''' <summary>
     ''' Splits a condition into field and operator-plus-value pairs. For example, "Amount &gt;= 100
     ''' AND Code = '1001'" gives "amount" with "&gt;= 100" and "code" with "= '1001'". Segments with
-    ''' no operator are dropped. A field that appears twice makes Dictionary.Add throw, so "d &gt;=
-    ''' 1 and d &lt;= 9" fails.
+    ''' no operator are dropped. A field that appears twice keeps its last condition, so "d &gt;=
+    ''' 1 and d &lt;= 9" gives "d" with "&lt;= 9".
     ''' </summary>
     Private Function GET_QryEle(ByVal strAttSQL As String) As Dictionary(Of String, String)
         Dim dictryEle As New Dictionary(Of String, String)
@@ -76,43 +76,43 @@ Partial Public Class BMSReport_FinalSubject_Balance_New1
             ' into key "a<". "like" is tried only when no comparison character is in the segment.
             intIndex = strGetSQL.LastIndexOf("<>")
             If intIndex >= 0 Then
-                dictryEle.Add(G_objService.SB_MyTrim(strGetSQL.Substring(0, intIndex)), G_objService.SB_MyTrim(strGetSQL.Substring(intIndex)))
+                dictryEle(G_objService.SB_MyTrim(strGetSQL.Substring(0, intIndex))) = G_objService.SB_MyTrim(strGetSQL.Substring(intIndex))
             Else
                 intIndex = strGetSQL.LastIndexOf("!=")
                 If intIndex >= 0 Then
-                    dictryEle.Add(G_objService.SB_MyTrim(strGetSQL.Substring(0, intIndex)), G_objService.SB_MyTrim(strGetSQL.Substring(intIndex)))
+                    dictryEle(G_objService.SB_MyTrim(strGetSQL.Substring(0, intIndex))) = G_objService.SB_MyTrim(strGetSQL.Substring(intIndex))
                 Else
                     intIndex = strGetSQL.LastIndexOf("!>")
                     If intIndex >= 0 Then
-                        dictryEle.Add(G_objService.SB_MyTrim(strGetSQL.Substring(0, intIndex)), G_objService.SB_MyTrim(strGetSQL.Substring(intIndex)))
+                        dictryEle(G_objService.SB_MyTrim(strGetSQL.Substring(0, intIndex))) = G_objService.SB_MyTrim(strGetSQL.Substring(intIndex))
                     Else
                         intIndex = strGetSQL.LastIndexOf("!<")
                         If intIndex >= 0 Then
-                            dictryEle.Add(G_objService.SB_MyTrim(strGetSQL.Substring(0, intIndex)), G_objService.SB_MyTrim(strGetSQL.Substring(intIndex)))
+                            dictryEle(G_objService.SB_MyTrim(strGetSQL.Substring(0, intIndex))) = G_objService.SB_MyTrim(strGetSQL.Substring(intIndex))
                         Else
                             intIndex = strGetSQL.LastIndexOf(">=")
                             If intIndex >= 0 Then
-                                dictryEle.Add(G_objService.SB_MyTrim(strGetSQL.Substring(0, intIndex)), G_objService.SB_MyTrim(strGetSQL.Substring(intIndex)))
+                                dictryEle(G_objService.SB_MyTrim(strGetSQL.Substring(0, intIndex))) = G_objService.SB_MyTrim(strGetSQL.Substring(intIndex))
                             Else
                                 intIndex = strGetSQL.LastIndexOf("<=")
                                 If intIndex >= 0 Then
-                                    dictryEle.Add(G_objService.SB_MyTrim(strGetSQL.Substring(0, intIndex)), G_objService.SB_MyTrim(strGetSQL.Substring(intIndex)))
+                                    dictryEle(G_objService.SB_MyTrim(strGetSQL.Substring(0, intIndex))) = G_objService.SB_MyTrim(strGetSQL.Substring(intIndex))
                                 Else
                                     intIndex = strGetSQL.LastIndexOf(">")
                                     If intIndex >= 0 Then
-                                        dictryEle.Add(G_objService.SB_MyTrim(strGetSQL.Substring(0, intIndex)), G_objService.SB_MyTrim(strGetSQL.Substring(intIndex)))
+                                        dictryEle(G_objService.SB_MyTrim(strGetSQL.Substring(0, intIndex))) = G_objService.SB_MyTrim(strGetSQL.Substring(intIndex))
                                     Else
                                         intIndex = strGetSQL.LastIndexOf("<")
                                         If intIndex >= 0 Then
-                                            dictryEle.Add(G_objService.SB_MyTrim(strGetSQL.Substring(0, intIndex)), G_objService.SB_MyTrim(strGetSQL.Substring(intIndex)))
+                                            dictryEle(G_objService.SB_MyTrim(strGetSQL.Substring(0, intIndex))) = G_objService.SB_MyTrim(strGetSQL.Substring(intIndex))
                                         Else
                                             intIndex = strGetSQL.LastIndexOf("=")
                                             If intIndex >= 0 Then
-                                                dictryEle.Add(G_objService.SB_MyTrim(strGetSQL.Substring(0, intIndex)), G_objService.SB_MyTrim(strGetSQL.Substring(intIndex)))
+                                                dictryEle(G_objService.SB_MyTrim(strGetSQL.Substring(0, intIndex))) = G_objService.SB_MyTrim(strGetSQL.Substring(intIndex))
                                             Else
                                                 intIndex = strGetSQL.LastIndexOf("like")
                                                 If intIndex >= 0 Then
-                                                    dictryEle.Add(G_objService.SB_MyTrim(strGetSQL.Substring(0, intIndex)), G_objService.SB_MyTrim(strGetSQL.Substring(intIndex)))
+                                                    dictryEle(G_objService.SB_MyTrim(strGetSQL.Substring(0, intIndex))) = G_objService.SB_MyTrim(strGetSQL.Substring(intIndex))
                                                 End If
                                             End If
                                         End If
