@@ -54,7 +54,7 @@ Partial Public Class BMSReport_FinalSubject_Detail
     ''' <summary>
     ''' Builds a field to operator-plus-value map from the condition string. For example, "Code like
     ''' '10%'" gives "code" with "like '10%'". Segments without any operator are skipped. A repeated
-    ''' field makes Dictionary.Add throw, as with "t &gt;= 1 and t &lt;= 9".
+    ''' field keeps its last condition, as with "t &gt;= 1 and t &lt;= 9".
     ''' </summary>
     Private Function GET_QryEle(ByVal strAttSQL As String) As Dictionary(Of String, String)
         Dim dictryEle As New Dictionary(Of String, String)
@@ -74,43 +74,43 @@ Partial Public Class BMSReport_FinalSubject_Detail
             ' tried only when no comparison character is present.
             intIndex = strGetSQL.LastIndexOf("<>")
             If intIndex >= 0 Then
-                dictryEle.Add(G_objService.SB_MyTrim(strGetSQL.Substring(0, intIndex)), G_objService.SB_MyTrim(strGetSQL.Substring(intIndex)))
+                dictryEle(G_objService.SB_MyTrim(strGetSQL.Substring(0, intIndex))) = G_objService.SB_MyTrim(strGetSQL.Substring(intIndex))
             Else
                 intIndex = strGetSQL.LastIndexOf("!=")
                 If intIndex >= 0 Then
-                    dictryEle.Add(G_objService.SB_MyTrim(strGetSQL.Substring(0, intIndex)), G_objService.SB_MyTrim(strGetSQL.Substring(intIndex)))
+                    dictryEle(G_objService.SB_MyTrim(strGetSQL.Substring(0, intIndex))) = G_objService.SB_MyTrim(strGetSQL.Substring(intIndex))
                 Else
                     intIndex = strGetSQL.LastIndexOf("!>")
                     If intIndex >= 0 Then
-                        dictryEle.Add(G_objService.SB_MyTrim(strGetSQL.Substring(0, intIndex)), G_objService.SB_MyTrim(strGetSQL.Substring(intIndex)))
+                        dictryEle(G_objService.SB_MyTrim(strGetSQL.Substring(0, intIndex))) = G_objService.SB_MyTrim(strGetSQL.Substring(intIndex))
                     Else
                         intIndex = strGetSQL.LastIndexOf("!<")
                         If intIndex >= 0 Then
-                            dictryEle.Add(G_objService.SB_MyTrim(strGetSQL.Substring(0, intIndex)), G_objService.SB_MyTrim(strGetSQL.Substring(intIndex)))
+                            dictryEle(G_objService.SB_MyTrim(strGetSQL.Substring(0, intIndex))) = G_objService.SB_MyTrim(strGetSQL.Substring(intIndex))
                         Else
                             intIndex = strGetSQL.LastIndexOf(">=")
                             If intIndex >= 0 Then
-                                dictryEle.Add(G_objService.SB_MyTrim(strGetSQL.Substring(0, intIndex)), G_objService.SB_MyTrim(strGetSQL.Substring(intIndex)))
+                                dictryEle(G_objService.SB_MyTrim(strGetSQL.Substring(0, intIndex))) = G_objService.SB_MyTrim(strGetSQL.Substring(intIndex))
                             Else
                                 intIndex = strGetSQL.LastIndexOf("<=")
                                 If intIndex >= 0 Then
-                                    dictryEle.Add(G_objService.SB_MyTrim(strGetSQL.Substring(0, intIndex)), G_objService.SB_MyTrim(strGetSQL.Substring(intIndex)))
+                                    dictryEle(G_objService.SB_MyTrim(strGetSQL.Substring(0, intIndex))) = G_objService.SB_MyTrim(strGetSQL.Substring(intIndex))
                                 Else
                                     intIndex = strGetSQL.LastIndexOf(">")
                                     If intIndex >= 0 Then
-                                        dictryEle.Add(G_objService.SB_MyTrim(strGetSQL.Substring(0, intIndex)), G_objService.SB_MyTrim(strGetSQL.Substring(intIndex)))
+                                        dictryEle(G_objService.SB_MyTrim(strGetSQL.Substring(0, intIndex))) = G_objService.SB_MyTrim(strGetSQL.Substring(intIndex))
                                     Else
                                         intIndex = strGetSQL.LastIndexOf("<")
                                         If intIndex >= 0 Then
-                                            dictryEle.Add(G_objService.SB_MyTrim(strGetSQL.Substring(0, intIndex)), G_objService.SB_MyTrim(strGetSQL.Substring(intIndex)))
+                                            dictryEle(G_objService.SB_MyTrim(strGetSQL.Substring(0, intIndex))) = G_objService.SB_MyTrim(strGetSQL.Substring(intIndex))
                                         Else
                                             intIndex = strGetSQL.LastIndexOf("=")
                                             If intIndex >= 0 Then
-                                                dictryEle.Add(G_objService.SB_MyTrim(strGetSQL.Substring(0, intIndex)), G_objService.SB_MyTrim(strGetSQL.Substring(intIndex)))
+                                                dictryEle(G_objService.SB_MyTrim(strGetSQL.Substring(0, intIndex))) = G_objService.SB_MyTrim(strGetSQL.Substring(intIndex))
                                             Else
                                                 intIndex = strGetSQL.LastIndexOf("like")
                                                 If intIndex >= 0 Then
-                                                    dictryEle.Add(G_objService.SB_MyTrim(strGetSQL.Substring(0, intIndex)), G_objService.SB_MyTrim(strGetSQL.Substring(intIndex)))
+                                                    dictryEle(G_objService.SB_MyTrim(strGetSQL.Substring(0, intIndex))) = G_objService.SB_MyTrim(strGetSQL.Substring(intIndex))
                                                 End If
                                             End If
                                         End If
