@@ -51,8 +51,8 @@ Partial Public Class BMSsalesMarginPlan
     End Function
     ''' <summary>
     ''' Maps each field to its operator and value, all lowercase, so "Qty &gt; 5" gives "qty" with
-    ''' "&gt; 5". Segments without an operator are dropped. A field named twice makes Dictionary.Add
-    ''' throw.
+    ''' "&gt; 5". Segments without an operator are dropped. A field named twice keeps
+    ''' its last condition.
     ''' </summary>
     Private Function GET_QryEle(ByVal strAttSQL As String) As Dictionary(Of String, String)
         Dim dictryEle As New Dictionary(Of String, String)
@@ -71,43 +71,43 @@ Partial Public Class BMSsalesMarginPlan
             ' being split at ">". "like" is checked only when no comparison character remains.
             intIndex = strGetSQL.LastIndexOf("<>")
             If intIndex >= 0 Then
-                dictryEle.Add(G_objService.SB_MyTrim(strGetSQL.Substring(0, intIndex)), G_objService.SB_MyTrim(strGetSQL.Substring(intIndex)))
+                dictryEle(G_objService.SB_MyTrim(strGetSQL.Substring(0, intIndex))) = G_objService.SB_MyTrim(strGetSQL.Substring(intIndex))
             Else
                 intIndex = strGetSQL.LastIndexOf("!=")
                 If intIndex >= 0 Then
-                    dictryEle.Add(G_objService.SB_MyTrim(strGetSQL.Substring(0, intIndex)), G_objService.SB_MyTrim(strGetSQL.Substring(intIndex)))
+                    dictryEle(G_objService.SB_MyTrim(strGetSQL.Substring(0, intIndex))) = G_objService.SB_MyTrim(strGetSQL.Substring(intIndex))
                 Else
                     intIndex = strGetSQL.LastIndexOf("!>")
                     If intIndex >= 0 Then
-                        dictryEle.Add(G_objService.SB_MyTrim(strGetSQL.Substring(0, intIndex)), G_objService.SB_MyTrim(strGetSQL.Substring(intIndex)))
+                        dictryEle(G_objService.SB_MyTrim(strGetSQL.Substring(0, intIndex))) = G_objService.SB_MyTrim(strGetSQL.Substring(intIndex))
                     Else
                         intIndex = strGetSQL.LastIndexOf("!<")
                         If intIndex >= 0 Then
-                            dictryEle.Add(G_objService.SB_MyTrim(strGetSQL.Substring(0, intIndex)), G_objService.SB_MyTrim(strGetSQL.Substring(intIndex)))
+                            dictryEle(G_objService.SB_MyTrim(strGetSQL.Substring(0, intIndex))) = G_objService.SB_MyTrim(strGetSQL.Substring(intIndex))
                         Else
                             intIndex = strGetSQL.LastIndexOf(">=")
                             If intIndex >= 0 Then
-                                dictryEle.Add(G_objService.SB_MyTrim(strGetSQL.Substring(0, intIndex)), G_objService.SB_MyTrim(strGetSQL.Substring(intIndex)))
+                                dictryEle(G_objService.SB_MyTrim(strGetSQL.Substring(0, intIndex))) = G_objService.SB_MyTrim(strGetSQL.Substring(intIndex))
                             Else
                                 intIndex = strGetSQL.LastIndexOf("<=")
                                 If intIndex >= 0 Then
-                                    dictryEle.Add(G_objService.SB_MyTrim(strGetSQL.Substring(0, intIndex)), G_objService.SB_MyTrim(strGetSQL.Substring(intIndex)))
+                                    dictryEle(G_objService.SB_MyTrim(strGetSQL.Substring(0, intIndex))) = G_objService.SB_MyTrim(strGetSQL.Substring(intIndex))
                                 Else
                                     intIndex = strGetSQL.LastIndexOf(">")
                                     If intIndex >= 0 Then
-                                        dictryEle.Add(G_objService.SB_MyTrim(strGetSQL.Substring(0, intIndex)), G_objService.SB_MyTrim(strGetSQL.Substring(intIndex)))
+                                        dictryEle(G_objService.SB_MyTrim(strGetSQL.Substring(0, intIndex))) = G_objService.SB_MyTrim(strGetSQL.Substring(intIndex))
                                     Else
                                         intIndex = strGetSQL.LastIndexOf("<")
                                         If intIndex >= 0 Then
-                                            dictryEle.Add(G_objService.SB_MyTrim(strGetSQL.Substring(0, intIndex)), G_objService.SB_MyTrim(strGetSQL.Substring(intIndex)))
+                                            dictryEle(G_objService.SB_MyTrim(strGetSQL.Substring(0, intIndex))) = G_objService.SB_MyTrim(strGetSQL.Substring(intIndex))
                                         Else
                                             intIndex = strGetSQL.LastIndexOf("=")
                                             If intIndex >= 0 Then
-                                                dictryEle.Add(G_objService.SB_MyTrim(strGetSQL.Substring(0, intIndex)), G_objService.SB_MyTrim(strGetSQL.Substring(intIndex)))
+                                                dictryEle(G_objService.SB_MyTrim(strGetSQL.Substring(0, intIndex))) = G_objService.SB_MyTrim(strGetSQL.Substring(intIndex))
                                             Else
                                                 intIndex = strGetSQL.LastIndexOf("like")
                                                 If intIndex >= 0 Then
-                                                    dictryEle.Add(G_objService.SB_MyTrim(strGetSQL.Substring(0, intIndex)), G_objService.SB_MyTrim(strGetSQL.Substring(intIndex)))
+                                                    dictryEle(G_objService.SB_MyTrim(strGetSQL.Substring(0, intIndex))) = G_objService.SB_MyTrim(strGetSQL.Substring(intIndex))
                                                 End If
                                             End If
                                         End If

@@ -28,7 +28,7 @@ Public Class ReportsATests
         PageDriver.Scalar("insert into SysDBField (DBFieldIndex, TableName, FieldName, DataType, ConstTypeID) values (84090001, 'FinVoucher', 'FinVoucher.VoucherDate', 4, 0), (84090002, 'FinVoucher', 'FinVoucher.VoucherDate', 4, 0) on conflict do nothing")
         PageDriver.Scalar("insert into SysListDetail (FormListIndex, DBFieldIndex, OrderIndex, Width, SQLOperator, DefaultSet) values (84090, 84090001, 1, 1500, 3, ''), (84090, 84090002, 2, 1500, 5, '') on conflict do nothing")
         Dim d = PageDriver.Login()
-        For Each p In {"BMSOperatingStatementNew", "BMSOperatingStatement", "BMSReport_FinalSubject_Balance", "BMSReport_FinalSubject_Balance_New1", "BMSReport_FinalSubject_Detail"}
+        For Each p In {"BMSOperatingStatementNew", "BMSOperatingStatement", "BMSReport_FinalSubject_Balance", "BMSReport_FinalSubject_Balance_New1", "BMSReport_FinalSubject_Detail", "BMSsalesMarginPlan"}
             d.Open(p & ".aspx?QueryIndex=84090")
             d.Post("", PageDriver.Fields("CtlQuery1$f84090001", "2030-01-01", "CtlQuery1$f84090002", "2030-01-31"))
             Assert.Contains("name=""CtlQuery1", d.Html)
