@@ -164,20 +164,19 @@ Public Class TMSLoadingOver
                     If oTrkCarBill.CarBillStatus <> 30 Then
                         m_strErrorMsg = "状态不为装车，无法保存"
                     Else
-                        ' The status goes through UpDateOrderStatus first. The direct update below
-                        ' then also writes 50, together with the stowage and actual departure
-                        ' fields.
-                        oTrkStutas.UpDateOrderStatus(lOrderID, 50)
-                        ' Departure writes two nodes, 4 and 5, both with the same date, first for
-                        ' the car bill and then for each order bill.
-                        oOBLNode.MakeEachSave(-1, lOrderID, 4, dtOrderNode3Date.Value)
-                        oOBLNode.MakeEachSave(-1, lOrderID, 5, dtOrderNode3Date.Value)
+                        ' The direct update below writes 50, together with the stowage and actual
+                        ' departure fields; only when it succeeds do the orders go to 50 as well.
                         Dim str As String = "Update TrkCarBill Set CarBillStatus=50" & _
                                             ",StowageFlag=1,StowageDate='" & dtOrderNode3Date.Value & "'" & _
                                             ",StowagePersonNo='" & G_objService.LG_GetParaStr(101) & "'" & _
                                             ",CarActDepartDate='" & dtOrderNode3Date.Value & "'" & _
                                             " Where TrkCarBillID =" & oTrkCarBill.TrkCarBillID
                         If G_objService.DB_ExecUpdateSQL(str) Then
+                            oTrkStutas.UpDateOrderStatus(lOrderID, 50)
+                            ' Departure writes two nodes, 4 and 5, both with the same date, first for
+                            ' the car bill and then for each order bill.
+                            oOBLNode.MakeEachSave(-1, lOrderID, 4, dtOrderNode3Date.Value)
+                            oOBLNode.MakeEachSave(-1, lOrderID, 5, dtOrderNode3Date.Value)
                             strSQL = ""
                             strSQL += vbCrLf & "Select"
                             strSQL += vbCrLf & vbTab & "TrkTransBill.OrderBillID"
@@ -193,6 +192,9 @@ Public Class TMSLoadingOver
                                     oOBLNode.MakeEachSave(G_objService.SB_MyVal(tblOrder.Rows(j).Item("OrderBillID")), -1, 5, dtOrderNode3Date.Value)
                                 Next
                             End If
+                        Else
+                            m_strErrorMsg = "发车失败！"
+                            Continue For
                         End If
 
                         '点击发车按钮后，要自动发布一个发车节点信息
