@@ -126,4 +126,15 @@ Public Class MasterDataDTests
         Assert.Equal("USD", s1.GetRow(2).GetCell(4).StringCellValue)
         Assert.Equal(60.0, Double.Parse(s1.GetRow(2).GetCell(6).StringCellValue)) ' not yet written off
     End Sub
+
+    <Fact>
+    Public Sub TsManagementExlDetailsOnlyClosedJobsAndTakesAMissingRateAsOne()
+        Dim d = PageDriver.Login()
+        Dim m As String = "M" & Rnd.Next(1000000, 9999999)
+        PageDriver.Scalar("with c as (insert into SvcOrderCustomer default values returning OrderCustomerID), h as (insert into SvcHBill (MasterCode, OrderCustomerID, ImExType, ETDDate, MBLCloseFlag, DeleteFlag) select @p0, OrderCustomerID, 0, '2026-03-05', f, 0 from c, (values (1), (0)) v(f) returning HBillID, MBLCloseFlag) " &
+            "insert into SvcAccount (HBillID, FeeTypeNo, CreditDebitType, ConfirmFlag, AccountType, InnerFeeType, CurrencyType, ExchangeRate, TotalFeeAmount, OverFeeAmount) select HBillID, '281', 0, 1, 0, 0, 0, 0, 100 + 50 * (1 - MBLCloseFlag), 40 from h", m)
+        Dim s1 = New HSSFWorkbook(New IO.MemoryStream(d.Download("TsManagementImport.aspx?StrSQL=" & Uri.EscapeDataString(" and SvcHBill.MasterCode='" & m & "'")))).GetSheetAt(1)
+        Assert.Equal(100.0, Double.Parse(s1.GetRow(2).GetCell(21).StringCellValue))    ' local-currency payable
+        Assert.Null(s1.GetRow(3))                                                      ' the open job is left out
+    End Sub
 End Class
