@@ -114,22 +114,14 @@ Public Class TruckOrderTests
         d.Open("TMS/TMSOrderRec.aspx?MainKey=" & o)
         d.Post("BtnCommit")
         Assert.Contains("受理成功", d.Html)
-        Assert.Equal(5, CInt(PageDriver.Scalar("select StatusOrderBillType from SvcOrderBill where OrderBillID=@p0", o)))
+        ' Saved on the same page after the acceptance, the order keeps its new status.
+        d.Post("BtnSave", PageDriver.Fields("txtConsignee", "上海受理"))
+        Assert.Equal("5|上海受理", Row("select b.StatusOrderBillType||'|'||s.Consignee from SvcOrderBill b join SvcOrderShipper s on b.OrderShipperID=s.OrderShipperID where b.OrderBillID=@p0", o))
         d.Open("TMS/TMSOrderRec.aspx?MainKey=" & o)
         d.Post("BtnCommit")
         Assert.Contains("当前状态不为初始，不能修改为受理", d.Html)
         d.Post("BtnOrderPush")
         Assert.Contains("订单推送成功", d.Html)
-    End Sub
-
-    <Fact>
-    Public Sub OrderRecKeepsTheAcceptanceWhenTheSamePageIsSavedAfterIt()
-        Dim o As Integer = NewOrder("C-ACCSV", New Date(2026, 3, 4), 1)
-        Dim d = PageDriver.Login()
-        d.Open("TMS/TMSOrderRec.aspx?MainKey=" & o)
-        d.Post("BtnCommit")
-        d.Post("BtnSave", PageDriver.Fields("txtConsignee", "上海受理"))
-        Assert.Equal("5|上海受理", Row("select b.StatusOrderBillType||'|'||s.Consignee from SvcOrderBill b join SvcOrderShipper s on b.OrderShipperID=s.OrderShipperID where b.OrderBillID=@p0", o))
     End Sub
 
     <Fact>
