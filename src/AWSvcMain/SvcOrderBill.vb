@@ -121,7 +121,7 @@ Namespace Global.AWSvcMain
         ''' <summary>Writes a line of order lOrderBillID's change log (SvcOrderBillLog): what changed, who, when.</summary>
         Public Shared Sub OrderbillLog(ByVal oService As AWSysBase.SysServer, ByVal lOrderBillID As Integer, ByVal strNote As String)
             oService.DB_CmdTable("Insert Into SvcOrderBillLog (OrderBillID, LogNote, LogPersonNo, LogDate) Values (?,?,?,?)",
-                                 lOrderBillID, strNote & "", oService.LG_GetParaStr(101), Now)
+                                 lOrderBillID, strNote & "", oService.LG_GetParaStr(AWSysBase.SysConst.SysParaID_Emp), Now)
         End Sub
         Public Property Voyage As String = ""
         Public Property OP3No As String = ""

@@ -45,7 +45,7 @@ Namespace Global.AWSvcMain
             End If
             Dim lFrom As Long = CLng(strFromNo), lTo As Long = CLng(strToNo)
             If lFrom > lTo Then ErrorMessage = "起始号不能大于结束号" : Return False
-            Dim strPerson As String = m_objService.LG_GetParaStr(101)
+            Dim strPerson As String = m_objService.LG_GetParaStr(AWSysBase.SysConst.SysParaID_Emp)
             Try
                 For lNo As Long = lFrom To lTo
                     Dim strCode As String = strPrefix & lNo.ToString().PadLeft(strFromNo.Length, "0"c)
