@@ -90,7 +90,7 @@ Namespace Global.AWFMSMain
             oLS.WeightCount = TolWeight
             oLS.DeliveryDate = ExpDevDate
             oLS.MakingDate = Now
-            oLS.MakingPersonNo = m_objService.LG_GetParaStr(101)
+            oLS.MakingPersonNo = m_objService.LG_GetParaStr(AWSysBase.SysConst.SysParaID_Emp)
             If Not oLS.SaveToDB() Then
                 ErrorMessage = oLS.ErrorMessage
                 Return False

@@ -124,7 +124,7 @@ Namespace Global.AWFMSMain
             If Not LoadFromDB(lHBillID) Then Return False
             ChFlag = 1
             ChDate = dChDate
-            ChPerNo = m_objService.LG_GetParaStr(101)
+            ChPerNo = m_objService.LG_GetParaStr(AWSysBase.SysConst.SysParaID_Emp)
             Return SaveToDB()
         End Function
 

@@ -44,13 +44,13 @@ Namespace Global.AWFMSMain
                 oConCB.SetService(m_objService)
                 oConCB.Obj_ConMain.ContainerCode = oMTCon.ContainerCode
                 oConCB.Obj_ConMain.ContainerTypeNo = oMTCon.ContainerTypeNo
-                oConCB.Obj_ConMain.DepartmentNo = m_objService.LG_GetParaStr(100)
-                oConCB.Obj_ConMain.MakingPersonNo = m_objService.LG_GetParaStr(101)
+                oConCB.Obj_ConMain.DepartmentNo = m_objService.LG_GetParaStr(AWSysBase.SysConst.SysParaID_Br)
+                oConCB.Obj_ConMain.MakingPersonNo = m_objService.LG_GetParaStr(AWSysBase.SysConst.SysParaID_Emp)
                 oConCB.Obj_ConMain.MakingDate = Now
                 oConCB.Obj_ConStatus.EmptyFullFlag = 1
                 oConCB.Obj_ConStatus.ValidFlag = 1
                 oConCB.Obj_ConStatus.OpStatusType = 1
-                oConCB.Obj_ConStatus.OperatePersonNo = m_objService.LG_GetParaStr(101)
+                oConCB.Obj_ConStatus.OperatePersonNo = m_objService.LG_GetParaStr(AWSysBase.SysConst.SysParaID_Emp)
                 oConCB.Obj_ConStatus.OperateDate = Now
                 If Not oConCB.SaveToDB() Then ErrorMessage = oConCB.ErrorMessage : Return False
                 lConMConID = oConCB.Obj_ConMain.ConMConID
