@@ -164,7 +164,7 @@ Public Module BMSReport
         Return oOut
     End Function
 
-    ''' <summary>The part of dAmount (debit less credit) on one side: the debit side takes what is above 0, the credit side what is below.</summary>
+    ''' <summary>The part of oAmount (debit less credit) on one side: the debit side takes what is above 0, the credit side what is below.</summary>
     Private Function Side(ByVal oAmount As Object, ByVal bDebit As Boolean) As Decimal
         Dim d As Decimal = Money(oAmount)
         Return If(bDebit, Math.Max(d, Money(0)), Math.Max(-d, Money(0)))
