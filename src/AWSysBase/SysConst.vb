@@ -455,7 +455,6 @@ Namespace Global.AWSysBase
 
     End Class
 
-    ''' <summary>Tab sets of the pages (CtlTabExt.FormPageIndex, SysFormPage.FormPageIndex).</summary>
     ''' <summary>Values of yes/no constants and of the fee lock of an order (SvcOrderBill.LockFeeFlag).</summary>
     Public Class ConstValue
         Public Const ConstValueTrue As Integer = 1
@@ -465,6 +464,7 @@ Namespace Global.AWSysBase
         End Enum
     End Class
 
+    ''' <summary>Tab sets of the pages (CtlTabExt.FormPageIndex, SysFormPage.FormPageIndex).</summary>
     Public Enum SysFormIndexConstants
         MT_WORKER_GROUP = 95001
     End Enum
