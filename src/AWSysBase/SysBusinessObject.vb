@@ -255,30 +255,30 @@ Namespace Global.AWSysBase
             If TypeOf oValue Is Date AndAlso CDate(oValue) = Date.MinValue Then oValue = Nothing
             Select Case strType
                 Case "integer"
-                    Return New SysDBPara(If(oValue Is Nothing, Nothing, CObj(CInt(NumberOf(oValue)))), SysServer.adInteger)
+                    Return New SysDBPara(If(oValue Is Nothing, Nothing, CObj(CInt(NumberOf(oValue)))), ADODB.DataTypeEnum.adInteger)
                 Case "smallint"
-                    Return New SysDBPara(If(oValue Is Nothing, Nothing, CObj(CShort(NumberOf(oValue)))), SysServer.adSmallInt)
+                    Return New SysDBPara(If(oValue Is Nothing, Nothing, CObj(CShort(NumberOf(oValue)))), ADODB.DataTypeEnum.adSmallInt)
                 Case "bigint"
-                    Return New SysDBPara(If(oValue Is Nothing, Nothing, CObj(CLng(NumberOf(oValue)))), SysServer.adBigInt)
+                    Return New SysDBPara(If(oValue Is Nothing, Nothing, CObj(CLng(NumberOf(oValue)))), ADODB.DataTypeEnum.adBigInt)
                 Case "numeric"
-                    If oValue Is Nothing Then Return New SysDBPara(Nothing, SysServer.adDecimal)
-                    Return New SysDBPara(If(TypeOf oValue Is Decimal, oValue, CObj(CDec(NumberOf(oValue)))), SysServer.adDecimal)
+                    If oValue Is Nothing Then Return New SysDBPara(Nothing, ADODB.DataTypeEnum.adDecimal)
+                    Return New SysDBPara(If(TypeOf oValue Is Decimal, oValue, CObj(CDec(NumberOf(oValue)))), ADODB.DataTypeEnum.adDecimal)
                 Case "double precision", "real"
-                    Return New SysDBPara(If(oValue Is Nothing, Nothing, CObj(NumberOf(oValue))), SysServer.adDouble)
+                    Return New SysDBPara(If(oValue Is Nothing, Nothing, CObj(NumberOf(oValue))), ADODB.DataTypeEnum.adDouble)
                 Case "boolean"
-                    Return New SysDBPara(If(oValue Is Nothing, Nothing, CObj(NumberOf(oValue) <> 0)), SysServer.adBoolean)
+                    Return New SysDBPara(If(oValue Is Nothing, Nothing, CObj(NumberOf(oValue) <> 0)), ADODB.DataTypeEnum.adBoolean)
                 Case "character varying", "text", "character"
-                    If oValue Is Nothing Then Return New SysDBPara("", SysServer.adVarWChar)
-                    If TypeOf oValue Is Date Then Return New SysDBPara(Format(oValue, "yyyy-MM-dd HH:mm:ss"), SysServer.adVarWChar)
-                    If TypeOf oValue Is Boolean Then Return New SysDBPara(If(CBool(oValue), "1", "0"), SysServer.adVarWChar)
-                    Return New SysDBPara(CStr(oValue), SysServer.adVarWChar)
+                    If oValue Is Nothing Then Return New SysDBPara("", ADODB.DataTypeEnum.adVarWChar)
+                    If TypeOf oValue Is Date Then Return New SysDBPara(Format(oValue, "yyyy-MM-dd HH:mm:ss"), ADODB.DataTypeEnum.adVarWChar)
+                    If TypeOf oValue Is Boolean Then Return New SysDBPara(If(CBool(oValue), "1", "0"), ADODB.DataTypeEnum.adVarWChar)
+                    Return New SysDBPara(CStr(oValue), ADODB.DataTypeEnum.adVarWChar)
                 Case "timestamp without time zone", "timestamp with time zone", "date"
-                    If TypeOf oValue Is Date Then Return New SysDBPara(oValue, SysServer.adDBTimeStamp)
-                    If oValue IsNot Nothing AndAlso IsDate(oValue) Then Return New SysDBPara(CDate(oValue), SysServer.adDBTimeStamp)
-                    Return New SysDBPara(Nothing, SysServer.adDBTimeStamp)
+                    If TypeOf oValue Is Date Then Return New SysDBPara(oValue, ADODB.DataTypeEnum.adDBTimeStamp)
+                    If oValue IsNot Nothing AndAlso IsDate(oValue) Then Return New SysDBPara(CDate(oValue), ADODB.DataTypeEnum.adDBTimeStamp)
+                    Return New SysDBPara(Nothing, ADODB.DataTypeEnum.adDBTimeStamp)
             End Select
-            If TypeOf oValue Is Boolean Then Return New SysDBPara(If(CBool(oValue), 1, 0), SysServer.adInteger)
-            If oValue Is Nothing Then Return New SysDBPara(Nothing, SysServer.adVarWChar)
+            If TypeOf oValue Is Boolean Then Return New SysDBPara(If(CBool(oValue), 1, 0), ADODB.DataTypeEnum.adInteger)
+            If oValue Is Nothing Then Return New SysDBPara(Nothing, ADODB.DataTypeEnum.adVarWChar)
             Return New SysDBPara(oValue)
         End Function
 

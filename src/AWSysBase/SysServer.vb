@@ -12,14 +12,6 @@ Namespace Global.AWSysBase
     ''' </summary>
     <Serializable()>
     Public Class SysServer
-        ' ADO values (DataTypeEnum, ParameterDirectionEnum, CursorLocationEnum, CursorTypeEnum,
-        ' LockTypeEnum, CommandTypeEnum)
-        Friend Const adVarWChar As Integer = 202, adInteger As Integer = 3, adSmallInt As Integer = 2
-        Friend Const adBigInt As Integer = 20, adDouble As Integer = 5, adSingle As Integer = 4
-        Friend Const adDecimal As Integer = 14, adBoolean As Integer = 11, adDBTimeStamp As Integer = 135
-        Private Const adParamInput As Integer = 1, adUseClient As Integer = 3, adCmdText As Integer = 1
-        Private Const adOpenStatic As Integer = 3, adLockReadOnly As Integer = 1
-
         Private ReadOnly m_oParas As New Dictionary(Of Integer, String)
         Private m_lLanguage As Integer = 0
 
@@ -143,12 +135,12 @@ Namespace Global.AWSysBase
         Public Function DB_ExecSelectSQL(ByVal strSQL As String, Optional ByVal bWriteDebug As Boolean = False) As ADODB.Recordset
             If bWriteDebug Then Sys_WriteDebug("DB_ExecSelectSQL", strSQL)
             Dim rs As New ADODB.Recordset
-            DB_OpenRecordset(rs, strSQL, adOpenStatic, adLockReadOnly)
+            DB_OpenRecordset(rs, strSQL, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockReadOnly)
             Return rs
         End Function
 
         ''' <summary>Opens rs on a select; rs keeps its rows after the connection is given back.</summary>
-        Public Function DB_GetRecordSet(ByRef rs As ADODB.Recordset, ByVal strSQL As String, Optional ByVal lCursorType As Integer = adOpenStatic, Optional ByVal lLockType As Integer = adLockReadOnly) As Boolean
+        Public Function DB_GetRecordSet(ByRef rs As ADODB.Recordset, ByVal strSQL As String, Optional ByVal lCursorType As Integer = ADODB.CursorTypeEnum.adOpenStatic, Optional ByVal lLockType As Integer = ADODB.LockTypeEnum.adLockReadOnly) As Boolean
             If rs Is Nothing Then rs = New ADODB.Recordset
             DB_OpenRecordset(rs, strSQL, lCursorType, lLockType)
             Return True
@@ -157,7 +149,7 @@ Namespace Global.AWSysBase
         Private Sub DB_OpenRecordset(ByVal rs As ADODB.Recordset, ByVal strSQL As String, ByVal lCursorType As Integer, ByVal lLockType As Integer)
             Dim oConn As ADODB.Connection = DB_OpenConn()
             Try
-                rs.CursorLocation = adUseClient
+                rs.CursorLocation = ADODB.CursorLocationEnum.adUseClient
                 rs.Open(strSQL, oConn, lCursorType, lLockType)
                 rs.ActiveConnection = Nothing
             Finally
@@ -203,14 +195,14 @@ Namespace Global.AWSysBase
                 Dim oCmd As New ADODB.Command
                 oCmd.ActiveConnection = oConn
                 oCmd.CommandText = strSQL
-                oCmd.CommandType = adCmdText
+                oCmd.CommandType = ADODB.CommandTypeEnum.adCmdText
                 For Each oArg As Object In aArgs
                     Dim oPara As SysDBPara = TryCast(oArg, SysDBPara)
                     If oPara Is Nothing Then oPara = New SysDBPara(oArg)
                     Dim oValue As Object = If(oPara.Value Is Nothing, DBNull.Value, oPara.Value)
                     Dim lSize As Integer = 0
                     If TypeOf oValue Is String Then lSize = Math.Max(1, CStr(oValue).Length)
-                    oCmd.Parameters.Append(oCmd.CreateParameter("", oPara.AdoType, adParamInput, lSize, oValue))
+                    oCmd.Parameters.Append(oCmd.CreateParameter("", oPara.AdoType, ADODB.ParameterDirectionEnum.adParamInput, lSize, oValue))
                 Next
                 Return DB_RsToTable(oCmd.Execute())
             Finally
@@ -220,7 +212,7 @@ Namespace Global.AWSysBase
 
         Private Function DB_RsToTable(ByVal rs As ADODB.Recordset) As DataTable
             Dim oTable As New DataTable
-            If rs Is Nothing OrElse rs.State = 0 Then Return oTable
+            If rs Is Nothing OrElse rs.State = ADODB.ObjectStateEnum.adStateClosed Then Return oTable
             Dim lCount As Integer = rs.Fields.Count
             Dim oRows As New List(Of Object())
             Do While Not rs.EOF
@@ -387,7 +379,7 @@ Namespace Global.AWSysBase
                 Dim lNew As Long = If(bRestart, lStep, lCount + lStep)
                 ' Only the reader of the count it raises wins; another session's number makes this one read again.
                 Dim oDone As DataTable = DB_CmdTable("Update SysFlowNo Set CurrentCount=?, LatestDate=? Where FlowNoIndex=? And CurrentCount=? Returning FlowNoIndex",
-                                                     New SysDBPara(lNew, adBigInt), New SysDBPara(dNow, adDBTimeStamp), lFlowNoIndex, New SysDBPara(lCount, adBigInt))
+                                                     New SysDBPara(lNew, ADODB.DataTypeEnum.adBigInt), New SysDBPara(dNow, ADODB.DataTypeEnum.adDBTimeStamp), lFlowNoIndex, New SysDBPara(lCount, ADODB.DataTypeEnum.adBigInt))
                 If oDone.Rows.Count > 0 Then Return FL_MakeNo(oRule, dNow, lNew, strPara)
             Next
             Sys_WriteDebug("FL_GenerateFlowNo", "Flow-number rule " & lFlowNoIndex & " is busy")
@@ -533,7 +525,7 @@ Namespace Global.AWSysBase
         Public Sub Sys_WriteDebug(ByVal strTitle As String, ByVal strText As String)
             Try
                 DB_CmdTable("Insert Into SysDebugLog (LogDate, EmployeeNo, DebugTitle, DebugText) Values (?, ?, ?, ?)",
-                            New SysDBPara(Now, adDBTimeStamp), LG_GetParaStr(101), strTitle & "", strText & "")
+                            New SysDBPara(Now, ADODB.DataTypeEnum.adDBTimeStamp), LG_GetParaStr(101), strTitle & "", strText & "")
             Catch
             End Try
         End Sub
@@ -561,16 +553,16 @@ Namespace Global.AWSysBase
 
         ' The ADO type a value of each .NET type goes as; any other type goes as text.
         Private Shared ReadOnly s_oAdoTypes As New Dictionary(Of Type, Integer) From {
-            {GetType(Integer), SysServer.adInteger}, {GetType(Short), SysServer.adSmallInt}, {GetType(Byte), SysServer.adSmallInt},
-            {GetType(Long), SysServer.adBigInt}, {GetType(Double), SysServer.adDouble}, {GetType(Single), SysServer.adSingle},
-            {GetType(Decimal), SysServer.adDecimal}, {GetType(Boolean), SysServer.adBoolean}, {GetType(Date), SysServer.adDBTimeStamp}}
+            {GetType(Integer), ADODB.DataTypeEnum.adInteger}, {GetType(Short), ADODB.DataTypeEnum.adSmallInt}, {GetType(Byte), ADODB.DataTypeEnum.adSmallInt},
+            {GetType(Long), ADODB.DataTypeEnum.adBigInt}, {GetType(Double), ADODB.DataTypeEnum.adDouble}, {GetType(Single), ADODB.DataTypeEnum.adSingle},
+            {GetType(Decimal), ADODB.DataTypeEnum.adDecimal}, {GetType(Boolean), ADODB.DataTypeEnum.adBoolean}, {GetType(Date), ADODB.DataTypeEnum.adDBTimeStamp}}
 
         Public Sub New(ByVal oValue As Object)
             Value = oValue
-            Dim lType As Integer = SysServer.adVarWChar
+            Dim lType As Integer = ADODB.DataTypeEnum.adVarWChar
             If TypeOf oValue Is [Enum] Then
                 Value = Convert.ToInt32(oValue)
-                lType = SysServer.adInteger
+                lType = ADODB.DataTypeEnum.adInteger
             ElseIf oValue IsNot Nothing AndAlso s_oAdoTypes.ContainsKey(oValue.GetType()) Then
                 lType = s_oAdoTypes(oValue.GetType())
             End If
