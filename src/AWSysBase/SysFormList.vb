@@ -27,7 +27,7 @@ Namespace Global.AWSysBase
             End If
             m_lFormListIndex = lFormListIndex
             m_oDef = oDef.Rows(0)
-            m_oCols = AWWebSvrCtl.CustomControls.CtlListCol.Load(lFormListIndex, m_objService.LG_GetParaStr(101))
+            m_oCols = AWWebSvrCtl.CustomControls.CtlListCol.Load(lFormListIndex, m_objService.LG_GetParaStr(SysConst.SysParaID_Emp))
             Return True
         End Function
 

@@ -399,10 +399,10 @@ Namespace Global.AWSysBase
                         If lFormat < 0 OrElse lFormat >= aDateFormat.Length Then lFormat = 0
                         sb.Append(Format(dNow, aDateFormat(lFormat)))
                     Case 4 : sb.Append(lCount.ToString().PadLeft(CInt(SB_MyVal(oRule("FlowNoLength"))), "0"c))
-                    Case 5 : sb.Append(LG_GetParaStr(100))
-                    Case 6 : sb.Append(LG_GetParaStr(101))
+                    Case 5 : sb.Append(LG_GetParaStr(SysConst.SysParaID_Br))
+                    Case 6 : sb.Append(LG_GetParaStr(SysConst.SysParaID_Emp))
                     Case 7 : sb.Append(strPara & "")
-                    Case 8 : sb.Append(LG_GetParaStr(110))
+                    Case 8 : sb.Append(LG_GetParaStr(SysConst.SysParaID_Cd))
                 End Select
             Next
             Return sb.ToString()
@@ -525,7 +525,7 @@ Namespace Global.AWSysBase
         Public Sub Sys_WriteDebug(ByVal strTitle As String, ByVal strText As String)
             Try
                 DB_CmdTable("Insert Into SysDebugLog (LogDate, EmployeeNo, DebugTitle, DebugText) Values (?, ?, ?, ?)",
-                            New SysDBPara(Now, ADODB.DataTypeEnum.adDBTimeStamp), LG_GetParaStr(101), strTitle & "", strText & "")
+                            New SysDBPara(Now, ADODB.DataTypeEnum.adDBTimeStamp), LG_GetParaStr(SysConst.SysParaID_Emp), strTitle & "", strText & "")
             Catch
             End Try
         End Sub
