@@ -5,7 +5,7 @@ Namespace Global.AWWebSvrCtl
         Friend Function UserNo(ByVal oPage As System.Web.UI.Page) As String
             Dim oSvc As AWSysBase.SysServer = CtlDB.Service(oPage)
             If oSvc Is Nothing Then Return ""
-            Return oSvc.LG_GetParaStr(101)
+            Return oSvc.LG_GetParaStr(AWSysBase.SysConst.SysParaID_Emp)
         End Function
 
         ''' <summary>True when the login's right group holds every right (SysPrevilige.AllPrvFlag = 1).</summary>

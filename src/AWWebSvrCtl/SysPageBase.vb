@@ -68,7 +68,7 @@ Namespace Global.AWWebSvrCtl
 
         Protected Function IsLoggedIn() As Boolean
             If G_objService Is Nothing Then Return False
-            Return G_objService.LG_GetParaStr(101) <> ""
+            Return G_objService.LG_GetParaStr(AWSysBase.SysConst.SysParaID_Emp) <> ""
         End Function
 
         Protected Overrides Sub OnPreRender(ByVal e As EventArgs)
