@@ -161,7 +161,7 @@ Namespace Global.AWWebSvrCtl.CustomControls
         Protected Function ButtonsHtml(ByVal oDef As DataRow) As String
             Dim sb As New System.Text.StringBuilder
             Dim strRec As String = CtlDB.Str(oDef("RecURL"))
-            If strRec.Length > 0 AndAlso (DoNewUpdate And 1) <> 0 Then
+            If strRec.Length > 0 AndAlso (DoNewUpdate And clsSvrDataPage.RecActNew) <> 0 Then
                 sb.Append("<a class=""ListNew"" href=""" & CtlDB.Attr(strRec) & """>" & "新增" & "</a> ")
             End If
             Dim oBtns As New List(Of String())
