@@ -78,7 +78,7 @@ Namespace Global.Fennoza.AWFinMain
         ''' <summary>A new voucher number (flow-number rule 14); lType is the voucher kind the caller
         ''' numbers for, all kinds share the one sequence.</summary>
         Public Function FlowNo(ByVal lType As Integer) As String
-            Return m_objService.FL_GenerateFlowNo(14, "")
+            Return m_objService.FL_GenerateFlowNo(AWSysBase.SysConst.SysFlowNoConstants.VoucherCode, "")
         End Function
 
         ''' <summary>Checks the date given for a voucher: it must be filled in and after the books' close date (system value 10800).</summary>
