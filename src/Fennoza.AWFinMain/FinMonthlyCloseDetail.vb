@@ -20,7 +20,7 @@ Namespace Global.Fennoza.AWFinMain
         ''' </summary>
         Public Function FinMonthlyClosenew(ByVal strPeriod As String) As Boolean
             ErrorMessage = ""
-            If String.IsNullOrEmpty(strPeriod) Then strPeriod = m_objService.DB_GetSystemValue(10801)
+            If String.IsNullOrEmpty(strPeriod) Then strPeriod = m_objService.DB_GetSystemValue(FinVoucher.SET_CLOSE_MONTH)
             If Not FinVoucher.IsPeriod(strPeriod) Then
                 ErrorMessage = "账期格式不正确！"
                 Return False

@@ -203,7 +203,7 @@ Namespace Global.Fennoza.AWFinMain
 
 #Region "closing the books"
         ' System values of the closed books: 10801 the last closed month (yyyyMM), 10800 the end of it.
-        Private Const SET_CLOSE_DATE As Integer = 10800, SET_CLOSE_MONTH As Integer = 10801
+        Friend Const SET_CLOSE_DATE As Integer = 10800, SET_CLOSE_MONTH As Integer = 10801
 
         ''' <summary>
         ''' Closes month strZhangQi (yyyyMM), the one after the last closed month: the fees made up to its end
