@@ -100,9 +100,9 @@ Namespace Global.Tatium.AWTruckMain
                     Dim lUnitType As Integer = CInt(oService.SB_MyVal(oRule(4)))
                     Dim dUnit As Decimal
                     Select Case lUnitType
-                        Case 10 : dUnit = dQty
-                        Case 11 : dUnit = dVol
-                        Case 12, 13 : dUnit = dWT
+                        Case Fennoza.AWFinMain.FunMakeFee.UnitTypeConst.Pieces : dUnit = dQty
+                        Case Fennoza.AWFinMain.FunMakeFee.UnitTypeConst.Volume : dUnit = dVol
+                        Case Fennoza.AWFinMain.FunMakeFee.UnitTypeConst.Weight, Fennoza.AWFinMain.FunMakeFee.UnitTypeConst.ChargeWeight : dUnit = dWT
                         Case Else : dUnit = 1
                     End Select
                     Dim dFrom As Double = oService.SB_MyVal(oRule(6)), dTo As Double = oService.SB_MyVal(oRule(7))
