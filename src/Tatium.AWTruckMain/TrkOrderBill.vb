@@ -88,9 +88,7 @@ Namespace Global.Tatium.AWTruckMain
             Try
                 Dim oRules As DataTable = oService.DB_CmdTable("Select FeeTypeNo, DefObjectNo, CurrencyType, UnitPrice, UnitType, MinFee, coalesce(StkFromDayCount,0), coalesce(StkToDayCount,0), DepartmentNo From TsInputFee Where FeeGroupNo=? And CreditDebitType=? Order By InputFeeID", strFeeGroupNo, lCreditDebit)
                 If oRules.Rows.Count = 0 Then Return "费用模板" & strFeeGroupNo & "没有费用"
-                Dim strOld As String = "Select f.AccountID From SvcOrderFee f Inner Join SvcAccount a On f.AccountID=a.AccountID Where f.OrderBillID=? And coalesce(f.TrkCarBillID,0)=? And a.CreditDebitType=? And a.InnerType=100 And coalesce(a.ConfirmFlag,0)=0"
-                Dim oOld As DataTable = oService.DB_CmdTable(strOld, lOrderBillID, lTrkCarBillID, lCreditDebit)
-                For Each oRow As DataRow In oOld.Rows
+                For Each oRow As DataRow In oService.DB_CmdTable("Select f.AccountID From SvcOrderFee f Inner Join SvcAccount a On f.AccountID=a.AccountID Where f.OrderBillID=? And coalesce(f.TrkCarBillID,0)=? And a.CreditDebitType=? And a.InnerType=100 And coalesce(a.ConfirmFlag,0)=0", lOrderBillID, lTrkCarBillID, lCreditDebit).Rows
                     oService.DB_CmdTable("Delete From SvcOrderFee Where AccountID=?", CInt(oRow(0)))
                     oService.DB_CmdTable("Delete From SvcAccount Where AccountID=?", CInt(oRow(0)))
                 Next
