@@ -24,8 +24,7 @@ Namespace Global.Tatium.AWFinMain
         End Function
 
         Private Function ExceedsSlip(ByVal lBankCashID As Integer) As Boolean
-            Dim dt As DataTable = m_objService.DB_CmdTable("select BankCashID from FinBankCash where BankCashID = ? and coalesce(OccupyAmount, 0) > coalesce(BankAmount, 0) - coalesce(OverFeeAmount, 0)", lBankCashID)
-            Return dt.Rows.Count > 0
+            Return m_objService.DB_CmdTable("select BankCashID from FinBankCash where BankCashID = ? and coalesce(OccupyAmount, 0) > coalesce(BankAmount, 0) - coalesce(OverFeeAmount, 0)", lBankCashID).Rows.Count > 0
         End Function
 
         Private Function Exec(ByVal strSQL As String, ParamArray args() As Object) As Boolean
