@@ -1,7 +1,7 @@
 Namespace Global.Tatium.AWWMSMain
     ''' <summary>
     ''' Takes the handheld requests HandleOperate gets other than the login (which the page does
-    ''' itself). The joined code names no such operation, so each is answered with Result 0.
+    ''' itself). No page names such an operation, so each is answered with Result 0.
     ''' </summary>
     Public Class WMSFunHandle
         Protected m_objService As AWSysBase.SysServer

@@ -1,5 +1,5 @@
 Namespace Global.Tatium.AWWMSMain
-    ''' <summary>A warehouse receipt (table WMSInMain, key InMainID). Its columns join with the pages that use them.</summary>
+    ''' <summary>A warehouse receipt (table WMSInMain, key InMainID).</summary>
     Public Class WMSInMain
         Inherits AWSysBase.SysBusinessObject
 
