@@ -1,4 +1,4 @@
--- Master data, part A (MD-A): business objects and their contacts, departments, sections,
+-- Master data, part A: business objects and their contacts, departments, sections,
 -- profit centres, associated users, DSV employees.
 
 CREATE TABLE IF NOT EXISTS MTObject (ObjectNo varchar(50) PRIMARY KEY);

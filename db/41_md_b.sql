@@ -1,4 +1,4 @@
--- Master data, part B (MD-B): vehicles, drivers, accident kinds, repair items, pallets,
+-- Master data, part B: vehicles, drivers, accident kinds, repair items, pallets,
 -- warehouses and their locations, worker groups and their workers, vessel voyages, ports.
 
 -- Vehicles (MTVehicle)

@@ -1,4 +1,4 @@
--- Master data, part C (MD-C): material types, materials and their packages and customer codes,
+-- Master data, part C: material types, materials and their packages and customer codes,
 -- dangerous goods (TsDanger, TsIMDG), customs documents, invoice note rules, bar-code rules,
 -- simple code tables of MTMaintain, object addresses and their contacts, object departments, shippers.
 -- Tables that other parts may also create: CREATE ... IF NOT EXISTS, then each column IF NOT EXISTS.

@@ -1,4 +1,4 @@
--- Master data, part D (MD-D): fee groups (MTFeeGroup), their fee rules (TsInputFee), fee match
+-- Master data, part D: fee groups (MTFeeGroup), their fee rules (TsInputFee), fee match
 -- rules (TsFeeMatch); the few columns of other parts' tables that the fee group pages and the
 -- management-fee export (TsManagementImport.aspx) read.
 

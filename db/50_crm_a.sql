@@ -1,4 +1,4 @@
--- CRM, part A (CRM-A): agreements and their supplements and renewals, contacts, customer credit,
+-- CRM, part A: agreements and their supplements and renewals, contacts, customer credit,
 -- and the customer aging reports. Tables other parts fill too are created with IF NOT EXISTS
 -- and their columns added one by one, so load order never matters.
 
@@ -90,7 +90,7 @@ ALTER TABLE CRMCreditTB ADD COLUMN IF NOT EXISTS LockDate timestamp;
 ALTER TABLE CRMCreditTB ADD COLUMN IF NOT EXISTS LockPersonNo varchar(50);
 ALTER TABLE CRMCreditTB ADD COLUMN IF NOT EXISTS Remark text;
 
--- What these pages read of the customers and projects (CRM-B's tables). CreditPeriod is a count
+-- What these pages read of the customers and projects (the tables of db/51_crm_b.sql). CreditPeriod is a count
 -- of days: the aging reports add it to the invoice date (dateadd(DAY, CRMBase.CreditPeriod, ...)).
 CREATE TABLE IF NOT EXISTS CRMBase (CRMBaseNo varchar(50) PRIMARY KEY);
 ALTER TABLE CRMBase ADD COLUMN IF NOT EXISTS CRMBaseNameC varchar(200);
@@ -141,7 +141,7 @@ INSERT INTO SysFlowNo (FlowNoIndex, Description, ConstHead1, FlowNoLength, Inter
 VALUES (1402, '客户联系人编号', 'LXR', 4, 2, 3, 0, 3, 4)
 ON CONFLICT DO NOTHING;
 
--- Maintain types of these pages' picks (a project is CRM-B's 901)
+-- Maintain types of these pages' picks (a project is 901 of db/51_crm_b.sql)
 INSERT INTO SysMaintainType (MaintainType, MaintainName, TableName, KeyField, NameField, ChildKeyLength) VALUES
     (800, 'CRM客户', 'CRMBase', 'CRMBaseNo', 'CRMBaseNameC', 3),
     (802, 'CRM联系人', 'CRMContact', 'CRMContactNo', 'ContactsNameC', 3)

@@ -1,4 +1,4 @@
--- CRM, part B (CRM-B): customers (CRMBase), their projects, quotes, tasks, visits and mails.
+-- CRM, part B: customers (CRMBase), their projects, quotes, tasks, visits and mails.
 -- Tables are created with IF NOT EXISTS and their columns added one by one, so load order never matters.
 
 -- Customers (AWCRMBase.CRMBaseBusiness). New numbers: flow rule 1401.

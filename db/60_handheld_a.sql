@@ -1,4 +1,4 @@
--- Handheld pages, group A: the handheld login (HandleOperate), its menus, the GPS handler
+-- Handheld pages, part A: the handheld login (HandleOperate), its menus, the GPS handler
 -- (HandleRecvGPS), the picture upload (HandleUploadRecv) and the stock-taking view
 -- (HandleMainWMSInventory).
 

@@ -1,4 +1,4 @@
--- Handheld pages, part B (HH-B): notices read and answered on the handheld (ScanMsgRecvList,
+-- Handheld pages, part B: notices read and answered on the handheld (ScanMsgRecvList,
 -- ScanMsgRecvRec, ScanMessageReplyRec), the location scan (ScanLCByPallet), the customers'
 -- WeChat accounts (WXMTCustomerRec) and template messages to their followers (WXSendNotiMsg).
 

@@ -1,4 +1,4 @@
--- Tables, columns and rows the billing/finance report pages of REP-A read (AgingSchedule,
+-- Tables, columns and rows the billing/finance report pages read (AgingSchedule,
 -- StandingBookReport, BusinessDepartment, SupplierBusiness, FMACWRecivable2, FinFlatAccountfee,
 -- FinreplaceRec, BMSInvoiceFeeTaxRec). The big tables are created piecemeal by several files:
 -- CREATE TABLE IF NOT EXISTS, then ADD COLUMN IF NOT EXISTS, typed by the name's convention.

@@ -1,4 +1,4 @@
--- Tables, columns, list/query definitions and functions of the freight report pages of group REP-B
+-- Tables, columns, list/query definitions and functions of the freight report pages
 -- (FMS* reports and lists, Declare*, FRMQuoteReportByRoute, Svc* finance helpers).
 -- Big tables are made piecemeal (CREATE TABLE IF NOT EXISTS + ADD COLUMN IF NOT EXISTS), typed by
 -- the naming convention, so any load order works.

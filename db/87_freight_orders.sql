@@ -1,4 +1,4 @@
--- Freight orders (FRT3): a job's change record and status pages, its containers and what is packed into them,
+-- Freight orders: a job's change record and status pages, its containers and what is packed into them,
 -- its voyages, its trucking (sea, air, truck), the warehouse receipts of imports, and the logistics bookings
 -- (OMSLSOrder), supply-chain orders (OMSCusOrder) and booking reports (SvcReport).
 -- Tables other parts may also create are written CREATE TABLE IF NOT EXISTS + ADD COLUMN IF NOT EXISTS.

@@ -1,4 +1,4 @@
--- Service invoices (group SVC-INVO): invoices made for fees or statements of account, their two
+-- Service invoices: invoices made for fees or statements of account, their two
 -- reviews and sending back; the sales plans; the attachment lists of the records.
 
 -- SvcInvoice: made by SvcInvoiceinfo (fees of a house bill), the statement pages

@@ -1,4 +1,4 @@
--- Stored button code, the e-invoice call, print templates and the handheld order scan (part p17).
+-- Stored button code, the e-invoice call, print templates and the handheld order scan.
 
 -- sysBRIVEVIOOperate's e-invoice call (SendInvoFun): an invoice's fee lines carry the name printed on the invoice,
 -- which list 7100018 turns into the e-invoice's item name (ConstDim: Language0 -> Language1).
