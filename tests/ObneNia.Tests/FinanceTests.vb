@@ -1,4 +1,4 @@
-' Finance and billing (group FIN): invoices and their fee lines, driven through the running site.
+' Finance and billing: invoices and their fee lines, driven through the running site.
 Public Class FinanceTests
     Private Shared Function NewInvoice(ByVal nSpecies As Integer, ByVal nTrans As Integer, ByVal strJosn As String) As Integer
         Return CInt(PageDriver.Scalar("insert into SvcInvoice (AccountCode, InvoiceDate, InvoiceSpecies, ServiceTransFlag, SaveJosn) values ('AC-9', '2026-03-04', @p0, @p1, @p2) returning InvoiceID", nSpecies, nTrans, strJosn))

@@ -1,4 +1,4 @@
-' Handheld pages, group A: the handheld login, its menus, the GPS and upload handlers.
+' Handheld pages, part A: the handheld login, its menus, the GPS and upload handlers.
 Public Class HandheldATests
     Private Shared ReadOnly Http As New HttpClient() With {.BaseAddress = New Uri(If(Environment.GetEnvironmentVariable("OBNENIA_URL"), "http://127.0.0.1:8080/"))}
     Private Shared ReadOnly Rnd As New Random()

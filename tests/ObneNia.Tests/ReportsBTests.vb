@@ -1,4 +1,4 @@
-' The freight report and list pages of group REP-B (FMS* reports, Declare*, Svc* finance helpers).
+' The freight report and list pages (FMS* reports, Declare*, Svc* finance helpers).
 Public Class ReportsBTests
     Private Shared ReadOnly Rnd As New Random()
 

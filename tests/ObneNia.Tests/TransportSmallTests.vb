@@ -1,4 +1,4 @@
-' Transport master data and small pages (TMS-S): car types, work bins, carrier lines, sites,
+' Transport master data and small pages: car types, work bins, carrier lines, sites,
 ' pallets, row numbers, railway records, the fee jump page and the transport profit report.
 Public Class TransportSmallTests
     Private Shared ReadOnly Rnd As New Random()

@@ -1,4 +1,4 @@
-' Warehouse receipts and issues, warehouse bills and their fees, the stock analysis (group WMS-B).
+' Warehouse receipts and issues, warehouse bills and their fees, the stock analysis.
 Public Class WarehouseBillTests
     Private Shared ReadOnly Rnd As New Random()
     Private Shared Function K(ByVal s As String) As String

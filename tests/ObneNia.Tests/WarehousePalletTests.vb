@@ -1,4 +1,4 @@
-' Warehouse pallets, outbound pre-orders, processing bills and the handheld warehouse pages (group WMS-P).
+' Warehouse pallets, outbound pre-orders, processing bills and the handheld warehouse pages.
 Public Class WarehousePalletTests
     Private Shared ReadOnly Rnd As New Random()
     Private Shared Function K(ByVal s As String) As String

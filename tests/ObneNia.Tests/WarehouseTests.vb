@@ -1,4 +1,4 @@
-' Warehouse receipts and issues (group WMS2).
+' Warehouse receipts and issues, part 2.
 Public Class WarehouseTests
     <Fact>
     Public Sub UseWorkerIsSavedOnANewOrderAsStockCheck()
