@@ -236,7 +236,7 @@ Public Class FreightTests
         d.Open("OMSLogiOrderNew.aspx?ImExType=1")
         Assert.Equal("40", d.Value("ctAirSeaType"))
         Assert.Equal("1", d.Value("ctImExType"))
-        ' the order pages themselves are not joined yet: the redirect's target names the kind
+        ' the order pages themselves are not in the site: the redirect's target names the kind
         Dim ex = Assert.ThrowsAny(Of Exception)(Function() d.Post("BtnSave", PageDriver.Fields("ctAirSeaType", "30")))
         Assert.Contains("/WMSNew/WMSOBLRecInNew.aspx", ex.Message)
     End Sub
