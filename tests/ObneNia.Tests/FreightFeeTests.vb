@@ -4,8 +4,8 @@ Public Class FreightFeeTests
 
     ''' <summary>A fee clerk of branch 101.</summary>
     Private Shared Function Clerk() As PageDriver
-        PageDriver.Scalar("insert into MTEmployee (EmployeeNo, EmployeeNameC, Password, PreviligeID, ValidFlag, DepartmentNo) values ('p11fee', '费用员', 'p11fee', 1, 1, '101') on conflict do nothing")
-        Return PageDriver.Login("p11fee", "p11fee")
+        PageDriver.Scalar("insert into MTEmployee (EmployeeNo, EmployeeNameC, Password, PreviligeID, ValidFlag, DepartmentNo) values ('feeclerk', '费用员', 'feeclerk', 1, 1, '101') on conflict do nothing")
+        Return PageDriver.Login("feeclerk", "feeclerk")
     End Function
 
     ''' <summary>A job (house bill) of customer strCustomer; returns its HBillID.</summary>
@@ -27,7 +27,7 @@ Public Class FreightFeeTests
         Assert.Equal("C86", d.Value("mtFeeObjectNo"))
         d.Post("BtnSave", PageDriver.Fields("mtFeeTypeNo", "F86", "nmUnitPrice", "100", "nmUnit", "2", "nmTotalFeeAmount", "200", "ctCurrencyType", "0", "mtCostcenter", "PC86"))
         Dim k As Integer = Key(d)
-        Assert.Equal("200|" & h & "|101|C86|1|p11fee", CStr(PageDriver.Scalar("select TotalFeeAmount::float8||'|'||HBillID||'|'||DepartmentNo||'|'||FeeObjectNo||'|'||CreditDebitType||'|'||MakingPersonNo from SvcAccount where AccountID=@p0", k)))
+        Assert.Equal("200|" & h & "|101|C86|1|feeclerk", CStr(PageDriver.Scalar("select TotalFeeAmount::float8||'|'||HBillID||'|'||DepartmentNo||'|'||FeeObjectNo||'|'||CreditDebitType||'|'||MakingPersonNo from SvcAccount where AccountID=@p0", k)))
         Assert.Equal("200|" & h & "|F86", CStr(PageDriver.Scalar("select FeeAmount::float8||'|'||HBillID||'|'||FeeTypeNo from SvcOrderFee where OrderFeeID=@p0 and AccountID=@p0", k)))
         Assert.Equal("200", d.Value("nmTotalFeeAmount"))
         Assert.Equal("F86", d.Value("mtFeeTypeNo"))
@@ -51,9 +51,9 @@ Public Class FreightFeeTests
     <Fact>
     Public Sub FMSFeeRecCopyListsTheFeesOfABranchWithALetteredCode()
         Dim h As Integer = NewJob("JOBL" & Rnd.Next(100000, 999999).ToString(), "C86")
-        PageDriver.Scalar("insert into MTEmployee (EmployeeNo, EmployeeNameC, Password, PreviligeID, ValidFlag, DepartmentNo) values ('p11sh', '费用员', 'p11sh', 1, 1, 'SH') on conflict do nothing")
+        PageDriver.Scalar("insert into MTEmployee (EmployeeNo, EmployeeNameC, Password, PreviligeID, ValidFlag, DepartmentNo) values ('feeclerksh', '费用员', 'feeclerksh', 1, 1, 'SH') on conflict do nothing")
         PageDriver.Scalar("insert into SvcAccount (HBillID, FeeTypeNo, FeeObjectNo, CreditDebitType, TotalFeeAmount, DepartmentNo) values (@p0, 'F86', 'C86', 1, 321, 'SH')", h)
-        Dim d = PageDriver.Login("p11sh", "p11sh")
+        Dim d = PageDriver.Login("feeclerksh", "feeclerksh")
         Assert.Matches("应收</h4>.*<td>C86</td>.*<td>321</td>", Regex.Replace(d.Open("FMSFeeRecCopy.aspx?MainKey=" & h), "\s+", " "))
     End Sub
 
@@ -93,7 +93,7 @@ Public Class FreightFeeTests
         d.Open("FMSFeePreRec.aspx?HBillID=" & h & "&CreditDebitType=0&AccountType=2")
         d.Post("BtnSave", PageDriver.Fields("mtFeeObjectNo", "S86", "mtFeeTypeNo", "F86", "nmUnitPrice", "40", "nmUnit", "2", "nmTotalFeeAmount", "80", "txtOrderFeeNote", "预估"))
         Dim k As Integer = Key(d)
-        Assert.Equal("-80|-40|0|2|p11fee|预估", CStr(PageDriver.Scalar("select a.TotalFeeAmount::float8||'|'||a.UnitPrice::float8||'|'||a.CreditDebitType||'|'||a.AccountType||'|'||f.FeeMakingPersonNo||'|'||f.OrderFeeNote from SvcAccount a join SvcOrderFee f on f.AccountID=a.AccountID where a.AccountID=@p0 and a.HBillID=@p1", k, h)))
+        Assert.Equal("-80|-40|0|2|feeclerk|预估", CStr(PageDriver.Scalar("select a.TotalFeeAmount::float8||'|'||a.UnitPrice::float8||'|'||a.CreditDebitType||'|'||a.AccountType||'|'||f.FeeMakingPersonNo||'|'||f.OrderFeeNote from SvcAccount a join SvcOrderFee f on f.AccountID=a.AccountID where a.AccountID=@p0 and a.HBillID=@p1", k, h)))
         Assert.Equal("80", d.Value("nmTotalFeeAmount"))
         Assert.Equal("预估", d.Value("txtOrderFeeNote"))
     End Sub
@@ -200,7 +200,7 @@ Public Class FreightFeeTests
         d.Post("BtnSave", f)
         Assert.Contains("Save Successfully", d.Html)
         Dim k As Integer = CInt(PageDriver.Scalar("select InvoiceID from SvcInvoice where AccountCode=@p0", strNo))
-        Assert.Matches("^FP\d{8}\|C86\|300\|101\|p11fee$", CStr(PageDriver.Scalar("select InvoiceCode||'|'||AccountObjectNo||'|'||TotalFeeAmount::float8||'|'||DepartmentNo||'|'||MakingPersonNo from SvcInvoice where InvoiceID=@p0", k)))
+        Assert.Matches("^FP\d{8}\|C86\|300\|101\|feeclerk$", CStr(PageDriver.Scalar("select InvoiceCode||'|'||AccountObjectNo||'|'||TotalFeeAmount::float8||'|'||DepartmentNo||'|'||MakingPersonNo from SvcInvoice where InvoiceID=@p0", k)))
         d.Open("FMSInvoiceRec.aspx?MainKey=" & k)
         Assert.Equal("客户86", d.Value("txtObjectName"))
         Assert.Equal("300", d.Value("nmTotalFeeAmount"))
@@ -271,7 +271,7 @@ Public Class FreightFeeTests
         Assert.Contains("<td>Total:</td><td></td><td></td><td></td><td></td><td>0</td><td></td><td>300</td><td></td><td>300</td><td></td><td>0</td>", ReportRow(d, "Total:"))
         d.Open("FMSFinvoucherRec.aspx?MainKey=" & v)
         d.Post("BtnOK")
-        Assert.Equal("1|1|p11fee", CStr(PageDriver.Scalar("select VConfirmFlag||'|'||VoucherStatus||'|'||VConfirmPersonNo from FinVoucher where VoucherID=@p0", v)))
+        Assert.Equal("1|1|feeclerk", CStr(PageDriver.Scalar("select VConfirmFlag||'|'||VoucherStatus||'|'||VConfirmPersonNo from FinVoucher where VoucherID=@p0", v)))
         d.Open("FMSSubjectDetail.aspx")
         q("CtlQuery1$f860505") = "1122" : q("CtlQuery1$f860506") = "1"
         d.Post("", q)
