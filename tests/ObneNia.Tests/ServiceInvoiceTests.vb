@@ -302,21 +302,21 @@ Public Class ServiceInvoiceTests
         PageDriver.Scalar("update MTObject set DebitCount=1000 where ObjectNo=@p0", strCust)
         PageDriver.Scalar("with a as (insert into SvcAccount (OverFlag) values (0) returning AccountID) insert into SvcOrderFee (AccountID, FeeObjectNo, AccountType, CreditDebitType, FeeAmount) select AccountID, @p0, 0, 1, 1200 from a", strCust)
         Dim p = CInt(PageDriver.Scalar("insert into PriceCustomer (CustomerNo, PriCustomerType) values (@p0, 0) returning PriCustomerID", strCust))
-        Assert.Equal("1", CStr(Operate("PriceCheck", p, 0).<Result>.Value))
+        Assert.Equal("1", Operate("PriceCheck", p, 0).<Result>.Value)
         Assert.Equal("1", Row("select PriCustomerType from PriceCustomer where PriCustomerID=@p0", p))
         PageDriver.Scalar("update MTObject set DebitCount=1200 where ObjectNo=@p0", strCust)
         Operate("PriceCheck", p, 0)
         Assert.Equal("2", Row("select PriCustomerType from PriceCustomer where PriCustomerID=@p0", p))
-        Assert.Equal("1", CStr(Operate("PriceBack", p).<Result>.Value))
+        Assert.Equal("1", Operate("PriceBack", p).<Result>.Value)
         Assert.Equal("4", Row("select PriCustomerType from PriceCustomer where PriCustomerID=@p0", p))
-        Assert.Equal("0", CStr(Operate("PriceBack", -1).<Result>.Value))
+        Assert.Equal("0", Operate("PriceBack", -1).<Result>.Value)
         ' a customer's air rates: the carrier's rates and their markups
         Dim lAir = CInt(PageDriver.Scalar("insert into PriceAir (WeiMinCount, MinUp, WeiLess45Count, Less45Up, WeiMore2000Count, More2000Up) values (100, 10, 20, 3, 8, 0.5) returning PriAirID"))
         Dim lPrice = CInt(PageDriver.Scalar("insert into PriceMain (PriAirID, CarrierNo) values (@p0, 'CA') returning PriceID", lAir))
         Dim lCustAir = CInt(PageDriver.Scalar("insert into PriceCustomerAir (CarrierNo) values ('') returning PriCustomerAirID"))
-        Assert.Equal("1", CStr(Operate("SetPreAirFee", lPrice, lCustAir).<Result>.Value))
+        Assert.Equal("1", Operate("SetPreAirFee", lPrice, lCustAir).<Result>.Value)
         Assert.Equal(lPrice & "|CA|110.0000|23.0000|8.5000", Row("select concat_ws('|', PriceID, CarrierNo, WeiMinCount, WeiLess45Count, WeiMore2000Count) from PriceCustomerAir where PriCustomerAirID=@p0", lCustAir))
-        Assert.Equal("Load ParaXML Error!", CStr(Operate("NoSuchFunction").<ErrMsg>.Value))
+        Assert.Equal("Load ParaXML Error!", Operate("NoSuchFunction").<ErrMsg>.Value)
     End Sub
 
     <Fact>
@@ -325,20 +325,20 @@ Public Class ServiceInvoiceTests
         Dim o1 = CInt(PageDriver.Scalar("insert into SvcOrderBill (OrderQuantityID) values (@p0) returning OrderBillID", lQty))
         Dim oc = CInt(PageDriver.Scalar("insert into SvcOrderContainer (OrderBillID, ContainerTypeNo, ContainerCode) values (@p0, '20GP', 'TGHU0000001') returning OrderContainerID", o1))
         Dim x = Operate("MakeConBill", oc)
-        Assert.Equal("1", CStr(x.<Result>.Value))
+        Assert.Equal("1", x.<Result>.Value)
         Dim c = CInt(x.<ConBillID>.Value)
         Assert.Equal(o1 & "|20GP|CTN", Row("select concat_ws('|', OrderBillID, ContainerTypeNo, TruckCode) from SvcConBill where ConBillID=@p0", c))
         Assert.Equal(c, CInt(PageDriver.Scalar("select ConBillID from SvcOrderContainer where OrderContainerID=@p0", oc)))
-        Assert.Contains("已生成装箱单", CStr(Operate("MakeConBill", oc).<ErrMsg>.Value))
+        Assert.Contains("已生成装箱单", Operate("MakeConBill", oc).<ErrMsg>.Value)
         ' the whole of two orders, then a part of a third, then two details taken out again
         Dim o2 = CInt(PageDriver.Scalar("insert into SvcOrderBill (OrderQuantityID) select OrderQuantityID from SvcOrderBill where OrderBillID=@p0 returning OrderBillID", o1))
         Dim o3 = CInt(PageDriver.Scalar("insert into SvcOrderBill (OrderQuantityID) values (@p0) returning OrderBillID", CInt(PageDriver.Scalar("insert into SvcOrderQuantity (QuantityCount, WeightCount, VolumnCount) values (3, 30, 1) returning OrderQuantityID"))))
         Operate("VanHBLAll", c, o1 & "," & o2)
         Assert.Equal("20|1000|8", Row("select concat_ws('|', TotalQty::float8, TotalWt::float8, TotalVol::float8) from SvcConBill where ConBillID=@p0", c))
-        Assert.Equal("1", CStr(Operate("VanHBLPart", c, o3, 0, 0.5, 12).<Result>.Value))
+        Assert.Equal("1", Operate("VanHBLPart", c, o3, 0, 0.5, 12).<Result>.Value)
         Assert.Equal("1012|8.5", Row("select concat_ws('|', TotalWt::float8, TotalVol::float8) from SvcConBill where ConBillID=@p0", c))
         Dim strDtls = Row("select string_agg(ConDetailID::text, ',') from SvcConDetail where ConBillID=@p0 and OrderBillID in (@p1, @p2)", c, o1, o3)
-        Assert.Equal("1", CStr(Operate("VanDeleteConDtl", strDtls).<Result>.Value))
+        Assert.Equal("1", Operate("VanDeleteConDtl", strDtls).<Result>.Value)
         Assert.Equal(o2 & "|10|500|4", Row("select concat_ws('|', string_agg(d.OrderBillID::text, ','), min(b.TotalQty)::float8, min(b.TotalWt)::float8, min(b.TotalVol)::float8) from SvcConDetail d join SvcConBill b on b.ConBillID=d.ConBillID where d.ConBillID=@p0", c))
     End Sub
 
@@ -348,7 +348,7 @@ Public Class ServiceInvoiceTests
         Dim o = CInt(PageDriver.Scalar("insert into SvcOrderBill (OrderQuantityID) values (@p0) returning OrderBillID", lQty))
         Dim oc = CInt(PageDriver.Scalar("insert into SvcOrderContainer (OrderBillID, ContainerTypeNo) values (@p0, '20GP') returning OrderContainerID", o))
         Dim c = CInt(Operate("MakeConBill", oc).<ConBillID>.Value)
-        Assert.Equal("1", CStr(Operate("VanHBLAll", c, o).<Result>.Value))
+        Assert.Equal("1", Operate("VanHBLAll", c, o).<Result>.Value)
     End Sub
 
     <Fact>
@@ -359,28 +359,28 @@ Public Class ServiceInvoiceTests
         Dim o = CInt(PageDriver.Scalar("insert into SvcOrderBill (ImExType, OrderBillCode) values (0, @p0) returning OrderBillID", "OB" & n))
         Dim x1 = CInt(PageDriver.Scalar("insert into SvcOrderContainer (OrderBillID, ContainerTypeNo) values (@p0, '20GP') returning OrderContainerID", o))
         Dim x2 = CInt(PageDriver.Scalar("insert into SvcOrderContainer (OrderBillID, ContainerTypeNo) values (@p0, '40HQ') returning OrderContainerID", o))
-        Assert.Equal("1", CStr(Operate("SetConCodes", x1 & "," & x2, strB & "," & strA).<Result>.Value))
+        Assert.Equal("1", Operate("SetConCodes", x1 & "," & x2, strB & "," & strA).<Result>.Value)
         Assert.Equal(strA & "|" & strB, Row("select string_agg(ContainerCode, '|' order by OrderContainerID) from SvcOrderContainer where OrderContainerID in (@p0, @p1)", x1, x2))
         Assert.Equal("1|1|0", Row("select string_agg(StatusType::text, '|' order by ContainerCode) from ConMTContainer where ContainerCode in (@p0, @p1, @p2)", strA, strB, strC))
-        Assert.Equal("1", CStr(Operate("ConCodesCancel", x1 & "," & x2).<Result>.Value))
+        Assert.Equal("1", Operate("ConCodesCancel", x1 & "," & x2).<Result>.Value)
         Assert.Equal("0|0", Row("select concat_ws('|', count(*) filter (where coalesce(ContainerCode,'')<>''), (select sum(StatusType) from ConMTContainer where ContainerCode in (@p2, @p3))) from SvcOrderContainer where OrderContainerID in (@p0, @p1)", x1, x2, strA, strB))
         ' one code by hand: the container's management record comes with it, once
-        Assert.Equal("1", CStr(Operate("SetConCode", x1, strC).<Result>.Value))
+        Assert.Equal("1", Operate("SetConCode", x1, strC).<Result>.Value)
         Dim m1 = CInt(PageDriver.Scalar("select ConMConID from SvcOrderContainer where OrderContainerID=@p0 and ContainerCode=@p1", x1, strC))
         Assert.Equal(strC & "|" & m1, Row("select concat_ws('|', c.ContainerCode, t.ConManageID) from ConMContainer c join ConMTContainer t on t.ContainerCode=c.ContainerCode where c.ConMConID=@p0", m1))
-        Assert.Contains("已经做过箱管", CStr(Operate("SetConCode", x1, strC).<ErrMsg>.Value))
+        Assert.Contains("已经做过箱管", Operate("SetConCode", x1, strC).<ErrMsg>.Value)
         ' taken out for the export order: the record with the order's side and operation, the operation finished
         PageDriver.Scalar("update SvcOrderContainer set ContainerCode=@p1 where OrderContainerID=@p0", x2, strB)
-        Assert.Equal("1", CStr(Operate("TakeContainer", x2).<Result>.Value))
+        Assert.Equal("1", Operate("TakeContainer", x2).<Result>.Value)
         Dim m2 = CInt(PageDriver.Scalar("select ConMConID from SvcOrderContainer where OrderContainerID=@p0", x2))
         Assert.Equal(strB & "|" & o & "|OB" & n & "|2|2|1|1", Row("select concat_ws('|', c.ContainerCode, i.OrderBillID, i.OrderBillCode, i.ConImExType, p.ConOpType, s.OpStatusType, r.OverFlag) from ConMContainer c" &
             " join ConMImEx i on i.ConMConID=c.ConMConID join ConMOP p on p.ConMConID=c.ConMConID join ConMStatus s on s.ConMStatusID=c.ConStatusID join ConMOperate r on r.ConOperateID=c.ConOperateID where c.ConMConID=@p0", m2))
         Assert.Equal(m2, CInt(PageDriver.Scalar("select ConManageID from ConMTContainer where ContainerCode=@p0", strB)))
         ' taken back: not while a fee points at it
         Dim f = CInt(PageDriver.Scalar("insert into SvcOrderFee (Out4ID) values (@p0) returning OrderFeeID", m2))
-        Assert.Equal("0", CStr(Operate("CalTakeContainer", x2).<Result>.Value))
+        Assert.Equal("0", Operate("CalTakeContainer", x2).<Result>.Value)
         PageDriver.Scalar("delete from SvcOrderFee where OrderFeeID=@p0", f)
-        Assert.Equal("1", CStr(Operate("CalTakeContainer", x2).<Result>.Value))
+        Assert.Equal("1", Operate("CalTakeContainer", x2).<Result>.Value)
         Assert.Equal("-1|-1|0", Row("select concat_ws('|', o.ConMConID, t.ConManageID, (select count(*) from ConMContainer where ConMConID=@p1)) from SvcOrderContainer o, ConMTContainer t where o.OrderContainerID=@p0 and t.ContainerCode=@p2", x2, m2, strB))
     End Sub
     <Fact>
