@@ -16,8 +16,7 @@ Public Class ViewScriptTests
         e.SetValue("alert", New Action(Of Object)(Sub(o) alerts.Add(CStr(o))))
         e.Execute("var F = {}, V = " & Text.Json.JsonSerializer.Serialize(values) & "; for (var k in V) F[k] = { id: k, value: V[k] };" &
                   "var document = { forms: {}, getElementById: function (i) { return F[i] || null; }, getElementsByName: function (n) { return F[n] ? [F[n]] : []; } }, window = this;")
-        Dim page As String = d.Html
-        For Each m As Match In Regex.Matches(page, "<script\b([^>]*)>(.*?)</script>", RegexOptions.Singleline Or RegexOptions.IgnoreCase)
+        For Each m As Match In Regex.Matches(d.Html, "<script\b([^>]*)>(.*?)</script>", RegexOptions.Singleline Or RegexOptions.IgnoreCase)
             Dim src = Regex.Match(m.Groups(1).Value, "src=""([^""]+)""")
             e.Execute(If(src.Success, Text.Encoding.UTF8.GetString(d.Download(New Uri(New Uri(d.Url), src.Groups(1).Value).PathAndQuery)), m.Groups(2).Value))
         Next
