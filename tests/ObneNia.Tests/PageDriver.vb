@@ -47,8 +47,7 @@ Public Class PageDriver
             For Each f In fields : values(f.Key) = f.Value : Next
         End If
         Dim action = Attrs(form.Groups(1).Value).GetValueOrDefault("action", "")
-        Dim req As New HttpRequestMessage(HttpMethod.Post, New Uri(New Uri(_url), action)) With {.Content = New FormUrlEncodedContent(values)}
-        Return Send(req)
+        Return Send(New HttpRequestMessage(HttpMethod.Post, New Uri(New Uri(_url), action)) With {.Content = New FormUrlEncodedContent(values)})
     End Function
 
     ''' <summary>Posts the current form as Post does, with a file chosen in input fileField (multipart).</summary>
