@@ -19,8 +19,8 @@ Partial Public Class FMSFeeRecCopy
                 If oHBL.LoadFromDB(lMainKey) Then
                     ' Both lists get the same filter, limited to this bill and the user's
                     ' department parameter.
-                    ctllistview1.AttSQL = " and svcaccount.hbillID =" & lMainKey & " and svcaccount.DepartmentNo ='" & CStr(G_objService.LG_GetParaStr(100)).Replace("'", "''") & "'"
-                    Ctllistview2.AttSQL = " and svcaccount.hbillID =" & lMainKey & " and svcaccount.DepartmentNo ='" & CStr(G_objService.LG_GetParaStr(100)).Replace("'", "''") & "'"
+                    ctllistview1.AttSQL = " and svcaccount.hbillID =" & lMainKey & " and svcaccount.DepartmentNo ='" & G_objService.LG_GetParaStr(100).Replace("'", "''") & "'"
+                    Ctllistview2.AttSQL = " and svcaccount.hbillID =" & lMainKey & " and svcaccount.DepartmentNo ='" & G_objService.LG_GetParaStr(100).Replace("'", "''") & "'"
                 Else
                     m_strErrorMsg = "Load Data Error!" & oHBL.ErrorMessage
                     Response.Write(oHBL.ErrorMessage)
