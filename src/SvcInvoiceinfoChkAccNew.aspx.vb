@@ -129,7 +129,7 @@ Public Class SvcInvoiceinfoChkAccNew
             ' Accounts are linked to statements through CHKNumber = CheckNoteFlowCode.
             Dim strSql2 As String = "select TaxRateType from SvcAccount left join SvcCheckNote on SvcAccount.CHKNumber=SvcCheckNote.CheckNoteFlowCode where SvcCheckNote.CheckNoteID in(" + strChkAccID + ")"
             Dim t_dt2 As DataTable = G_objService.DB_ExecSelectSQLTable(strSql2, False)
-            If Not t_dt2 Is Nothing AndAlso t_dt2.Rows.Count > 0 Then
+            If Not t_dt2 Is Nothing Then
                 ' The flags are set whenever at least one account row comes back.
                 If t_dt2.Rows.Count > 0 Then
                     If t_dt2.Select("TaxRateType=1000").Length > 0 Then
