@@ -65,12 +65,12 @@ Partial Public Class SvcJobInvoRec
         End If
     End Sub
 
+    Private m_strFeeObjNo As String = ""
+
     ''' <summary>
     ''' One invoice of the open fees: its lines (the grid's rows with an amount) must add up to the
     ''' fees' total, rounded to the decimals chosen (nmSmallNum).
     ''' </summary>
-    Private m_strFeeObjNo As String = ""
-
     Private Sub SaveFeeToDB()
         Dim strSQL As String = "Select SvcOrderFee.OrderFeeID From SvcOrderFee Inner Join SvcAccount On SvcOrderFee.AccountID=SvcAccount.AccountID"
         If lCheckID > 0 Then
