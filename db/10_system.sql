@@ -113,7 +113,7 @@ CREATE TABLE IF NOT EXISTS SysMaintainType (
     ValidFlag integer NOT NULL DEFAULT 1
 );
 
--- Login users (LG_Login). Password is kept as typed: the handheld login (AWHandleOperate)
+-- Login users (LG_Login). Password is kept as typed: the handheld login (HandleOperate)
 -- compares it as it stands. InetFlag: a bit per kind of access (bit 10 the handheld login).
 CREATE TABLE IF NOT EXISTS MTEmployee (
     EmployeeNo varchar(30) PRIMARY KEY,
