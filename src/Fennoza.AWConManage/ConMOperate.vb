@@ -38,7 +38,7 @@ Namespace Global.Fennoza.AWConManage
             OverCarNo = strOverCarNo & ""
             OverDriver = strOverDriver & ""
             OverQty = lOverQty
-            OverPersonNo = m_objService.LG_GetParaStr(101)
+            OverPersonNo = m_objService.LG_GetParaStr(AWSysBase.SysConst.SysParaID_Emp)
             If bNow OrElse OverDate = Date.MinValue Then OverDate = Now
             Return SaveToDB()
         End Function

@@ -48,7 +48,7 @@ Namespace Global.Fennoza.AWFinMain
                     m_objService.DB_CmdTable("insert into FinVoucherFee (VoucherID, AccountID, FinFeeTypeNo, CurrencyType, VouExchRate, FeeAmount, VouFeeAmount, VouDebitFee, VouCreditFee, FeeNote, VouFromType, MakingPersonNo, MakingDate)" &
                         " values (?, 0, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?)", lVoucherID, m_objService.DB_GetSystemValue(10804), CInt(dtVou.Rows(0)(0)), dRate,
                         Math.Round(Math.Abs(dDiff) / dRate, 2), Math.Round(Math.Abs(dDiff) / dRate, 2), Math.Max(dDiff, 0D), Math.Max(-dDiff, 0D),
-                        If(CStr(dtVou.Rows(0)(2)) = "", "收付款", CStr(dtVou.Rows(0)(2))), FROM_BANK, m_objService.LG_GetParaStr(101), Now)
+                        If(CStr(dtVou.Rows(0)(2)) = "", "收付款", CStr(dtVou.Rows(0)(2))), FROM_BANK, m_objService.LG_GetParaStr(AWSysBase.SysConst.SysParaID_Emp), Now)
                 End If
             Catch ex As Exception
                 ErrorMessage = ex.Message

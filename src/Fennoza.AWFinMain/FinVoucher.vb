@@ -72,7 +72,7 @@ Namespace Global.Fennoza.AWFinMain
             VoucherStatus = 1
             VConfirmFlag = 1
             VConfirmDate = Now
-            VConfirmPersonNo = m_objService.LG_GetParaStr(101)
+            VConfirmPersonNo = m_objService.LG_GetParaStr(AWSysBase.SysConst.SysParaID_Emp)
             Return SaveToDB()
         End Function
         ''' <summary>A new voucher number (flow-number rule 14); lType is the voucher kind the caller
@@ -139,7 +139,7 @@ Namespace Global.Fennoza.AWFinMain
             VOverFlag = 0 : VOverDate = Nothing : VOverPersonNo = ""
             VConfirmFlag = 0 : VConfirmDate = Nothing : VConfirmPersonNo = ""
             VoucherStatus = 0
-            MakingPersonNo = m_objService.LG_GetParaStr(101)
+            MakingPersonNo = m_objService.LG_GetParaStr(AWSysBase.SysConst.SysParaID_Emp)
             MakingDate = Now
             If Not SaveToDB() Then Return False
             lNewKey = VoucherID
@@ -185,7 +185,7 @@ Namespace Global.Fennoza.AWFinMain
                     Return False
                 End If
                 Dim dVou As Decimal = ToVoucherAmount(dOverAmount, CInt(dtAcc.Rows(0)(0)), CDec(dtAcc.Rows(0)(1)), CInt(dtAcc.Rows(0)(2)), CInt(dtVou.Rows(0)(0)), CDec(dtVou.Rows(0)(1)), CInt(dtVou.Rows(0)(2)))
-                m_objService.DB_CmdTable("insert into FinVoucherFee (VoucherID, AccountID, FeeAmount, VouFeeAmount, MakingPersonNo, MakingDate) values (?, ?, ?, ?, ?, ?)", lVoucherID, lAccountID, dOverAmount, dVou, m_objService.LG_GetParaStr(101), Now)
+                m_objService.DB_CmdTable("insert into FinVoucherFee (VoucherID, AccountID, FeeAmount, VouFeeAmount, MakingPersonNo, MakingDate) values (?, ?, ?, ?, ?, ?)", lVoucherID, lAccountID, dOverAmount, dVou, m_objService.LG_GetParaStr(AWSysBase.SysConst.SysParaID_Emp), Now)
                 m_objService.DB_CmdTable("update SvcAccount set OverFeeAmount = coalesce(OverFeeAmount, 0) + ?, OverDate = ?, OverFlag = case when abs(coalesce(OverFeeAmount, 0) + ?) >= abs(coalesce(TotalFeeAmount, 0)) then 1 else 0 end where AccountID = ?", dOverAmount, dCommitDate, dOverAmount, lAccountID)
                 m_objService.DB_CmdTable("update FinVoucher set VOverFeeAmount = coalesce((select sum(VouFeeAmount) from FinVoucherFee f where f.VoucherID = FinVoucher.VoucherID and f.AccountID > 0), 0) where VoucherID = ?", lVoucherID)
                 Return True

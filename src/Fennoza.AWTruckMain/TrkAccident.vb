@@ -64,7 +64,7 @@ Namespace Global.Fennoza.AWTruckMain
             End If
             AcdStatusType = AcdStatusClosed
             AcdOverDate = Now
-            AcdOverPersonNo = m_objService.LG_GetParaStr(101)
+            AcdOverPersonNo = m_objService.LG_GetParaStr(AWSysBase.SysConst.SysParaID_Emp)
             Return SaveToDB()
         End Function
     End Class

@@ -70,7 +70,7 @@ Namespace Global.Fennoza.AWTruckMain
             Dim oLog As New Tatium.AWSysPrevlige.SysAccLog
             oLog.SetService(m_objService)
             oLog.OperateDate = Now
-            oLog.OperatePersonNo = m_objService.LG_GetParaStr(101)
+            oLog.OperatePersonNo = m_objService.LG_GetParaStr(AWSysBase.SysConst.SysParaID_Emp)
             oLog.OrderBillID = oNew.OrderBillID
             oLog.ObjectNo = CStr(oNew.TrkCargoItemID)
             oLog.OperateNote = "货物明细修改 " & String.Join("; ", aChanges)

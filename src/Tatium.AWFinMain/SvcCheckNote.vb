@@ -59,7 +59,7 @@ Namespace Global.Tatium.AWFinMain
             If Not LoadFromDB(lCheckNoteID) Then Return False
             If DeleteFlag <> 0 Then ErrorMessage = "对账单已删除！" : Return False
             FinishFlag = lFlag
-            LatestPersonNo = m_objService.LG_GetParaStr(101)
+            LatestPersonNo = m_objService.LG_GetParaStr(AWSysBase.SysConst.SysParaID_Emp)
             LatestDate = Now
             Return SaveToDB()
         End Function

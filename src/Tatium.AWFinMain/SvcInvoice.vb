@@ -217,7 +217,7 @@ Namespace Global.Tatium.AWFinMain
         End Function
 
         Private Function SaveReviewed() As Boolean
-            LatestPersonNo = m_objService.LG_GetParaStr(101)
+            LatestPersonNo = m_objService.LG_GetParaStr(AWSysBase.SysConst.SysParaID_Emp)
             LatestDate = Now
             Return SaveToDB()
         End Function

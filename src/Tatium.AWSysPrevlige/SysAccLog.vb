@@ -26,7 +26,7 @@ Namespace Global.Tatium.AWSysPrevlige
             oLog.AccountID = lAccountID
             oLog.ObjectNo = CStr(lOrderBillID)
             oLog.OperateDate = Now
-            oLog.OperatePersonNo = oService.LG_GetParaStr(101)
+            oLog.OperatePersonNo = oService.LG_GetParaStr(AWSysBase.SysConst.SysParaID_Emp)
             oLog.OperateNote = strNote
             oLog.SaveToDB()
         End Sub

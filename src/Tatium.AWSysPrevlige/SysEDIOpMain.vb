@@ -35,7 +35,7 @@ Namespace Global.Tatium.AWSysPrevlige
             EDIOpTypeIdx = lOpTypeIdx : InFlag = If(bIn, 1, 0) : ResultFlag = lResultFlag : ResultMessage = strMessage & ""
             MainID = lMainID : SubID = lSubID : MainKey = strMainKey & "" : DataContent = strData & ""
             ResultData = strResultData & "" : Note = strNote & "" : ExecCount = lExecCount
-            MakingDate = Now : MakingPersonNo = m_objService.LG_GetParaStr(101)
+            MakingDate = Now : MakingPersonNo = m_objService.LG_GetParaStr(AWSysBase.SysConst.SysParaID_Emp)
             Return SaveToDB()
         End Function
     End Class

@@ -80,7 +80,7 @@ Namespace Global.Tatium.AWTruckMain
                 ErrorMessage = "找不到订单或派车单"
                 Return False
             End If
-            If strPersonNo = "" Then strPersonNo = m_objService.LG_GetParaStr(101)
+            If strPersonNo = "" Then strPersonNo = m_objService.LG_GetParaStr(AWSysBase.SysConst.SysParaID_Emp)
             Try
                 Dim oRows As DataTable = m_objService.DB_CmdTable("Select OrderNodeID From SvcOrderNode Where " & strOwner & "=? Order By OrderNodeID", lOwner)
                 If oRows.Rows.Count = 0 Then

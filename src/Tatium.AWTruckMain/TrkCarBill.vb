@@ -103,7 +103,7 @@ Namespace Global.Tatium.AWTruckMain
                 oTrace.CurrCBLStatus = CInt(eStatus)
                 oTrace.ShowDate = dtDate
                 oTrace.MakingDate = Now
-                oTrace.MakingPersonNo = m_objService.LG_GetParaStr(101)
+                oTrace.MakingPersonNo = m_objService.LG_GetParaStr(AWSysBase.SysConst.SysParaID_Emp)
                 oTrace.TraceAddress = "运单状态 " & m_objService.CO_ConvertToString(CType(9001906, AWSysBase.SysConst.AllConstants), CInt(eStatus)) & " " & dtDate.ToString("yyyy-MM-dd HH:mm:ss")
                 If Not oTrace.SaveToDB() Then
                     ErrorMessage = oTrace.ErrorMessage
@@ -122,7 +122,7 @@ Namespace Global.Tatium.AWTruckMain
             Dim oLog As New Tatium.AWSysPrevlige.SysAccLog
             oLog.SetService(oService)
             oLog.OperateDate = Now
-            oLog.OperatePersonNo = oService.LG_GetParaStr(101)
+            oLog.OperatePersonNo = oService.LG_GetParaStr(AWSysBase.SysConst.SysParaID_Emp)
             oLog.OperateNote = strNote
             oLog.OrderBillID = lOrderBillID
             oLog.TrkCarBillID = lTrkCarBillID
@@ -183,7 +183,7 @@ Namespace Global.Tatium.AWTruckMain
                     oBill.CustomerNo = m_objService.SB_MyTrim(oRow(6))
                     oBill.TransBillType = If(m_objService.SB_MyVal(oCar.Rows(0)(0)) = 1, 10, 12)
                     oBill.MakingDate = Now
-                    oBill.MakingPersonNo = m_objService.LG_GetParaStr(101)
+                    oBill.MakingPersonNo = m_objService.LG_GetParaStr(AWSysBase.SysConst.SysParaID_Emp)
                     If Not oBill.SaveToDB() Then
                         ErrorMessage = oBill.ErrorMessage
                         Return False
@@ -207,7 +207,7 @@ Namespace Global.Tatium.AWTruckMain
         Public Function MakeStatusStowage(ByVal lTrkCarBillID As Integer) As Boolean
             ErrorMessage = ""
             Try
-                m_objService.DB_CmdTable("Update TrkCarBill Set StowageFlag=1, StowageDate=?, StowagePersonNo=? Where TrkCarBillID=?", Now, m_objService.LG_GetParaStr(101), lTrkCarBillID)
+                m_objService.DB_CmdTable("Update TrkCarBill Set StowageFlag=1, StowageDate=?, StowagePersonNo=? Where TrkCarBillID=?", Now, m_objService.LG_GetParaStr(AWSysBase.SysConst.SysParaID_Emp), lTrkCarBillID)
                 Return True
             Catch ex As Exception
                 ErrorMessage = ex.Message

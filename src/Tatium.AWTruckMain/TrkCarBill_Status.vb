@@ -58,7 +58,7 @@ Namespace Global.Tatium.AWTruckMain
                 End If
                 Dim oMsg As New AWSvcMain.OAMessage
                 oMsg.SetService(m_objService)
-                oMsg.MakingPersonNo = m_objService.LG_GetParaStr(101)
+                oMsg.MakingPersonNo = m_objService.LG_GetParaStr(AWSysBase.SysConst.SysParaID_Emp)
                 oMsg.MakingDate = Now
                 oMsg.Substract = "运单" & m_objService.SB_MyTrim(oBill.Rows(0)(0)) & If(lType >= 0 AndAlso lType < aWhat.Length, aWhat(lType), "状态变更")
                 oMsg.Content = oMsg.Substract & " " & m_objService.SB_MyTrim(oBill.Rows(0)(1)) & " " & strDate

@@ -120,7 +120,7 @@ Namespace Global.Tatium.AWTruckMain
                         .InnerType = 100
                         .DepartmentNo = oService.SB_MyTrim(oRule(8))
                         .MakingDate = Now
-                        .MakingPersonNo = oService.LG_GetParaStr(101)
+                        .MakingPersonNo = oService.LG_GetParaStr(AWSysBase.SysConst.SysParaID_Emp)
                     End With
                     oFee.Obj_Fee.TrkCarBillID = lTrkCarBillID
                     If Not oFee.SaveToDB() Then Return oFee.ErrorMessage

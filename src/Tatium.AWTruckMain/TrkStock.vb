@@ -55,7 +55,7 @@ Namespace Global.Tatium.AWTruckMain
                 Else
                     ClearData()
                     StockSiteNo = strSiteNo : StockSiteType = lSiteType : OrderBillID = lOrderBillID
-                    MakingDate = Now : MakingPersonNo = m_objService.LG_GetParaStr(101)
+                    MakingDate = Now : MakingPersonNo = m_objService.LG_GetParaStr(AWSysBase.SysConst.SysParaID_Emp)
                     If Not SaveToDB() Then Return False
                 End If
                 Dim dInQty As Decimal = dQty - dBadQty - dSmallQty, dInWT As Decimal = dWT - dBadWT - dSmallWT, dInVol As Decimal = dVol - dBadVol - dSmallVol
