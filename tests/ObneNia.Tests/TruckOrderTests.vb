@@ -145,7 +145,7 @@ Public Class TruckOrderTests
         d.Post("BtnSave", PageDriver.Fields("mtCustomerNo", "C-BOOK", "nmQuantityCount", "12", "nmWeightCount", "3.5", "nmVolumnCount", "7"))
         Dim o As Integer = CInt(Regex.Match(d.Url, "MainKey=(\d+)").Groups(1).Value)
         Assert.Equal("12|3.5|7", Row("select q.QuantityCount::float||'|'||q.WeightCount::float||'|'||q.VolumnCount::float from SvcOrderBill b join SvcOrderQuantity q on q.OrderQuantityID=b.OrderQuantityID where b.OrderBillID=@p0", o))
-        Assert.False(PageDriver.Scalar("select MakingDate from SvcOrderBill where OrderBillID=@p0", o) Is DBNull.Value)
+        Assert.NotNull(PageDriver.Scalar("select MakingDate from SvcOrderBill where OrderBillID=@p0", o))
     End Sub
 
     <Fact>

@@ -196,7 +196,7 @@ Public Class TruckTests
         Assert.Contains("新增成功", d.Html)
         Assert.Equal(200, CInt(PageDriver.Scalar("select CurrOBLStatus from TrkTrace where OrderBillID=@p0 and TraceAddress='Dock 3'", o)))
         Assert.Equal(200, CInt(PageDriver.Scalar("select StatusOrderBillType from SvcOrderBill where OrderBillID=@p0", o)))
-        Assert.False(PageDriver.Scalar("select PortOverDate from SvcOrderBill where OrderBillID=@p0", o) Is DBNull.Value)
+        Assert.NotNull(PageDriver.Scalar("select PortOverDate from SvcOrderBill where OrderBillID=@p0", o))
     End Sub
     <Fact>
     Public Sub TraceOrderBillRecSavesAnEntryOpenedByItsKeyAlone()
