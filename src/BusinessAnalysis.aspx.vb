@@ -18,8 +18,8 @@ Public Class BusinessAnalysis
         Dim filestream = File.OpenRead(System.AppDomain.CurrentDomain.SetupInformation.ApplicationBase.ToString & "SysExclTemple\" & "DEMO.xls")
         Dim WorkBook As NPOI.HSSF.UserModel.HSSFWorkbook = New NPOI.HSSF.UserModel.HSSFWorkbook(filestream)
         lSql = G_objService.SB_Base64Decode(Request("MatchSQL"))
-        lTSQL = G_objService.SB_MyTrim(Request("StrSQL"))
-        Dim strSql As String = HttpUtility.UrlDecode(lSql) & lTSQL
+        lTSQL = G_objService.SB_CheckAttSQL(Request("StrSQL"))
+        Dim strSql As String = G_objService.SB_CheckAttSQL(HttpUtility.UrlDecode(lSql)) & lTSQL
         Call ImPortExcel(strSql, WorkBook)
         Call ImPortACCExl(strSql, WorkBook)
         Dim fname As String = "业务分析表.xls"

@@ -7,7 +7,7 @@ Public Class CRMCustomerAging
 	Dim strCaption As String
 	Protected JsonString As String = ""
 	Protected Sub Page_Load(sender As Object, e As System.EventArgs) Handles Me.Load
-		Dim strAttSQL As String = G_objService.SB_MyTrim(Request.QueryString("AttSQL"))
+		Dim strAttSQL As String = G_objService.SB_CheckAttSQL(Request.QueryString("AttSQL"))
 		Dim iQueryIdx As Integer = CInt(G_objService.SB_MyVal(Request.QueryString("QueryIndex")))
 		If iQueryIdx > 0 Then CtlQuery1.QryIdx = iQueryIdx
 

@@ -14,7 +14,7 @@ Public Class FMACWRecivable2 : Inherits AWWebSvrCtl.SysPageBase
         'Load 汇总 进出口 海空运 应收帐龄 单据 Master MasterMD   ListView，输出json   datasource=listview输出 
         'LastPath 输出 '确定历史路径 SB_RecordMyLastPath ，但是不输出
         '不用输入内容页面，列表页面
-        Dim strOPSessionNo As String = G_objService.SB_MyTrim(Request.QueryString("AttSQL"))
+        Dim strOPSessionNo As String = G_objService.SB_CheckAttSQL(Request.QueryString("AttSQL"))
         '权限
         Dim intQueryIndex As Integer = G_objService.SB_MyVal(Request.QueryString("QueryIndex"))
 

@@ -9,7 +9,7 @@ Partial Public Class FMSBusinessprofit
     Protected Sub Page_Load(ByVal sender As Object, _
                             ByVal e As System.EventArgs) Handles Me.Load
 
-        Dim strAttSQL As String = G_objService.SB_MyTrim(Request.QueryString("AttSQL"))
+        Dim strAttSQL As String = G_objService.SB_CheckAttSQL(Request.QueryString("AttSQL"))
         Dim intQryIndex As Integer = G_objService.SB_MyVal(Request.QueryString("QueryIndex"))
 
         If intQryIndex > 0 Then

@@ -22,7 +22,7 @@ Partial Public Class FMSCWRecivableCope
         Dim objAdoRecordset As ADODB.Recordset
 
         '----- 获取查询SQL语句
-        Dim strAttSQL As String = AWSvcMain.G_objService.SB_MyTrim(Request.QueryString("AttSQL"))
+        Dim strAttSQL As String = AWSvcMain.G_objService.SB_CheckAttSQL(Request.QueryString("AttSQL"))
         Dim intQueryIndex As Integer = AWSvcMain.G_objService.SB_MyVal(Request.QueryString("QueryIndex"))
         If intQueryIndex > 0 Then
             Me.CtlQuery1.QryIdx = intQueryIndex

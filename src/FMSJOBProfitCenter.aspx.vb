@@ -6,7 +6,7 @@ Public Class FMSJOBProfitCenter
     Public sql As String = ""
 
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
-        Dim strAttSQL As String = G_objService.SB_MyTrim(Request.QueryString("AttSQL"))
+        Dim strAttSQL As String = G_objService.SB_CheckAttSQL(Request.QueryString("AttSQL"))
         Dim iQryIdx As Integer = G_objService.SB_MyVal(Request.QueryString("QueryIndex"))
         Dim strMySql As String
 

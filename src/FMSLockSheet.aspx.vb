@@ -9,7 +9,7 @@ Public Class FMSLockSheet
 
 		Dim strAttSQL As String
 		Dim IntQueryIndex As Integer
-		strAttSQL = G_objService.SB_MyTrim(Request.QueryString.Item("AttSQL"))
+		strAttSQL = G_objService.SB_CheckAttSQL(Request.QueryString.Item("AttSQL"))
 		IntQueryIndex = CInt(G_objService.SB_MyVal(Request.QueryString.Item("QueryIndex")))
 		If IntQueryIndex > 0 Then
 			Me.CtlQuery1.QryIdx = IntQueryIndex

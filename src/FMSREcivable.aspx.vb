@@ -10,7 +10,7 @@ Public Class FMSREcivable
     Protected JsonString As String = ""
 
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
-        Dim strAttSQL As String = G_objService.SB_MyTrim(Request.QueryString("AttSQL"))
+        Dim strAttSQL As String = G_objService.SB_CheckAttSQL(Request.QueryString("AttSQL"))
         Dim QueryIndex As Integer
         Dim QueryType As Integer
 

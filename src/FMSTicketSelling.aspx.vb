@@ -7,7 +7,7 @@ Public Class FMSTicketSelling
     Private strCaption As String
 
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
-        Dim strQuery As String = G_objService.SB_MyTrim(Request.QueryString("AttSQL"))
+        Dim strQuery As String = G_objService.SB_CheckAttSQL(Request.QueryString("AttSQL"))
         Dim i As Integer = G_objService.SB_MyVal(Request.QueryString("QueryIndex"))
         If i > 0 Then
             CtlQuery1.QryIdx = i

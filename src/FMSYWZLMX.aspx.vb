@@ -6,7 +6,7 @@ Public Class FMSYWZLMX
     Private strCaption As String
 
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
-        Dim strQuery As String = G_objService.SB_MyTrim(Request.QueryString("AttSQL"))
+        Dim strQuery As String = G_objService.SB_CheckAttSQL(Request.QueryString("AttSQL"))
         Dim i As Integer = G_objService.SB_MyVal(Request.QueryString("QueryIndex"))
         Dim mainkey As String = G_objService.SB_MyTrim(Request.QueryString("MainKey"))
 

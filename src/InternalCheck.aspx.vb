@@ -18,8 +18,8 @@ Public Class InternalCheck
         Response.Write("<script>window.close();</script>")
         Dim workb As New HSSFWorkbook()     '创建工作簿
         lSql = G_objService.SB_Base64Decode(Request("MatchSQL"))
-        lTSQL = G_objService.SB_MyTrim(Request("StrSQL"))
-        Dim MatchSql As String = HttpUtility.UrlDecode(lSql) + lTSQL
+        lTSQL = G_objService.SB_CheckAttSQL(Request("StrSQL"))
+        Dim MatchSql As String = G_objService.SB_CheckAttSQL(HttpUtility.UrlDecode(lSql)) + lTSQL
         ImPortExcel(MatchSql, workb) '把单据转到Excel中
 
         Dim lFileName As String = "内部来往核对" + ".xls"

@@ -12,8 +12,8 @@ Public Class JobCostCenterExl
         Dim lAttSQL As String
         Dim oWB As New HSSFWorkbook
 
-        lSql = System.Web.HttpUtility.UrlDecode(Request("MatchSQL"))
-        lTSQL = G_objService.SB_MyTrim(Request("StrSQL"))
+        lSql = G_objService.SB_CheckAttSQL(System.Web.HttpUtility.UrlDecode(Request("MatchSQL")))
+        lTSQL = G_objService.SB_CheckAttSQL(Request("StrSQL"))
         lAttSQL = lSql + lTSQL
         '导出DETAIL.
         ImPortExcel(lAttSQL, oWB)

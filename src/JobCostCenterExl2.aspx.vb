@@ -12,8 +12,8 @@ Partial Class JobCostCenterExl2
         Me.Response.Write("<script>window.close();</script>")
         Dim strAttSQL As String
         Dim oWork As New NPOI.HSSF.UserModel.HSSFWorkbook()
-        lSql = HttpUtility.UrlDecode(Request("MatchSQL"))
-        lTSQL = G_objService.SB_MyTrim(Request("StrSQL"))
+        lSql = G_objService.SB_CheckAttSQL(HttpUtility.UrlDecode(Request("MatchSQL")))
+        lTSQL = G_objService.SB_CheckAttSQL(Request("StrSQL"))
         strAttSQL = lSql & lTSQL
         Call ImPortExcel(strAttSQL, oWork)
         Call ImPortACCExl(strAttSQL, oWork)

@@ -10,8 +10,8 @@ Public Class JobCostCenterExl3
         Response.Write("<script>window.close();</script>")
         Dim strSQL As String
         Dim workBook As New HSSFWorkbook 'excel工作簿
-        lSql = System.Web.HttpUtility.UrlDecode(Request("MatchSQL"))
-        lTSQL = G_objService.SB_MyTrim(Request("StrSQL"))
+        lSql = G_objService.SB_CheckAttSQL(System.Web.HttpUtility.UrlDecode(Request("MatchSQL")))
+        lTSQL = G_objService.SB_CheckAttSQL(Request("StrSQL"))
 
         strSQL = lSql & lTSQL
         Call ImPortExcel(strSQL, workBook)

@@ -15,8 +15,8 @@ Public Class JobCostCenterExl4
 
         Dim oWork As New HSSFWorkbook
 
-        lSql = HttpUtility.UrlDecode(Me.Request("MatchSQL"))
-        lTSQL = G_objService.SB_MyTrim(Request("StrSQL"))
+        lSql = G_objService.SB_CheckAttSQL(HttpUtility.UrlDecode(Me.Request("MatchSQL")))
+        lTSQL = G_objService.SB_CheckAttSQL(Request("StrSQL"))
 
         Dim strAttSQL = lSql & lTSQL
 

@@ -29,8 +29,8 @@ Partial Class JobCostCenterExl5
         Dim oWork As New HSSFWorkbook()
         Dim strSQL As String
 
-        lSql = System.Web.HttpUtility.UrlDecode(Request("MatchSQL"))
-        lTSQL = G_objService.SB_MyTrim(Request("StrSQL"))
+        lSql = G_objService.SB_CheckAttSQL(System.Web.HttpUtility.UrlDecode(Request("MatchSQL")))
+        lTSQL = G_objService.SB_CheckAttSQL(Request("StrSQL"))
 
         strSQL = lSql + lTSQL
 

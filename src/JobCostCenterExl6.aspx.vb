@@ -14,8 +14,8 @@ Partial Public Class JobCostCenterExl6
         Dim oWork As HSSFWorkbook = New HSSFWorkbook()
         Dim strSQL As String
         '读取信息
-        lSql = HttpUtility.UrlDecode(Request("MatchSQL"))
-        lTSQL = G_objService.SB_MyTrim(Request("StrSQL"))
+        lSql = G_objService.SB_CheckAttSQL(HttpUtility.UrlDecode(Request("MatchSQL")))
+        lTSQL = G_objService.SB_CheckAttSQL(Request("StrSQL"))
         strSQL = lSql + lTSQL
         ' 导出海外预收款
         ImPortExcel(strSQL, oWork)

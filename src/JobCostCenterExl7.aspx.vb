@@ -7,8 +7,8 @@ Partial Public Class JobCostCenterExl7
         Response.Write("<script>window.close();</script>")
         Dim strAttSQL As String
         Dim OutWorkbook As New HSSFWorkbook()
-        lSql = System.Web.HttpUtility.UrlDecode(Request("MatchSQL"))
-        lTSQL = G_objService.SB_MyTrim(Request("StrSQL"))
+        lSql = G_objService.SB_CheckAttSQL(System.Web.HttpUtility.UrlDecode(Request("MatchSQL")))
+        lTSQL = G_objService.SB_CheckAttSQL(Request("StrSQL"))
         strAttSQL = lSql & lTSQL
         ImPortExcel(strAttSQL, OutWorkbook)
         ImPortACCExl(strAttSQL, OutWorkbook)

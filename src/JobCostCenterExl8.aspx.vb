@@ -20,8 +20,8 @@ Partial Class JobCostCenterExl8
 
         Dim oWork As New NPOI.HSSF.UserModel.HSSFWorkbook
 
-        lSql = System.Web.HttpUtility.UrlDecode(Request("MatchSQL"))
-        lTSQL = G_objService.SB_MyTrim((Request("StrSQL")))
+        lSql = G_objService.SB_CheckAttSQL(System.Web.HttpUtility.UrlDecode(Request("MatchSQL")))
+        lTSQL = G_objService.SB_CheckAttSQL(Request("StrSQL"))
         strSql = lSql & lTSQL
         ImPortExcel(strSql, oWork) '导出海外预付款数据到表
         ImPortACCExl(strSql, oWork) '导出费用数据明细表数据到表

@@ -16,8 +16,8 @@ Public Class JobUncollectedExl
 
         Dim oWorkbook As New NPOI.HSSF.UserModel.HSSFWorkbook
         lSql = G_objService.SB_Base64Decode(Request("MatchSQL"))
-        lTSQL = G_objService.SB_MyTrim(Request("StrSQL"))
-        Dim strAttSQL As String = HttpUtility.UrlDecode(lSql) + lTSQL
+        lTSQL = G_objService.SB_CheckAttSQL(Request("StrSQL"))
+        Dim strAttSQL As String = G_objService.SB_CheckAttSQL(HttpUtility.UrlDecode(lSql)) + lTSQL
 
         ImPortExcel(strAttSQL, oWorkbook)
         ImPortACCExl(strAttSQL, oWorkbook)

@@ -67,6 +67,17 @@ Namespace Global.AWSysBase
             Return Replace(strValue & "", "'", "''")
         End Function
 
+        ''' <summary>A filter that a request brings for a page to add to its SQL, trimmed, when it holds only
+        ''' conditions " And field op value" as a query makes them (a field or number, a comparison, a number
+        ''' or quoted text); a filter of any other form is refused.</summary>
+        Public Function SB_CheckAttSQL(ByVal oValue As Object) As String
+            Dim s As String = SB_MyTrim(oValue)
+            If Not Text.RegularExpressions.Regex.IsMatch(s, "^(\s*And\s+\w+(\.\w+)*\s*(=|<>|!=|>=|<=|>|<|(Not\s+)?Like\b)\s*(N?'([^']|'')*'|-?\d+(\.\d+)?))*$", Text.RegularExpressions.RegexOptions.IgnoreCase) Then
+                Throw New ArgumentException("查询条件无效")
+            End If
+            Return s
+        End Function
+
         ''' <summary>
         ''' The next number of strField in strTable (among the rows strWhere selects): the greatest
         ''' one with its last digits counted up by one, keeping their width; strFirst when there is
