@@ -5,7 +5,7 @@ Public Class TMSFeeProfit
     Protected JsonString As String = ""
 
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
-        Dim strSQL As String = G_objService.SB_MyTrim(Request.QueryString("AttSQL"))
+        Dim strSQL As String = G_objService.SB_CheckAttSQL(Request.QueryString("AttSQL"))
         Dim intQueryIndex As Integer = CInt(G_objService.SB_MyVal(Request.QueryString("QueryIndex")))
         If intQueryIndex > 0 Then
             Me.CtlQuery1.QryIdx = intQueryIndex

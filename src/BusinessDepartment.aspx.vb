@@ -12,7 +12,7 @@ Public Class BusinessDepartment
         Dim AttSQL As String
         Dim TempNo As Integer
 
-        AttSQL = G_objService.SB_MyTrim(Request.QueryString.Item("AttSQL"))
+        AttSQL = G_objService.SB_CheckAttSQL(Request.QueryString.Item("AttSQL"))
         TempNo = G_objService.SB_MyVal(Request.QueryString.Item("QueryIndex"))
         If TempNo > 0 Then
             CtlQuery1.QryIdx = TempNo

@@ -15,7 +15,7 @@ Public Class FMSBalanceSheetDetail
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         Dim strAttSQL As String
 
-        strAttSQL = G_objService.SB_MyTrim(Request.QueryString("AttSQL"))
+        strAttSQL = G_objService.SB_CheckAttSQL(Request.QueryString("AttSQL"))
         Dim intQueryIndex As Integer = CInt(G_objService.SB_MyVal(Request.QueryString("QueryIndex")))
         If intQueryIndex > 0 Then
             CtlQuery1.QryIdx = intQueryIndex

@@ -7,7 +7,7 @@ Public Class FMSSubjectDetail
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         'Put user code to initialize the page here
 
-        Dim strSQL As String = G_objService.SB_MyTrim(Request.QueryString("AttSQL"))
+        Dim strSQL As String = G_objService.SB_CheckAttSQL(Request.QueryString("AttSQL"))
         Dim idx As Integer = CType(G_objService.SB_MyVal(Request.QueryString("QueryIndex")), Integer)
         If idx > 0 Then CtlQuery1.QryIdx = idx
 

@@ -7,7 +7,7 @@ Partial Public Class FinFlatAccountfee
     Public lAccountID As Integer
 
     Private Sub Page_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
-        strAttSQL = G_objService.SB_Base64Decode(G_objService.SB_MyTrim(Request.QueryString("AttSQL")))
+        strAttSQL = G_objService.SB_CheckAttSQL(G_objService.SB_Base64Decode(G_objService.SB_MyTrim(Request.QueryString("AttSQL"))))
 
 
         Dim strSql As String = "select SetValue from SystemSet where SetIndex=10801"

@@ -43,7 +43,7 @@ Public Class GetDataPrint
         Dim strPrtOtherStr As String = G_objService.SB_MyTrim(Request("PrtOtherStr"))
         strPrtOtherStr = HttpUtility.UrlDecode(G_objService.SB_Base64Decode(strPrtOtherStr))
         Dim strPrtAttSQL As String = G_objService.SB_Base64Decode(G_objService.SB_MyTrim(Request("PrtAttSQL")))
-        strPrtAttSQL = HttpUtility.UrlDecode(strPrtAttSQL)
+        strPrtAttSQL = G_objService.SB_CheckAttSQL(HttpUtility.UrlDecode(strPrtAttSQL))
         Dim strSSID As String = G_objService.SB_MyTrim(Request("SSID"))
         If [Page].Session.IsNewSession Then [Page].Response.AddHeader("Set-Cookie", "ASP.NET_SessionId=" + strSSID + ";")
         If nPrtTempletIdx <= 0 Then Exit Sub

@@ -23,7 +23,7 @@ Public Class MTSubListAttach
     Protected Sub Page_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim strSQL As String = ""
 
-        strSQL = G_objService.SB_Base64Decode(G_objService.SB_MyTrim(Request.QueryString("AttSQL")))
+        strSQL = G_objService.SB_CheckAttSQL(G_objService.SB_Base64Decode(G_objService.SB_MyTrim(Request.QueryString("AttSQL"))))
         lFromType = G_objService.SB_MyVal(Request("FromType"))
         lOBLID = G_objService.SB_MyVal(Request("OBLID"))
         lHBLID = G_objService.SB_MyVal(Request("HBLID"))

@@ -11,7 +11,7 @@ Public Class SupplierBusiness
 
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         Dim Sqlstring As String
-        Sqlstring = G_objService.SB_MyTrim(Request.QueryString("AttSQL"))
+        Sqlstring = G_objService.SB_CheckAttSQL(Request.QueryString("AttSQL"))
         Dim QueryIndex As Integer = CInt(G_objService.SB_MyVal(Request.QueryString("QueryIndex")))
         If QueryIndex > 0 Then CtlQuery1.QryIdx = QueryIndex
         CtlListViewMy1.DoNewUpdate = 936

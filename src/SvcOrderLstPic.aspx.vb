@@ -22,7 +22,7 @@ Public Class SvcOrderLstPic
         Dim strAttSQL As String
 
         strAttSQL = ""
-        strAttSQL = G_objService.SB_Base64Decode(G_objService.SB_MyTrim(Request.QueryString("AttSQL")))
+        strAttSQL = G_objService.SB_CheckAttSQL(G_objService.SB_Base64Decode(G_objService.SB_MyTrim(Request.QueryString("AttSQL"))))
 
         lFromType = CInt(G_objService.SB_MyVal(Request("FromType")))
         lOBLID = CInt(G_objService.SB_MyVal(Request("OBLID")))

@@ -47,7 +47,7 @@ Public Class TMSEDIReserveFactory
         Dim strAttSQL As String
 
 
-        strAttSQL = Me.G_objService.SB_MyTrim(Me.Request.QueryString("AttSQL"))
+        strAttSQL = Me.G_objService.SB_CheckAttSQL(Me.Request.QueryString("AttSQL"))
 
         If strAttSQL.Length > 0 Then
             strAttSQL = Me.G_objService.SB_Base64Decode(strAttSQL)

@@ -102,7 +102,7 @@ Public Class SysBase_SysData_GetDataFormIndex
 
         Dim oData As AWSysBase.SysFormList = New AWSysBase.SysFormList()
         oData.SetService(G_objService)
-        Dim sAttSQL As String = G_objService.SB_Base64Decode(G_objService.SB_MyTrim(Request.QueryString("AttSQL")))
+        Dim sAttSQL As String = G_objService.SB_CheckAttSQL(G_objService.SB_Base64Decode(G_objService.SB_MyTrim(Request.QueryString("AttSQL"))))
         Dim lFormIndex As Integer = G_objService.SB_MyVal(Request.QueryString("FormIndex"))
         If lFormIndex > 0 Then
             oData.GetDataTableList(lFormIndex, sAttSQL, objData, 0, False)
@@ -164,7 +164,7 @@ Public Class GetDataFormList
         Dim iGridType As Integer = G_objService.SB_MyVal(Request.QueryString("GridType"))
         If sAttSQL.Length > 0 Then
             sAttSQL = G_objService.SB_Base64Decode(sAttSQL)
-            sAttSQL = System.Web.HttpUtility.UrlDecode(sAttSQL)
+            sAttSQL = G_objService.SB_CheckAttSQL(System.Web.HttpUtility.UrlDecode(sAttSQL))
         End If
         If lFormListIndex <= 0 Then GoTo PageExit
         Dim oX As AWSysBase.SysFormList = New AWSysBase.SysFormList()

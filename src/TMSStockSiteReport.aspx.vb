@@ -21,7 +21,7 @@ Public Class TMSStockSiteReport
     Protected JsonString As String = ""
 
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
-        Dim strAttSQL As String = G_objService.SB_MyTrim(Request.QueryString("AttSQL"))
+        Dim strAttSQL As String = G_objService.SB_CheckAttSQL(Request.QueryString("AttSQL"))
         Dim iQueryIndex As Integer = G_objService.SB_MyVal(Request.QueryString("QueryIndex"))
         If iQueryIndex > 0 Then Me.CtlQuery1.QryIdx = iQueryIndex
 

@@ -15,9 +15,9 @@ Public Class TsManagementExl
         Response.Write("<script>window.close();</script>")
         Dim oHSSFWorkbook As New HSSFWorkbook
         lSql = G_objService.SB_Base64Decode(Request("MatchSQL"))
-        lTSQL = G_objService.SB_MyTrim(Request("StrSQL"))
+        lTSQL = G_objService.SB_CheckAttSQL(Request("StrSQL"))
         Dim strFilter As String
-        strFilter = UrlDecode(lSql) & lTSQL
+        strFilter = G_objService.SB_CheckAttSQL(UrlDecode(lSql)) & lTSQL
         ImPortExcel(strFilter, oHSSFWorkbook)
         ImPortACCExl(strFilter, oHSSFWorkbook)
 

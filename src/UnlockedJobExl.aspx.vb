@@ -18,8 +18,8 @@ Public Class UnlockedJobExl
         Response.Write("<script>window.close();</script>")
         Dim oWork As New HSSFWorkbook
         lSql = G_objService.SB_Base64Decode(Request("MatchSQL"))
-        lTSQL = G_objService.SB_MyTrim(Request("StrSQL"))
-        Dim exlparam As String = System.Web.HttpUtility.UrlDecode(lSql) + lTSQL
+        lTSQL = G_objService.SB_CheckAttSQL(Request("StrSQL"))
+        Dim exlparam As String = G_objService.SB_CheckAttSQL(System.Web.HttpUtility.UrlDecode(lSql)) + lTSQL
         ImPortExcel(exlparam, oWork)
         ImPortACCExl(exlparam, oWork)
         Dim newfilename As String

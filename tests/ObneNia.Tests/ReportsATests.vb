@@ -22,6 +22,70 @@ Public Class ReportsATests
         Assert.Contains("<form", d.Html)
     End Sub
 
+    ' a filter that a request brings is run only when it is plain conditions " And field op value"
+    <Theory>
+    <InlineData("AgingSchedule", "AttSQL", False)>
+    <InlineData("BusinessDepartment", "AttSQL", False)>
+    <InlineData("FMSLockSheet", "AttSQL", False)>
+    <InlineData("FMSNodeState", "AttSQL", False)>
+    <InlineData("FMSBusinessdepartment", "AttSQL", False)>
+    <InlineData("FMSTicketSelling", "AttSQL", False)>
+    <InlineData("FMSBalanceSheetDetail", "AttSQL", False)>
+    <InlineData("CRMCustomerCreditAging", "AttSQL", False)>
+    <InlineData("FMSBusinessprofit", "AttSQL", False)>
+    <InlineData("FMSSubjectDetail", "AttSQL", False)>
+    <InlineData("TMS/TMSEDIReserveFactory", "AttSQL", False)>
+    <InlineData("FMSJOBProfitCenter", "AttSQL", False)>
+    <InlineData("FMSCWReceivableCope", "AttSQL", False)>
+    <InlineData("TMS/TMSStockSiteReport", "AttSQL", False)>
+    <InlineData("SupplierBusiness", "AttSQL", False)>
+    <InlineData("FMSBalanceSheet", "AttSQL", False)>
+    <InlineData("TMS/ApnFeePrftRefno", "AttSQL", False)>
+    <InlineData("FMSCustomerprofit", "AttSQL", False)>
+    <InlineData("StandingBookReport", "AttSQL", False)>
+    <InlineData("CRMCustomerAging", "AttSQL", False)>
+    <InlineData("FMACWRecivable2", "AttSQL", False)>
+    <InlineData("FMSREcivable", "AttSQL", False)>
+    <InlineData("FMSYWZLMX", "AttSQL", False)>
+    <InlineData("TMS/TMSFeeFinanceProfit", "AttSQL", False)>
+    <InlineData("SvcOrderLstPic", "AttSQL", True)>
+    <InlineData("MTSubListAttach", "AttSQL", True)>
+    <InlineData("FinFlatAccountfee", "AttSQL", True)>
+    <InlineData("GetDataFormList", "AttSQL", True)>
+    <InlineData("GetDataPrint", "PrtAttSQL", True)>
+    <InlineData("JobCostCenterExl", "StrSQL", False)>
+    <InlineData("JobCostCenterExl2", "StrSQL", False)>
+    <InlineData("JobCostCenterExl3", "StrSQL", False)>
+    <InlineData("JobCostCenterExl4", "StrSQL", False)>
+    <InlineData("JobCostCenterExl5", "StrSQL", False)>
+    <InlineData("JobCostCenterExl6", "StrSQL", False)>
+    <InlineData("JobCostCenterExl7", "StrSQL", False)>
+    <InlineData("JobCostCenterExl8", "StrSQL", False)>
+    <InlineData("BusinessAnalysis", "StrSQL", False)>
+    <InlineData("UnlockedJobExl", "StrSQL", False)>
+    <InlineData("InternalCheck", "StrSQL", False)>
+    <InlineData("JobUncollectedExl", "StrSQL", False)>
+    <InlineData("TsManagementImport", "StrSQL", False)>
+    <InlineData("JobCostCenterExl", "MatchSQL", False)>
+    <InlineData("JobCostCenterExl2", "MatchSQL", False)>
+    <InlineData("JobCostCenterExl3", "MatchSQL", False)>
+    <InlineData("JobCostCenterExl4", "MatchSQL", False)>
+    <InlineData("JobCostCenterExl5", "MatchSQL", False)>
+    <InlineData("JobCostCenterExl6", "MatchSQL", False)>
+    <InlineData("JobCostCenterExl7", "MatchSQL", False)>
+    <InlineData("JobCostCenterExl8", "MatchSQL", False)>
+    <InlineData("BusinessAnalysis", "MatchSQL", True)>
+    <InlineData("UnlockedJobExl", "MatchSQL", True)>
+    <InlineData("InternalCheck", "MatchSQL", True)>
+    <InlineData("JobUncollectedExl", "MatchSQL", True)>
+    <InlineData("TsManagementImport", "MatchSQL", True)>
+    Public Sub ReportsAndExportsRefuseAFilterThatIsNotPlainConditions(page As String, param As String, base64 As Boolean)
+        Dim f As String = " and SvcHBill.MasterCode='A' or SvcHBill.MasterCode='B'"
+        Dim d = PageDriver.Login()
+        Dim ex = Assert.Throws(Of HttpRequestException)(Function() d.Open(page & ".aspx?" & param & "=" & Uri.EscapeDataString(If(base64, Convert.ToBase64String(Text.Encoding.UTF8.GetBytes(f)), f))))
+        Assert.Contains("查询条件无效", ex.Message)
+    End Sub
+
     <Fact>
     Public Sub ReportQueryMayBoundOneColumnFromBelowAndAbove()
         PageDriver.Scalar("insert into SysFormList (FormListIndex, FormListName, ListSQL, KeyField, RecURL, OrderSQL) values (84090, '凭证日期区间', '', '', '', '') on conflict do nothing")

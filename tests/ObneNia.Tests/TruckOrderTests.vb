@@ -65,6 +65,8 @@ Public Class TruckOrderTests
         Assert.Equal("<rows><row><c_0>" & g & "</c_0><c_1>2026</c_1><c_2>3</c_2><c_3>7</c_3>" & String.Concat(Enumerable.Range(4, 10).Select(Function(i) "<c_" & i & ">0</c_" & i & ">")) & "<c_14>10</c_14></row></rows>", strMonth)
         Dim strJson As String = d.Open("SysBase/SysData/GetDataFormIndex.aspx?FormIndex=88010&AttSQL=" & Uri.EscapeDataString(Convert.ToBase64String(Text.Encoding.UTF8.GetBytes(" And SvcOrderBill.OrderBillID=" & o1))))
         Assert.Equal("[{""OrderBillID"":""" & o1 & """,""OrderBillCode"":""TM-" & g & """,""CustomerNo"":""" & g & """,""ShippingDate"":""2026-01-05"",""WeightCount"":""3.0000"",""StatusOrderBillType"":""初始""}]", strJson)
+        ' a filter of another form than plain conditions is refused, with no rows
+        Assert.Equal("[]", d.Open("SysBase/SysData/GetDataFormIndex.aspx?FormIndex=88010&AttSQL=" & Uri.EscapeDataString(Convert.ToBase64String(Text.Encoding.UTF8.GetBytes(" And SvcOrderBill.OrderBillID=" & o1 & " Or SvcOrderCustomer.CustomerNo='" & g & "X'")))))
     End Sub
 
     <Fact>
