@@ -78,6 +78,18 @@ Public Class FMSFeePreRec
             If lMainKey > 0 Then
                 oFinFee.SetService(G_objService)
                 If oFinFee.LoadFromDB(lMainKey) Then
+                    If G_objService.LG_GetParaStr(101) <> oFinFee.Obj_Fee.FeeMakingPersonNo And G_objService.LG_GetParaStr(101) <> "SJS001" Then
+                        Response.Write("<script>alert('非制单人，无法修改！');</script>")
+                        Return False
+                    End If
+                    If oFinFee.Obj_Acc.CheckFlag Or oFinFee.Obj_Acc.PayFlag Or oFinFee.Obj_Acc.PrintFlag Or oFinFee.Obj_Acc.OverFlag Or oFinFee.Obj_Acc.FinOverFlag Or oFinFee.Obj_Acc.FinCloseFlag Or oFinFee.Obj_Acc.ConfirmFlag Then
+                        Response.Write("<script>alert('该费用已处理，无法修改！');</script>")
+                        Return False
+                    End If
+                    If oFinFee.Obj_Acc.LockFeeDate <> CDate("1900-01-01") Then
+                        Response.Write("<script>alert('已锁费，无法修改！');</script>")
+                        Return False
+                    End If
                     SaveToObj()
                     oFinFee.Obj_Fee.LatestDate = Now()
                     oFinFee.Obj_Fee.LatestPersonNo = G_objService.LG_GetParaStr(101)

@@ -96,6 +96,16 @@ Public Class FreightFeeTests
         Assert.Equal("-80|-40|0|2|feeclerk|预估", CStr(PageDriver.Scalar("select a.TotalFeeAmount::float8||'|'||a.UnitPrice::float8||'|'||a.CreditDebitType||'|'||a.AccountType||'|'||f.FeeMakingPersonNo||'|'||f.OrderFeeNote from SvcAccount a join SvcOrderFee f on f.AccountID=a.AccountID where a.AccountID=@p0 and a.HBillID=@p1", k, h)))
         Assert.Equal("80", d.Value("nmTotalFeeAmount"))
         Assert.Equal("预估", d.Value("txtOrderFeeNote"))
+        d.Post("BtnSave", PageDriver.Fields("nmTotalFeeAmount", "90"))
+        Assert.Equal(-90D, CDec(PageDriver.Scalar("select TotalFeeAmount from SvcAccount where AccountID=@p0", k)))
+        Dim a = PageDriver.Login()
+        a.Open("FMSFeePreRec.aspx?HBillID=" & h & "&MainKey=" & k)
+        a.Post("BtnSave", PageDriver.Fields("nmTotalFeeAmount", "100"))
+        Assert.Contains("非制单人，无法修改", a.Html)
+        PageDriver.Scalar("update SvcAccount set LockFeeDate = '2026-01-31' where AccountID=@p0", k)
+        d.Post("BtnSave", PageDriver.Fields("nmTotalFeeAmount", "110"))
+        Assert.Contains("已锁费，无法修改", d.Html)
+        Assert.Equal(-90D, CDec(PageDriver.Scalar("select TotalFeeAmount from SvcAccount where AccountID=@p0", k)))
     End Sub
 
     <Fact>
