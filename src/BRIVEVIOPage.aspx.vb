@@ -4,7 +4,7 @@ Public Class BRIVEVIOPage
     Inherits AWWebSvrCtl.SysPageBase
 
     Private Sub Page_Init(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Init
-        m_bCheckLogin = False   '不检查登录
+        m_bCheckLogin = True   '检查登录
     End Sub
 
     Protected Sub Page_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load

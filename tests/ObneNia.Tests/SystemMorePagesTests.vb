@@ -125,9 +125,15 @@ Public Class SystemMorePagesTests
         Dim name = "t" & Rnd.Next(100000, 999999) & ".txt"
         Dim m = Files("SelectFile", "body-" & name)
         m.Add(New StringContent(d.Value("__VIEWSTATE")), "__VIEWSTATE")
-        Send("BRIVEVIOPage.aspx?FileName=" & name, m)
+        d.PostBody("BRIVEVIOPage.aspx?FileName=" & name, m)
         Dim dir = New IO.DirectoryInfo(AppContext.BaseDirectory)
         Do Until IO.File.Exists(IO.Path.Combine(dir.FullName, "src", "ObneNia.vbproj")) : dir = dir.Parent : Loop
-        Assert.Contains("body-" & name, IO.File.ReadAllText(IO.Path.Combine(dir.FullName, "src", "UpLoadFiels", "RALSAREL", "SD", name)))
+        Dim sd = IO.Path.Combine(dir.FullName, "src", "UpLoadFiels", "RALSAREL", "SD")
+        Assert.Contains("body-" & name, IO.File.ReadAllText(IO.Path.Combine(sd, name)))
+        ' Without a login the same post is sent to the login page and writes no file.
+        m = Files("SelectFile", "body-x" & name)
+        m.Add(New StringContent(d.Value("__VIEWSTATE")), "__VIEWSTATE")
+        Assert.Contains("Login.aspx?ReturnUrl=", Send("BRIVEVIOPage.aspx?FileName=x" & name, m))
+        Assert.False(IO.File.Exists(IO.Path.Combine(sd, "x" & name)))
     End Sub
 End Class
