@@ -45,7 +45,7 @@ Partial Class JobCostCenterExl2
         strSQL = strSQL & "  where svcaccount.lockfeedate>='2000-01-01' "
         strSQL = strSQL & " and SvcAccount.CreditDebitType=0     and  svcaccount.feetypeno<>'281' "
         strSQL = strSQL & "   and SvcAccount.OverFlag<>1 "
-        strSQL = strSQL & "  and svchbill.makingdate>='2018-10-01 00:00:00'  and SvcAccount.InnerFeeType<>2 and SvcAccount.AccountType=0  "
+        strSQL = strSQL & "  and SvcHBill.MakingDate>'1900-01-01'  and SvcAccount.InnerFeeType<>2 and SvcAccount.AccountType=0  "
         strSQL = strSQL & strAttSQL
 
         Dim dtMBLCurrency As DataTable

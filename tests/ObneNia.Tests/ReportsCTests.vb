@@ -39,6 +39,18 @@ Public Class ReportsCTests
         Assert.Equal(m, detail.GetRow(2).GetCell(0).StringCellValue)
     End Sub
 
+    ' a payable of a job made before October 2018 is in the sheet of its currency, as it is in the local-currency and detail sheets
+    <Fact>
+    Public Sub JobCostCenterExl2GivesTheCurrencyOfAnOlderJobItsSheet()
+        Dim m As String = "RC" & Rnd.Next(1000000, 9999999)
+        PageDriver.Scalar("with h as (insert into SvcHBill (MasterCode, OrderCustomerID, ImExType, MakingDate, ETDDate, MBLCloseFlag, MBLCloseDate, DeleteFlag) values (@p0, 920001, 0, '2018-09-05', '2018-09-06', 1, '2018-09-20', 0) returning HBillID) " &
+            "insert into SvcAccount (HBillID, FeeTypeNo, CreditDebitType, ConfirmFlag, AccountType, InnerFeeType, CurrencyType, ExchangeRate, TotalFeeAmount, OverFeeAmount, OverFlag, LockFeeDate, Costcenter, FeeObjectNo) " &
+            "select HBillID, 'RCF', 0, 1, 0, 0, 1, 7, 1000, 0, 0, '2024-03-10', 'RC01', 'RCOBJ01' from h", m)
+        Dim s = Book(PageDriver.Login(), "JobCostCenterExl2.aspx?StrSQL=" & Uri.EscapeDataString(" and SvcHBill.MasterCode='" & m & "'")).GetSheet("USD")
+        Assert.NotNull(s)
+        Assert.Equal(1000.0, s.GetRow(2).GetCell(s.GetRow(2).LastCellNum - 1).NumericCellValue)
+    End Sub
+
     ' a cost centre with no profit centre still gets a sheet, with one row for a month of accounts
     <Fact>
     Public Sub UnlockedJobExlNamesASheetWithoutAProfitCentreAndSumsAMonthOnOneRow()
