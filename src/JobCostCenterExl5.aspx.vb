@@ -73,8 +73,8 @@ Partial Class JobCostCenterExl5
         Dim oDataTable As DataTable
         Dim strSQL As String
         Dim lr As Integer
-        strSQL = " select distinct SvcAccount.CurrencyType from svchbill left join SvcAccount on SvcAccount.HBillID=SvcHBill.HBillID left join MTObject on SvcAccount.FeeObjectNo =MTObject.ObjectNo where SvcHBill.MBLCloseFlag=1"
-        strSQL += " and SvcAccount.CreditDebitType=1  and SvcHBill.MakingDate>='2018-10-01'   "
+        strSQL = " select distinct SvcAccount.CurrencyType from svchbill left join SvcAccount on SvcAccount.HBillID=SvcHBill.HBillID left join MTObject on SvcAccount.FeeObjectNo =MTObject.ObjectNo where "
+        strSQL += " SvcAccount.CreditDebitType=1  and SvcHBill.MakingDate>='2018-10-01'   "
         strSQL = strSQL + " and (SvcAccount.TotalFeeAmount-SvcAccount.OverFeeAmount)<>0 and SvcAccount.InnerFeeType<>2 and SvcAccount.AccountType=2   "
         strSQL = strSQL + "and SvcAccount.lockfeedate > '2000-01-01'"
         strSQL = strSQL + "and SvcAccount.CurrencyType <> 0"

@@ -21,6 +21,7 @@ Public Class ReportsCTests
     <InlineData("JobCostCenterExl3", 1, 0, 2, False, 1, 400.0)>
     <InlineData("JobCostCenterExl4", 0, 0, 2, False, 1, 400.0)>
     <InlineData("JobCostCenterExl5", 1, 2, 0, True, 1, 1000.0)>
+    <InlineData("JobCostCenterExl5", 1, 2, 0, True, 0, 1000.0)>
     <InlineData("JobCostCenterExl6", 1, 2, 2, False, 1, 400.0)>
     <InlineData("JobCostCenterExl7", 0, 2, 0, True, 1, 1000.0)>
     <InlineData("JobCostCenterExl8", 0, 2, 2, False, 1, 400.0)>
