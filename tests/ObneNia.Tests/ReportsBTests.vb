@@ -97,6 +97,15 @@ Public Class ReportsBTests
     End Sub
 
     <Fact>
+    Public Sub TicketSellingCountsEachInvoicedFeeOnce()
+        ' a second invoiced receivable like the first: 100 USD at 7
+        Dim h As Integer, job = NewJob(h)
+        PageDriver.Scalar("insert into SvcAccount (HBillID, CreditDebitType, AccountType, InnerFeeType, OverFlag, ConfirmFlag, TotalFeeAmount, OverFeeAmount, ExchangeRate, InvoID, Receivable) " &
+            "select HBillID, 1, 0, 0, 0, 1, 100, 0, 7, InvoID, 100 from SvcAccount where HBillID=@p0 and InvoID>0", h)
+        Assert.Contains("|出口|1|1|1|0|2400.00|1400.00|0.00|600.00|", Report("FMSTicketSelling.aspx", job))
+    End Sub
+
+    <Fact>
     Public Sub ListsShowOnlyTheirBillsRows()
         Dim h As Integer, job = NewJob(h)
         PageDriver.Scalar("insert into SvcOrderDanger (HBillID, ProperShpNameC, UNCode) values (@p0, 'DG', @p1)", h, "UN" & job)
