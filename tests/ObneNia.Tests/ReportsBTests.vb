@@ -89,6 +89,14 @@ Public Class ReportsBTests
     End Sub
 
     <Fact>
+    Public Sub AgingReportsCountEachOpenFeeOnce()
+        ' a second receivable like the first: 1000 of 20 days
+        Dim h As Integer, job = NewJob(h)
+        PageDriver.Scalar("insert into SvcAccount (HBillID, CreditDebitType, AccountType, InnerFeeType, OverFlag, ConfirmFlag, TotalFeeAmount, OverFeeAmount, ExchangeRate, InvoID, Receivable) values (@p0, 1, 0, 0, 0, 1, 1000, 0, 1, -1, 20)", h)
+        Assert.Contains("|1|2100|1|100.000|", Report("FMSREcivable.aspx?type=1", job))
+    End Sub
+
+    <Fact>
     Public Sub LockAndNodeSheetsCountByStatus()
         Dim h As Integer, job = NewJob(h, 0)
         Assert.Contains("|出口|1|0|1|", Report("FMSLockSheet.aspx", job))
