@@ -29,7 +29,7 @@ Public Class FMSYWZLMX
             "(case when SVCACCOUNT.RECEIVABLE<=90 and SVCACCOUNT.RECEIVABLE>60then (isnull(svcaccount.TotalFeeAmount,0)-isnull(svcaccount.OverFeeAmount,0)) else 0 end) A3,  " +
             "  (case when SVCACCOUNT.RECEIVABLE<=120 and SVCACCOUNT.RECEIVABLE>90 then(isnull(svcaccount.TotalFeeAmount,0)-isnull(svcaccount.OverFeeAmount,0)) else 0 end) A4,(case when SVCACCOUNT.RECEIVABLE>120 then(isnull(svcaccount.TotalFeeAmount,0)-isnull(svcaccount.OverFeeAmount,0)) else 0 end) A5  " +
             "  from  SVCHBILL left join SVCACCOUNT on  SVCHBILL.HBILLID =SVCACCOUNT.HBILLID left join svcordercustomer on svcordercustomer.ordercustomerID =svchbill.ordercustomerID  where SVCACCOUNT.CREDITDEBITTYPE = 1 And SVCACCOUNT.OVERFLAG = 0  AND SVCACCOUNT.INNERFEETYPE <>2 AND SVCACCOUNT.ACCOUNTTYPE<>4 and SvcHBill.DeleteFlag <>1    " + strQuery + " "
-            strSQL += " GROUP BY SVCHBILL.HBILLID,RECEIVABLE,SVCACCOUNT.TotalFeeAmount,SVCACCOUNT.OverFeeAmount)ZL on zl.HBillID =SvcHBill.HBillID"
+            strSQL += " GROUP BY SVCHBILL.HBILLID,RECEIVABLE,SVCACCOUNT.TotalFeeAmount,SVCACCOUNT.OverFeeAmount,SVCACCOUNT.AccountID)ZL on zl.HBillID =SvcHBill.HBillID"
 
             strSQL += "  left join MTObject on MTObject.ObjectNo =SvcOrderCustomer.CustomerNo " +
                     " left join MTSection on MTSection.SectionNo=SvcHBill.OPSessionNo "

@@ -94,6 +94,7 @@ Public Class ReportsBTests
         Dim h As Integer, job = NewJob(h)
         PageDriver.Scalar("insert into SvcAccount (HBillID, CreditDebitType, AccountType, InnerFeeType, OverFlag, ConfirmFlag, TotalFeeAmount, OverFeeAmount, ExchangeRate, InvoID, Receivable) values (@p0, 1, 0, 0, 0, 1, 1000, 0, 1, -1, 20)", h)
         Assert.Contains("|1|2100|1|100.000|", Report("FMSREcivable.aspx?type=1", job))
+        Assert.Contains("|" & job & "|2000.00|0.00|0.00|100.00|0.00|", Report("FMSYWZLMX.aspx?MainKey=C" & job.Substring(3), job))
     End Sub
 
     <Fact>
