@@ -45,7 +45,7 @@ Public Class BusinessAnalysis
         lCurrSQL = lCurrSQL & "  from SvcHBill right join (select SvcHBill.HBillID ,SvcAccount.Costcenter,SvcAccount.CurrencyType, svcaccount.FeeTypeNo,SUM(case when SvcAccount.CreditDebitType=1 and (SvcAccount.TotalFeeAmount-SysAccOverLog.OverFee)>0 then (SvcAccount.TotalFeeAmount-SysAccOverLog.OverFee) else 0 end)cut "
         lCurrSQL = lCurrSQL & " ,SUM(case when SvcAccount.CreditDebitType=0 and (SvcAccount.TotalFeeAmount-SysAccOverLog.OverFee)>0 then (SvcAccount.TotalFeeAmount-SysAccOverLog.OverFee) else 0 end)cut1 from svchbill left join svcaccount on svcaccount.HBillID =svchbill.HBillID left join SysAccOverLog on SysAccOverLog.AccountID=SvcAccount.AccountID where   SvcAccount.ConfirmFlag=1 and SvcAccount.AccountType=4  "
         lCurrSQL = lCurrSQL & "group by  SvcHBill.HBillID ,SvcAccount.CurrencyType, svcaccount.FeeTypeNo,SvcAccount.Costcenter having SUM(case when SvcAccount.CreditDebitType=0 and (SvcAccount.TotalFeeAmount-SysAccOverLog.OverFee)>0 then (SvcAccount.TotalFeeAmount-SysAccOverLog.OverFee) else 0 end)<=0 and SUM(case when SvcAccount.CreditDebitType=1 and (SvcAccount.TotalFeeAmount-SysAccOverLog.OverFee)>0 then (SvcAccount.TotalFeeAmount-SysAccOverLog.OverFee) else 0 end)>0)a on a.HBillID =SvcHBill.HBillID left join MTProfitCenter on a.Costcenter =MTProfitCenter.ProfitCenterNo and a.Costcenter is not null "
-        lCurrSQL = lCurrSQL & strAttSQL
+        lCurrSQL = lCurrSQL & " where 1=1 " & strAttSQL
         Dim dt As DataTable = G_objService.DB_ExecSelectSQLTable(lCurrSQL, False)
         If dt.Rows.Count > 0 Then
             For i As Integer = 0 To dt.Rows.Count - 1
@@ -66,7 +66,7 @@ Public Class BusinessAnalysis
                 strhead = strhead & "  from SvcHBill right join (select SvcHBill.HBillID ,SvcAccount.Costcenter,SvcAccount.CurrencyType, svcaccount.FeeTypeNo,SUM(case when SvcAccount.CreditDebitType=1 and (SvcAccount.TotalFeeAmount-SysAccOverLog.OverFee)>0 then (SvcAccount.TotalFeeAmount-SysAccOverLog.OverFee) else 0 end)cut "
                 strhead = strhead & " ,SUM(case when SvcAccount.CreditDebitType=0 and (SvcAccount.TotalFeeAmount-SysAccOverLog.OverFee)>0 then (SvcAccount.TotalFeeAmount-SysAccOverLog.OverFee) else 0 end)cut1 from svchbill left join svcaccount on svcaccount.HBillID =svchbill.HBillID left join SysAccOverLog on SysAccOverLog.AccountID=SvcAccount.AccountID where   SvcAccount.ConfirmFlag=1 and SvcAccount.AccountType=4   and svcaccount.CurrencyType='" & dt.Rows(i).Item(0).ToString & "'"
                 strhead = strhead & "group by  SvcHBill.HBillID ,SvcAccount.CurrencyType, svcaccount.FeeTypeNo,SvcAccount.Costcenter having SUM(case when SvcAccount.CreditDebitType=0 and (SvcAccount.TotalFeeAmount-SysAccOverLog.OverFee)>0 then (SvcAccount.TotalFeeAmount-SysAccOverLog.OverFee) else 0 end)<=0 and SUM(case when SvcAccount.CreditDebitType=1 and (SvcAccount.TotalFeeAmount-SysAccOverLog.OverFee)>0 then (SvcAccount.TotalFeeAmount-SysAccOverLog.OverFee) else 0 end)>0)a on a.HBillID =SvcHBill.HBillID left join MTProfitCenter on a.Costcenter =MTProfitCenter.ProfitCenterNo and a.Costcenter is not null "
-                strhead = strhead & strAttSQL
+                strhead = strhead & " where 1=1 " & strAttSQL
                 Dim head As DataTable = G_objService.DB_ExecSelectSQLTable(strhead, False) '设置标题
                 If head.Rows.Count > 0 Then
                     For j As Integer = 0 To head.Rows.Count + 2
@@ -133,7 +133,7 @@ Public Class BusinessAnalysis
                 strSQL = strSQL & "SUM(cut) from SvcHBill right join (select SvcHBill.HBillID ,SvcAccount.Costcenter,SvcAccount.CurrencyType, svcaccount.FeeTypeNo,SUM(case when SvcAccount.CreditDebitType=1 and (SvcAccount.TotalFeeAmount-SysAccOverLog.OverFee)>0 then (SvcAccount.TotalFeeAmount-SysAccOverLog.OverFee) else 0 end)cut "
                 strSQL = strSQL & " ,SUM(case when SvcAccount.CreditDebitType=0 and (SvcAccount.TotalFeeAmount-SysAccOverLog.OverFee)>0 then (SvcAccount.TotalFeeAmount-SysAccOverLog.OverFee) else 0 end)cut1 from svchbill left join svcaccount on svcaccount.HBillID =svchbill.HBillID left join SysAccOverLog on SysAccOverLog.AccountID=SvcAccount.AccountID where   SvcAccount.ConfirmFlag=1 and SvcAccount.AccountType=4   and svcaccount.CurrencyType='" & dt.Rows(i).Item(0).ToString & "'"
                 strSQL = strSQL & "group by  SvcHBill.HBillID ,SvcAccount.CurrencyType, svcaccount.FeeTypeNo,SvcAccount.Costcenter having SUM(case when SvcAccount.CreditDebitType=0 and (SvcAccount.TotalFeeAmount-SysAccOverLog.OverFee)>0 then (SvcAccount.TotalFeeAmount-SysAccOverLog.OverFee) else 0 end)<=0 and SUM(case when SvcAccount.CreditDebitType=1 and (SvcAccount.TotalFeeAmount-SysAccOverLog.OverFee)>0 then (SvcAccount.TotalFeeAmount-SysAccOverLog.OverFee) else 0 end)>0)a on a.HBillID =SvcHBill.HBillID left join MTProfitCenter on a.Costcenter =MTProfitCenter.ProfitCenterNo and a.Costcenter is not null "
-                strSQL = strSQL & strAttSQL
+                strSQL = strSQL & " where 1=1 " & strAttSQL
                 strSQL = strSQL & "  group by ProfitCenterNameC,a.CurrencyType"
                 Dim bms As ICellStyle = oWork.CreateCellStyle
                 Dim bmsFont As IFont = oWork.CreateFont
@@ -153,7 +153,7 @@ Public Class BusinessAnalysis
                     strtotal = strtotal & "SUM(cut) from SvcHBill right join (select SvcHBill.HBillID ,SvcAccount.Costcenter,SvcAccount.CurrencyType, svcaccount.FeeTypeNo,SUM(case when SvcAccount.CreditDebitType=1 and (SvcAccount.TotalFeeAmount-SysAccOverLog.OverFee)>0 then (SvcAccount.TotalFeeAmount-SysAccOverLog.OverFee) else 0 end)cut "
                     strtotal = strtotal & " ,SUM(case when SvcAccount.CreditDebitType=0 and (SvcAccount.TotalFeeAmount-SysAccOverLog.OverFee)>0 then (SvcAccount.TotalFeeAmount-SysAccOverLog.OverFee) else 0 end)cut1 from svchbill left join svcaccount on svcaccount.HBillID =svchbill.HBillID left join SysAccOverLog on SysAccOverLog.AccountID=SvcAccount.AccountID where   SvcAccount.ConfirmFlag=1 and SvcAccount.AccountType=4   and svcaccount.CurrencyType='" & dt.Rows(i).Item(0).ToString & "'"
                     strtotal = strtotal & "group by  SvcHBill.HBillID ,SvcAccount.CurrencyType, svcaccount.FeeTypeNo,SvcAccount.Costcenter having SUM(case when SvcAccount.CreditDebitType=0 and (SvcAccount.TotalFeeAmount-SysAccOverLog.OverFee)>0 then (SvcAccount.TotalFeeAmount-SysAccOverLog.OverFee) else 0 end)<=0 and SUM(case when SvcAccount.CreditDebitType=1 and (SvcAccount.TotalFeeAmount-SysAccOverLog.OverFee)>0 then (SvcAccount.TotalFeeAmount-SysAccOverLog.OverFee) else 0 end)>0)a on a.HBillID =SvcHBill.HBillID left join MTProfitCenter on a.Costcenter =MTProfitCenter.ProfitCenterNo and a.Costcenter is not null "
-                    strtotal = strtotal & strAttSQL
+                    strtotal = strtotal & " where 1=1 " & strAttSQL
                     strtotal = strtotal & "  group by a.CurrencyType"
                     Dim DatasTotal As DataTable = G_objService.DB_ExecSelectSQLTable(strtotal, False)
                     For k As Integer = 0 To SvcDatas.Rows.Count - 1

@@ -207,9 +207,15 @@ Public Class ReportsCTests
         PageDriver.Scalar("with h as (insert into SvcHBill (MasterCode, OrderCustomerID, ImExType, ETDDate, MBLCloseFlag, DeleteFlag) values (@p0, 920001, 0, '2024-03-06', 1, 0) returning HBillID), " &
             "a as (insert into SvcAccount (HBillID, FeeTypeNo, CreditDebitType, ConfirmFlag, AccountType, InnerFeeType, CurrencyType, ExchangeRate, TotalFeeAmount, OverFeeAmount, Costcenter, FeeObjectNo) " &
             "select HBillID, 'RCF', 1, 1, 4, 0, 1, 7, 1000, 300, 'RC01', 'RCOBJ01' from h returning AccountID) insert into SysAccOverLog (AccountID, OverFee) select AccountID, 300 from a", m)
-        Dim wb = Book(PageDriver.Login(), "BusinessAnalysis.aspx?StrSQL=" & Uri.EscapeDataString(" and SvcHBill.MasterCode='" & m & "'"))
-        Dim r = wb.GetSheet("USD").GetRow(2)
+        PageDriver.Scalar("with h as (insert into SvcHBill (MasterCode, OrderCustomerID, ImExType, ETDDate, MBLCloseFlag, DeleteFlag) values (@p0, 920001, 0, '2024-03-06', 1, 0) returning HBillID), " &
+            "a as (insert into SvcAccount (HBillID, FeeTypeNo, CreditDebitType, ConfirmFlag, AccountType, InnerFeeType, CurrencyType, ExchangeRate, TotalFeeAmount, OverFeeAmount, Costcenter, FeeObjectNo) " &
+            "select HBillID, 'RCF', 1, 1, 4, 0, 1, 7, 500, 0, 'RC01', 'RCOBJ01' from h returning AccountID) insert into SysAccOverLog (AccountID, OverFee) select AccountID, 0 from a", m & "X")   ' another job, not asked for
+        Dim s = Book(PageDriver.Login(), "BusinessAnalysis.aspx?StrSQL=" & Uri.EscapeDataString(" and SvcHBill.MasterCode='" & m & "'")).GetSheet("USD")
+        Dim r = s.GetRow(2)
         Assert.Equal("RC利润中心", r.GetCell(0).StringCellValue)
+        Assert.Equal(700.0, Double.Parse(r.GetCell(r.LastCellNum - 1).ToString()))
+        r = s.GetRow(s.LastRowNum)
+        Assert.Equal("合计：", r.GetCell(0).StringCellValue)
         Assert.Equal(700.0, Double.Parse(r.GetCell(r.LastCellNum - 1).ToString()))
     End Sub
 
