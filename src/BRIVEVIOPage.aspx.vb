@@ -13,7 +13,7 @@ Public Class BRIVEVIOPage
         If strFN.Length > 0 Then
             G_objService.Sys_WriteDebug("strFileName", SelectFile.PostedFile.FileName)
             Dim strSourcePath As String = Server.MapPath("~/UpLoadFiels/RALSAREL/SD/")
-            '上传的二进制流判断:Request.InputStream
+            '上传的二进制流判断:SelectFile.PostedFile.InputStream
             Dim strBasePath As String = System.IO.Path.GetFullPath(strSourcePath)
             Dim strTargetPath As String = System.IO.Path.GetFullPath(System.IO.Path.Combine(strBasePath, strFN))
             If strTargetPath.Length <= strBasePath.Length OrElse Not strTargetPath.StartsWith(strBasePath, StringComparison.OrdinalIgnoreCase) Then
@@ -24,11 +24,11 @@ Public Class BRIVEVIOPage
             Dim currentChunkSize As Integer
             Dim lFileSize As Integer = 0
             Try
-                currentChunkSize = Request.InputStream.Read(buffer, 0, 1024)
+                currentChunkSize = SelectFile.PostedFile.InputStream.Read(buffer, 0, 1024)
                 While currentChunkSize > 0
                     lFileSize = lFileSize + 1
                     stream.Write(buffer, 0, currentChunkSize)
-                    currentChunkSize = Request.InputStream.Read(buffer, 0, 1024)
+                    currentChunkSize = SelectFile.PostedFile.InputStream.Read(buffer, 0, 1024)
                 End While
             Finally
                 stream.Close()

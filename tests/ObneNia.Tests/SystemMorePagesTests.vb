@@ -129,7 +129,8 @@ Public Class SystemMorePagesTests
         Dim dir = New IO.DirectoryInfo(AppContext.BaseDirectory)
         Do Until IO.File.Exists(IO.Path.Combine(dir.FullName, "src", "ObneNia.vbproj")) : dir = dir.Parent : Loop
         Dim sd = IO.Path.Combine(dir.FullName, "src", "UpLoadFiels", "RALSAREL", "SD")
-        Assert.Contains("body-" & name, IO.File.ReadAllText(IO.Path.Combine(sd, name)))
+        ' the chosen file's own content only, not the whole form post around it
+        Assert.Equal("body-" & name, IO.File.ReadAllText(IO.Path.Combine(sd, name)))
         ' Without a login the same post is sent to the login page and writes no file.
         m = Files("SelectFile", "body-x" & name)
         m.Add(New StringContent(d.Value("__VIEWSTATE")), "__VIEWSTATE")
