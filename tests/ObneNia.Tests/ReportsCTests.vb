@@ -204,12 +204,11 @@ Public Class ReportsCTests
     <Fact>
     Public Sub BusinessAnalysisShowsWhatIsLeftOfCollectedForPaymentAccounts()
         Dim m As String = "RC" & Rnd.Next(1000000, 9999999)
-        PageDriver.Scalar("with h as (insert into SvcHBill (MasterCode, OrderCustomerID, ImExType, ETDDate, MBLCloseFlag, DeleteFlag) values (@p0, 920001, 0, '2024-03-06', 1, 0) returning HBillID), " &
+        Dim strBill As String = "with h as (insert into SvcHBill (MasterCode, OrderCustomerID, ImExType, ETDDate, MBLCloseFlag, DeleteFlag) values (@p0, 920001, 0, '2024-03-06', 1, 0) returning HBillID), " &
             "a as (insert into SvcAccount (HBillID, FeeTypeNo, CreditDebitType, ConfirmFlag, AccountType, InnerFeeType, CurrencyType, ExchangeRate, TotalFeeAmount, OverFeeAmount, Costcenter, FeeObjectNo) " &
-            "select HBillID, 'RCF', 1, 1, 4, 0, 1, 7, 1000, 300, 'RC01', 'RCOBJ01' from h returning AccountID) insert into SysAccOverLog (AccountID, OverFee) select AccountID, 300 from a", m)
-        PageDriver.Scalar("with h as (insert into SvcHBill (MasterCode, OrderCustomerID, ImExType, ETDDate, MBLCloseFlag, DeleteFlag) values (@p0, 920001, 0, '2024-03-06', 1, 0) returning HBillID), " &
-            "a as (insert into SvcAccount (HBillID, FeeTypeNo, CreditDebitType, ConfirmFlag, AccountType, InnerFeeType, CurrencyType, ExchangeRate, TotalFeeAmount, OverFeeAmount, Costcenter, FeeObjectNo) " &
-            "select HBillID, 'RCF', 1, 1, 4, 0, 1, 7, 500, 0, 'RC01', 'RCOBJ01' from h returning AccountID) insert into SysAccOverLog (AccountID, OverFee) select AccountID, 0 from a", m & "X")   ' another job, not asked for
+            "select HBillID, 'RCF', 1, 1, 4, 0, 1, 7, @p1, @p2, 'RC01', 'RCOBJ01' from h returning AccountID) insert into SysAccOverLog (AccountID, OverFee) select AccountID, @p2 from a"
+        PageDriver.Scalar(strBill, m, 1000, 300)
+        PageDriver.Scalar(strBill, m & "X", 500, 0)   ' another job, not asked for
         Dim s = Book(PageDriver.Login(), "BusinessAnalysis.aspx?StrSQL=" & Uri.EscapeDataString(" and SvcHBill.MasterCode='" & m & "'")).GetSheet("USD")
         Dim r = s.GetRow(2)
         Assert.Equal("RC利润中心", r.GetCell(0).StringCellValue)
