@@ -200,7 +200,7 @@ Partial Class FMSCompanyCost
         ' Only fee lines joined to their voucher and carrying one of the listed vousessionNo
         ' values are counted. The year and month condition is appended when the query runs.
         strSearch = strSearch & " sum(case when (FinFeeTypeNo like '%550302%') then (case when FinItemCDType=0 then VouDebitFee-VouCreditFee else VouCreditFee-VouDebitFee end)else 0 end)b11 ,sum(case when (FinFeeTypeNo like '%550220%') then (case when FinItemCDType=0 then VouDebitFee-VouCreditFee else VouCreditFee-VouDebitFee end)else 0 end)b12 " _
-                    & "   from  FinVoucherFee ,FinVoucher,MTFinItem where FinVoucherFee.VoucherID=FinVoucher.VoucherID  and (finvoucherfee.vousessionNo='016' or finvoucherfee.vousessionNo='017' or finvoucherfee.vousessionNo='019' or finvoucherfee.vousessionNo='067' or finvoucherfee.vousessionNo='068' or finvoucherfee.vousessionNo='069' or finvoucherfee.vousessionNo='070') "
+                    & "   from  FinVoucherFee ,FinVoucher,MTFinItem where FinVoucherFee.VoucherID=FinVoucher.VoucherID and MTFinItem.FinItemNo=FinVoucherFee.FinFeeTypeNo  and (finvoucherfee.vousessionNo='016' or finvoucherfee.vousessionNo='017' or finvoucherfee.vousessionNo='019' or finvoucherfee.vousessionNo='067' or finvoucherfee.vousessionNo='068' or finvoucherfee.vousessionNo='069' or finvoucherfee.vousessionNo='070') "
 
         ' SUM without GROUP BY always returns exactly one row, even when no voucher matches, so
         ' Rows(0) exists. With no matches each sum is NULL, ToString gives an empty string, and
@@ -354,7 +354,7 @@ Partial Class FMSCompanyCost
         strSearch = strSearch & "  (FinFeeTypeNo like '%550215%') then (case when FinItemCDType=0 then VouDebitFee-VouCreditFee else VouCreditFee-VouDebitFee end)else 0 end)b8,(sum(case when (FinFeeTypeNo like '%550304%' OR FinFeeTypeNo like '%550303%') "
         strSearch = strSearch & " then (case when FinItemCDType=0 then VouDebitFee-VouCreditFee else VouCreditFee-VouDebitFee end)else 0 end))b9,sum(case when (FinFeeTypeNo like '%550301%') then (case when FinItemCDType=0 then VouDebitFee-VouCreditFee else VouCreditFee-VouDebitFee end)else 0 end)b10 ,"
         strSearch = strSearch & " sum(case when (FinFeeTypeNo like '%550302%') then (case when FinItemCDType=0 then VouDebitFee-VouCreditFee else VouCreditFee-VouDebitFee end)else 0 end)b11 ,sum(case when (FinFeeTypeNo like '%550220%') then (case when FinItemCDType=0 then VouDebitFee-VouCreditFee else VouCreditFee-VouDebitFee end)else 0 end)b12 " _
-                    & "   from  FinVoucherFee ,FinVoucher,MTFinItem where FinVoucherFee.VoucherID=FinVoucher.VoucherID and  finvoucherfee.vousessionNo='026' "
+                    & "   from  FinVoucherFee ,FinVoucher,MTFinItem where FinVoucherFee.VoucherID=FinVoucher.VoucherID and MTFinItem.FinItemNo=FinVoucherFee.FinFeeTypeNo and  finvoucherfee.vousessionNo='026' "
 
         rstInvoice = G_objService.DB_ExecSelectSQLTable(strSearch & " and year(finvoucher.voucherdate)='" & Val(stryear) & "' and month(finvoucher.voucherdate)='" & Val(strmonth) & "' ", False)
 
