@@ -116,7 +116,7 @@ Partial Public Class FMSCompanyCost
     & "  (FinFeeTypeNo like '%550215%') then (case when FinItemCDType=0 then VouDebitFee-VouCreditFee else VouCreditFee-VouDebitFee end)else 0 end)b8,(sum(case when (FinFeeTypeNo like '%550304%' OR FinFeeTypeNo like '%550303%') " _
     & " then (case when FinItemCDType=0 then VouDebitFee-VouCreditFee else VouCreditFee-VouDebitFee end)else 0 end))b9,sum(case when (FinFeeTypeNo like '%550301%') then (case when FinItemCDType=0 then VouDebitFee-VouCreditFee else VouCreditFee-VouDebitFee end)else 0 end)b10 ," _
      & " sum(case when (FinFeeTypeNo like '%550302%') then (case when FinItemCDType=0 then VouDebitFee-VouCreditFee else VouCreditFee-VouDebitFee end)else 0 end)b11 ,sum(case when (FinFeeTypeNo like '%550220%') then (case when FinItemCDType=0 then VouDebitFee-VouCreditFee else VouCreditFee-VouDebitFee end)else 0 end)b12 " _
-     & "   from  FinVoucherFee ,FinVoucher,MTFinItem where FinVoucherFee.VoucherID=FinVoucher.VoucherID  and  finvoucherfee.vousessionNo <> '026' " _
+     & "   from  FinVoucherFee ,FinVoucher,MTFinItem where FinVoucherFee.VoucherID=FinVoucher.VoucherID and MTFinItem.FinItemNo=FinVoucherFee.FinFeeTypeNo  and  finvoucherfee.vousessionNo <> '026' " _
      & " and( finvoucherfee.vousessionNo='016' or finvoucherfee.vousessionNo='017' or finvoucherfee.vousessionNo='019' or finvoucherfee.vousessionNo='067' or finvoucherfee.vousessionNo='068' or finvoucherfee.vousessionNo='069' or finvoucherfee.vousessionNo='070')"
         ' Limits the totals to the chosen calendar month. Val drops the leading zero, so "03"
         ' is compared as 3.
@@ -285,7 +285,7 @@ Partial Public Class FMSCompanyCost
       & "  (FinFeeTypeNo like '%550215%') then (case when FinItemCDType=0 then VouDebitFee-VouCreditFee else VouCreditFee-VouDebitFee end)else 0 end)b8,(sum(case when (FinFeeTypeNo like '%550304%' OR FinFeeTypeNo like '%550303%') " _
       & " then (case when FinItemCDType=0 then VouDebitFee-VouCreditFee else VouCreditFee-VouDebitFee end)else 0 end))b9,sum(case when (FinFeeTypeNo like '%550301%') then (case when FinItemCDType=0 then VouDebitFee-VouCreditFee else VouCreditFee-VouDebitFee end)else 0 end)b10 ," _
        & " sum(case when (FinFeeTypeNo like '%550302%') then (case when FinItemCDType=0 then VouDebitFee-VouCreditFee else VouCreditFee-VouDebitFee end)else 0 end)b11 ,sum(case when (FinFeeTypeNo like '%550220%') then (case when FinItemCDType=0 then VouDebitFee-VouCreditFee else VouCreditFee-VouDebitFee end)else 0 end)b12 " _
-       & "   from  FinVoucherFee ,FinVoucher,MTFinItem where FinVoucherFee.VoucherID=FinVoucher.VoucherID  and  (finvoucherfee.vousessionNo = '001' or finvoucherfee.vousessionNo = '011' " _
+       & "   from  FinVoucherFee ,FinVoucher,MTFinItem where FinVoucherFee.VoucherID=FinVoucher.VoucherID and MTFinItem.FinItemNo=FinVoucherFee.FinFeeTypeNo  and  (finvoucherfee.vousessionNo = '001' or finvoucherfee.vousessionNo = '011' " _
         & " or finvoucherfee.vousessionNo = '005'  or finvoucherfee.vousessionNo = '012'  or finvoucherfee.vousessionNo = '006' or finvoucherfee.vousessionNo = '013') "
         ' Restricts the totals to the chosen year and month. Val turns "07" into 7.
         strSum = strSum & " and year(finvoucher.voucherdate)='" & Val(stryy) & "'and month(finvoucher.voucherdate)='" & Val(strmm) & "' "
