@@ -122,7 +122,7 @@ Partial Public Class FMSCompanyCost
         ' The session number filter is the only thing that separates this sheet's business line
         ' from the one written by ImPortExcel15. The select list and cell layout are otherwise
         ' identical, so a column change has to be made in both methods.
-        SqlStr = SqlStr + "   from  FinVoucherFee ,FinVoucher,MTFinItem where FinVoucherFee.VoucherID=FinVoucher.VoucherID and  (finvoucherfee.vousessionNo = '062')  "
+        SqlStr = SqlStr + "   from  FinVoucherFee ,FinVoucher,MTFinItem where FinVoucherFee.VoucherID=FinVoucher.VoucherID and MTFinItem.FinItemNo=FinVoucherFee.FinFeeTypeNo and  (finvoucherfee.vousessionNo = '062')  "
         ' Only vouchers dated in the chosen month are summed. Val strips leading zeros, so a month
         ' of "05" is sent as 5.
         dt = G_objService.DB_ExecSelectSQLTable(SqlStr & " and year(finvoucher.voucherdate)='" & Val(strYear) & "' and month(finvoucher.voucherdate)='" & Val(strMon) & "' ", False)
@@ -286,7 +286,7 @@ Partial Public Class FMSCompanyCost
         SqlStr = SqlStr + " sum(case when (FinFeeTypeNo like '%550302%') then (case when FinItemCDType=0 then VouDebitFee-VouCreditFee else VouCreditFee-VouDebitFee end)else 0 end)b11 ,sum(case when (FinFeeTypeNo like '%550220%') then (case when FinItemCDType=0 then VouDebitFee-VouCreditFee else VouCreditFee-VouDebitFee end)else 0 end)b12 "
         ' A line from any of the three sessions counts, so their amounts are combined into a
         ' single figure per column.
-        SqlStr = SqlStr + "   from  FinVoucherFee ,FinVoucher,MTFinItem where FinVoucherFee.VoucherID=FinVoucher.VoucherID and  (finvoucherfee.vousessionNo = '008' or finvoucherfee.vousessionNo = '034' or finvoucherfee.vousessionNo = '035')  "
+        SqlStr = SqlStr + "   from  FinVoucherFee ,FinVoucher,MTFinItem where FinVoucherFee.VoucherID=FinVoucher.VoucherID and MTFinItem.FinItemNo=FinVoucherFee.FinFeeTypeNo and  (finvoucherfee.vousessionNo = '008' or finvoucherfee.vousessionNo = '034' or finvoucherfee.vousessionNo = '035')  "
         dt = G_objService.DB_ExecSelectSQLTable(SqlStr & " and year(finvoucher.voucherdate)='" & Val(strYear) & "' and month(finvoucher.voucherdate)='" & Val(strMon) & "' ", False)
         ' Same month-to-row mapping as ImPortExcel14; both must stay in step with the sheet
         ' layout.
