@@ -146,7 +146,7 @@ Partial Public Class FMSCompanyCost
         strSel += " sum(case when (FinFeeTypeNo like '%550302%') then (case when FinItemCDType=0 then VouDebitFee-VouCreditFee else VouCreditFee-VouDebitFee end)else 0 end)b11 ,sum(case when (FinFeeTypeNo like '%550220%') then (case when FinItemCDType=0 then VouDebitFee-VouCreditFee else VouCreditFee-VouDebitFee end)else 0 end)b12 "
         ' Only fee lines of session '064' are totalled here. ImPortExcel17 runs the same select
         ' for '025'.
-        strSel += "   from  FinVoucherFee ,FinVoucher,MTFinItem where FinVoucherFee.VoucherID=FinVoucher.VoucherID and  (finvoucherfee.vousessionNo = '064')  "
+        strSel += "   from  FinVoucherFee ,FinVoucher,MTFinItem where FinVoucherFee.VoucherID=FinVoucher.VoucherID and MTFinItem.FinItemNo=FinVoucherFee.FinFeeTypeNo and  (finvoucherfee.vousessionNo = '064')  "
 
         ' The rows are limited to the calendar month through year() and month() on voucherdate. An
         ' aggregate without GROUP BY always returns exactly one row, so Rows(0) exists even for a
@@ -340,7 +340,7 @@ Partial Public Class FMSCompanyCost
         strSel += " then (case when FinItemCDType=0 then VouDebitFee-VouCreditFee else VouCreditFee-VouDebitFee end)else 0 end))b9,sum(case when (FinFeeTypeNo like '%550301%') then (case when FinItemCDType=0 then VouDebitFee-VouCreditFee else VouCreditFee-VouDebitFee end)else 0 end)b10 ,"
         strSel += " sum(case when (FinFeeTypeNo like '%550302%') then (case when FinItemCDType=0 then VouDebitFee-VouCreditFee else VouCreditFee-VouDebitFee end)else 0 end)b11 ,sum(case when (FinFeeTypeNo like '%550220%') then (case when FinItemCDType=0 then VouDebitFee-VouCreditFee else VouCreditFee-VouDebitFee end)else 0 end)b12 "
         ' The session '025' filter is the only difference from the query in ImPortExcel16.
-        strSel += "   from  FinVoucherFee ,FinVoucher,MTFinItem where FinVoucherFee.VoucherID=FinVoucher.VoucherID and  (finvoucherfee.vousessionNo = '025'  )  "
+        strSel += "   from  FinVoucherFee ,FinVoucher,MTFinItem where FinVoucherFee.VoucherID=FinVoucher.VoucherID and MTFinItem.FinItemNo=FinVoucherFee.FinFeeTypeNo and  (finvoucherfee.vousessionNo = '025'  )  "
 
         ' As in ImPortExcel16, the single aggregate row always exists and NULL sums become 0
         ' through Val.

@@ -258,6 +258,21 @@ Public Class ReportsCTests
         Assert.Equal("SUM(D23:L23)|SUM(N23:Y23)", r.GetCell(12).CellFormula & "|" & r.GetCell(25).CellFormula)
     End Sub
 
+    ' one salaries line (subject on the debit side) in a profit centre of each sheet, among subjects of both sides:
+    ' each sheet's May cell holds that line once
+    <Fact>
+    Public Sub FMSCompanyCostCountsEachFeeLineOnceOnItsSubjectsSide()
+        Dim y = Rnd.Next(2500, 2900), k = Rnd.Next(100000, 999999).ToString()
+        PageDriver.Scalar("insert into MTFinItem (FinItemNo, FinItemNameC, FinItemCDType) values (@p0, '工资', 0), (@p1, '收入', 1)", "55020101" & k, "5101" & k)
+        Dim v = PageDriver.Scalar("insert into FinVoucher (VoucherDate) values (cast(@p0 as timestamp)) returning VoucherID", y & "-05-10")
+        PageDriver.Scalar("insert into FinVoucherFee (VoucherID, FinFeeTypeNo, VouDebitFee, VouCreditFee, VouSessionNo) select @p0, @p1, 100, 0, s" &
+                          " from unnest(string_to_array('016,026,001,003,027,028,032,007,066,061,071,060,062,008,064,025', ',')) s", v, "55020101" & k)
+        Dim b = Book(PageDriver.Login(), "FMSCompanyCost.aspx?MatchSQL=" & y & "-05")
+        For i As Integer = 0 To 17
+            Assert.Equal("sheet " & i & ": 100", "sheet " & i & ": " & b.GetSheetAt(i).GetRow(22).GetCell(3).NumericCellValue)
+        Next
+    End Sub
+
     <Fact>
     Public Sub FMSCompanyCostFillsTheSeventhSheet()
         Dim r = Book(PageDriver.Login(), "FMSCompanyCost.aspx?MatchSQL=2024-05").GetSheetAt(6).GetRow(22)   ' May's block
