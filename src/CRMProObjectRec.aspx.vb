@@ -122,7 +122,7 @@ Public Class CRMProObjectRec
             If dtTable2.Rows.Count > 0 Then
 
                 ' Only the first row of each lookup is used.
-                oCRMBaseBusiness.sendMail("smtp.263.net", "service@mail.example", "<SMTP_PASSWORD>", "", "service@mail.example", G_objService.SB_MyTrim(dtTable.Rows(0).Item("EMail")), "【示例】客户项目确认事项", G_objService.SB_MyTrim(dtTable2.Rows(0).Item("CRMBaseNameC")) + "客户下，" + oCRMProObject.CRMProObjectName + "项目由 " + G_objService.MT_GetFieldContent(MaintainTypeConstants.MT_Person, G_objService.LG_GetParaStr(101)) + " 确认，请及时上系统查看", "", False)
+                oCRMBaseBusiness.sendMail("smtp.263.net", "service@mail.example", System.Configuration.ConfigurationManager.AppSettings("SmtpPassword"), "", "service@mail.example", G_objService.SB_MyTrim(dtTable.Rows(0).Item("EMail")), "【示例】客户项目确认事项", G_objService.SB_MyTrim(dtTable2.Rows(0).Item("CRMBaseNameC")) + "客户下，" + oCRMProObject.CRMProObjectName + "项目由 " + G_objService.MT_GetFieldContent(MaintainTypeConstants.MT_Person, G_objService.LG_GetParaStr(101)) + " 确认，请及时上系统查看", "", False)
                 m_strErrorMsg = "推送邮件成功！！"
             Else
                 m_strErrorMsg = "未查询到项目对应的客户信息！！"
