@@ -52,7 +52,7 @@ Public Class CRMBasePushReminder
 
             ' The mail goes to whatever the mailbox field holds when the page is posted, not
             ' necessarily the MARKETING address.
-            oCRMBaseBusiness.sendMail("smtp.263.net", "service@mailer.example", "YOUR_SMTP_PASSWORD", "", "service@mailer.example", Me.txtMailbox.Value, "【示例】客户确认事项", G_objService.SB_MyTrim(oCRMBaseBusiness.CRMBaseNameC) & "已在CRM系统建立，请及时进入CRM系统进行后续流程", "", False)
+            oCRMBaseBusiness.sendMail("smtp.263.net", "service@mailer.example", System.Configuration.ConfigurationManager.AppSettings("SmtpPassword"), "", "service@mailer.example", Me.txtMailbox.Value, "【示例】客户确认事项", G_objService.SB_MyTrim(oCRMBaseBusiness.CRMBaseNameC) & "已在CRM系统建立，请及时进入CRM系统进行后续流程", "", False)
             ' Success is reported whenever sendMail returns without throwing.
             m_strErrorMsg = "推送邮件成功！！"
         Catch ex As Exception
