@@ -122,7 +122,7 @@ Public Class ReviewNoRec
         ' The result says only that the address passed the pattern; what sendMail returns is not
         ' checked.
         If bBL = True Then
-            oMyCRMBase.sendMail("smtp.263.net", "service@mailhost.example", "YOUR_SMTP_PASSWORD", "", "service@mailhost.example", MailReceiver, "【示例】客户拒绝审核", G_objService.SB_MyTrim(oMyCRMBase.CRMBaseNameC) & "已在CRM系统建立，现因为" & txtReviewnote.Value & "原因拒绝审核，请及时登录CRM系统进行修改", "", False)
+            oMyCRMBase.sendMail("smtp.263.net", "service@mailhost.example", System.Configuration.ConfigurationManager.AppSettings("SmtpPassword"), "", "service@mailhost.example", MailReceiver, "【示例】客户拒绝审核", G_objService.SB_MyTrim(oMyCRMBase.CRMBaseNameC) & "已在CRM系统建立，现因为" & txtReviewnote.Value & "原因拒绝审核，请及时登录CRM系统进行修改", "", False)
         End If
 
         Return bBL
