@@ -153,7 +153,7 @@ Partial Public Class TMSUnusualFeedback
 
                     objMail.Fields.Add("http://schemas.microsoft.com/cdo/configuration/smtpauthenticate", "1") '这里是使用邮箱的权限
                     objMail.Fields.Add("http://schemas.microsoft.com/cdo/configuration/sendusername", "notify@mailhost.example")
-                    objMail.Fields.Add("http://schemas.microsoft.com/cdo/configuration/sendpassword", "<SMTP_PASSWORD>")
+                    objMail.Fields.Add("http://schemas.microsoft.com/cdo/configuration/sendpassword", System.Configuration.ConfigurationManager.AppSettings("SmtpPassword"))
                     objMail.Fields.Add("http://schemas.microsoft.com/cdo/configuration/smtpserverport", System.Configuration.ConfigurationManager.AppSettings("SmtpPort"))
                     objMail.Fields.Add("http://schemas.microsoft.com/cdo/configuration/smtpusessl", "true")
 
