@@ -45,7 +45,7 @@ Public Class GetDataPrint
         Dim strPrtAttSQL As String = G_objService.SB_Base64Decode(G_objService.SB_MyTrim(Request("PrtAttSQL")))
         strPrtAttSQL = G_objService.SB_CheckAttSQL(HttpUtility.UrlDecode(strPrtAttSQL))
         Dim strSSID As String = G_objService.SB_MyTrim(Request("SSID"))
-        If [Page].Session.IsNewSession Then [Page].Response.AddHeader("Set-Cookie", "ASP.NET_SessionId=" + strSSID + ";")
+        If [Page].Session.IsNewSession Then [Page].Response.AddHeader("Set-Cookie", "ASP.NET_SessionId=" + HttpUtility.UrlEncode(strSSID) + ";")
         If nPrtTempletIdx <= 0 Then Exit Sub
 
 
