@@ -110,9 +110,11 @@ Public Class CRMAgreementRecBC
 
         Dim mySec As New AWSvcMain.MTSection
         mySec.SetService(G_objService)
-        ' The sales affiliation is taken from the section's ClassNo whenever the section loads.
+        ' The sales affiliation is taken from the section's ClassNo whenever the section loads,
+        ' onto the form as well, since the save reads it from there.
         If mySec.LoadFromDB(oCRMAgreement.SessionNo) = True Then
             oCRMAgreement.SalesAffiliatedNo = mySec.ClassNo
+            mtSalesAffiliatedNo.Value = mySec.ClassNo
         End If
         CtlTabExt1.FormPageIndex = 4003
         CtlTabExt1.TabPara(0) = strMainKey
