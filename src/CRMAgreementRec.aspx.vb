@@ -82,10 +82,11 @@ Public Class CRMAgreementRec
 
         Dim oMTSection As New AWSvcMain.MTSection
         oMTSection.SetService(G_objService)
-        ' This runs after ShowFrObj, so the section's ClassNo goes only to the object, not to
-        ' mtSalesAffiliatedNo.
+        ' This runs after ShowFrObj, so the section's ClassNo goes onto mtSalesAffiliatedNo too,
+        ' from which the save reads it.
         If oMTSection.LoadFromDB(oCRMAgreement.SessionNo) Then
             oCRMAgreement.SalesAffiliatedNo = oMTSection.ClassNo
+            mtSalesAffiliatedNo.Value = oMTSection.ClassNo
 
         End If
         CtlTabExt1.FormPageIndex = 4003

@@ -58,12 +58,14 @@ Public Class CRMATests
     End Sub
 
     <Fact>
-    Public Sub CRMAgreementRecKeepsTheDelayDateTyped()
+    Public Sub CRMAgreementRecKeepsTheDelayDateTypedAndTakesTheSectionsAffiliation()
         Dim d = PageDriver.Login(), k = "HT" & Rnd.Next(100000, 999999).ToString()
-        PageDriver.Scalar("insert into CRMAgreement (CRMAgreementNo, CRMAgreementName, DeadlineDate, DeadlineEndDate) values (@p0, '延期协议', '2026-01-01', '2026-12-31')", k)
+        PageDriver.Scalar("insert into MTSection (SectionNo, SectionNameC, ClassNo) values (@p0, @p0, '101')", "S" & k)
+        PageDriver.Scalar("insert into CRMAgreement (CRMAgreementNo, CRMAgreementName, DeadlineDate, DeadlineEndDate, SessionNo) values (@p0, '延期协议', '2026-01-01', '2026-12-31', 'S' || @p0)", k)
         d.Open("CRMAgreementRec.aspx?MainKey=" & k)
         d.Post("BtnSave", PageDriver.Fields("dtDelayDate", "2027-03-31"))
         Assert.Equal(#2027-03-31#, CDate(PageDriver.Scalar("select DelayDate from CRMAgreement where CRMAgreementNo=@p0", k)))
+        Assert.Equal("101", CStr(PageDriver.Scalar("select SalesAffiliatedNo from CRMAgreement where CRMAgreementNo=@p0", k)))
     End Sub
 
     <Fact>
