@@ -39,8 +39,9 @@ Partial Public Class MTVehicle
                 oMT.VehicleNo = G_objService.SB_GetNextIndex("MTVehicle", "VehicleNo", "", "V001")
                 oMT.ValidFlag = 1                    ''默认有有效
                 ShowFrObj()
-                ' Create mode returns here, so the tab, sub-level, privilege check and button
-                ' captions below are skipped for a new vehicle.
+                ' Create mode returns here, so the tab, sub-level and button captions below are
+                ' skipped for a new vehicle; the privilege check still runs.
+                PrvCheck()
                 Exit Sub
             End If
         Else

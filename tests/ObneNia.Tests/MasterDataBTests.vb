@@ -19,6 +19,12 @@ Public Class MasterDataBTests
         d.Open("MTVehicle.aspx?MainKey=" & k)
         Assert.Equal("12.5", d.Value("nmMaxLoadWt"))
         Assert.Contains("车牌号不能为空", d.Html)
+        ' A user whose right group holds no right on vehicles (1604) gets the new form locked, its save button disabled.
+        Dim u As String = Code("u")
+        PageDriver.Scalar("insert into MTEmployee (EmployeeNo, Password, PreviligeID) values (@p0, 'p', @p1)", u, CInt(PageDriver.Scalar("insert into SysPrevilige (PreviligeName) values (@p0) returning PreviligeID", u)))
+        Dim d2 = PageDriver.Login(u, "p")
+        Assert.Contains("没有权限", d2.Open("MTVehicle.aspx"))
+        Assert.Matches("id=""BtnSave""[^>]*disabled", d2.Html)
     End Sub
 
     <Fact>
