@@ -33,8 +33,8 @@ Public Class TMSOrderRec
         oOBL.SetService(G_objService)
         oOBLNode.SetService(G_objService)
         oTrkTrace.SetService(G_objService)
-        ' A positive FieldType is later used as the ApplicationID to confirm in Svcapplication on
-        ' save.
+        ' A positive FieldType is later used as the ApplicationID of this order to confirm in
+        ' Svcapplication on save.
         lFieldType = G_objService.SB_MyVal(Request("FieldType"))
         lMyOMSLSID = G_objService.SB_MyVal(Request("OMSLSID"))
         strLGPara = G_objService.SB_MyTrim(Request("LGPara"))
@@ -217,9 +217,8 @@ Public Class TMSOrderRec
                         oSysAccLog.OperateNote = "货票提交修改操作"
                         oSysAccLog.OrderBillID = m_lKeyID
                         If oSysAccLog.SaveToDB() Then
-                            ' Now is concatenated into the SQL using the server's current culture
-                            ' format.
-                            G_objService.DB_ExecUpdateSQL("Update Svcapplication set confirmPerSonNO='" & G_objService.LG_GetParaStr(SysConst.ParaStr.ServerLoginPersonNo) & "',confirmDate='" & Now & "' where ApplicationID='" & lFieldType & "'", False)
+                            ' Only an application made for this order is confirmed.
+                            G_objService.DB_CmdTable("Update Svcapplication set confirmPerSonNO=?,confirmDate=? where ApplicationID=? and OrderBillID=?", G_objService.LG_GetParaStr(SysConst.ParaStr.ServerLoginPersonNo), Now, lFieldType, m_lKeyID)
                         End If
                     End If
                     ' After a successful save, the page keeps treating the order as loaded.

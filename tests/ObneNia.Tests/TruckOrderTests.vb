@@ -24,6 +24,13 @@ Public Class TruckOrderTests
         d.Open("TMS/TMSOrderRec.aspx?MainKey=" & o)
         Assert.Equal("上海浦东3号", d.Value("txtConsignee"))
         Assert.Equal("SUB-1", d.Value("txtSubOderBillCode"))
+        ' Saved with an application's id (FieldType), the order confirms only an application made for it.
+        Dim aApp = {NewId("insert into Svcapplication(OrderBillID) values (@p0) returning ApplicationID", o), NewId("insert into Svcapplication(OrderBillID) values (@p0) returning ApplicationID", o + 1)}
+        For Each a In aApp.Reverse()
+            d.Open("TMS/TMSOrderRec.aspx?MainKey=" & o & "&FieldType=" & a)
+            d.Post("BtnSave")
+        Next
+        Assert.Equal("admin|", CStr(PageDriver.Scalar("select string_agg(coalesce(confirmPerSonNO,''), '|' order by ApplicationID) from Svcapplication where ApplicationID in (@p0,@p1)", aApp(0), aApp(1))))
 
         d.Open("TMS/TMSOrderItemRec.aspx?OrderBillID=" & o)
         Assert.Equal("上海浦东3号", d.Value("txtConsignee"))
