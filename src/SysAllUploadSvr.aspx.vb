@@ -3,7 +3,7 @@ Public Class SysAllUploadSvr
     Dim strFolderBase As String = ""
     Public lOK As Integer = 0
     Private Sub Page_Init(sender As Object, e As EventArgs) Handles Me.Init
-        m_bCheckLogin = False
+        m_bCheckLogin = True
     End Sub
     Private Sub Page_Load(sender As Object, e As EventArgs) Handles Me.Load
         Dim objOrderPic As New AWSvcMain.SvcOrderPic

@@ -228,13 +228,11 @@ Public Class ServiceInvoiceTests
         Assert.DoesNotContain("d.jpg", strHtml)
     End Sub
 
-    ''' <summary>Uploads a file as UploadGrp does (the upload page's handler); gives the key of the file kept.</summary>
+    ''' <summary>Uploads a file as UploadGrp does (the upload page's handler, logged in); gives the key of the file kept.</summary>
     Private Shared Function Upload(strQuery As String, strName As String, aBytes As Byte()) As Integer
         Dim m As New MultipartFormDataContent()
         m.Add(New ByteArrayContent(aBytes), "UpFile", strName)
-        Using c As New HttpClient()
-            Assert.Contains("<IsOK>1</IsOK>", c.PostAsync(If(Environment.GetEnvironmentVariable("OBNENIA_URL"), "http://127.0.0.1:8080/") & "SysAllUploadSvr.aspx?" & strQuery, m).Result.Content.ReadAsStringAsync().Result)
-        End Using
+        Assert.Contains("<IsOK>1</IsOK>", PageDriver.Login().PostBody("SysAllUploadSvr.aspx?" & strQuery, m))
         Return CInt(PageDriver.Scalar("select max(OrderPicID) from SvcOrderPic where PicFileName=@p0", strName))
     End Function
 

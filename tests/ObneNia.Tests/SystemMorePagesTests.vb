@@ -98,9 +98,17 @@ Public Class SystemMorePagesTests
         d.Open("SysAllUploadCliNew.aspx?ParaMstKey=12&MTKeyNo=K1")
         Assert.Contains("action=""SysAllUploadSvr.aspx?ParaMstKey=12&MTKeyNo=K1""", d.Html)
         Dim key = "K" & Rnd.Next(100000, 999999)
-        Dim r = Send("SysAllUploadSvr.aspx?ParaMstKey=12&MTType=7&MTKeyNo=" & key, Files("a", "one", "b", "two"))
+        Dim r = d.PostBody("SysAllUploadSvr.aspx?ParaMstKey=12&MTType=7&MTKeyNo=" & key, Files("a", "one", "b", "two"))
         Assert.Contains("<IsOK>1</IsOK>", r)
         Assert.Equal(2L, CLng(PageDriver.Scalar("select count(*) from SvcOrderPic where MTKeyNo=@p0 and OrderBillID=12 and MTType=7 and PicPath like '0000%'", key)))
+        ' Without a login the post is sent to the login page and keeps no file and no row.
+        Dim anon = "N" & key
+        Assert.Contains("Login.aspx?ReturnUrl=", Send("SysAllUploadSvr.aspx?ParaMstKey=12&MTKeyNo=" & anon, Files(anon, "one")))
+        Assert.Equal(0L, CLng(PageDriver.Scalar("select count(*) from SvcOrderPic where MTKeyNo=@p0", anon)))
+        Dim dir = New IO.DirectoryInfo(AppContext.BaseDirectory)
+        Do Until IO.File.Exists(IO.Path.Combine(dir.FullName, "src", "ObneNia.vbproj")) : dir = dir.Parent : Loop
+        Dim up = IO.Path.Combine(dir.FullName, "src", "UpLoadFiles", "0000")
+        Assert.Empty(IO.Directory.GetFiles(up, "*" & anon & ".txt"))
         r = Send("SysAllUploadSvrObject.aspx?ObjectType=2&ObjectNo=" & key, Files("c", "three"))
         Assert.Contains("<IsOK>1</IsOK>", r)
         Assert.Equal("c.txt", CStr(PageDriver.Scalar("select PicFileName from SvcOrderPic where ObjectNo=@p0 and ObjectType=2", key)))
