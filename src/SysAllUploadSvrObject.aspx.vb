@@ -13,7 +13,7 @@ Public Class SysAllUploadSvrObject
 
     Private Sub Page_Init(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Init
         '在此处放置初始化页的用户代码
-        m_bCheckLogin = False
+        m_bCheckLogin = True
     End Sub
 
 #End Region

@@ -109,9 +109,12 @@ Public Class SystemMorePagesTests
         Do Until IO.File.Exists(IO.Path.Combine(dir.FullName, "src", "ObneNia.vbproj")) : dir = dir.Parent : Loop
         Dim up = IO.Path.Combine(dir.FullName, "src", "UpLoadFiles", "0000")
         Assert.Empty(IO.Directory.GetFiles(up, "*" & anon & ".txt"))
-        r = Send("SysAllUploadSvrObject.aspx?ObjectType=2&ObjectNo=" & key, Files("c", "three"))
+        r = d.PostBody("SysAllUploadSvrObject.aspx?ObjectType=2&ObjectNo=" & key, Files("c", "three"))
         Assert.Contains("<IsOK>1</IsOK>", r)
         Assert.Equal("c.txt", CStr(PageDriver.Scalar("select PicFileName from SvcOrderPic where ObjectNo=@p0 and ObjectType=2", key)))
+        Assert.Contains("Login.aspx?ReturnUrl=", Send("SysAllUploadSvrObject.aspx?ObjectType=2&ObjectNo=" & anon, Files(anon, "three")))
+        Assert.Equal(0L, CLng(PageDriver.Scalar("select count(*) from SvcOrderPic where ObjectNo=@p0", anon)))
+        Assert.Empty(IO.Directory.GetFiles(up, "*" & anon & ".txt"))
     End Sub
 
     <Fact>
