@@ -29,7 +29,7 @@ Public Class TMSPicOrderShow
         '
         InitializeComponent()
 
-        m_bCheckLogin = False
+        m_bCheckLogin = True
     End Sub
 
     Protected WithEvents Ctllistview1 As AWWebSvrCtl.CustomControls.CtlListView
@@ -98,6 +98,7 @@ Public Class TMSPicOrderShow
 
         Me.DataList1.DataSource = dsq
         Me.DataList1.DataBind()
+        PrvCheck()
     End Sub
     Private Sub PrvCheck()
         PageChkPrvForm(Ctllistview1.FormIndex, Nothing, Ctllistview1)

@@ -219,6 +219,10 @@ Public Class TruckTests
         Assert.DoesNotContain("p2.txt", d.Html)
         d.Open("TMS/TMSPicOrderShow.aspx?FromType=7&DateTypeNo=DT9")
         Assert.Contains("p1.jpg", d.Html)
+        ' Without a login the page is sent to the login page and shows no picture.
+        Dim a = New PageDriver().Open("TMS/TMSPicOrderShow.aspx?OBLID=" & o)
+        Assert.Contains("Login.aspx?ReturnUrl=", a)
+        Assert.DoesNotContain("p1.jpg", a)
     End Sub
     <Fact>
     Public Sub CarBillRecNewShowsAndSavesTheCarBill()
