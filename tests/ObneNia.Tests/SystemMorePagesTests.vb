@@ -115,6 +115,12 @@ Public Class SystemMorePagesTests
         Assert.Contains("Login.aspx?ReturnUrl=", Send("SysAllUploadSvrObject.aspx?ObjectType=2&ObjectNo=" & anon, Files(anon, "three")))
         Assert.Equal(0L, CLng(PageDriver.Scalar("select count(*) from SvcOrderPic where ObjectNo=@p0", anon)))
         Assert.Empty(IO.Directory.GetFiles(up, "*" & anon & ".txt"))
+        ' A kept file is sent as it is, a page among them too: the site never runs it.
+        Dim page = New MultipartFormDataContent()
+        page.Add(New StringContent("<%= 6*7 %>"), "UpFile", "p" & key & ".aspx")
+        Assert.Contains("<IsOK>1</IsOK>", d.PostBody("SysAllUploadSvr.aspx?MTKeyNo=" & key, page))
+        Dim path = CStr(PageDriver.Scalar("select PicPath from SvcOrderPic where PicFileName=@p0", "p" & key & ".aspx"))
+        Assert.Equal("<%= 6*7 %>", Text.Encoding.UTF8.GetString(d.Download("UpLoadFiles/" & path.Replace("\", "/"))))
     End Sub
 
     <Fact>
