@@ -297,14 +297,14 @@ Public Class FinanceTests
     End Sub
     <Fact>
     Public Sub SVCUpdTaxAmountRecSavesWithinOneAndLogsElseRefuses()
-        Dim k As Integer = CInt(PageDriver.Scalar("insert into SvcAccount (TotalFeeAmount, OrderBillID, TaxRateType, TaxAmount, TotalTaxAmount) values (100, 55, 1060, 6, 94) returning AccountID"))
+        Dim k As Integer = CInt(PageDriver.Scalar("insert into SvcAccount (TotalFeeAmount, OrderBillID, TaxRateType, TaxAmount, TotalTaxAmount) values (100, 2000000055, 1060, 6, 94) returning AccountID"))
         Dim d = PageDriver.Login()
         d.Open("SVCUpdTaxAmountRec.aspx?lMyFeeID=" & k)
         Assert.Equal("6", d.Value("nmTaxAmount").TrimEnd("0"c).TrimEnd("."c))
         d.Post("BtnSave", PageDriver.Fields("ctTaxRateType", "1130", "nmTotalFeeAmount", "100.5", "nmTaxAmount", "13", "nmTotalTaxAmount", "87.5"))
         Assert.Contains("修改成功", d.Html)
         Assert.Equal("1130|13.0000|100.5", CStr(PageDriver.Scalar("select TaxRateType||'|'||TaxAmount||'|'||TotalFeeAmount::float8 from SvcAccount where AccountID=@p0", k)))
-        Assert.Equal("55|admin", CStr(PageDriver.Scalar("select ObjectNo||'|'||OperatePersonNo from SysAccLog where AccountID=@p0", k)))
+        Assert.Equal("2000000055|admin", CStr(PageDriver.Scalar("select ObjectNo||'|'||OperatePersonNo from SysAccLog where AccountID=@p0", k)))
         d.Post("BtnSave", PageDriver.Fields("nmTotalFeeAmount", "102"))
         Assert.Contains("修改错误", d.Html)
         d.Open("SvcInvoiceFefuse.aspx")
