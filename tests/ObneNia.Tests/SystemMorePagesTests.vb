@@ -17,6 +17,13 @@ Public Class SystemMorePagesTests
         Return m
     End Function
 
+    ''' <summary>A folder of the site (src/) of this checkout.</summary>
+    Private Shared Function SiteFolder(ParamArray aParts As String()) As String
+        Dim dir = New IO.DirectoryInfo(AppContext.BaseDirectory)
+        Do Until IO.File.Exists(IO.Path.Combine(dir.FullName, "src", "ObneNia.vbproj")) : dir = dir.Parent : Loop
+        Return IO.Path.Combine({dir.FullName, "src"}.Concat(aParts).ToArray())
+    End Function
+
     <Fact>
     Public Sub SysQRCodeMakeMakesTheCodesAfterTheLastOne()
         Dim d = PageDriver.Login()
@@ -105,9 +112,7 @@ Public Class SystemMorePagesTests
         Dim anon = "N" & key
         Assert.Contains("Login.aspx?ReturnUrl=", Send("SysAllUploadSvr.aspx?ParaMstKey=12&MTKeyNo=" & anon, Files(anon, "one")))
         Assert.Equal(0L, CLng(PageDriver.Scalar("select count(*) from SvcOrderPic where MTKeyNo=@p0", anon)))
-        Dim dir = New IO.DirectoryInfo(AppContext.BaseDirectory)
-        Do Until IO.File.Exists(IO.Path.Combine(dir.FullName, "src", "ObneNia.vbproj")) : dir = dir.Parent : Loop
-        Dim up = IO.Path.Combine(dir.FullName, "src", "UpLoadFiles", "0000")
+        Dim up = SiteFolder("UpLoadFiles", "0000")
         Assert.Empty(IO.Directory.GetFiles(up, "*" & anon & ".txt"))
         r = d.PostBody("SysAllUploadSvrObject.aspx?ObjectType=2&ObjectNo=" & key, Files("c", "three"))
         Assert.Contains("<IsOK>1</IsOK>", r)
@@ -143,9 +148,7 @@ Public Class SystemMorePagesTests
         Dim m = Files("SelectFile", "body-" & name)
         m.Add(New StringContent(d.Value("__VIEWSTATE")), "__VIEWSTATE")
         d.PostBody("BRIVEVIOPage.aspx?FileName=" & name, m)
-        Dim dir = New IO.DirectoryInfo(AppContext.BaseDirectory)
-        Do Until IO.File.Exists(IO.Path.Combine(dir.FullName, "src", "ObneNia.vbproj")) : dir = dir.Parent : Loop
-        Dim sd = IO.Path.Combine(dir.FullName, "src", "UpLoadFiels", "RALSAREL", "SD")
+        Dim sd = SiteFolder("UpLoadFiels", "RALSAREL", "SD")
         ' the chosen file's own content only, not the whole form post around it
         Assert.Equal("body-" & name, IO.File.ReadAllText(IO.Path.Combine(sd, name)))
         ' Without a login the same post is sent to the login page and writes no file.
