@@ -120,9 +120,11 @@ Public Class TMSOrderPickUpNotice
             End If
         End If
         ' Response.End stops the rest of the page lifecycle, so nothing is appended to the PDF
-        ' bytes.
-        oPDF.ExportResponse()
-        Response.End()
+        ' bytes. With no order printed there is no PDF, and the page is shown as it is.
+        If oPDF Is Nothing = False Then
+            oPDF.ExportResponse()
+            Response.End()
+        End If
     End Sub
 
     ''' <summary>

@@ -118,6 +118,8 @@ Public Class ScriptPrintTests
                 Next
             Next
         End Using
+        ' A car bill with no orders has no PDF to send; the page answers without an error.
+        PageDriver.Login().Open("TMSOrderPickUpNotice.aspx?TrkCarBillID=0")
     End Sub
 
     <Fact>
