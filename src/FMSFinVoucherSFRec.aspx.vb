@@ -124,6 +124,20 @@ Public Class FMSFinVoucherSFRec
             Else
                 m_strErrorMsg = "Load Data Error!" & oVoucher.ErrorMessage
             End If
+        Else
+            oVoucher.SetService(G_objService)
+            oVoucher.ClearData(False)
+            oVoucher.ObjStatus = AWSysBase.SysConst.SysObjStatusConstants.SysObjStatus_Add
+            Call SaveToObj()
+            ' The form has no rate or kind: a new voucher gets the rate Page_Load prepares and this page's kind.
+            oVoucher.USDExchangRate = 1
+            oVoucher.VoucherType = AWFMSMainBase.VoucherTypeDef.EnuSFInvoice
+            oVoucher.VoucherCode = oVoucher.FlowNo(0)
+            If oVoucher.SaveToDB() Then
+                Response.Write("<script>alert('Save Successfully!');window.location.href='" & Request.Url.GetLeftPart(UriPartial.Path).ToString() & "?MainKey=" & oVoucher.VoucherID & "';</script>")
+            Else
+                m_strErrorMsg = "Save Data Error!" + oVoucher.ErrorMessage
+            End If
         End If
 
 

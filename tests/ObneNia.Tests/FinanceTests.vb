@@ -247,6 +247,9 @@ Public Class FinanceTests
         d.Post("BtnSave", PageDriver.Fields("txtVoucherNote", "改"))
         Assert.Contains("finished or confirmed", d.Html)
         Assert.Equal("顺丰", CStr(PageDriver.Scalar("select VoucherNote from FinVoucher where VoucherID=@p0", k)))
+        d.Open("FMSFinVoucherSFRec.aspx")
+        d.Post("BtnSave", PageDriver.Fields("txtVoucherNote", "新顺丰"))
+        Assert.Equal("3|1", CStr(PageDriver.Scalar("select VoucherType||'|'||round(USDExchangRate) from FinVoucher where VoucherNote='新顺丰' and VoucherCode like 'PZ%'")))
     End Sub
     <Fact>
     Public Sub FMSOpenFinvoucherOpensAVoucherOnItsKindsPage()
