@@ -46,6 +46,10 @@ Public Class FMSPakingList
     Private Sub BtnSave_ServerClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnSave.ServerClick
         oCon.SetService(G_objService)
         oOBL.SetService(G_objService)
+        ' The order of the house bill, for its containers and the totals.
+        Dim oHBL As New AWFMSMain.SvcHBill
+        oHBL.SetService(G_objService)
+        If oHBL.LoadFromDB(lKey) Then lOBLID = oHBL.OrderBillID
         Dim sContainerTypeNo As String
         Dim lContainerCount As Integer
         Dim lRowIdx As Integer, lCountIDX As Integer
@@ -63,6 +67,7 @@ Public Class FMSPakingList
                         ' The one oCon object is reused for every record, so it is cleared before
                         ' each fill.
                         oCon.ClearData(False)
+                        oCon.OrderBillID = lOBLID
                         oCon.HBillID = G_objService.SB_MyVal(Request("MainKey"))
                         oCon.ContainerTypeNo = sContainerTypeNo
                         oCon.ContainerCode = G_objService.SB_MyTrim(CtlGridEdit1.CellData(lRowIdx, CtlGridEdit1.CvtColNameToIdx("ContainerCode")))
@@ -82,6 +87,7 @@ Public Class FMSPakingList
                     Next
                 Else
                     oCon.ClearData(False)
+                    oCon.OrderBillID = lOBLID
                     oCon.HBillID = G_objService.SB_MyVal(Request("MainKey"))
                     oCon.ContainerTypeNo = sContainerTypeNo
                     oCon.ContainerCode = G_objService.SB_MyTrim(CtlGridEdit1.CellData(lRowIdx, CtlGridEdit1.CvtColNameToIdx("ContainerCode")))

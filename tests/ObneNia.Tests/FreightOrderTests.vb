@@ -89,6 +89,7 @@ Public Class FreightOrderTests
         d.Open("FMSPakingList.aspx?MainKey=" & h)
         d.Post("BtnSave", PageDriver.Fields("CtlGridEdit1$0_1", t, "CtlGridEdit1$0_2", "1", "CtlGridEdit1$0_3", "XYZU7654321", "CtlGridEdit1$0_4", "S9"))
         Assert.Equal(t & "X3", CStr(Q("select AllContainerChar from SvcHBill where HBillID=@p0", h)))
+        Assert.Equal(t & "X3", CStr(Q("select AllContainerChar from SvcOrderBill where OrderBillID=@p0", o)))
         Assert.Contains("XYZU7654321", d.Html)
         Assert.Contains("ABCU1234567", d.Html)
     End Sub
