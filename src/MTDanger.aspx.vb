@@ -13,7 +13,7 @@ Partial Class MTDanger
 
     End Sub
 
-    Private Sub Page_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load, Me.Load
+    Private Sub Page_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         '基本检查(服务器端必需项)开始================================
         oMT.SetService(G_objService)
 

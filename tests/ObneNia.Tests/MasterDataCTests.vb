@@ -53,6 +53,7 @@ Public Class MasterDataCTests
         Dim d = PageDriver.Login(), code = K("UN")
         d.Open("MTDanger.aspx?MainKey=" & code)
         Assert.Contains("Load Data Error!", d.Html)
+        Assert.DoesNotContain("=" & code & "TsDanger", d.Html) ' the load runs once, so its error is written once
         PageDriver.Scalar("insert into TsDanger (UNCode) values (@p0)", code)
         d.Open("MTDanger.aspx?MainKey=" & code)
         Assert.DoesNotContain("Load Data Error!", d.Html)
