@@ -23,9 +23,9 @@ Public Class MTMaterialRec
 
             If strKey.Length > 0 Then
                 If oMTMaterial.LoadFromDB(strKey) = True Then
-                    If oWMSMTPackage.LoadFromDB(oMTMaterial.WMSPackageID) = True Then
-                        ShowFrObj()
-                    End If
+                    ' The material is shown even when its package does not load.
+                    oWMSMTPackage.LoadFromDB(oMTMaterial.WMSPackageID)
+                    ShowFrObj()
 
                 Else
                     m_strErrorMsg = "Load Data Error!" + oMTMaterial.ErrorMessage

@@ -29,6 +29,9 @@ Public Class MasterDataCTests
         Assert.Equal(no, CStr(PageDriver.Scalar("select MaterialNo from WMSMTPackage where WMSPackageID=@p0 and PackageNameC='箱' and UnitPrice=2.5", pkg)))
         d.Open("MTMaterialRec.aspx?MainKey=" & no)
         Assert.Equal("箱", d.Value("txtPackageNameC"))
+        PageDriver.Scalar("insert into MTMaterial (MaterialNo, MaterialNameC) values (@p0, '螺栓')", bar) ' no package
+        d.Open("MTMaterialRec.aspx?MainKey=" & bar)
+        Assert.Equal("螺栓", d.Value("txtMaterialNameC"))
         d.Open("MTMaterialRec.aspx")
         Dim no2 = d.Value("txtMaterialNo")
         d.Post("BtnSave", PageDriver.Fields("txtMaterialNameC", "螺母", "txtMaterialBarCode", bar))
