@@ -10,6 +10,9 @@ CREATE TABLE IF NOT EXISTS SysDeskTopItem (
     ItemURL varchar(500) NOT NULL DEFAULT '',
     ItemCapIndex integer NOT NULL DEFAULT 0,
     DefHeight integer NOT NULL DEFAULT 0,
+    DefWidth integer NOT NULL DEFAULT 0,
+    OrderIndex integer NOT NULL DEFAULT 0,
+    PreLevel integer NOT NULL DEFAULT 0,
     DefPrvSQL varchar(2000) NOT NULL DEFAULT '',
     ValidFlag integer NOT NULL DEFAULT 1
 );

@@ -109,6 +109,9 @@ Public Class SysDeskTopItemRec
         txtItemUrl.Value = oSysDeskTopItem.ItemURL
         nmItemCapIndex.Value = Me.oSysDeskTopItem.ItemCapIndex
         nmDefHeight.Value = Me.oSysDeskTopItem.DefHeight
+        nmDefWidth.Value = Me.oSysDeskTopItem.DefWidth
+        nmOrderIndex.Value = Me.oSysDeskTopItem.OrderIndex
+        nmPreLevel.Value = Me.oSysDeskTopItem.PreLevel
         txtDefPrvSQL.Value = Me.oSysDeskTopItem.DefPrvSQL
 
 
@@ -123,6 +126,9 @@ Public Class SysDeskTopItemRec
         Me.oSysDeskTopItem.ItemURL = txtItemUrl.Value
         Me.oSysDeskTopItem.ItemCapIndex = nmItemCapIndex.Value
         Me.oSysDeskTopItem.DefHeight = nmDefHeight.Value
+        Me.oSysDeskTopItem.DefWidth = nmDefWidth.Value
+        Me.oSysDeskTopItem.OrderIndex = nmOrderIndex.Value
+        Me.oSysDeskTopItem.PreLevel = nmPreLevel.Value
         Me.oSysDeskTopItem.DefPrvSQL = txtDefPrvSQL.Value
 
     End Sub

@@ -13,6 +13,9 @@ Namespace Global.Tatium.AWSysPrevlige
         Public Property ItemURL As String
         Public Property ItemCapIndex As Integer
         Public Property DefHeight As Integer
+        Public Property DefWidth As Integer
+        Public Property OrderIndex As Integer
+        Public Property PreLevel As Integer
         Public Property DefPrvSQL As String
         Public Property ValidFlag As Integer
     End Class

@@ -104,11 +104,12 @@ Public Class SetupPagesATests
         Dim n As String = "item" & Rnd.Next(100000, 999999)
         d.Open("SysDeskTopItemRec.aspx")
         Assert.Contains("项目名称不能为空", d.Html) ' the input check the page names
-        d.Post("BtnSave", PageDriver.Fields("txtItemName", n, "txtItemUrl", "Board.aspx"))
+        d.Post("BtnSave", PageDriver.Fields("txtItemName", n, "txtItemUrl", "Board.aspx", "nmDefWidth", "300", "nmOrderIndex", "2", "nmPreLevel", "5"))
         Dim id = PageDriver.Scalar("select DeskTopItemID from SysDeskTopItem where ItemName=@p0", n)
         Assert.NotNull(id)
         d.Open("SysDeskTopItemRec.aspx?MainKey=" & id.ToString())
         Assert.Equal("Board.aspx", d.Value("txtItemUrl"))
+        Assert.Equal("300 2 5", d.Value("nmDefWidth") & " " & d.Value("nmOrderIndex") & " " & d.Value("nmPreLevel"))
     End Sub
 
     <Fact>
