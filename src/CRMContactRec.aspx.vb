@@ -176,9 +176,8 @@ Public Class CRMContactRec
         oCRMContact.Sex = ctSex.Value
         oCRMContact.Brithday = dtBrithday.Value
         oCRMContact.BusinessType = ctBusinessType.Value
-        ' CInt throws on an empty or non-numeric postal code and drops leading zeros: "012345" is
-        ' stored as 12345.
-        oCRMContact.PostalCode = CInt(txtPostalCode.Value)
+        ' An empty postal code is stored as 0. The field is a number, so "012345" is stored as 12345.
+        oCRMContact.PostalCode = G_objService.SB_MyVal(txtPostalCode.Value)
         oCRMContact.FamilyAddress = txtFamilyAddress.Value
         oCRMContact.SalesContactsNote = txtSalesContactsNote.Value
         oCRMContact.CRMBaseNo = mtCRMBaseNo.Value

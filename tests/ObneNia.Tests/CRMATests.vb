@@ -14,7 +14,7 @@ Public Class CRMATests
     Public Sub CRMContactRecNumbersANewContactByFlow1402AndRefusesATakenMobile()
         Dim d = PageDriver.Login(), c = Customer("联系客户" & Rnd.Next()), m = "139" & Rnd.Next(10000000, 99999999).ToString()
         d.Open("CRMContactRec.aspx?CRMBaseNo=" & c)
-        d.Post("BtnSave", PageDriver.Fields("txtContactsNameC", "张三", "txtMobile", m))
+        d.Post("BtnSave", PageDriver.Fields("txtContactsNameC", "张三", "txtMobile", m, "txtPostalCode", ""))
         Dim k As String = CStr(PageDriver.Scalar("select CRMContactNo from CRMContact where CRMBaseNo=@p0", c))
         Assert.Matches("^LXR" & Date.Now.ToString("yyMM") & "\d{4}$", k)
         d.Open("CRMContactRec.aspx?MainKey=" & k)
