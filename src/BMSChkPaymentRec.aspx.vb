@@ -92,6 +92,7 @@ Public Class BMSChkPaymentRec
 
         'Modified by 20121228 对账单客户只查询主帐户
         CtlTabExt1.FormPageIndex = 5004
+        CtlTabExt1.TabInvisible = strTabInvisible
         CtlTabExt1.TabPara(0) = oChk.CheckNoteID
         If oChk.DepartmentNo = "" Then
             CtlTabExt1.TabPara(1) = " and svcaccount.accountType <>'3' " _

@@ -153,6 +153,11 @@ Public Class FinanceTests
         d.Open("BMSChkPaymentRec.aspx?MainKey=" & k)
         d.Post("BtnSave", PageDriver.Fields("txtCheckNote", n & "b"))
         Assert.NotEqual(c1, CStr(PageDriver.Scalar("select CheckNoteFlowCode from SvcCheckNote where CheckNoteID=@p0", k)))
+        ' the freight tab (494) is hidden on a statement whose freight flag is off
+        PageDriver.Scalar("insert into SysFormPage (FormPageItemID, FormPageIndex, Caption, TabURL) values (494, 5004, '海运', 'Blank.aspx') on conflict do nothing")
+        PageDriver.Scalar("update SvcCheckNote set ISFMSFlag=0 where CheckNoteID=@p0", k)
+        d.Open("BMSChkPaymentRec.aspx?MainKey=" & k)
+        Assert.DoesNotContain("CtlTabExt1_494", d.Html)
     End Sub
     <Fact>
     Public Sub TMSChkPaymentRecLocksTheCurrencyOnceTheStatementHoldsAccounts()
