@@ -288,6 +288,7 @@ ON CONFLICT DO NOTHING;
 
 -- FMSSvcCusdetail: a goods line of a customs bill
 ALTER TABLE SvcCusDetail ADD COLUMN IF NOT EXISTS CusBillID integer,
+    ADD COLUMN IF NOT EXISTS OMSLSOrderID integer,
     ADD COLUMN IF NOT EXISTS OMSOrderItemID integer,
     ADD COLUMN IF NOT EXISTS POSONo varchar(200),
     ADD COLUMN IF NOT EXISTS MatnrNo varchar(200),

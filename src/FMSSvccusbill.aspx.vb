@@ -80,6 +80,7 @@ Public Class FMSSvccusbill
             End If
         Else
             Call SaveToObj()
+            oItem.OMSLSOrderID = lOMSLSOrderID
             If oItem.SaveToDB Then
                 Response.Write("<script>alert('Save Successfully!');window.location.href='" _
                                                             & Request.Url.GetLeftPart(UriPartial.Path).ToString() _

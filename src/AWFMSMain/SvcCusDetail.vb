@@ -1,5 +1,5 @@
 Namespace Global.AWFMSMain
-    ''' <summary>A goods line of a customs bill (table SvcCusDetail, key CusDetailID, bill CusBillID); one taken from a
+    ''' <summary>A goods line of a customs bill (table SvcCusDetail, key CusDetailID, bill CusBillID, order OMSLSOrderID); one taken from a
     ''' logistics order line names it in OMSOrderItemID.</summary>
     Public Class SvcCusDetail
         Inherits AWSysBase.SysBusinessObject
@@ -10,6 +10,7 @@ Namespace Global.AWFMSMain
 
         Public Property CusDetailID As Integer
         Public Property CusBillID As Integer
+        Public Property OMSLSOrderID As Integer
         Public Property OMSOrderItemID As Integer
         Public Property POSONo As String
         Public Property MatnrNo As String

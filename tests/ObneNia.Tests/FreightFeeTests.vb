@@ -356,9 +356,10 @@ Public Class FreightFeeTests
     Public Sub FMSSvccusbillSavesACustomsGoodsLineAndOpensItAgain()
         Dim strPO As String = "PO" & Rnd.Next(1000000, 9999999).ToString()
         Dim d = Clerk()
-        d.Open("FMSSvccusbill.aspx")
+        d.Open("FMSSvccusbill.aspx?OMSLSOrderID=77")
         d.Post("BtnSave", PageDriver.Fields("txtPOSONo", strPO, "txtCargoName", "轮胎", "nmOrderQty", "10", "nmUnitPrice", "2.5", "nmAmount", "25"))
         Dim k As Integer = CInt(PageDriver.Scalar("select CusDetailID from SvcCusDetail where POSONo=@p0", strPO))
+        Assert.Equal(77, CInt(PageDriver.Scalar("select OMSLSOrderID from SvcCusDetail where CusDetailID=@p0", k)))   ' the new line keeps its order
         Assert.Contains("MainKey=" & k & "'", d.Html)
         d.Open("FMSSvccusbill.aspx?MainKey=" & k)
         Assert.Equal("轮胎", d.Value("txtCargoName"))
