@@ -10,7 +10,7 @@ Partial Public Class WMSInMainRec
     Private bInMainCodeChanged As Boolean = False
     Private Sub Page_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Both IDs are read on every request, postbacks included, because SaveToObj copies them
-        ' into OrderBillID during a save.
+        ' into OrderBillID and HBillID during a save.
         lOBLID = G_objService.SB_MyVal(Request.Item("OBLID"))
         lHBLID = G_objService.SB_MyVal(Request.Item("HBLID"))
         ' The service must be set before LoadFromDB or SaveToDB is called on the object.
@@ -254,8 +254,9 @@ Partial Public Class WMSInMainRec
         oInMain.TruckCompanyName = txtTruckCompanyName.Value
         oInMain.CustomerCode = txtCustomerCode.Value
         oInMain.TransportCode = txtTransportCode.Value
-        oInMain.OrderBillID = lOBLID
-        oInMain.OrderBillID = lHBLID
+        ' A receipt opened without the bill links keeps the bills it has.
+        If lOBLID > 0 Then oInMain.OrderBillID = lOBLID
+        If lHBLID > 0 Then oInMain.HBillID = lHBLID
         '入库单号
         oInMain.InMainOrder = txtInMainOrder.Value
         oInMain.InBarCode = txtInBarCode.Value

@@ -21,6 +21,7 @@ Namespace Global.Tatium.AWWMSMain
         Public Property TransportCode As String = ""
 
         Public Property OrderBillID As Integer
+        Public Property HBillID As Integer
         Public Property OBLCode As String = ""
         Public Property WMSInnerType As Integer
         Public Property InOutFlag As Integer

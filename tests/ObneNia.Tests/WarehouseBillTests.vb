@@ -46,17 +46,20 @@ Public Class WarehouseBillTests
     <Fact>
     Public Sub ReceiptIsSavedReopenedAndLockedOnceConfirmed()
         Dim a = MakeGoods(), code = K("IN"), d = PageDriver.Login()
-        d.Open("WMSInMainRec.aspx")
+        d.Open("WMSInMainRec.aspx?OBLID=7&HBLID=9")
         Assert.Equal("admin", d.Value("mtInPersonNo"))
         d.Post("BtnSave", PageDriver.Fields("mtInCustomerNo", a(2), "mtWareHouseNo", a(1), "txtInMainCode", code, "nmInMainQty", "12", "ctConfirmFlag", "0"))
         Dim m = KeyOf(d)
-        Assert.Equal(m, Id("select InMainID from WMSInMain where InMainCode=@p0 and InCustomerNo=@p1 and WareHouseNo=@p2 and InMainQty=12", code, a(2), a(1)))
+        Assert.Equal(m, Id("select InMainID from WMSInMain where InMainCode=@p0 and InCustomerNo=@p1 and WareHouseNo=@p2 and InMainQty=12 and OrderBillID=7 and HBillID=9", code, a(2), a(1)))
         Assert.Equal(a(1), d.Value("mtWareHouseNo"))
         Assert.DoesNotContain("disabled", d.Html)
+        ' saved from a link without the bills, it keeps them
+        d.Open("WMSInMainRec.aspx?MainKey=" & m)
         d.Post("BtnSave", PageDriver.Fields("ctConfirmFlag", "1"))
         d.Open("WMSInMainRec.aspx?MainKey=" & m)
         Assert.Equal(code, d.Value("txtInMainCode"))
         Assert.Contains("disabled", d.Html)
+        Assert.Equal(7, Id("select OrderBillID from WMSInMain where InMainID=@p0 and HBillID=9", m))
     End Sub
 
     <Fact>
