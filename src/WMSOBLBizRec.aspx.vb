@@ -87,12 +87,11 @@ Public Class WMSOBLBizRec
         DoSave()
     End Sub
     Private Function DoSave() As Boolean
-        ' CopyFlag is set by DoCopy. It sends the next save down the new-order path, then is reset
-        ' so that later saves update the copy instead of creating more orders.
+        ' CopyFlag is set by DoCopy. It sends saves down the new-order path until the copy is
+        ' saved, so a failed save of the copy is retried as a new order, not over the original.
         Dim l1 As Integer = G_objService.SB_MyVal(Me.ViewState("CopyFlag"))
         If l1 > 0 Then
             lMainKey = -1
-            Me.ViewState("CopyFlag") = 0
         End If
         If lMainKey > 0 Then
             ' Existing bills are reloaded before SaveToObj, so fields that are not on the form
@@ -156,6 +155,7 @@ Public Class WMSOBLBizRec
                     ' This back-links the order bill to the new house bill. It runs only after
                     ' both saves succeed, because HBillID exists only after oHBL is saved.
                     G_objService.DB_ExecUpdateSQL("Update SvcOrderBill Set HBillID=" & oHBL.Obj_HBill.HBillID & " Where OrderBillID=" & oOBL.Obj_OrderBill.OrderBillID, False)
+                    Me.ViewState("CopyFlag") = 0
                     PageAfterSaveInit(oOBL.Obj_OrderBill.OrderBillID, "", 0)
                 Else
                     m_strErrorMsg = "Save Data Error!" & oHBL.ErrorMessage
