@@ -268,7 +268,7 @@ Public Class WMSOutMainRec
         PageChkPrvForm(7500012)
 
         '2022.6.17 增加权限控制
-        If oOutMain.OutMainID > 0 Then
+        If oOutMain.OutMainID > 0 And oOutMain.ConfirmFlag = 1 Then
             ''已经提交后的不能编辑
             PageLockForm()
 

@@ -100,6 +100,9 @@ Public Class WarehouseBillTests
         Assert.Equal(o, Id("select OutMainID from WMSOutMain where OutMainCode=@p0 and OutCustomerNo=@p1 and WareHouseNo=@p2 and ConfirmFlag=1", code, a(2), a(1)))
         Assert.Equal(code, d.Value("txtOutMainCode"))
         Assert.Contains("disabled", d.Html)
+        ' an issue not confirmed stays open to edit
+        PageDriver.Scalar("update WMSOutMain set ConfirmFlag=0 where OutMainID=@p0", o)
+        Assert.DoesNotContain("disabled", d.Open("WMSOutMainRec.aspx?MainKey=" & o))
         ' the pre-issue an issue was made of is no longer edited
         Assert.DoesNotContain("disabled", d.Open("WMSOutPreMainRec.aspx?MainKey=" & p))
         PageDriver.Scalar("update WMSOutPreMain set OutMainID=@p0 where OutPreMainID=@p1", o, p)
