@@ -35,14 +35,16 @@ Public Class WMSMTLocationMixOrder
         ' comma-separated list.
         For i = 1 To G_objService.SB_SeperateGetCount(strLocationNos, ",")
             objLocation.SetService(G_objService)
-            ' A location that fails to load is skipped silently.
+            ' A location that fails to load or save is reported, and the others are still saved.
             If objLocation.LoadFromDB(G_objService.SB_MyTrim(G_objService.SB_SeperateGetItem(strLocationNos, i, ","))) Then
                 objLocation.MixOrderFlag = ctMixOrderFlag.Value
-                objLocation.SaveToDB()
+                If objLocation.SaveToDB() = False Then m_strErrorMsg &= " " & objLocation.ErrorMessage
+            Else
+                m_strErrorMsg &= " " & objLocation.ErrorMessage
             End If
         Next
-        ' Set after the loop whatever each save returned.
-        bOK = True
+        ' Success only when every location in the list was saved.
+        bOK = (m_strErrorMsg = "")
     End Sub
 
 End Class
