@@ -179,9 +179,15 @@ Partial Public Class TMSTransCompany
         Dim dtTemp As DataTable = Nothing
 
         Dim ydList As String = G_objService.SB_MyTrim(Request("lKeyID"))
-        ' Only the first ID in lKeyID is used. It is looked up as a TrkStockID to find the order
-        ' that supplies the load and destination cities.
+        ' Only the first ID in lKeyID is used. It is a TrkStockID, or a TrkStockItemID when dQty is
+        ' posted (then its stock is used), to find the order that supplies the load and
+        ' destination cities.
         Dim ydid As Integer = G_objService.SB_MyVal(G_objService.SB_SeperateGetItem(ydList, 1, ","))
+        If G_objService.SB_MyTrim(Request("dQty")) <> "" Then
+            Dim oStockItem As New Tatium.AWTruckMain.TrkStockItem
+            oStockItem.SetService(G_objService)
+            ydid = If(oStockItem.LoadFromDB(ydid), oStockItem.TrkStockID, -1)
+        End If
 
         ' Stays -1 when no stock row matches the ID.
         Dim OrderBillidyd As Integer = -1

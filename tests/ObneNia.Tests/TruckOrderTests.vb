@@ -273,6 +273,7 @@ Public Class TruckOrderTests
         Dim o As Integer = NewOrder("C-STOW", New Date(2026, 4, 3), 20)
         PageDriver.Scalar("update SvcOrderPort set LoadCityNo='CT'||@p1 where OrderPortID=(select OrderPortID from SvcOrderBill where OrderBillID=@p0)", o, g)
         Dim c As Integer = NewId("insert into TrkCargoItem(OrderBillID,CargoItemQty,CargoItemWT,CargoItemVol) values (@p0,10,20,5) returning TrkCargoItemID", o)
+        PageDriver.Scalar("insert into TrkStock(OrderBillID) values (0)")
         Dim s As Integer = NewId("insert into TrkStock(OrderBillID,StockSiteNo) values (@p0,'S'||@p1) returning TrkStockID", o, g)
         Dim si As Integer = NewId("insert into TrkStockItem(TrkStockID,TrkCargoItemID,StockItemInQty,StockItemInWT,StockItemInVol,StockItemOutQty,StockItemOutWT,StockItemOutVol) values (@p0,@p1,10,20,5,0,0,0) returning TrkStockItemID", s, c)
         Dim d = PageDriver.Login()
@@ -282,9 +283,9 @@ Public Class TruckOrderTests
         d.Open("TMS/TMSTransCompany.aspx?CarBillType=0&lKeyID=" & s)
         d.Post("BtnSave", PageDriver.Fields("mtTruckCarrierNo", "CR-" & g))
         Assert.Contains("配载完成", d.Html)
-        ' lKeyID of CarBillType 1 is a stock item, which the page looks up as a stock: only the stock's bill has its site
-        Assert.Equal("1|5||1|10|4|8,0|5|S" & g & "|1|12|6|12",
-                     Row("select string_agg(c.CarBillType||'|'||c.CarBillStatus||'|'||case when c.CarBillType=0 then c.LocLoadNo else '' end||'|'||c.StowageFlag||'|'||t.TransBillType||'|'||i.TransItemQty::float||'|'||i.TransItemWT::float, ',' order by c.TrkCarBillID) from TrkCarBill c join TrkTransBill t on t.TrkCarBillID=c.TrkCarBillID join TrkTransItem i on i.TrkTransBillID=t.TrkTransBillID where c.TruckCarrierNo=@p0 and t.OrderBillID=@p1", "CR-" & g, o))
+        ' lKeyID is a stock item when dQty is posted and a stock otherwise: both bills take the order's load site
+        Assert.Equal("1|5|S" & g & "|1|10|4|8,0|5|S" & g & "|1|12|6|12",
+                     Row("select string_agg(c.CarBillType||'|'||c.CarBillStatus||'|'||c.LocLoadNo||'|'||c.StowageFlag||'|'||t.TransBillType||'|'||i.TransItemQty::float||'|'||i.TransItemWT::float, ',' order by c.TrkCarBillID) from TrkCarBill c join TrkTransBill t on t.TrkCarBillID=c.TrkCarBillID join TrkTransItem i on i.TrkTransBillID=t.TrkTransBillID where c.TruckCarrierNo=@p0 and t.OrderBillID=@p1", "CR-" & g, o))
         Assert.Equal("10.0000|20.0000|5.0000", Row("select StockItemOutQty||'|'||StockItemOutWT||'|'||StockItemOutVol from TrkStockItem where TrkStockItemID=@p0", si))
         Assert.Equal(2L, CLng(PageDriver.Scalar("select count(*) from SvcOrderNode n join TrkCarBill c on n.TrkCarBillID=c.TrkCarBillID where c.TruckCarrierNo=@p0 and n.OrderNode1Flag=1", "CR-" & g)))
         Dim b1 As Integer = NewId("select min(TrkCarBillID) from TrkCarBill where TruckCarrierNo=@p0", "CR-" & g)
