@@ -46,7 +46,7 @@ Public Class SvcShowFile
     Private Sub PreView(ByVal strPath As String)
         If strPath.LastIndexOf(".") > 0 Then
             Dim strFile As String = strPath.Substring(strPath.LastIndexOf("."), strPath.Length - strPath.LastIndexOf("."))
-            Select Case strFile
+            Select Case strFile.ToLower
                 Case ".xls", ".xlsx", ".xlsm"
                     PreViewExcel(strPath)
                 Case ".jpg", ".bmp", ".tiff", ".gif"
@@ -106,6 +106,8 @@ Public Class SvcShowFile
             G_objService.Sys_WriteDebug("PreViewExcel", ex.Message)
             If Not book Is Nothing Then
                 book.Close()
+            End If
+            If Not app Is Nothing Then
                 app.Quit()
             End If
         End Try

@@ -277,6 +277,8 @@ Public Class ServiceInvoiceTests
         Dim lGone = Upload("OrderBillID=1", "gone" & lNo & ".xlsx", aBytes)
         PageDriver.Scalar("update SvcOrderPic set PicPath='none.xlsx' where OrderPicID=@p0", lGone)
         Assert.Contains("未发现当前文件", d.Open("SvcPreShow/SvcShowFile.aspx?MainKey=" & lGone))
+        Dim aPic = New Byte() {&HFF, &HD8, &HFF, &HD9}
+        Assert.Equal(aPic, d.Download("SvcPreShow/SvcShowFile.aspx?MainKey=" & Upload("OrderBillID=1", "photo" & lNo & ".JPG", aPic)))
     End Sub
     ''' <summary>Calls function strOP of the service operations handler with its parameters (Para1..); gives the answer XML.</summary>
     Private Shared Function Operate(strOP As String, ParamArray aParas() As Object) As XElement
