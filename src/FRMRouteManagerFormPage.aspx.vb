@@ -37,10 +37,10 @@ Public Class FRMRouteManagerFormPage
         lRouteID = G_objService.SB_MyTrim(Request.Item("MainKey"))
         lProjectID = G_objService.SB_MyTrim(Request.Item("ProjectID"))
 
-        ' Integer.Parse throws on an empty or non-numeric ProjectID. This test therefore only
-        ' covers numeric values, and for them it sets the message without stopping the load.
-        If Integer.Parse(lProjectID) <= 0 Then
+        ' An empty, non-numeric, zero or negative ProjectID sets the message and stops the load.
+        If CInt(G_objService.SB_MyVal(lProjectID)) <= 0 Then
             m_strErrorMsg = "数据无效，加载失败！"
+            Exit Sub
         End If
 
         oFRMProject.SetService(G_objService)
@@ -92,7 +92,7 @@ Public Class FRMRouteManagerFormPage
         lRouteID = G_objService.SB_MyTrim(Request.Item("MainKey"))
         lProjectID = G_objService.SB_MyTrim(Request.Item("ProjectID"))
         oFRMProject.SetService(G_objService)
-        If oFRMProject.LoadFromDB(lProjectID) Then
+        If oFRMProject.LoadFromDB(CInt(G_objService.SB_MyVal(lProjectID))) Then
             If oFRMProject.ProjectStatus <> 0 Then
                 m_strErrorMsg = "此项目已发布，无法继续操作！"
                 Response.Write("<script >alert('" + System.Web.HttpUtility.JavaScriptStringEncode(m_strErrorMsg) + "');</script>")

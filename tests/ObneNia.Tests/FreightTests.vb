@@ -32,6 +32,8 @@ Public Class FreightTests
         d.Open("FRMRouteManagerFormPage.aspx?ProjectID=" & k)
         d.Post("BtnSave", PageDriver.Fields("txtDeparture", "上海", "txtDestination", "汉堡"))
         Assert.Equal(0L, CLng(PageDriver.Scalar("select count(*) from FRMRoute where ProjectID=@p0", k)))
+        Assert.Contains("数据无效", d.Open("FRMRouteManagerFormPage.aspx"))
+        Assert.Contains("加载数据失败", d.Post("BtnSave", PageDriver.Fields("txtDeparture", "上海", "txtDestination", "汉堡")))
     End Sub
 
     <Fact>
