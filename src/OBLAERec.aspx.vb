@@ -366,8 +366,7 @@ Public Class FMSMBLAERec
         txtTurnoffNo.Value = oOBL.Obj_OrderBill.TurnoffNo
         mtPackageNo.Value = oOBL.Obj_Quantity.PackageNo
         ctTransModeType.Value = oOBL.Obj_OrderBill.TransModeType
-        ' This shows HBL, not oOBL. HBL is a fresh instance that Page_Load never loads.
-        mtOPDepNo.Value = HBL.OPDepNo
+        mtOPDepNo.Value = oOBL.Obj_OrderBill.OPDepNo
         mtVessleNo.Value = oOBL.Obj_OrderBill.VessleNo
 
     End Sub
@@ -379,7 +378,7 @@ Public Class FMSMBLAERec
     ''' </summary>
     Private Sub SaveToObj()
         oOBL.Obj_OrderBill.VessleNo = mtVessleNo.Value
-        HBL.OPDepNo = mtOPDepNo.Value
+        oOBL.Obj_OrderBill.OPDepNo = mtOPDepNo.Value
         oOBL.Obj_OrderBill.VessleName = txtVessleName.Value
         oOBL.Obj_OrderBill.AirCarrierCode = txtAirCarrierCode.Value
         oOBL.Obj_OrderBill.OrderBillCode = txtOrderBillCode.Value

@@ -18,6 +18,7 @@ Namespace Global.AWSvcMain
         Public Property ClassNo As String = ""
         Public Property SubDepNo As String = ""
         Public Property DepartmentNo As String = ""
+        Public Property OPDepNo As String = ""
         Public Property SectionNo As String = ""
         Public Property VANType As Integer
         Public Property OPNo As String = ""
