@@ -245,8 +245,7 @@ Public Class CRMAgreementRec
     End Sub
     ''' <summary>
     ''' Creates or updates a contact under the agreement's base, matched on base number plus mobile
-    ''' equal to txtTel. Without a base number nothing is written. With an empty phone, a contact
-    ''' with an empty mobile matches.
+    ''' equal to txtTel. Without a base number or a phone nothing is written.
     ''' </summary>
     Private Sub MakeCRMContact()
         Dim strSQL As String
@@ -254,7 +253,7 @@ Public Class CRMAgreementRec
 
         Dim oCRMContact As New AWCRMBase.CRMContact
         oCRMContact.SetService(G_objService)
-        If mtCRMBaseNo.Value.Length > 0 Then
+        If mtCRMBaseNo.Value.Length > 0 And txtTel.Value.Length > 0 Then
             strSQL = "Select CRMContactNo From CRMContact Where CRMBaseNo='" & Replace(mtCRMBaseNo.Value, "'", "''") & "' And Mobile='" & Replace(txtTel.Value, "'", "''") & "'"
             oData = G_objService.DB_ExecSelectSQLTable(strSQL, False)
             If oData.Rows.Count > 0 Then

@@ -276,7 +276,7 @@ Public Class CRMAgreementRecBC
 
     ''' <summary>
     ''' Keeps one contact per customer and mobile number in step with the agreement's contact
-    ''' fields. Nothing happens when no customer is chosen.
+    ''' fields. Nothing happens when no customer is chosen or no phone is given.
     ''' </summary>
     Private Sub MakeCRMContact()
 
@@ -284,9 +284,8 @@ Public Class CRMAgreementRecBC
         Dim odt As DataTable = Nothing
         Dim oContact As New AWCRMBase.CRMContact
         oContact.SetService(G_objService)
-        If mtCRMBaseNo.Value.Length > 0 Then
-            ' The contact is matched on customer and mobile. An empty phone matches a contact
-            ' whose Mobile is also empty.
+        If mtCRMBaseNo.Value.Length > 0 And txtTel.Value.Length > 0 Then
+            ' The contact is matched on customer and mobile.
             strSql = "Select CRMContactNo From CRMContact Where CRMBaseNo='" & Replace(mtCRMBaseNo.Value, "'", "''") & "' And Mobile='" & Replace(txtTel.Value, "'", "''") & "'"
             odt = G_objService.DB_ExecSelectSQLTable(strSql, False)
             If odt.Rows.Count > 0 Then
