@@ -93,6 +93,7 @@ Partial Class BMSAutomaticLessenRec
                         Exit Sub
                     End If
                     nmOverFeeAmount.Value = lbankcashmoney
+                    ViewState("InvMoney") = invmoney
 
                     dtCommitDate.Value = Now()
                 Else
@@ -121,8 +122,9 @@ Partial Class BMSAutomaticLessenRec
     End Function
 
     Private Sub BtnSave_ServerClick(sender As Object, e As EventArgs) Handles BtnSave.ServerClick
-        ' A zero amount is stopped here, so DoSave always starts with a non-zero leftmoney.
-        If Val(nmOverFeeAmount.Value) = 0 Then
+        ' A zero amount is stopped here unless the invoices' outstanding total is 0 too (credits
+        ' and charges that cancel out), which the load lets through to be settled at 0.
+        If Val(nmOverFeeAmount.Value) = 0 And Not Equals(ViewState("InvMoney"), 0D) Then
             Response.Write("<script>alert('输入金额不正确，金额不能为0！'); </script>")
             Exit Sub
         End If

@@ -302,6 +302,13 @@ Public Class FinanceTests
         d.Post("BtnSave")
         Assert.Contains("销账成功", d.Html)
         Assert.Equal(m & "|0.00", CStr(PageDriver.Scalar("select round(OverFeeAmount,2)||'|'||round(OccupyAmount,2) from FinBankCash where BankCashID=@p0", k)))
+        Dim inv0 As Integer = CInt(PageDriver.Scalar("insert into SvcInvoice (InvoiceCode, ObjectName, FirstSHFlag, CreditDebitType) values ('FP0', @p0, 1, 1) returning InvoiceID", n))
+        PageDriver.Scalar("insert into SvcAccount (InvoID, CurrencyType, ExchangeRate, CreditDebitType, TotalFeeAmount, OverFeeAmount) values (@p0, 0, 1, 1, 100, 0), (@p0, 0, 1, 1, -100, 0)", inv0)
+        PageDriver.Scalar("insert into FinBankCashDtl (BankCashID, FeeAmount, MakingPersonNo) values (@p0, 0, 'admin')", k)
+        d.Open("BMSAutomaticLessenRec.aspx?invoIDs=" & inv0 & "&bankcashmoney=0&bankcashID=" & k)
+        d.Post("BtnSave")
+        Assert.Contains("销账成功", d.Html)
+        Assert.Equal(0L, CLng(PageDriver.Scalar("select count(*) from SvcAccount where InvoID=@p0 and OverFeeAmount<>TotalFeeAmount", inv0)))
     End Sub
     <Fact>
     Public Sub SVCUpdTaxAmountRecSavesWithinOneAndLogsElseRefuses()
