@@ -212,6 +212,7 @@ Public Class FMSTransportSeaRec
             oTruck.TrkOpType = Global.AWFMSMainBase.LgcConst.TrkOpTypeConst.TK_OPTYPE_SEA_4
             oTruck.TruckWholeType = Global.AWFMSMainBase.LgcConst.TruckWholeTypeConst.SeaWholeType_7
             oTruck.OrderBillID = lOrderBillID
+            oTruck.HBillID = lHBillID
             txtTruckBillCode.Value = oTruck.MakeTruckCode
 
             If Not oTruck.SaveToDB() Then
