@@ -37,8 +37,8 @@ Public Class TMSCarBillRecNew
     End Sub
 
     Private Sub BtnSave_ServerClick(sender As Object, e As EventArgs) Handles BtnSave.ServerClick
-        ' Only existing bills, with a key above zero, are saved; without a key the click does
-        ' nothing.
+        ' An existing bill (key above zero) is reloaded and updated; without a key a new bill is
+        ' inserted.
         If m_lKeyID > 0 Then
             ' The bill is reloaded from the database before the form values are copied in, so any
             ' property not set in SaveToObj keeps its stored value.
@@ -55,6 +55,12 @@ Public Class TMSCarBillRecNew
                 m_strErrorMsg = "Load Data Error!" & oTrkCarBill.ErrorMessage
             End If
         Else
+            SaveToObj()
+            If oTrkCarBill.SaveToDB() = True Then
+                Me.PageAfterSaveInit(CStr(oTrkCarBill.TrkCarBillID), "", 0)
+            Else
+                m_strErrorMsg = "Save Data Error!" & oTrkCarBill.ErrorMessage
+            End If
         End If
     End Sub
     Private Sub ShowFrObj()

@@ -234,5 +234,9 @@ Public Class TruckTests
         Assert.Equal("B456", CStr(PageDriver.Scalar("select CarCode from TrkCarBill where TrkCarBillID=@p0", b)))
         Assert.Equal(15.5D, CDec(PageDriver.Scalar("select DistanceReal from TrkCarBill where TrkCarBillID=@p0", b)))
         Assert.Equal(12D, CDec(PageDriver.Scalar("select DistanceStd from TrkCarBill where TrkCarBillID=@p0", b)))
+        Dim n As String = "CB-" & Guid.NewGuid().ToString("N").Substring(0, 6)
+        d.Open("TMS/TMSCarBillRecNew.aspx")
+        d.Post("BtnSave", PageDriver.Fields("txtCarBillCode", n, "txtCarCode", "C789"))
+        Assert.Equal(1L, CLng(PageDriver.Scalar("select count(*) from TrkCarBill where CarBillCode=@p0 and CarCode='C789'", n)))
     End Sub
 End Class
