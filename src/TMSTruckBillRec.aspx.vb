@@ -20,6 +20,7 @@ Partial Public Class TMSTruckBillRec : Inherits AWWebSvrCtl.SysPageBase
         If Not IsPostBack Then
             If Me.m_lKeyID > 0 Then
                 If oTruckBill.LoadFromDB(m_lKeyID) Then
+                    oOBL.LoadFromDB(oTruckBill.OrderBillID)
                     ShowFrObj()
                 Else
                     ' On a failed load the controls stay empty and the error text goes straight to
@@ -40,8 +41,8 @@ Partial Public Class TMSTruckBillRec : Inherits AWWebSvrCtl.SysPageBase
     End Sub
 
     ''' <summary>
-    ''' Only an existing order (key above zero) is saved. It is reloaded from the database first, so
-    ''' any field the form does not copy keeps its stored value.
+    ''' An existing order (key above zero) is reloaded from the database first, so any field the form
+    ''' does not copy keeps its stored value; without a key a new order is inserted.
     ''' </summary>
     Private Sub BtnSave_ServerClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles BtnSave.ServerClick
         If Me.m_lKeyID > 0 Then
@@ -56,13 +57,20 @@ Partial Public Class TMSTruckBillRec : Inherits AWWebSvrCtl.SysPageBase
             Else
                 m_strErrorMsg = "Load Data Error!" & oTruckBill.ErrorMessage
             End If
+        Else
+            Call SaveToObj()
+            If oTruckBill.SaveToDB() Then
+                Call PageAfterSaveInit(CStr(oTruckBill.TruckBillID), "", 0)
+            Else
+                m_strErrorMsg = "Save Data Error!" & oTruckBill.ErrorMessage
+            End If
         End If
     End Sub
 
     Private Sub ShowFrObj()
         Me.txtTruckBillCode.Value = oTruckBill.TruckBillCode
-        ' Cargo type comes from the oOBL quantity object, not the truck bill, and SaveToObj never
-        ' writes it back, so on this page it is display-only.
+        ' Cargo type comes from the quantity of the truck bill's order (oOBL), not the truck bill,
+        ' and SaveToObj never writes it back, so on this page it is display-only.
         Me.ctCargoType.Value = oOBL.Obj_Quantity.CargoType
         Me.ctStatusTruckFlag.Value = oTruckBill.StatusTruckFlag
         Me.nuBadQtyCount.Value = oTruckBill.BadQtyCount

@@ -142,11 +142,18 @@ Public Class FreightTests
     <Fact>
     Public Sub TMSTruckBillRecEditsAStoredTruckingOrder()
         Dim d = PageDriver.Login()
-        Dim k As Integer = CInt(PageDriver.Scalar("insert into SvcTruckBill (TruckBillCode) values ('TK-T1') returning TruckBillID"))
+        Dim q As Integer = CInt(PageDriver.Scalar("insert into SvcOrderQuantity (CargoType) values (2) returning OrderQuantityID"))
+        Dim o As Integer = CInt(PageDriver.Scalar("insert into SvcOrderBill (OrderQuantityID) values (@p0) returning OrderBillID", q))
+        Dim k As Integer = CInt(PageDriver.Scalar("insert into SvcTruckBill (TruckBillCode, OrderBillID) values ('TK-T1', @p0) returning TruckBillID", o))
         d.Open("TMSTruckBillRec.aspx?MainKey=" & k)
         Assert.Equal("TK-T1", d.Value("txtTruckBillCode"))
+        Assert.Equal("2", d.Value("ctCargoType"))
         d.Post("BtnSave", PageDriver.Fields("nmTrkQtyCount", "12", "ctStatusTruckFlag", "1", "txtLinkTel1", "139"))
         Assert.Equal(12D, CDec(PageDriver.Scalar("select TrkQtyCount from SvcTruckBill where TruckBillID=@p0 and StatusTruckFlag=1 and LinkTel1='139'", k)))
+        Dim n As String = "TK-" & Guid.NewGuid().ToString("N").Substring(0, 6)
+        d.Open("TMSTruckBillRec.aspx")
+        d.Post("BtnSave", PageDriver.Fields("txtTruckBillCode", n, "nmTrkQtyCount", "5"))
+        Assert.Equal(5D, CDec(PageDriver.Scalar("select TrkQtyCount from SvcTruckBill where TruckBillCode=@p0", n)))
     End Sub
 
     <Fact>
