@@ -64,8 +64,8 @@ Public Class JXCInItemRec
                 m_strErrorMsg = "Save Data But Load Error!" + oMMSInItem.ErrorMessage + "Key=" + CStr(m_lKeyID)
             End If
         Else '新加
-            ' A parent id of 1 or less is rejected, so 1 is refused as well as 0.
-            If m_lFatherID > 1 Then
+            ' A missing parent id (0) is rejected.
+            If m_lFatherID > 0 Then
                 oMMSInItem.InMainID = m_lFatherID
             Else
                 m_strErrorMsg = "InMainID不能为空!"

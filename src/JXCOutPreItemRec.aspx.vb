@@ -64,9 +64,9 @@ Public Class JXCOutPreItemRec
                 m_strErrorMsg = "Save Data But Load Error!" & oMMSOutPreItem.ErrorMessage() & "Key=" & m_lKeyID
             End If
         Else
-            ' A new line is saved only with a parent key above 1; otherwise the handler returns
+            ' A new line is saved only with a parent key above 0; otherwise the handler returns
             ' before SaveToObj.
-            If m_lFatherID > 1 Then
+            If m_lFatherID > 0 Then
                 oMMSOutPreItem.OutPreMainID = m_lFatherID
             Else
                 m_strErrorMsg = "OutPreMainID不能为空!"

@@ -7,7 +7,7 @@ Public Class JXCTests
         Return strPrefix & Rnd.Next(100000, 999999).ToString()
     End Function
 
-    ''' <summary>A new row of a main table with a key above 1 (the item pages refuse a parent key of 1).</summary>
+    ''' <summary>A new row of a main table with a key above 1 (the steps that add an item to key 1 leave it alone).</summary>
     Private Shared Function NewMain(ByVal strTable As String, ByVal strKey As String) As Integer
         Dim k As Integer = 0
         Do While k <= 1
@@ -60,10 +60,15 @@ Public Class JXCTests
         PageDriver.Scalar("update MMSInMain set ConfirmFlag=1 where InMainID=@p0", m)
         d.Open("JXCInItemRec.aspx?MainKey=" & k)
         Assert.Matches("id=""BtnSave""[^>]*disabled", d.Html)
+        Dim c As String = Code("M")
         d.Open("JXCInItemRec.aspx?FatherKey=1")
-        d.Post("BtnSave", PageDriver.Fields("mtInItemCargoNo", "M3"))
+        d.Post("BtnSave", PageDriver.Fields("mtInItemCargoNo", c))
+        Assert.Equal(1L, CLng(PageDriver.Scalar("select count(*) from MMSInItem where InItemCargoNo=@p0 and InMainID=1", c)))
+        c = Code("M")
+        d.Open("JXCInItemRec.aspx")
+        d.Post("BtnSave", PageDriver.Fields("mtInItemCargoNo", c))
         Assert.Contains("InMainID不能为空!", d.Html)
-        Assert.Equal(0L, CLng(PageDriver.Scalar("select count(*) from MMSInItem where InItemCargoNo='M3' and InMainID=1")))
+        Assert.Equal(0L, CLng(PageDriver.Scalar("select count(*) from MMSInItem where InItemCargoNo=@p0", c)))
     End Sub
 
     <Fact>
@@ -116,6 +121,10 @@ Public Class JXCTests
         d.Open("JXCOutPreItemRec.aspx?MainKey=" & k)
         Assert.Equal("M1", d.Value("mtOutPreItemCargoNo"))
         Assert.Matches("id=""BtnSave""[^>]*disabled", d.Html)
+        Dim c As String = Code("M")
+        d.Open("JXCOutPreItemRec.aspx?FatherKey=1")
+        d.Post("BtnSave", PageDriver.Fields("mtOutPreItemCargoNo", c))
+        Assert.Equal(1L, CLng(PageDriver.Scalar("select count(*) from MMSOutPreItem where OutPreItemCargoNo=@p0 and OutPreMainID=1", c)))
     End Sub
 
     <Fact>
