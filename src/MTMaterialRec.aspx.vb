@@ -82,11 +82,9 @@ Public Class MTMaterialRec
             If oMTMaterial.LoadFromDB(strKey) = True Then
                 '保存物料信息
                 oWMSMTPackage.WMSPackageID = oMTMaterial.WMSPackageID
-                ' When the package does not load, SaveToObj is skipped, and both objects are saved
-                ' with the values they already hold.
-                If oWMSMTPackage.LoadFromDB(oMTMaterial.WMSPackageID) = True Then '找不到就增加新的包装信息数据
-                    SaveToObj()
-                End If
+                ' When the package does not load, the form's values are saved as a new package.
+                oWMSMTPackage.LoadFromDB(oMTMaterial.WMSPackageID) '找不到就增加新的包装信息数据
+                SaveToObj()
 
                 ' And does not short-circuit, so the package is saved even when the material save
                 ' fails.

@@ -32,6 +32,8 @@ Public Class MasterDataCTests
         PageDriver.Scalar("insert into MTMaterial (MaterialNo, MaterialNameC) values (@p0, '螺栓')", bar) ' no package
         d.Open("MTMaterialRec.aspx?MainKey=" & bar)
         Assert.Equal("螺栓", d.Value("txtMaterialNameC"))
+        d.Post("BtnSave", PageDriver.Fields("txtMaterialNameC", "螺杆"))
+        Assert.Equal("螺杆", CStr(PageDriver.Scalar("select MaterialNameC from MTMaterial where MaterialNo=@p0", bar)))
         d.Open("MTMaterialRec.aspx")
         Dim no2 = d.Value("txtMaterialNo")
         d.Post("BtnSave", PageDriver.Fields("txtMaterialNameC", "螺母", "txtMaterialBarCode", bar))
