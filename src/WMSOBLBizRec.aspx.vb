@@ -48,6 +48,7 @@ Public Class WMSOBLBizRec
                 End If
             Else
                 oOBL.Obj_OrderBill.MakingDate = Now()
+                oHBL.Obj_HBill.MakingDate = Now()
                 oOBL.Obj_OrderBill.MakingPersonNo = G_objService.LG_GetParaStr(101)
                 oHBL.Obj_HBill.MakingPersonNo = G_objService.LG_GetParaStr(101)
                 oOBL.Obj_OrderBill.OPNo = G_objService.LG_GetParaStr(101)
@@ -160,6 +161,8 @@ Public Class WMSOBLBizRec
                 Else
                     m_strErrorMsg = "Save Data Error!" & oHBL.ErrorMessage
                 End If
+            Else
+                m_strErrorMsg = "Save Data Error!" & oOBL.ErrorMessage
             End If
         End If
 
@@ -249,6 +252,7 @@ Public Class WMSOBLBizRec
 
         oHBL.Obj_HBill.BLCode = Me.txtBLCode.Value
         oHBL.Obj_HBill.MakingDate = Me.dtMakingDate.Value
+        oOBL.Obj_OrderBill.MakingDate = Me.dtMakingDate.Value
         oHBL.Obj_HBill.MakingPersonNo = Me.mtMakingPersonNo.Value
         oOBL.Obj_OrderBill.MakingPersonNo = Me.mtMakingPersonNo.Value
         oHBL.Obj_HBill.MBLCode = Me.txtMBLCode.Value
